@@ -1,0 +1,9 @@
+namespace Eldadex.Field.Labour.Common.Data.API.Examples
+{
+    /// <summary>
+    /// Empty class with no members.
+    /// </summary>
+    class example
+    {
+    }
+}

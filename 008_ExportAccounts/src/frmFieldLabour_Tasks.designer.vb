@@ -1,0 +1,179 @@
+<Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _
+Partial Class frmFieldLabour_Tasks
+    Inherits System.Windows.Forms.Form
+
+    'Form overrides dispose to clean up the component list.
+    <System.Diagnostics.DebuggerNonUserCode()> _
+    Protected Overrides Sub Dispose(ByVal disposing As Boolean)
+        Try
+            If disposing AndAlso components IsNot Nothing Then
+                components.Dispose()
+            End If
+        Finally
+            MyBase.Dispose(disposing)
+        End Try
+    End Sub
+
+    'Required by the Windows Form Designer
+    Private components As System.ComponentModel.IContainer
+
+    'NOTE: The following procedure is required by the Windows Form Designer
+    'It can be modified using the Windows Form Designer.  
+    'Do not modify it using the code editor.
+    <System.Diagnostics.DebuggerStepThrough()> _
+    Private Sub InitializeComponent()
+        Dim DataGridViewCellStyle1 As System.Windows.Forms.DataGridViewCellStyle = New System.Windows.Forms.DataGridViewCellStyle()
+        Dim resources As System.ComponentModel.ComponentResourceManager = New System.ComponentModel.ComponentResourceManager(GetType(frmFieldLabour_Tasks))
+        Me.Panel1 = New System.Windows.Forms.Panel()
+        Me.cmdEdit = New System.Windows.Forms.Button()
+        Me.cmdNew = New System.Windows.Forms.Button()
+        Me.Panel2 = New System.Windows.Forms.Panel()
+        Me.Label2 = New System.Windows.Forms.Label()
+        Me.txtSearch = New System.Windows.Forms.TextBox()
+        Me.cmdSearch = New System.Windows.Forms.Button()
+        Me.dgFieldLabourTasks = New System.Windows.Forms.DataGridView()
+        Me.Panel1.SuspendLayout()
+        Me.Panel2.SuspendLayout()
+        CType(Me.dgFieldLabourTasks, System.ComponentModel.ISupportInitialize).BeginInit()
+        Me.SuspendLayout()
+        '
+        'Panel1
+        '
+        Me.Panel1.Anchor = CType(((System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Left) _
+            Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
+        Me.Panel1.BackColor = System.Drawing.Color.DimGray
+        Me.Panel1.Controls.Add(Me.cmdEdit)
+        Me.Panel1.Controls.Add(Me.cmdNew)
+        Me.Panel1.Location = New System.Drawing.Point(0, 0)
+        Me.Panel1.Name = "Panel1"
+        Me.Panel1.Size = New System.Drawing.Size(819, 126)
+        Me.Panel1.TabIndex = 0
+        '
+        'cmdEdit
+        '
+        Me.cmdEdit.BackColor = System.Drawing.Color.Wheat
+        Me.cmdEdit.FlatStyle = System.Windows.Forms.FlatStyle.Flat
+        Me.cmdEdit.Font = New System.Drawing.Font("Microsoft Sans Serif", 8.25!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.cmdEdit.Image = My.Resources.Resources.Edit
+        Me.cmdEdit.ImageAlign = System.Drawing.ContentAlignment.TopLeft
+        Me.cmdEdit.Location = New System.Drawing.Point(102, 53)
+        Me.cmdEdit.Name = "cmdEdit"
+        Me.cmdEdit.Size = New System.Drawing.Size(75, 50)
+        Me.cmdEdit.TabIndex = 69
+        Me.cmdEdit.Text = "EDIT"
+        Me.cmdEdit.TextAlign = System.Drawing.ContentAlignment.BottomLeft
+        Me.cmdEdit.UseVisualStyleBackColor = False
+        '
+        'cmdNew
+        '
+        Me.cmdNew.BackColor = System.Drawing.Color.PaleGreen
+        Me.cmdNew.FlatStyle = System.Windows.Forms.FlatStyle.Flat
+        Me.cmdNew.Font = New System.Drawing.Font("Microsoft Sans Serif", 8.25!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.cmdNew.Image = My.Resources.Resources.Add
+        Me.cmdNew.ImageAlign = System.Drawing.ContentAlignment.TopLeft
+        Me.cmdNew.Location = New System.Drawing.Point(21, 53)
+        Me.cmdNew.Name = "cmdNew"
+        Me.cmdNew.Size = New System.Drawing.Size(75, 50)
+        Me.cmdNew.TabIndex = 68
+        Me.cmdNew.Text = "NEW"
+        Me.cmdNew.TextAlign = System.Drawing.ContentAlignment.BottomLeft
+        Me.cmdNew.UseVisualStyleBackColor = False
+        '
+        'Panel2
+        '
+        Me.Panel2.Anchor = CType(((System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Left) _
+            Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
+        Me.Panel2.BackColor = System.Drawing.Color.FromArgb(CType(CType(64, Byte), Integer), CType(CType(64, Byte), Integer), CType(CType(64, Byte), Integer))
+        Me.Panel2.Controls.Add(Me.Label2)
+        Me.Panel2.Controls.Add(Me.txtSearch)
+        Me.Panel2.Controls.Add(Me.cmdSearch)
+        Me.Panel2.Location = New System.Drawing.Point(0, 0)
+        Me.Panel2.Name = "Panel2"
+        Me.Panel2.Size = New System.Drawing.Size(819, 38)
+        Me.Panel2.TabIndex = 1
+        '
+        'Label2
+        '
+        Me.Label2.Anchor = CType((System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
+        Me.Label2.AutoSize = True
+        Me.Label2.BackColor = System.Drawing.Color.FromArgb(CType(CType(64, Byte), Integer), CType(CType(64, Byte), Integer), CType(CType(64, Byte), Integer))
+        Me.Label2.Font = New System.Drawing.Font("Microsoft Sans Serif", 8.25!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.Label2.ForeColor = System.Drawing.Color.White
+        Me.Label2.Location = New System.Drawing.Point(415, 15)
+        Me.Label2.Name = "Label2"
+        Me.Label2.Size = New System.Drawing.Size(47, 13)
+        Me.Label2.TabIndex = 42
+        Me.Label2.Text = "Search"
+        '
+        'txtSearch
+        '
+        Me.txtSearch.Anchor = CType((System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
+        Me.txtSearch.Location = New System.Drawing.Point(468, 12)
+        Me.txtSearch.Name = "txtSearch"
+        Me.txtSearch.Size = New System.Drawing.Size(305, 20)
+        Me.txtSearch.TabIndex = 40
+        '
+        'cmdSearch
+        '
+        Me.cmdSearch.Anchor = CType((System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
+        Me.cmdSearch.BackColor = System.Drawing.Color.PaleTurquoise
+        Me.cmdSearch.FlatStyle = System.Windows.Forms.FlatStyle.Flat
+        Me.cmdSearch.Image = My.Resources.Resources.Search
+        Me.cmdSearch.Location = New System.Drawing.Point(774, 11)
+        Me.cmdSearch.Name = "cmdSearch"
+        Me.cmdSearch.Size = New System.Drawing.Size(20, 20)
+        Me.cmdSearch.TabIndex = 41
+        Me.cmdSearch.TextImageRelation = System.Windows.Forms.TextImageRelation.ImageBeforeText
+        Me.cmdSearch.UseVisualStyleBackColor = False
+        '
+        'dgFieldLabourTasks
+        '
+        Me.dgFieldLabourTasks.AllowUserToAddRows = False
+        Me.dgFieldLabourTasks.AllowUserToDeleteRows = False
+        Me.dgFieldLabourTasks.AllowUserToResizeRows = False
+        DataGridViewCellStyle1.BackColor = System.Drawing.Color.Azure
+        Me.dgFieldLabourTasks.AlternatingRowsDefaultCellStyle = DataGridViewCellStyle1
+        Me.dgFieldLabourTasks.Anchor = CType((((System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Bottom) _
+            Or System.Windows.Forms.AnchorStyles.Left) _
+            Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
+        Me.dgFieldLabourTasks.AutoSizeColumnsMode = System.Windows.Forms.DataGridViewAutoSizeColumnsMode.AllCells
+        Me.dgFieldLabourTasks.BackgroundColor = System.Drawing.Color.WhiteSmoke
+        Me.dgFieldLabourTasks.ColumnHeadersHeightSizeMode = System.Windows.Forms.DataGridViewColumnHeadersHeightSizeMode.AutoSize
+        Me.dgFieldLabourTasks.Location = New System.Drawing.Point(1, 129)
+        Me.dgFieldLabourTasks.MultiSelect = False
+        Me.dgFieldLabourTasks.Name = "dgFieldLabourTasks"
+        Me.dgFieldLabourTasks.ReadOnly = True
+        Me.dgFieldLabourTasks.RowHeadersVisible = False
+        Me.dgFieldLabourTasks.SelectionMode = System.Windows.Forms.DataGridViewSelectionMode.FullRowSelect
+        Me.dgFieldLabourTasks.Size = New System.Drawing.Size(797, 320)
+        Me.dgFieldLabourTasks.TabIndex = 31
+        '
+        'frmFieldLabour_Tasks
+        '
+        Me.AcceptButton = Me.cmdSearch
+        Me.AutoScaleDimensions = New System.Drawing.SizeF(6.0!, 13.0!)
+        Me.AutoScaleMode = System.Windows.Forms.AutoScaleMode.Font
+        Me.ClientSize = New System.Drawing.Size(800, 450)
+        Me.Controls.Add(Me.dgFieldLabourTasks)
+        Me.Controls.Add(Me.Panel2)
+        Me.Controls.Add(Me.Panel1)
+        Me.Icon = CType(resources.GetObject("$this.Icon"), System.Drawing.Icon)
+        Me.Name = "frmFieldLabour_Tasks"
+        Me.StartPosition = System.Windows.Forms.FormStartPosition.CenterParent
+        Me.Text = "External || Export Accounts |frmFieldLabour_Tasks"
+        Me.Panel1.ResumeLayout(False)
+        Me.Panel2.ResumeLayout(False)
+        Me.Panel2.PerformLayout()
+        CType(Me.dgFieldLabourTasks, System.ComponentModel.ISupportInitialize).EndInit()
+        Me.ResumeLayout(False)
+
+    End Sub
+    Friend WithEvents Panel1 As System.Windows.Forms.Panel
+    Friend WithEvents cmdEdit As System.Windows.Forms.Button
+    Friend WithEvents cmdNew As System.Windows.Forms.Button
+    Friend WithEvents Panel2 As System.Windows.Forms.Panel
+    Friend WithEvents Label2 As System.Windows.Forms.Label
+    Friend WithEvents txtSearch As System.Windows.Forms.TextBox
+    Friend WithEvents cmdSearch As System.Windows.Forms.Button
+    Friend WithEvents dgFieldLabourTasks As System.Windows.Forms.DataGridView
+End Class

@@ -1,0 +1,67 @@
+Partial Class frmShelf_Life_Check
+    Inherits System.Windows.Forms.Form
+#Region "Windows Form Designer generated code "
+	Friend WithEvents Label45 As System.Windows.Forms.Label
+    Friend WithEvents Label44 As System.Windows.Forms.Label
+    Friend WithEvents Label43 As System.Windows.Forms.Label
+    Friend WithEvents Label42 As System.Windows.Forms.Label
+    Friend WithEvents Label41 As System.Windows.Forms.Label
+    Friend WithEvents Label40 As System.Windows.Forms.Label
+    Friend WithEvents Label39 As System.Windows.Forms.Label
+    Friend WithEvents Label37 As System.Windows.Forms.Label
+    Friend WithEvents Label36 As System.Windows.Forms.Label
+    Friend WithEvents Label21 As System.Windows.Forms.Label
+    Friend WithEvents Label50 As System.Windows.Forms.Label
+    Friend WithEvents Label51 As System.Windows.Forms.Label
+    Friend WithEvents lblCheck_TotalDays As System.Windows.Forms.Label
+    Friend WithEvents lblCheck_DaysOnShelfLife As System.Windows.Forms.Label
+	Friend WithEvents numCheck_QuantitySamples As System.Windows.Forms.NumericUpDown
+	Friend WithEvents dtpCheck_DisplayUntil As System.Windows.Forms.DateTimePicker
+	Friend WithEvents numCheck_AmbientTemp As System.Windows.Forms.NumericUpDown
+	Friend WithEvents numCheck_PackedWeight As System.Windows.Forms.NumericUpDown
+	Friend WithEvents numCheck_PreShelfLifeDays As System.Windows.Forms.NumericUpDown
+	Friend WithEvents numCheck_ColdStorageTemp As System.Windows.Forms.NumericUpDown
+	Friend WithEvents chkCheck_Chilled As System.Windows.Forms.CheckBox
+	Friend WithEvents chkCheck_Active As System.Windows.Forms.CheckBox
+	Friend WithEvents dtpCheck_CheckUntil As System.Windows.Forms.DateTimePicker
+	Friend WithEvents dtpCheck_StartDate As System.Windows.Forms.DateTimePicker
+	Friend WithEvents lblCheck_Number As System.Windows.Forms.Label
+	Friend WithEvents lblCheck_LoggedBy As System.Windows.Forms.Label
+	Friend WithEvents gbResults As System.Windows.Forms.GroupBox
+	Friend WithEvents imgSignature As System.Windows.Forms.PictureBox
+    Friend WithEvents Label59 As System.Windows.Forms.Label
+    Friend WithEvents txtResults_Defects As System.Windows.Forms.TextBox
+    Friend WithEvents txtResults_TextureQuality As System.Windows.Forms.TextBox
+    Friend WithEvents numResults_Brix As System.Windows.Forms.NumericUpDown
+    Friend WithEvents Label58 As System.Windows.Forms.Label
+    Friend WithEvents Label57 As System.Windows.Forms.Label
+    Friend WithEvents Label56 As System.Windows.Forms.Label
+    Friend WithEvents Label55 As System.Windows.Forms.Label
+    Friend WithEvents chkResults_ActionTaken As System.Windows.Forms.CheckBox
+    Friend WithEvents Label54 As System.Windows.Forms.Label
+    Friend WithEvents txtResults_EatingQuality As System.Windows.Forms.TextBox
+    Friend WithEvents txtResults_Comments As System.Windows.Forms.TextBox
+    Friend WithEvents Label53 As System.Windows.Forms.Label
+    Friend WithEvents numResults_MoistureLoss As System.Windows.Forms.NumericUpDown
+    Friend WithEvents Label52 As System.Windows.Forms.Label
+    Friend WithEvents lblResults_DayOfFail As System.Windows.Forms.Label
+    Friend WithEvents Label61 As System.Windows.Forms.Label
+    Friend WithEvents chkCheck_Perfotec As System.Windows.Forms.CheckBox
+    Friend WithEvents Label38 As System.Windows.Forms.Label
+    Friend WithEvents cboPalletVariety As System.Windows.Forms.ComboBox
+    Friend WithEvents Label62 As System.Windows.Forms.Label
+    Friend WithEvents lblField As System.Windows.Forms.Label
+    Friend WithEvents cmdDay14_Image As System.Windows.Forms.Button
+    Friend WithEvents cmdDay7_Image As System.Windows.Forms.Button
+    Friend WithEvents cmdDay13_Image As System.Windows.Forms.Button
+    Friend WithEvents cmdDay6_Image As System.Windows.Forms.Button
+    Friend WithEvents cmdDay12_Image As System.Windows.Forms.Button
+    Friend WithEvents cmdDay5_Image As System.Windows.Forms.Button
+    Friend WithEvents cmdDay11_Image As System.Windows.Forms.Button
+    Friend WithEvents cmdDay4_Image As System.Windows.Forms.Button
+    Friend WithEvents cmdDay10_Image As System.Windows.Forms.Button
+    Friend WithEvents cmdDay3_Image As System.Windows.Forms.Button
+    Friend WithEvents cmdDay9_Image As System.Windows.Forms.Button
+    Friend WithEvents cmdDay2_Image As System.Windows.Forms.Button
+#End Region
+End Class

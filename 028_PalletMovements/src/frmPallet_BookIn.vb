@@ -1,0 +1,184 @@
+Option Explicit On
+Imports DalviTra
+
+''' <summary>
+''' Books a received pallet into stock for users in the Admin or stock roles.
+''' </summary>
+Public Class frmPallet_BookIn
+    Protected CurrentUser As User
+    Protected objStatuses As DataTable
+    Protected objPallet As Pallet
+
+    Public Sub New()
+        InitializeComponent()
+        AddHandler cmdSearch.Click, AddressOf cmdSearch_Click
+    End Sub
+
+    ''' <summary>
+    ''' Show dialog as function - Will return as DialogResult on close
+    ''' </summary>
+    ''' <param name="User_">User: User</param>
+    ''' <returns>DialogResult</returns>
+    Overloads Function ShowDialog(ByVal User_ As User) As DialogResult
+        CurrentUser = User_
+        Return MyBase.ShowDialog()
+    End Function
+
+    ''' <summary>
+    ''' Show dialog
+    ''' </summary>
+    ''' <param name="User_">User: User</param>
+    Overloads Function Show(ByVal User_ As User) As DialogResult
+        ' Despite its name, this overload also opens the form modally.
+        CurrentUser = User_
+        Return MyBase.ShowDialog()
+    End Function
+
+    ''' <summary>
+    ''' Dispose on close
+    ''' </summary>
+    Private Sub frmPallet_BookIn_FormClosed(sender As Object, e As FormClosedEventArgs) Handles Me.FormClosed
+        Me.Dispose()
+    End Sub
+
+    ''' <summary>
+    ''' Load form create current user if not supplied
+    ''' </summary>
+    ''' <param name="sender">System.Object sender</param>
+    ''' <param name="e">System.EventArgs e</param>
+    Private Sub frmPallet_BookIn_Load(sender As Object, e As EventArgs) Handles Me.Load
+        Try
+
+            ' Only with a debugger attached does a missing user fall back to the Admin.Strator
+            ' account.
+            If Debugger.IsAttached And CurrentUser Is Nothing Then
+                CurrentUser = New User(User.UserIDFromUsername("Admin.Strator"))
+            ElseIf CurrentUser Is Nothing Then
+                MessageBox.Show(Template.TemplateValue("Application_Invalid_StartUp"), "Invalid start up", MessageBoxButtons.OK, MessageBoxIcon.Warning)
+                Close()
+            ElseIf Not (CurrentUser.IsInRole("Admin") Or CurrentUser.IsInRole("stock")) Then
+                MessageBox.Show(Template.TemplateValue("Application_Access_Denied"), "Access Denied", MessageBoxButtons.OK, MessageBoxIcon.Warning)
+                Close()
+            End If
+
+            Reset()
+            cmdSave.Enabled = False
+
+        Catch ex As Exception
+            MessageBox.Show(ex.Message, "Pallet_Movements.frmPallet_BookIn.frmPallet_BookIn_Load", MessageBoxButtons.OK, MessageBoxIcon.Error)
+            Log.Exception(frmPallets.CurrentUser, ex)
+        End Try
+    End Sub
+
+    ''' <summary>
+    ''' Reset form
+    ''' </summary>
+    Protected Sub Reset()
+        ' Reset hides the pallet details and disables Save, but leaves txtPallet untouched.
+        Try
+            lblConsignment.Visible = False
+            lblCreateddate.Visible = False
+            lblEstimatedQty.Visible = False
+            lblPallet.Text = String.Empty
+            lblProductCode.Visible = False
+            lblProductName.Visible = False
+            numActualQuantity.Visible = False
+            cmdSave.Enabled = False
+        Catch ex As Exception
+            MessageBox.Show(ex.Message, "Pallet_Movements.frmPallet_BookIn.Reset", MessageBoxButtons.OK, MessageBoxIcon.Error)
+            Log.Exception(frmPallets.CurrentUser, ex)
+        End Try
+    End Sub
+
+    ''' <summary>
+    ''' Save the new details of the pallet
+    ''' Sets the quantity AND status field
+    ''' </summary>
+    ''' <param name="Sender">System.Object sender</param>
+    ''' <param name="e">System.EventArgs e</param>
+    Private Sub cmdSave_Click(Sender As Object, e As EventArgs) Handles cmdSave.Click
+        Try
+            ' Counts up to exactly double are accepted: an expected quantity of 50 allows 100 and
+            ' rejects 101. The spinner itself already limits input to between 1 and 99000.
+            If (objPallet.OriginalQuanity * 2) < CDec(numActualQuantity.Text) Then
+                MessageBox.Show("This quantity is too high, please enter a quantity no more than double the expected",
+                        "Overload",
+                        MessageBoxButtons.OK,
+                        MessageBoxIcon.Warning,
+                        MessageBoxDefaultButton.Button1)
+                Return
+            End If
+            objPallet.CurrentQuantity = CInt(numActualQuantity.Text)
+            objPallet.SecondClass = chkSecondClass.Checked
+            objPallet.BookedInDate = Now()
+            ' The first column of the first status row with code ONSTOCK must hold a Guid. If no
+            ' such row exists, this throws before anything is saved, and the catch below reports
+            ' it.
+            objPallet.Status = New Guid(objStatuses.Select("[Code]='ONSTOCK'")(0).Item(0).ToString)
+            ' The pallet is saved first, so a failed update leaves no log entry or pallet source
+            ' behind. Only Status_Update_Failed stops here; any other status carries on.
+            Dim save = objPallet.Save(CurrentUser.ID, False, False) ' update the pallet
+            If save.Status = WELTERA_Functions.Save_Return_Status.Status_Update_Failed Then
+                MessageBox.Show(save.Message, My.Resources.Strings.Save_Failed, MessageBoxButtons.OK, MessageBoxIcon.Information)
+                Exit Sub
+            End If
+            objPallet.Log(CurrentUser, $"Booked in with {objPallet.CurrentQuantity}, original qty was {objPallet.OriginalQuanity}", "Booked In", "")
+
+            'Create a pallet source
+            Dim ps As New Pallet_Source
+            ' The supplier comes from the consignment header the pallet belongs to.
+            Dim objC As New Consignment(objPallet.ConsignmentHeader)
+            ps.Pallet = objPallet.ID
+            ' A booked-in pallet is recorded as its own raw pallet, making up 100 percent of
+            ' itself.
+            ps.RawPallet = objPallet.ID
+            ps.Percentage = 100
+            ps.Supplier = objC.Supplier
+            ps.Save()
+
+            MessageBox.Show("Pallet booked in successfully", "Booked In", MessageBoxButtons.OK, MessageBoxIcon.Information)
+
+            'Check if we need to do a QA Check
+            Dim QaCheck = Settings.Setting("QA_Check_At_Intake", False)
+            If QaCheck Then
+                Dim frmNewQACheck As New QA_Product_Checks.frmQACheckDetail
+                Dim OriginalUser As New User(CurrentUser.ID)
+                frmNewQACheck.ShowDialog(Me, OriginalUser, objPallet, Nothing, False, False)
+            End If
+
+            'Reset the form
+            txtPallet.Text = String.Empty
+            ' Reset does not clear the pallet box, so it is emptied just before.
+            Reset()
+        Catch ex As Exception
+            MessageBox.Show(ex.Message, "Pallet_Movements.frmPallet_BookIn.cmdSave_Click", MessageBoxButtons.OK, MessageBoxIcon.Error)
+            Log.Exception(frmPallets.CurrentUser, ex)
+        End Try
+    End Sub
+
+    ''' <summary>
+    ''' If pallet selected reload if has changes exit
+    ''' </summary>
+    ''' <param name="Sender">System.Object sender</param>
+    ''' <param name="e">System.EventArgs e</param>
+    Private Sub cmdCancel_Click(Sender As Object, e As EventArgs) Handles cmdCancel.Click
+        Try
+
+            ' Cancel first clears a loaded pallet, and only closes the form when the box is
+            ' already empty.
+            If txtPallet.Text.Length > 0 Then
+                'remove pallet
+                Reset()
+                txtPallet.Text = String.Empty
+                txtPallet.Focus()
+            Else
+                Close()
+            End If
+        Catch ex As Exception
+            MessageBox.Show(ex.Message, "Pallet_Movements.frmPallet_BookIn.cmdSave_Click", MessageBoxButtons.OK, MessageBoxIcon.Error)
+            Log.Exception(frmPallets.CurrentUser, ex)
+        End Try
+    End Sub
+
+
+End Class

@@ -1,0 +1,275 @@
+<Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _
+Partial Class frmQA_Attributes
+    Inherits System.Windows.Forms.Form
+
+    'Form overrides dispose to clean up the component list.
+    <System.Diagnostics.DebuggerNonUserCode()> _
+    Protected Overrides Sub Dispose(ByVal disposing As Boolean)
+        Try
+            If disposing AndAlso components IsNot Nothing Then
+                components.Dispose()
+            End If
+        Finally
+            MyBase.Dispose(disposing)
+        End Try
+    End Sub
+
+    'Required by the Windows Form Designer
+    Private components As System.ComponentModel.IContainer
+
+    'NOTE: The following procedure is required by the Windows Form Designer
+    'It can be modified using the Windows Form Designer.  
+    'Do not modify it using the code editor.
+    <System.Diagnostics.DebuggerStepThrough()> _
+    Private Sub InitializeComponent()
+        Dim DataGridViewCellStyle1 As System.Windows.Forms.DataGridViewCellStyle = New System.Windows.Forms.DataGridViewCellStyle()
+        Dim resources As System.ComponentModel.ComponentResourceManager = New System.ComponentModel.ComponentResourceManager(GetType(frmQA_Attributes))
+        Me.ShapeContainer1 = New Microsoft.VisualBasic.PowerPacks.ShapeContainer()
+        Me.RectangleShape2 = New Microsoft.VisualBasic.PowerPacks.RectangleShape()
+        Me.RectangleShape1 = New Microsoft.VisualBasic.PowerPacks.RectangleShape()
+        Me.lblQAAttributes = New System.Windows.Forms.Label()
+        Me.Label2 = New System.Windows.Forms.Label()
+        Me.txtSearch = New System.Windows.Forms.TextBox()
+        Me.chkActive = New System.Windows.Forms.CheckBox()
+        Me.dgAttributes = New System.Windows.Forms.DataGridView()
+        Me.cmdQAAttributes_Bulk_Copy = New System.Windows.Forms.Button()
+        Me.cmdSearch = New System.Windows.Forms.Button()
+        Me.cmdDelete = New System.Windows.Forms.Button()
+        Me.cmdEdit = New System.Windows.Forms.Button()
+        Me.cmdNew = New System.Windows.Forms.Button()
+        Me.cmdCreateSpecification = New System.Windows.Forms.Button()
+        CType(Me.dgAttributes, System.ComponentModel.ISupportInitialize).BeginInit()
+        Me.SuspendLayout()
+        '
+        'ShapeContainer1
+        '
+        Me.ShapeContainer1.Location = New System.Drawing.Point(0, 0)
+        Me.ShapeContainer1.Margin = New System.Windows.Forms.Padding(0)
+        Me.ShapeContainer1.Name = "ShapeContainer1"
+        Me.ShapeContainer1.Shapes.AddRange(New Microsoft.VisualBasic.PowerPacks.Shape() {Me.RectangleShape2, Me.RectangleShape1})
+        Me.ShapeContainer1.Size = New System.Drawing.Size(828, 459)
+        Me.ShapeContainer1.TabIndex = 0
+        Me.ShapeContainer1.TabStop = False
+        '
+        'RectangleShape2
+        '
+        Me.RectangleShape2.Anchor = CType(((System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Left) _
+            Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
+        Me.RectangleShape2.BackColor = System.Drawing.Color.FromArgb(CType(CType(64, Byte), Integer), CType(CType(64, Byte), Integer), CType(CType(64, Byte), Integer))
+        Me.RectangleShape2.BackStyle = Microsoft.VisualBasic.PowerPacks.BackStyle.Opaque
+        Me.RectangleShape2.Location = New System.Drawing.Point(0, 0)
+        Me.RectangleShape2.Name = "RectangleShape2"
+        Me.RectangleShape2.Size = New System.Drawing.Size(900, 38)
+        '
+        'RectangleShape1
+        '
+        Me.RectangleShape1.Anchor = CType(((System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Left) _
+            Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
+        Me.RectangleShape1.BackColor = System.Drawing.Color.DimGray
+        Me.RectangleShape1.BackStyle = Microsoft.VisualBasic.PowerPacks.BackStyle.Opaque
+        Me.RectangleShape1.Location = New System.Drawing.Point(0, 0)
+        Me.RectangleShape1.Name = "RectangleShape1"
+        Me.RectangleShape1.Size = New System.Drawing.Size(900, 126)
+        '
+        'lblQAAttributes
+        '
+        Me.lblQAAttributes.AutoSize = True
+        Me.lblQAAttributes.BackColor = System.Drawing.Color.FromArgb(CType(CType(64, Byte), Integer), CType(CType(64, Byte), Integer), CType(CType(64, Byte), Integer))
+        Me.lblQAAttributes.Font = New System.Drawing.Font("Courier New", 15.75!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.lblQAAttributes.ForeColor = System.Drawing.Color.White
+        Me.lblQAAttributes.Location = New System.Drawing.Point(12, 9)
+        Me.lblQAAttributes.Name = "lblQAAttributes"
+        Me.lblQAAttributes.Size = New System.Drawing.Size(205, 23)
+        Me.lblQAAttributes.TabIndex = 39
+        Me.lblQAAttributes.Text = "Q.A. ATTRIBUTES"
+        '
+        'Label2
+        '
+        Me.Label2.Anchor = CType((System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
+        Me.Label2.AutoSize = True
+        Me.Label2.BackColor = System.Drawing.Color.FromArgb(CType(CType(64, Byte), Integer), CType(CType(64, Byte), Integer), CType(CType(64, Byte), Integer))
+        Me.Label2.Font = New System.Drawing.Font("Microsoft Sans Serif", 8.25!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.Label2.ForeColor = System.Drawing.Color.White
+        Me.Label2.Location = New System.Drawing.Point(444, 15)
+        Me.Label2.Name = "Label2"
+        Me.Label2.Size = New System.Drawing.Size(47, 13)
+        Me.Label2.TabIndex = 44
+        Me.Label2.Text = "Search"
+        '
+        'txtSearch
+        '
+        Me.txtSearch.Anchor = CType((System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
+        Me.txtSearch.Location = New System.Drawing.Point(497, 12)
+        Me.txtSearch.Name = "txtSearch"
+        Me.txtSearch.Size = New System.Drawing.Size(305, 20)
+        Me.txtSearch.TabIndex = 42
+        '
+        'chkActive
+        '
+        Me.chkActive.AutoSize = True
+        Me.chkActive.BackColor = System.Drawing.Color.DimGray
+        Me.chkActive.Checked = True
+        Me.chkActive.CheckState = System.Windows.Forms.CheckState.Checked
+        Me.chkActive.ForeColor = System.Drawing.Color.White
+        Me.chkActive.Location = New System.Drawing.Point(307, 84)
+        Me.chkActive.Name = "chkActive"
+        Me.chkActive.Size = New System.Drawing.Size(110, 17)
+        Me.chkActive.TabIndex = 49
+        Me.chkActive.Text = "Show Active Only"
+        Me.chkActive.UseVisualStyleBackColor = False
+        '
+        'dgAttributes
+        '
+        Me.dgAttributes.AllowUserToAddRows = False
+        Me.dgAttributes.AllowUserToDeleteRows = False
+        Me.dgAttributes.AllowUserToResizeRows = False
+        DataGridViewCellStyle1.BackColor = System.Drawing.Color.Azure
+        Me.dgAttributes.AlternatingRowsDefaultCellStyle = DataGridViewCellStyle1
+        Me.dgAttributes.Anchor = CType((((System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Bottom) _
+            Or System.Windows.Forms.AnchorStyles.Left) _
+            Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
+        Me.dgAttributes.AutoSizeColumnsMode = System.Windows.Forms.DataGridViewAutoSizeColumnsMode.AllCells
+        Me.dgAttributes.BackgroundColor = System.Drawing.Color.WhiteSmoke
+        Me.dgAttributes.ColumnHeadersHeightSizeMode = System.Windows.Forms.DataGridViewColumnHeadersHeightSizeMode.AutoSize
+        Me.dgAttributes.Location = New System.Drawing.Point(3, 135)
+        Me.dgAttributes.MultiSelect = False
+        Me.dgAttributes.Name = "dgAttributes"
+        Me.dgAttributes.ReadOnly = True
+        Me.dgAttributes.RowHeadersVisible = False
+        Me.dgAttributes.SelectionMode = System.Windows.Forms.DataGridViewSelectionMode.FullRowSelect
+        Me.dgAttributes.Size = New System.Drawing.Size(820, 321)
+        Me.dgAttributes.TabIndex = 50
+        '
+        'cmdQAAttributes_Bulk_Copy
+        '
+        Me.cmdQAAttributes_Bulk_Copy.Anchor = CType((System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
+        Me.cmdQAAttributes_Bulk_Copy.BackColor = System.Drawing.Color.MediumSeaGreen
+        Me.cmdQAAttributes_Bulk_Copy.FlatStyle = System.Windows.Forms.FlatStyle.Flat
+        Me.cmdQAAttributes_Bulk_Copy.Font = New System.Drawing.Font("Microsoft Sans Serif", 8.25!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.cmdQAAttributes_Bulk_Copy.Image = My.Resources.Resources.Edit
+        Me.cmdQAAttributes_Bulk_Copy.ImageAlign = System.Drawing.ContentAlignment.TopLeft
+        Me.cmdQAAttributes_Bulk_Copy.Location = New System.Drawing.Point(626, 53)
+        Me.cmdQAAttributes_Bulk_Copy.Name = "cmdQAAttributes_Bulk_Copy"
+        Me.cmdQAAttributes_Bulk_Copy.Size = New System.Drawing.Size(190, 50)
+        Me.cmdQAAttributes_Bulk_Copy.TabIndex = 51
+        Me.cmdQAAttributes_Bulk_Copy.Text = "QA ATTRIBUTES BULK COPY"
+        Me.cmdQAAttributes_Bulk_Copy.TextAlign = System.Drawing.ContentAlignment.BottomLeft
+        Me.cmdQAAttributes_Bulk_Copy.UseVisualStyleBackColor = False
+        '
+        'cmdSearch
+        '
+        Me.cmdSearch.Anchor = CType((System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
+        Me.cmdSearch.BackColor = System.Drawing.Color.PaleTurquoise
+        Me.cmdSearch.FlatStyle = System.Windows.Forms.FlatStyle.Flat
+        Me.cmdSearch.Image = My.Resources.Resources.Search
+        Me.cmdSearch.Location = New System.Drawing.Point(803, 11)
+        Me.cmdSearch.Name = "cmdSearch"
+        Me.cmdSearch.Size = New System.Drawing.Size(20, 20)
+        Me.cmdSearch.TabIndex = 43
+        Me.cmdSearch.TextImageRelation = System.Windows.Forms.TextImageRelation.ImageBeforeText
+        Me.cmdSearch.UseVisualStyleBackColor = False
+        '
+        'cmdDelete
+        '
+        Me.cmdDelete.BackColor = System.Drawing.Color.LightPink
+        Me.cmdDelete.FlatStyle = System.Windows.Forms.FlatStyle.Flat
+        Me.cmdDelete.Font = New System.Drawing.Font("Microsoft Sans Serif", 8.25!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.cmdDelete.Image = My.Resources.Resources.Delete
+        Me.cmdDelete.ImageAlign = System.Drawing.ContentAlignment.TopLeft
+        Me.cmdDelete.Location = New System.Drawing.Point(199, 53)
+        Me.cmdDelete.Name = "cmdDelete"
+        Me.cmdDelete.Size = New System.Drawing.Size(90, 50)
+        Me.cmdDelete.TabIndex = 48
+        Me.cmdDelete.Text = "DELETE"
+        Me.cmdDelete.TextAlign = System.Drawing.ContentAlignment.BottomLeft
+        Me.cmdDelete.UseVisualStyleBackColor = False
+        '
+        'cmdEdit
+        '
+        Me.cmdEdit.BackColor = System.Drawing.Color.Wheat
+        Me.cmdEdit.FlatStyle = System.Windows.Forms.FlatStyle.Flat
+        Me.cmdEdit.Font = New System.Drawing.Font("Microsoft Sans Serif", 8.25!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.cmdEdit.Image = My.Resources.Resources.Edit
+        Me.cmdEdit.ImageAlign = System.Drawing.ContentAlignment.TopLeft
+        Me.cmdEdit.Location = New System.Drawing.Point(103, 53)
+        Me.cmdEdit.Name = "cmdEdit"
+        Me.cmdEdit.Size = New System.Drawing.Size(90, 50)
+        Me.cmdEdit.TabIndex = 47
+        Me.cmdEdit.Text = "EDIT"
+        Me.cmdEdit.TextAlign = System.Drawing.ContentAlignment.BottomLeft
+        Me.cmdEdit.UseVisualStyleBackColor = False
+        '
+        'cmdNew
+        '
+        Me.cmdNew.BackColor = System.Drawing.Color.PaleGreen
+        Me.cmdNew.FlatStyle = System.Windows.Forms.FlatStyle.Flat
+        Me.cmdNew.Font = New System.Drawing.Font("Microsoft Sans Serif", 8.25!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.cmdNew.Image = My.Resources.Resources.Add
+        Me.cmdNew.ImageAlign = System.Drawing.ContentAlignment.TopLeft
+        Me.cmdNew.Location = New System.Drawing.Point(7, 53)
+        Me.cmdNew.Name = "cmdNew"
+        Me.cmdNew.Size = New System.Drawing.Size(90, 50)
+        Me.cmdNew.TabIndex = 46
+        Me.cmdNew.Text = "NEW"
+        Me.cmdNew.TextAlign = System.Drawing.ContentAlignment.BottomLeft
+        Me.cmdNew.UseVisualStyleBackColor = False
+        '
+        'cmdCreateSpecification
+        '
+        Me.cmdCreateSpecification.BackColor = System.Drawing.Color.PowderBlue
+        Me.cmdCreateSpecification.FlatStyle = System.Windows.Forms.FlatStyle.Flat
+        Me.cmdCreateSpecification.Font = New System.Drawing.Font("Microsoft Sans Serif", 8.25!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.cmdCreateSpecification.ForeColor = System.Drawing.SystemColors.ControlText
+        Me.cmdCreateSpecification.Image = My.Resources.Resources.Edit
+        Me.cmdCreateSpecification.ImageAlign = System.Drawing.ContentAlignment.TopLeft
+        Me.cmdCreateSpecification.Location = New System.Drawing.Point(447, 53)
+        Me.cmdCreateSpecification.Name = "cmdCreateSpecification"
+        Me.cmdCreateSpecification.Size = New System.Drawing.Size(173, 50)
+        Me.cmdCreateSpecification.TabIndex = 52
+        Me.cmdCreateSpecification.Text = "CREATE SPECIFICATION"
+        Me.cmdCreateSpecification.TextAlign = System.Drawing.ContentAlignment.BottomLeft
+        Me.cmdCreateSpecification.UseVisualStyleBackColor = False
+        '
+        'frmQA_Attributes
+        '
+        Me.AcceptButton = Me.cmdSearch
+        Me.AutoScaleDimensions = New System.Drawing.SizeF(6.0!, 13.0!)
+        Me.AutoScaleMode = System.Windows.Forms.AutoScaleMode.Font
+        Me.ClientSize = New System.Drawing.Size(828, 459)
+        Me.Controls.Add(Me.cmdCreateSpecification)
+        Me.Controls.Add(Me.cmdQAAttributes_Bulk_Copy)
+        Me.Controls.Add(Me.dgAttributes)
+        Me.Controls.Add(Me.chkActive)
+        Me.Controls.Add(Me.cmdDelete)
+        Me.Controls.Add(Me.cmdEdit)
+        Me.Controls.Add(Me.cmdNew)
+        Me.Controls.Add(Me.Label2)
+        Me.Controls.Add(Me.txtSearch)
+        Me.Controls.Add(Me.cmdSearch)
+        Me.Controls.Add(Me.lblQAAttributes)
+        Me.Controls.Add(Me.ShapeContainer1)
+        Me.Icon = CType(resources.GetObject("$this.Icon"), System.Drawing.Icon)
+        Me.MinimumSize = New System.Drawing.Size(844, 498)
+        Me.Name = "frmQA_Attributes"
+        Me.StartPosition = System.Windows.Forms.FormStartPosition.CenterParent
+        Me.Text = "QA Attributes || QA | QA Attribute Maintenance | QA Attributes"
+        CType(Me.dgAttributes, System.ComponentModel.ISupportInitialize).EndInit()
+        Me.ResumeLayout(False)
+        Me.PerformLayout()
+
+    End Sub
+    Friend WithEvents ShapeContainer1 As Microsoft.VisualBasic.PowerPacks.ShapeContainer
+    Friend WithEvents RectangleShape2 As Microsoft.VisualBasic.PowerPacks.RectangleShape
+    Friend WithEvents RectangleShape1 As Microsoft.VisualBasic.PowerPacks.RectangleShape
+    Friend WithEvents lblQAAttributes As System.Windows.Forms.Label
+    Friend WithEvents Label2 As System.Windows.Forms.Label
+    Friend WithEvents txtSearch As System.Windows.Forms.TextBox
+    Friend WithEvents cmdSearch As System.Windows.Forms.Button
+    Friend WithEvents chkActive As System.Windows.Forms.CheckBox
+    Friend WithEvents cmdDelete As System.Windows.Forms.Button
+    Friend WithEvents cmdEdit As System.Windows.Forms.Button
+    Friend WithEvents cmdNew As System.Windows.Forms.Button
+    Friend WithEvents dgAttributes As DataGridView
+    Friend WithEvents cmdQAAttributes_Bulk_Copy As Button
+    Friend WithEvents cmdCreateSpecification As Button
+End Class
