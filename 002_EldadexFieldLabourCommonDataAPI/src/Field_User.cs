@@ -3,7 +3,7 @@
 using Eldadex.Field.Labour.Common.Data.API.General;
 using Eldadex.Field.Labour.Common.Model;
 using Eldadex.Field.Labour.Common.Model.Localisation;
-using Eldadex.Field.Labour.Common.Model.Structures;
+using static Eldadex.Field.Labour.Common.Model.Structures;
 using Newtonsoft.Json;
 using System;
 using System.Collections.Generic;
