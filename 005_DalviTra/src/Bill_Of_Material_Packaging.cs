@@ -2,7 +2,7 @@ using System;
 using System.Collections.Generic;
 using System.Data.SqlClient;
 using System.Data;
-using DalviTra_Portable;
+using PritaRia;
 
 namespace DalviTra
 {

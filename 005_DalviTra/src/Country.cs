@@ -2,7 +2,7 @@ using System;
 using System.Collections.Generic;
 using System.Data;
 using System.Data.SqlClient;
-using DalviTra_Portable;
+using PritaRia;
 
 namespace DalviTra
 {

@@ -4,8 +4,7 @@ using System.Linq;
 using System.Data;
 using System.Data.SqlClient;
 
-using DalviTra_Portable.CommonTools;
-using DalviTra_Portable.Structures;
+using PritaRia.Structures;
 using DalviTra.Localistaion;
 
 namespace DalviTra

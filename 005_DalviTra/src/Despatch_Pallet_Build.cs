@@ -3,8 +3,7 @@ using System.Collections.Generic;
 using System.Data;
 using System.Data.SqlClient;
 
-using DalviTra_Portable.CommonTools;
-using DalviTra_Portable.Structures;
+using PritaRia.Structures;
 
 namespace DalviTra
 {

@@ -1,7 +1,7 @@
 using System;
 using System.Data;
 using System.Data.SqlClient;
-using DalviTra_Portable;
+using PritaRia;
 
 namespace DalviTra
 {

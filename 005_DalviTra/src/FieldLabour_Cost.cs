@@ -1,4 +1,4 @@
-using DalviTra_Portable.Localistaion;
+using PritaRia.Localistaion;
 using System;
 using System.Collections.Generic;
 using System.Linq;

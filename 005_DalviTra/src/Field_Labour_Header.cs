@@ -2,7 +2,7 @@ using System;
 using System.Data;
 using System.Data.SqlClient;
 using Eldadex.Field.Labour.Common.Data.API.General;
-using DalviTra_Portable;
+using PritaRia;
 
 namespace DalviTra 
 {
@@ -13,12 +13,12 @@ namespace DalviTra
     public class Field_Labour_Header : DalviTra_Portable.Field_Labour_Header
     {
         /// <summary>
-        /// Production mode picks the live server and any other mode picks the development one; the
+        /// Live mode picks the live server and any other mode picks the development one; the
         /// choice is made on every call.
         /// </summary>
         public static string Connection_String()
         {
-            if (Connections.ConnectionMode == Connections.ConnectionModes.Production)
+            if (Connections.ConnectionMode == Connections.ConnectionModes.Live)
             {
                 return @"Server=field-labour.example;Database=Field-Labour;User Id=YOUR_USER;Password=YOUR_PASSWORD;";
             }

@@ -1,4 +1,4 @@
-using DalviTra_Portable;
+using PritaRia;
 
 using System;
 using System.Collections.Generic;

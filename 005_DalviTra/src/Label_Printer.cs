@@ -3,7 +3,7 @@ using System.Collections.Generic;
 using System.Data;
 using System.Linq;
 using System.Text;
-using DalviTra_Portable;
+using PritaRia;
 
 namespace DalviTra
 {

@@ -150,7 +150,7 @@ namespace DalviTra
                 // If the service call throws, the database rows are left as they are.
                 await FacialRecognition.DeletePerson(personID, personGroup);
 
-                Person person = new Person(personID, Person.IDType.Face);
+                Person person = new Person(personID, DalviTra.Person.IDType.Face);
 
                 SqlCommand SQLCom;
 
@@ -190,7 +190,7 @@ namespace DalviTra
             {
                 await FacialRecognition.DeleteFace(faceID, personID, personGroup);
 
-                Person person = new Person(personID, Person.IDType.Face);
+                Person person = new Person(personID, DalviTra.Person.IDType.Face);
 
                 SqlCommand SQLCom;
 

@@ -4,10 +4,6 @@ using System.Data;
 using System.Data.SqlClient;
 using System.Threading.Tasks;
 using PritaRia.Localistaion;
-using Common_Tasks.Files;
-using DalviTra.Logging;
-using Common_Tasks.Exceptions;
-using Consus_Field_Labour_Common_Data_API;
 using DalviTra.Localistaion;
 
 namespace DalviTra
@@ -129,7 +125,7 @@ namespace DalviTra
                     {
                         Production_Line_Person_Allocations allocation = new Production_Line_Person_Allocations(lastRecord.ID);
                         allocation.EndDate = WELTERA_Functions.CurrentDateTime();
-                        allocation.Save(CurrentUser);
+                        allocation.Save(CurrentUser, null);
                     }
 
                     Person person = new Person(Person);

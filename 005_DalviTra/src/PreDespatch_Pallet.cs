@@ -1,4 +1,4 @@
-using DalviTra_Portable;
+using PritaRia;
 using System;
 using System.Data;
 using System.Data.SqlClient;

@@ -1,9 +1,7 @@
-using DalviTra.Factories;
 using System;
 using System.Collections.Generic;
 using System.Data;
 using System.Data.SqlClient;
-using static Common_Tasks.Enumerations;
 
 namespace DalviTra
 {

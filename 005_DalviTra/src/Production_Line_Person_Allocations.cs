@@ -195,7 +195,7 @@ namespace DalviTra
 
                     // Starting line work also ends any indirect task still clocked in, so the same
                     // minutes are not booked both as indirect and as line time.
-                    Person_Time_Of_Attendance_Indirect_Tasks latestRecordIndirect = Person_Time_Of_Attendance_Indirect_Tasks.GetLastRecord(new Person(this.Person));
+                    Person_Time_Of_Attendance_Indirect_Tasks.LastRecord latestRecordIndirect = Person_Time_Of_Attendance_Indirect_Tasks.GetLastRecord(new Person(this.Person));
                     if (latestRecordIndirect.ID != Guid.Empty)
                     {
                         if (latestRecordIndirect.ClockedOut.HasValue == false)

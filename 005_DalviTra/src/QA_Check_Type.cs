@@ -1,6 +1,6 @@
 #region
 
-using DalviTra_Portable;
+using PritaRia;
 using System;
 using System.Data;
 using System.Data.SqlClient;

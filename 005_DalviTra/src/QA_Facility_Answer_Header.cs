@@ -81,7 +81,7 @@ namespace DalviTra
 
             try
             {
-                Conn = Common_Tasks.Database_Connection.SQLConnection;
+                Conn = Database_Connection.SQLConnection;
                 if(ID == Guid.Empty)
                 {
                     cmd = new SqlCommand("rppsp_QA_FACILITY_ANSWER_HEADER_Insert", Conn);
@@ -158,10 +158,10 @@ namespace DalviTra
 
             try
             {
-                SqlDataAdapter oDA = new SqlDataAdapter("rppsp_QA_FACILITY_ANSWER_HEADER_List_Select", Common_Tasks.Database_Connection.SQLConnection);
+                SqlDataAdapter oDA = new SqlDataAdapter("rppsp_QA_FACILITY_ANSWER_HEADER_List_Select", Database_Connection.SQLConnection);
                 oDA.SelectCommand.CommandTimeout = 600;
                 oDA.SelectCommand.CommandType = CommandType.StoredProcedure;
-                oDA.SelectCommand.Parameters.AddWithValue("@EncryptionKey", Common_Tasks.Encryption.Key_Users);
+                oDA.SelectCommand.Parameters.AddWithValue("@EncryptionKey", Encryption.Key_Users);
                 oDA.SelectCommand.Parameters.AddWithValue("@CheckType", CheckType);
                 oDA.Fill(dt);
             }
@@ -185,7 +185,7 @@ namespace DalviTra
 
             try
             {
-                Conn = Common_Tasks.Database_Connection.SQLConnection;
+                Conn = Database_Connection.SQLConnection;
                 cmd = new SqlCommand("rppsp_QA_FACILITY_ANSWER_HEADER_Select", Conn);
                 cmd.CommandTimeout = 600;
                 cmd.CommandType = CommandType.StoredProcedure;

@@ -18,11 +18,11 @@ namespace DalviTra
 
             try
             {
-                SqlDataAdapter oDA = new SqlDataAdapter("rppsp_QA_FACILITY_WARNING_List", Common_Tasks.Database_Connection.SQLConnection);
+                SqlDataAdapter oDA = new SqlDataAdapter("rppsp_QA_FACILITY_WARNING_List", Database_Connection.SQLConnection);
                 oDA.SelectCommand.CommandTimeout = 600;
                 oDA.SelectCommand.CommandType = CommandType.StoredProcedure;
                 oDA.SelectCommand.Parameters.AddWithValue("@CheckDate", CheckDate);
-                oDA.SelectCommand.Parameters.AddWithValue("@EncryptionKey", Common_Tasks.Encryption.Key_Users);
+                oDA.SelectCommand.Parameters.AddWithValue("@EncryptionKey", Encryption.Key_Users);
                 oDA.Fill(dt);
             }
             catch (Exception ex)

@@ -43,7 +43,7 @@ namespace DalviTra
 
             try
             {
-                SqlDataAdapter oDA = new SqlDataAdapter("rppsp_QA_FOOTER_List_Select", Common_Tasks.Database_Connection.ConnectionString);
+                SqlDataAdapter oDA = new SqlDataAdapter("rppsp_QA_FOOTER_List_Select", Database_Connection.ConnectionString);
                 oDA.SelectCommand.CommandTimeout = 600;
                 oDA.SelectCommand.CommandType = CommandType.StoredProcedure;
                 oDA.Fill(dt);
@@ -65,7 +65,7 @@ namespace DalviTra
         public void Delete()
         {
 
-            SqlConnection Conn = new SqlConnection(Common_Tasks.Database_Connection.ConnectionString);
+            SqlConnection Conn = new SqlConnection(Database_Connection.ConnectionString);
             try
             {
                 SqlCommand cmd = new SqlCommand("rppsp_QA_FOOTER_Delete", Conn);
@@ -101,7 +101,7 @@ namespace DalviTra
 
         private void LoadDetails()
         {
-            SqlConnection Conn = new SqlConnection(Common_Tasks.Database_Connection.ConnectionString);
+            SqlConnection Conn = new SqlConnection(Database_Connection.ConnectionString);
             try
             {
                 SqlCommand cmd = new SqlCommand("rppsp_QA_FOOTER_Details_Select", Conn);
@@ -169,7 +169,7 @@ namespace DalviTra
         public void Save()
         {
             SqlCommand cmd;
-            SqlConnection Conn = new SqlConnection(Common_Tasks.Database_Connection.ConnectionString);
+            SqlConnection Conn = new SqlConnection(Database_Connection.ConnectionString);
             try
             {
                 if (ID == Guid.Empty)

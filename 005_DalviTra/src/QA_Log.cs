@@ -33,7 +33,7 @@ namespace DalviTra
         public void Save()
         {
             SqlCommand cmd;
-            SqlConnection Conn = new SqlConnection(Common_Tasks.Database_Connection.ConnectionString);
+            SqlConnection Conn = new SqlConnection(Database_Connection.ConnectionString);
             try
             {
                 if (ID == Guid.Empty)

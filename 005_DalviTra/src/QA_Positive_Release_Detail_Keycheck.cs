@@ -54,7 +54,7 @@ namespace DalviTra
 
             try
             {
-                SqlDataAdapter oDA = new SqlDataAdapter("[rppsp_QA_POSITIVE_RELEASE_DETAIL_KEYCHECKS_Select]", Common_Tasks.Database_Connection.SQLConnection);
+                SqlDataAdapter oDA = new SqlDataAdapter("[rppsp_QA_POSITIVE_RELEASE_DETAIL_KEYCHECKS_Select]", Database_Connection.SQLConnection);
                 oDA.SelectCommand.CommandTimeout = 600;
                 oDA.SelectCommand.CommandType = CommandType.StoredProcedure;
                 oDA.SelectCommand.Parameters.AddWithValue("@HeaderID", HeaderID);
@@ -79,7 +79,7 @@ namespace DalviTra
 
             try
             {
-                Conn = Common_Tasks.Database_Connection.SQLConnection;
+                Conn = Database_Connection.SQLConnection;
                 if (ID == Guid.Empty)
                 {
                     cmd = new SqlCommand("rppsp_QA_POSITIVE_RELEASE_DETAIL_KEYCHECKS_Insert", Conn);

@@ -59,7 +59,7 @@ namespace DalviTra
 
             try
             {
-                SqlDataAdapter oDA = new SqlDataAdapter("[rppsp_QA_POSITIVE_RELEASE_DETAIL_PALLET_List]", Common_Tasks.Database_Connection.SQLConnection);
+                SqlDataAdapter oDA = new SqlDataAdapter("[rppsp_QA_POSITIVE_RELEASE_DETAIL_PALLET_List]", Database_Connection.SQLConnection);
                 oDA.SelectCommand.CommandTimeout = 600;
                 oDA.SelectCommand.CommandType = CommandType.StoredProcedure;
                 oDA.SelectCommand.Parameters.AddWithValue("@HeaderID", HeaderID);
@@ -84,7 +84,7 @@ namespace DalviTra
 
             try
             {
-                Conn = Common_Tasks.Database_Connection.SQLConnection;
+                Conn = Database_Connection.SQLConnection;
                 if (ID == Guid.Empty)
                 {
                     cmd = new SqlCommand("rppsp_QA_POSITIVE_RELEASE_DETAIL_PALLET_Insert", Conn);
@@ -199,7 +199,7 @@ namespace DalviTra
 
             try
             {
-                Conn = Common_Tasks.Database_Connection.SQLConnection;
+                Conn = Database_Connection.SQLConnection;
                 cmd = new SqlCommand("rppsp_QA_POSITIVE_RELEASE_DETAIL_PALLET_Select", Conn);
                 // Filters are sent only when set; with several rows returned, the last one read
                 // wins.
@@ -277,7 +277,7 @@ namespace DalviTra
             SqlConnection Conn = null;
             try
             {
-                Conn = Common_Tasks.Database_Connection.SQLConnection;
+                Conn = Database_Connection.SQLConnection;
                 SqlCommand cmd = new SqlCommand("rppsp_QA_POSITIVE_RELEASE_DETAIL_PALLET_Delete", Conn);
                 cmd.Parameters.AddWithValue("@Pallet", Pallet.ID);
                 if (Conn.State == ConnectionState.Closed)
@@ -302,7 +302,7 @@ namespace DalviTra
             SqlConnection Conn = null;
             try
             {
-                Conn = Common_Tasks.Database_Connection.SQLConnection;
+                Conn = Database_Connection.SQLConnection;
                 SqlCommand cmd = new SqlCommand("rppsp_QA_POSITIVE_RELEASE_DETAIL_Delete", Conn);
                 cmd.Parameters.AddWithValue("@ID", ID);
                 if (Conn.State == ConnectionState.Closed)
@@ -329,7 +329,7 @@ namespace DalviTra
 
             try
             {
-                SqlDataAdapter oDA = new SqlDataAdapter("rppsp_QA_POSITIVE_RELEASE_DETAIL_PALLET_List", Common_Tasks.Database_Connection.SQLConnection);
+                SqlDataAdapter oDA = new SqlDataAdapter("rppsp_QA_POSITIVE_RELEASE_DETAIL_PALLET_List", Database_Connection.SQLConnection);
                 oDA.SelectCommand.CommandTimeout = 600;
                 oDA.SelectCommand.CommandType = CommandType.StoredProcedure;
                 if (Pallet != null)

@@ -1,6 +1,6 @@
 namespace DalviTra
 {
-    using DalviTra_Portable;
+    using PritaRia;
     using System;
     using System.Data;
     using System.Data.SqlClient;

@@ -1,6 +1,6 @@
 namespace DalviTra
 {
-    using DalviTra_Portable;
+    using PritaRia;
     using CrystalDecisions.CrystalReports.Engine;
     using System;
     using System.Data;

@@ -293,7 +293,7 @@ namespace DalviTra
                 // still passes until 8 March.
                 int Grace = Convert.ToInt32(Settings.Setting("SupplierGracePeriod", false));
                 DateTime now = DateTime.Now;
-                DataTable ds = Accreditation.List(this.ID);
+                DataTable ds = Accreditation.List(this.ID, Grace);
 
                 retval = "WARNING";
 

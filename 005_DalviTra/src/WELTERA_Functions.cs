@@ -1,4 +1,4 @@
-using DalviTra_Portable;
+using PritaRia;
 using System;
 using System.Collections.Generic;
 using System.Data;
@@ -276,14 +276,14 @@ namespace DalviTra
 
             try
             {
-                Core_Details.DataTransfer_Web dtw = new Core_Details.DataTransfer_Web(Server);
+                Core_Details_Portable.DataTransfer_Web dtw = new Core_Details_Portable.DataTransfer_Web(Server);
 
                 if (Params == null)
                 { Params = new Dictionary<string, string>(); }
 
                 // An empty dictionary is passed in place of null so GetData always gets a
                 // collection.
-                Core_Details.DataTransfer_Web.Response r = dtw.GetData(API, Params, Headers);
+                Core_Details_Portable.DataTransfer_Web.Response r = dtw.GetData(API, Params, Headers != null && Headers.TryGetValue("Authorization", out string AuthToken) ? AuthToken : null);
 
                 // Any status other than OK is turned into an exception, so callers never receive
                 // the data from a failed call.

@@ -235,8 +235,7 @@ namespace DalviTra.External
 
         /// <summary>
         /// Saves and logs again every pallet the procedure marks for a sensor update.
-        /// doSensorReading is false, so the save does not trigger a fresh sensor read. One failing
-        /// pallet stops all the rest.
+        /// One failing pallet stops all the rest.
         /// </summary>
         public static void CheckPalletsForUpdates(User CurrentUser)
         {
@@ -255,7 +254,7 @@ namespace DalviTra.External
                 foreach (DataRow dr in dt.Rows)
                 {
                     Pallet P = new Pallet(new Guid(dr["Pallet"].ToString()));
-                    P.Save(CurrentUser, doSensorReading: false);
+                    P.Save(CurrentUser);
                     P.Log(CurrentUser, Localistaion.Strings.Pallet_Environmental_Sensor_Update_Message, Localistaion.Strings.Pallet_Environmental_Sensor_Update);
                 }
             }

@@ -1,0 +1,25 @@
+using System;
+
+namespace PritaRia
+{
+    public class Sales_Price_Schedule
+    {
+        public Guid ID { get; set; }
+
+        public DateTime? DateFrom { get; set; }
+
+        public DateTime? DateTo { get; set; }
+
+        public Guid Customer { get; set; }
+
+        public Guid Product_Group { get; set; }
+
+        public Guid Product { get; set; }
+
+        public decimal UnitPrice { get; set; }
+
+        public Guid LastModifiedBy { get; set; }
+
+        public DateTime LastModified { get; set; }
+    }
+}

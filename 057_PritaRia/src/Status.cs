@@ -1,0 +1,17 @@
+using System;
+
+namespace PritaRia
+{
+    public class Status
+    {
+        public Guid ID { get; set; }
+
+        public string Code { get; set; }
+
+        public string Display { get; set; }
+
+        public string Type { get; set; }
+
+        public int SortOrder { get; set; }
+    }
+}

@@ -1,0 +1,9 @@
+using System;
+
+namespace PritaRia
+{
+    public class WELTERA_Functions
+    {
+
+    }
+}
