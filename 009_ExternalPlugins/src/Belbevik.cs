@@ -1,5 +1,5 @@
 using DalviTra;
-using DalviTra.WELTERA_Functions;
+using static DalviTra.WELTERA_Functions;
 using Newtonsoft.Json;
 using System;
 using System.Data;
@@ -343,7 +343,7 @@ namespace External_Plugins
                 {
                     Save_Return_Struct saveStruct = pallet.Save(CurrUser);
 
-                    if (saveStruct.Status == Save_Return_Status.Fail)
+                    if (saveStruct.Status == Save_Return_Status.Failed)
                     {
                         throw new Exception(saveStruct.Message);
                     }

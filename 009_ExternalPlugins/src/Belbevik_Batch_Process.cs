@@ -86,7 +86,7 @@ namespace External_Plugins
             //The below gets its own method, as its now different from the core, in that.
             //      The product that required this material may well have been a single superscan
             //          Thats the problem, an autoweighed pallet CAN hold multiple products, so the ratio of usage vs ratio of warehouse usage source:material:product vs linesource:material vs linesource:material:product...you see
-            DataTable dtReturn_ = AllocateRawMaterial(dtRequiredRawMaterial, dtFinishedPallets);
+            DataTable dtReturn_ = Production_BatchProcess.AllocateRawMaterial(dtRequiredRawMaterial, dtFinishedPallets, ProductionLine, mode == Mode.Order ? Order : null);
             #endregion
 
             #region Update Order's and Production lines last batch
