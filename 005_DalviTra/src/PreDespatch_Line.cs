@@ -5,7 +5,7 @@ using System.Data.SqlClient;
 
 namespace DalviTra
 {
-    public class PreDespatch_Line : DalviTra_Portable.PreDespatch_Line
+    public partial class PreDespatch_Line : DalviTra_Portable.PreDespatch_Line
     {
         public PreDespatch_Line()
         {
