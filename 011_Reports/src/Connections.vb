@@ -28,7 +28,6 @@ Public Class Connections
 
 			'-----
 
-			Report.DataSourceConnections.Clear()
 
 
 			For Each con As IConnectionInfo In Report.DataSourceConnections
@@ -99,7 +98,6 @@ Public Class Connections
 
 			'-----
 
-			Report.DataSourceConnections.Clear()
 
 
 			For Each con As IConnectionInfo In Report.DataSourceConnections
