@@ -25,7 +25,7 @@ Public Class TouchMessageboxMedium
                 Case MessageBoxIcon.Error
                     Me.BackColor = Color.FromArgb(255, 255, 160, 122)
                 Case MessageBoxIcon.Question
-                    Me.BackColor = Color.FromArgb(225, 176, 224, 230)
+                    Me.BackColor = Color.FromArgb(255, 176, 224, 230)
             End Select
             ' Stored rather than written to the labels; the Load handler copies them once
             ' ShowDialog starts.
