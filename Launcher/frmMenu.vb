@@ -1,0 +1,40 @@
+''' <summary>
+''' The parts' main screens, grouped as their captions say ("Caption || Group | Module | Form"),
+''' each opened for the logged-in user with the overload its form offers.
+''' </summary>
+Public Class frmMenu
+
+    Private CurrentUser As DalviTra.User
+
+    Private ReadOnly Screens As New List(Of KeyValuePair(Of String, Action(Of DalviTra.User)))
+
+    Public Overloads Function ShowDialog(User As DalviTra.User) As DialogResult
+        CurrentUser = User
+        Return MyBase.ShowDialog()
+    End Function
+
+    Private Sub Add(Caption As String, Open As Action(Of DalviTra.User))
+        Screens.Add(New KeyValuePair(Of String, Action(Of DalviTra.User))(Caption, Open))
+    End Sub
+
+    Private Sub frmMenu_Load(sender As Object, e As EventArgs) Handles MyBase.Load
+        Text = String.Format("Menu - {0}", CurrentUser.Name)
+
+        For Each Screen In Screens
+            Dim Parts As String() = Screen.Key.Split(New String() {"||", "|"}, StringSplitOptions.None)
+            Dim Group As String = Parts(1).Trim
+            If Not tvMenu.Nodes.ContainsKey(Group) Then tvMenu.Nodes.Add(Group, Group)
+            tvMenu.Nodes(Group).Nodes.Add(Parts(0).Trim).Tag = Screen.Value
+        Next
+        tvMenu.ExpandAll()
+    End Sub
+
+    Private Sub tvMenu_NodeMouseDoubleClick(sender As Object, e As TreeNodeMouseClickEventArgs) Handles tvMenu.NodeMouseDoubleClick
+        Try
+            Dim Open = TryCast(e.Node.Tag, Action(Of DalviTra.User))
+            If Open IsNot Nothing Then Open(CurrentUser)
+        Catch ex As Exception
+            MessageBox.Show(ex.Message, Text, MessageBoxButtons.OK, MessageBoxIcon.Error)
+        End Try
+    End Sub
+End Class
