@@ -25,20 +25,26 @@ Partial Class frmLogin
         Me.cmdCancel = New System.Windows.Forms.Button()
         Me.SuspendLayout()
         Me.lblUsername.AutoSize = True
+        Me.lblUsername.Name = "lblUsername"
         Me.lblUsername.Location = New System.Drawing.Point(12, 15)
         Me.lblUsername.Text = "User name"
+        Me.txtUsername.Name = "txtUsername"
         Me.txtUsername.Location = New System.Drawing.Point(100, 12)
         Me.txtUsername.Size = New System.Drawing.Size(200, 20)
         Me.lblPassword.AutoSize = True
+        Me.lblPassword.Name = "lblPassword"
         Me.lblPassword.Location = New System.Drawing.Point(12, 41)
         Me.lblPassword.Text = "Password"
+        Me.txtPassword.Name = "txtPassword"
         Me.txtPassword.Location = New System.Drawing.Point(100, 38)
         Me.txtPassword.Size = New System.Drawing.Size(200, 20)
         Me.txtPassword.UseSystemPasswordChar = True
+        Me.cmdOK.Name = "cmdOK"
         Me.cmdOK.Location = New System.Drawing.Point(144, 70)
         Me.cmdOK.Size = New System.Drawing.Size(75, 23)
         Me.cmdOK.Text = "Log In"
         Me.cmdCancel.DialogResult = System.Windows.Forms.DialogResult.Cancel
+        Me.cmdCancel.Name = "cmdCancel"
         Me.cmdCancel.Location = New System.Drawing.Point(225, 70)
         Me.cmdCancel.Size = New System.Drawing.Size(75, 23)
         Me.cmdCancel.Text = "Cancel"
@@ -49,6 +55,7 @@ Partial Class frmLogin
         Me.FormBorderStyle = System.Windows.Forms.FormBorderStyle.FixedDialog
         Me.MaximizeBox = False
         Me.StartPosition = System.Windows.Forms.FormStartPosition.CenterScreen
+        Me.Name = "frmLogin"
         Me.Text = "Log In"
         Me.ResumeLayout(False)
         Me.PerformLayout()

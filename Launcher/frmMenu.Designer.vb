@@ -19,10 +19,12 @@ Partial Class frmMenu
     Private Sub InitializeComponent()
         Me.tvMenu = New System.Windows.Forms.TreeView()
         Me.SuspendLayout()
+        Me.tvMenu.Name = "tvMenu"
         Me.tvMenu.Dock = System.Windows.Forms.DockStyle.Fill
         Me.ClientSize = New System.Drawing.Size(400, 500)
         Me.Controls.Add(Me.tvMenu)
         Me.StartPosition = System.Windows.Forms.FormStartPosition.CenterScreen
+        Me.Name = "frmMenu"
         Me.Text = "Menu"
         Me.ResumeLayout(False)
     End Sub
