@@ -8,6 +8,14 @@ Public Class frmMenu
 
     Private ReadOnly Screens As New List(Of KeyValuePair(Of String, Action(Of DalviTra.User)))
 
+    Public Sub New()
+        InitializeComponent()
+        Add("Countries || Purchase | Country And Region Maintenance | Countries", Sub(User) Call New Country_and_Region_Maintenance.frmCountries().Show(User))
+        Add("Regions / Counties || Purchase | Country And Region Maintenance | Regions", Sub(User) Call New Country_and_Region_Maintenance.frmRegions().Show(User))
+        Add("Sites || Farming | Site_Maintenance | frmSites", Sub(User) Call New Site_Maintenance.frmSites().Show(User))
+        Add("Vehicles || Farming | Vehicle Mainteneance | Vehicles", Sub(User) Call New Vehicle_Maintenance.frmVehicles().Show(User))
+    End Sub
+
     Public Overloads Function ShowDialog(User As DalviTra.User) As DialogResult
         CurrentUser = User
         Return MyBase.ShowDialog()

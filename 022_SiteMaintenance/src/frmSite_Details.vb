@@ -29,7 +29,7 @@ Public Class frmSite_Details
 
         Catch ex As Exception
             MessageBox.Show(ex.Message, "Site_Maintenance.frmSite_Details.frmSite_Details_Load", MessageBoxButtons.OK, MessageBoxIcon.Error)
-            Log.Exception(frmSites.CurrentUser, ex)
+            Log.Exception(User, ex)
         End Try
     End Sub
 
@@ -50,7 +50,7 @@ Public Class frmSite_Details
             End If
         Catch ex As Exception
             MessageBox.Show(ex.Message, "Site_Maintenance.frmSite_Details.txtCode_TextChanged", MessageBoxButtons.OK, MessageBoxIcon.Error)
-            Log.Exception(frmSites.CurrentUser, ex)
+            Log.Exception(User, ex)
         End Try
     End Sub
 
@@ -65,7 +65,7 @@ Public Class frmSite_Details
             End If
         Catch ex As Exception
             MessageBox.Show(ex.Message, "Site_Maintenance.frmSite_Details.txtCode_TextChanged", MessageBoxButtons.OK, MessageBoxIcon.Error)
-            Log.Exception(frmSites.CurrentUser, ex)
+            Log.Exception(User, ex)
         End Try
     End Sub
 
@@ -86,7 +86,7 @@ Public Class frmSite_Details
             End If
         Catch ex As Exception
             MessageBox.Show(ex.Message, "Site_Maintenance.frmSite_Details.cmdSave_Click", MessageBoxButtons.OK, MessageBoxIcon.Error)
-            Log.Exception(frmSites.CurrentUser, ex)
+            Log.Exception(User, ex)
         End Try
     End Sub
 

@@ -82,12 +82,12 @@ Public Class frmSites
             ' Every reload builds a new view, so after a new, edit or delete the search filter is
             ' dropped and the full list shows again.
             dvSites = New DataView(DalviTra.Site.List())
+            ' The Spacer column is added before binding, so that the grid makes a column for it
+            ' (Mono's grid takes no column added later) and AddFormatColumns can size it to Fill
+            ' and take up the grid width left over by the data columns.
+            dvSites.Table.Columns.Add("Spacer")
             dgSites.DataSource = dvSites
             dgSites.Select()
-
-            ' The Spacer column is added after binding so that AddFormatColumns can size it to
-            ' Fill and take up the grid width left over by the data columns.
-            dvSites.Table.Columns.Add("Spacer")
 
             AddFormatColumns()
         Catch ex As Exception

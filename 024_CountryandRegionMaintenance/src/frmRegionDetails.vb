@@ -48,7 +48,7 @@ Public Class frmRegionDetails
         Catch ex As Exception
 
             MessageBox.Show(ex.Message, "Country_and_Region_Maintenance.frmRegionDetails.frmRegionDetails_Load", MessageBoxButtons.OK, MessageBoxIcon.Error)
-            DalviTra.Log.Exception(frmCountries.CurrentUser, ex)
+            DalviTra.Log.Exception(User, ex)
 
         End Try
     End Sub
@@ -71,7 +71,7 @@ Public Class frmRegionDetails
         Catch ex As Exception
 
             MessageBox.Show(ex.Message, "Country_and_Region_Maintenance.frmRegionDetails.txtSupplierCode_TextChanged", MessageBoxButtons.OK, MessageBoxIcon.Error)
-            DalviTra.Log.Exception(frmCountries.CurrentUser, ex)
+            DalviTra.Log.Exception(User, ex)
 
         End Try
     End Sub
@@ -123,7 +123,7 @@ Public Class frmRegionDetails
 
             ' On failure the error is shown and logged, and the dialog stays open.
             MessageBox.Show(ex.Message, "Country_and_Region_Maintenance.frmRegionDetails.cmdSave_Click", MessageBoxButtons.OK, MessageBoxIcon.Error)
-            DalviTra.Log.Exception(frmCountries.CurrentUser, ex)
+            DalviTra.Log.Exception(User, ex)
         End Try
     End Sub
     Private Sub cmdCancel_Click(sender As Object, e As EventArgs) Handles cmdCancel.Click

@@ -51,14 +51,14 @@ Public Class frmRegions
             End If
 
 
-            If System.Diagnostics.Debugger.IsAttached And frmCountries.CurrentUser Is Nothing Then
+            If System.Diagnostics.Debugger.IsAttached And CurrentUser Is Nothing Then
                 CurrentUser = New DalviTra.User(DalviTra.User.UserIDFromUsername("Admin.Strator"))
-            ElseIf frmCountries.CurrentUser Is Nothing Then
+            ElseIf CurrentUser Is Nothing Then
                 MessageBox.Show(My.Resources.Strings.Security_Startup_Body, My.Resources.Strings.Security_Startup_Caption, MessageBoxButtons.OK, MessageBoxIcon.Warning)
                 Me.Close()
             Else
 
-                If Not (CurrentUser.IsInRole("Admin") Or frmCountries.CurrentUser.IsInRole("Purchase")) Then
+                If Not (CurrentUser.IsInRole("Admin") Or CurrentUser.IsInRole("Purchase")) Then
                     MessageBox.Show(My.Resources.Strings.Security_Check_Body, My.Resources.Strings.Security_Check_Caption, MessageBoxButtons.OK, MessageBoxIcon.Warning)
                     Me.Close()
                 End If
@@ -84,7 +84,7 @@ Public Class frmRegions
 
         Catch ex As Exception
             MessageBox.Show(ex.Message, "Country_and_Region_Maintenance.frmRegions.frmRegions_Load", MessageBoxButtons.OK, MessageBoxIcon.Error)
-            DalviTra.Log.Exception(frmCountries.CurrentUser, ex)
+            DalviTra.Log.Exception(CurrentUser, ex)
         Finally
             Me.Cursor = Cursors.Arrow
         End Try
@@ -95,7 +95,7 @@ Public Class frmRegions
             If booIsFormLoad = True Then
                 ' SelectedValue must be a Guid string. With no country selected this throws, and
                 ' the catch below reports it.
-                dvRegions = New DataView(DalviTra.Region.List(New Guid(cboCountry.SelectedValue.ToString), True))
+                dvRegions = New DataView(DalviTra.Region.List(New Guid(cboCountry.SelectedValue.ToString), chkActive.Checked))
                 ' Adds an empty column that AddFormatColumns sets to Fill, so the grid spans the
                 ' full width.
                 dvRegions.Table.Columns.Add("Spacer")
@@ -105,7 +105,7 @@ Public Class frmRegions
             End If
         Catch ex As Exception
             MessageBox.Show(ex.Message, "Country_and_Region_Maintenance.frmRegions.LoadData", MessageBoxButtons.OK, MessageBoxIcon.Error)
-            DalviTra.Log.Exception(frmCountries.CurrentUser, ex)
+            DalviTra.Log.Exception(CurrentUser, ex)
         End Try
 
     End Sub
@@ -126,7 +126,7 @@ Public Class frmRegions
 
         Catch ex As Exception
             MessageBox.Show(ex.Message, "Country_and_Region_Maintenance.frmRegions.AddFormatColumns", MessageBoxButtons.OK, MessageBoxIcon.Error)
-            DalviTra.Log.Exception(frmCountries.CurrentUser, ex)
+            DalviTra.Log.Exception(CurrentUser, ex)
         End Try
 
     End Sub
@@ -144,7 +144,7 @@ Public Class frmRegions
             txtSearch.Focus()
         Catch ex As Exception
             MessageBox.Show(ex.Message, "Country_and_Region_Maintenance.frmRegions.cmdSearch_Click", MessageBoxButtons.OK, MessageBoxIcon.Error)
-            DalviTra.Log.Exception(frmCountries.CurrentUser, ex)
+            DalviTra.Log.Exception(CurrentUser, ex)
         Finally
             Me.Cursor = Cursors.Arrow
         End Try
@@ -165,7 +165,7 @@ Public Class frmRegions
 
         Catch ex As Exception
             MessageBox.Show(ex.Message, "Country_and_Region_Maintenance.frmRegions.cmdNew_Click", MessageBoxButtons.OK, MessageBoxIcon.Error)
-            DalviTra.Log.Exception(frmCountries.CurrentUser, ex)
+            DalviTra.Log.Exception(CurrentUser, ex)
         End Try
 
     End Sub
@@ -188,7 +188,7 @@ Public Class frmRegions
             End If
         Catch ex As Exception
             MessageBox.Show(ex.Message, "Country_and_Region_Maintenance.frmRegions.cmdDelete_Click", MessageBoxButtons.OK, MessageBoxIcon.Error)
-            DalviTra.Log.Exception(frmCountries.CurrentUser, ex)
+            DalviTra.Log.Exception(CurrentUser, ex)
         Finally
             Me.Cursor = Cursors.Arrow
         End Try
@@ -209,7 +209,7 @@ Public Class frmRegions
             End If
         Catch ex As Exception
             MessageBox.Show(ex.Message, "Country_and_Region_Maintenance.frmRegions.cmdEdit_Click", MessageBoxButtons.OK, MessageBoxIcon.Error)
-            DalviTra.Log.Exception(frmCountries.CurrentUser, ex)
+            DalviTra.Log.Exception(CurrentUser, ex)
         End Try
     End Sub
 
@@ -219,7 +219,7 @@ Public Class frmRegions
             cmdEdit_Click(Me, e)
         Catch ex As Exception
             MessageBox.Show(ex.Message, "Country_and_Region_Maintenance.frmRegions.dgRegions_CellDoubleClick", MessageBoxButtons.OK, MessageBoxIcon.Error)
-            DalviTra.Log.Exception(frmCountries.CurrentUser, ex)
+            DalviTra.Log.Exception(CurrentUser, ex)
         End Try
     End Sub
 
@@ -228,14 +228,12 @@ Public Class frmRegions
             LoadData()
         Catch ex As Exception
             MessageBox.Show(ex.Message, "Country_and_Region_Maintenance.frmRegions.welteraCountry_SelectedValueChanged", MessageBoxButtons.OK, MessageBoxIcon.Error)
-            DalviTra.Log.Exception(frmCountries.CurrentUser, ex)
+            DalviTra.Log.Exception(CurrentUser, ex)
         End Try
     End Sub
 
     Private Sub chkActive_CheckedChanged(sender As Object, e As EventArgs) Handles chkActive.CheckedChanged
         Try
-            ' LoadData always passes True. Changing the country, saving or deleting therefore
-            ' reloads with True whatever this box shows.
             dvRegions = New DataView(DalviTra.Region.List(New Guid(cboCountry.SelectedValue.ToString), chkActive.Checked))
             dvRegions.Table.Columns.Add("Spacer")
             dgRegions.DataSource = dvRegions
@@ -243,7 +241,7 @@ Public Class frmRegions
             AddFormatColumns()
         Catch ex As Exception
             MessageBox.Show(ex.Message, "Country_and_Region_Maintenance.frmRegions.chkActive_CheckedChanged", MessageBoxButtons.OK, MessageBoxIcon.Error)
-            DalviTra.Log.Exception(frmCountries.CurrentUser, ex)
+            DalviTra.Log.Exception(CurrentUser, ex)
         End Try
     End Sub
 

@@ -43,4 +43,16 @@ Namespace My
             End Get
         End Property
     End Class
+
+    ' My.Settings, which the auto-save above reads when MyType is WindowsForms.
+    <Global.Microsoft.VisualBasic.HideModuleNameAttribute(),  _
+     Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
+     Global.System.Runtime.CompilerServices.CompilerGeneratedAttribute()>  _
+    Friend Module MySettingsProperty
+        Friend ReadOnly Property Settings() As Global.Country_and_Region_Maintenance.My.MySettings
+            Get
+                Return Global.Country_and_Region_Maintenance.My.MySettings.Default
+            End Get
+        End Property
+    End Module
 End Namespace
