@@ -14,6 +14,7 @@ Public Class frmMenu
         Add("Regions / Counties || Purchase | Country And Region Maintenance | Regions", Sub(User) Call New Country_and_Region_Maintenance.frmRegions().Show(User))
         Add("Sites || Farming | Site_Maintenance | frmSites", Sub(User) Call New Site_Maintenance.frmSites().Show(User))
         Add("Vehicles || Farming | Vehicle Mainteneance | Vehicles", Sub(User) Call New Vehicle_Maintenance.frmVehicles().Show(User))
+        Add("Tray Types || Stock | Tray Type Maintenance | Tray Type", Sub(User) Call New TrayType_Maintenance.frmTrayType().Show(User))
     End Sub
 
     Public Overloads Function ShowDialog(User As DalviTra.User) As DialogResult

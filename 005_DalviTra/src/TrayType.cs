@@ -158,7 +158,7 @@ namespace DalviTra
             {
                 if (sqlex.Number == 2627 || sqlex.Number == 2601)
                 {
-                    throw new Exception("This supplier already exists, please check the inactive supplier list.", sqlex);
+                    throw new Exception("This tray type already exists, please check the inactive tray type list.", sqlex);
                 }
                 else
                 {
