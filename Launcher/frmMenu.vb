@@ -15,6 +15,7 @@ Public Class frmMenu
         Add("Sites || Farming | Site_Maintenance | frmSites", Sub(User) Call New Site_Maintenance.frmSites().Show(User))
         Add("Vehicles || Farming | Vehicle Mainteneance | Vehicles", Sub(User) Call New Vehicle_Maintenance.frmVehicles().Show(User))
         Add("Tray Types || Stock | Tray Type Maintenance | Tray Type", Sub(User) Call New TrayType_Maintenance.frmTrayType().Show(User))
+        Add("Pallet Types || Stock | Pallet Maintenance | Pallet Type", Sub(User) Call New PalletType_Maintenance.frmPalletType().Show(User))
     End Sub
 
     Public Overloads Function ShowDialog(User As DalviTra.User) As DialogResult

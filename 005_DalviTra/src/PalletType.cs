@@ -187,7 +187,7 @@ namespace DalviTra
                 // both are reported as a duplicate.
                 if (error.Number == 2627 || error.Number == 2601)
                 {
-                    throw new Exception("This supplier already exists, please check the inactive supplier list.", error);
+                    throw new Exception("This pallet type already exists, please check the inactive pallet type list.", error);
                 }
 
                 throw new Exception(

@@ -269,7 +269,7 @@ Partial Class frmPalletTypeDetails
         Me.MinimizeBox = False
         Me.Name = "frmPalletTypeDetails"
         Me.StartPosition = System.Windows.Forms.FormStartPosition.CenterParent
-        Me.Text = "Tray Type Details  || Stock | Pallet Maintenance | Pallet Type Details"
+        Me.Text = "Pallet Type Details  || Stock | Pallet Maintenance | Pallet Type Details"
         Me.tabAccountingCode.ResumeLayout(False)
         Me.tabPalletTypeDetails.ResumeLayout(False)
         Me.tabPalletTypeDetails.PerformLayout()
