@@ -272,3 +272,8 @@ INSERT INTO tblCOUNTRY (Country, ISO2, ISO3) VALUES
 -- "<database>_woodstar" by stubs/SqlServer/start; Variety Details lists its varieties.
 INSERT INTO tblSETTINGS (Setting, Value) VALUES ('WoodStarConnection',
     'Data Source=127.0.0.1,1433;Initial Catalog=' || current_database() || '_woodstar;User ID=sa;Password=sa;Pooling=false');
+
+-- Message templates the screens show; no screen maintains templates.
+INSERT INTO tblTEMPLATES (Template, Value, DisplayText) VALUES
+    ('Application_Access_Denied', 'You do not have access to this screen. Please ask your administrator for the role it needs.', 'Access denied'),
+    ('Application_Invalid_StartUp', 'This screen must be opened from the menu by a logged-in user.', 'Invalid start up');

@@ -16,6 +16,7 @@ Public Class frmMenu
         Add("Vehicles || Farming | Vehicle Mainteneance | Vehicles", Sub(User) Call New Vehicle_Maintenance.frmVehicles().Show(User))
         Add("Tray Types || Stock | Tray Type Maintenance | Tray Type", Sub(User) Call New TrayType_Maintenance.frmTrayType().Show(User))
         Add("Pallet Types || Stock | Pallet Maintenance | Pallet Type", Sub(User) Call New PalletType_Maintenance.frmPalletType().Show(User))
+        Add("VAT Maintenance || System | VAT Maintenance | VAT Maintenance", Sub(User) Call New VAT_Maintenance.frmVat_Maintenance().Show(User))
     End Sub
 
     Public Overloads Function ShowDialog(User As DalviTra.User) As DialogResult

@@ -48,6 +48,7 @@ Public Class frmVat_Maintenance
 
     Public Shadows Sub Show(User As User)
         CurrentUser = User
+        MyBase.Show()
     End Sub
 
     ''' <summary>
