@@ -277,3 +277,18 @@ INSERT INTO tblSETTINGS (Setting, Value) VALUES ('WoodStarConnection',
 INSERT INTO tblTEMPLATES (Template, Value, DisplayText) VALUES
     ('Application_Access_Denied', 'You do not have access to this screen. Please ask your administrator for the role it needs.', 'Access denied'),
     ('Application_Invalid_StartUp', 'This screen must be opened from the menu by a logged-in user.', 'Invalid start up');
+
+-- Statuses the program names in its code (no screen enters them): a pallet's stock status and
+-- its QA traffic light (red, amber, green).
+INSERT INTO tblSTATUS (Code, Type, Display, SortOrder) VALUES
+    ('NEW', 'PALLET', 'New', 1),
+    ('ONSTOCK', 'PALLET', 'On Stock', 2),
+    ('OFFSTOCK', 'PALLET', 'Off Stock', 3),
+    ('RED', 'QA_RAG', 'Red', 1),
+    ('AMBER', 'QA_RAG', 'Amber', 2),
+    ('GREEN', 'QA_RAG', 'Green', 3);
+
+-- Fixed lists the screens choose from and no screen maintains: the standard cost areas.
+INSERT INTO tblCONTROL_DATA (Application, Value, Display) VALUES
+    ('Costings_Standard_Costs', 'Overheads', 'Overheads'),
+    ('Costings_Standard_Costs', 'Transport', 'Transport');

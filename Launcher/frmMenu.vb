@@ -17,6 +17,10 @@ Public Class frmMenu
         Add("Tray Types || Stock | Tray Type Maintenance | Tray Type", Sub(User) Call New TrayType_Maintenance.frmTrayType().Show(User))
         Add("Pallet Types || Stock | Pallet Maintenance | Pallet Type", Sub(User) Call New PalletType_Maintenance.frmPalletType().Show(User))
         Add("VAT Maintenance || System | VAT Maintenance | VAT Maintenance", Sub(User) Call New VAT_Maintenance.frmVat_Maintenance().Show(User))
+        Add("Costings || Standard_Costs_Maintenance | Standard Costs Maintenance", Sub(User) Call New Standard_Costs_Maintenance.frmStandard_Costs_Maintenance().Show(User))
+        Add("Varieties || Farming | Variety Maintenance | Varieties", Sub(User) Call New Variety_Maintenance.frmVarieties().Show(User))
+        Add("Plots || Farming | Plot Maintenance | Plots", Sub(User) Call New Plot_Maintenance.frmPlots().Show(User))
+        Add("Product Groups || Stock | Product Group Maintenance | Product Group", Sub(User) Call New Product_Group_Maintenance.frmProductGroups().Show(User))
     End Sub
 
     Public Overloads Function ShowDialog(User As DalviTra.User) As DialogResult

@@ -107,16 +107,17 @@ Public Class frmStandard_Costs_Maintenance
             ' The Spacer column is set to Fill in AddFormatColumns so it takes the leftover grid
             ' width.
             dvCosts.Table.Columns.Add("Spacer")
-            dgCosts.DataSource = dvCosts
-            dgCosts.Focus()
 
-            Call AddFormatColumns()
-
-            ' Added after the grid is bound, so the grid creates the checkbox column itself. It is
+            ' Added before the grid is bound, so the grid creates the checkbox column itself. It is
             ' then moved to the first position.
             Dim col As New DataColumn("Select", GetType(Boolean))
             col.DefaultValue = False
             dvCosts.Table.Columns.Add(col)
+
+            dgCosts.DataSource = dvCosts
+            dgCosts.Focus()
+
+            Call AddFormatColumns()
 
             dgCosts.Columns("Select").DisplayIndex = 0
             ' Accepting here makes the added Select defaults part of the baseline. GetChanges then

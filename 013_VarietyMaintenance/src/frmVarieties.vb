@@ -94,11 +94,11 @@ Public Class frmVarieties
             ' Every reload builds a new view, so any search filter on the previous view is dropped
             ' while txtSearch keeps its text.
             dvVarieties = New DataView(Variety.List(chkEnabled.Checked))
+            ' This column is added before binding (Mono's grid takes no column added later) and is
+            ' required: AddFormatColumns looks it up by name and fails if it is absent.
+            dvVarieties.Table.Columns.Add("Spacer")
             dgVarieties.DataSource = dvVarieties
             dgVarieties.Select()
-            ' This column is added after binding and is required: AddFormatColumns looks it up by
-            ' name and fails if it is absent.
-            dvVarieties.Table.Columns.Add("Spacer")
             ' This is set before AddFormatColumns, which does nothing while it is False.
             booIfFormLoaded = True
 

@@ -32,7 +32,7 @@ Public Class frmPlotReferences
 			Cursor = Cursors.WaitCursor
 
 			If Debugger.IsAttached And CurrentUser Is Nothing Then
-				Dim strAdmin As String = DalviTra.User.UserIDFromUsername("Admin.Strator")
+				Dim strAdmin As Guid = DalviTra.User.UserIDFromUsername("Admin.Strator")
 				CurrentUser = New DalviTra.User(strAdmin)
 			ElseIf CurrentUser Is Nothing Then
 				MessageBox.Show(My.Resources.strings.Security_Startup_Body, My.Resources.strings.Security_Startup_Caption, MessageBoxButtons.OK, MessageBoxIcon.Warning)
@@ -79,6 +79,7 @@ Public Class frmPlotReferences
 				' empty header.
 				If dvPlotReferences.Table.Columns("Spacer") Is Nothing Then
 					dvPlotReferences.Table.Columns.Add("Spacer")
+					If dgPlotReference.Columns("Spacer") Is Nothing Then dgPlotReference.Columns.Add("Spacer", String.Empty)
 					dgPlotReference.Columns("Spacer").AutoSizeMode = DataGridViewAutoSizeColumnMode.Fill
 					dgPlotReference.Columns("Spacer").HeaderText = String.Empty
 				End If

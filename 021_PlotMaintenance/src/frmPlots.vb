@@ -49,6 +49,9 @@ Public Class frmPlots
 
     Overloads Sub Show(ByVal User As DalviTra.User)
         CurrentUser = User
+        If Supplier Is Nothing Then
+            Supplier = New DalviTra.Supplier
+        End If
         MyBase.Show()
     End Sub
 
@@ -103,9 +106,7 @@ Public Class frmPlots
 
     Protected Sub LoadData()
         Try
-            If CurrentUser IsNot Nothing AndAlso Supplier IsNot Nothing Then
-                ' With no field selected, SelectedValue is Nothing and this throws. Callers catch
-                ' the error and report it.
+            If CurrentUser IsNot Nothing AndAlso Supplier IsNot Nothing AndAlso cboField.SelectedValue IsNot Nothing Then
                 Dim SelectedField As New Guid(CStr(cboField.SelectedValue.ToString))
 
                 ' The view is replaced on every reload, so any search filter set by cmdSearch is

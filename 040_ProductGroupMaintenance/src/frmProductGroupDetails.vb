@@ -119,6 +119,120 @@ Partial Public Class frmProductGroupDetails
     End Sub
 
     ''' <summary>
+    ''' Fill the fields from the loaded Product Group
+    ''' </summary>
+    ''' <remarks>The custom temperature thresholds are ticked when either limit has a value.</remarks>
+    Private Sub LoadData()
+
+        With Me.ProductGroup
+
+            Me.txtProductGroupCode.Text = .GroupCode
+            Me.txtName.Text = .Name
+            Me.optProduce.Checked = .Produce
+            Me.optPackaging.Checked = .Packaging
+            Me.chkRawMaterial.Checked = .RawMaterial
+            Me.chkEnabled.Checked = .Enabled
+            Me.numCommonDenominator.Value = .CommonDenominator
+            Me.cboCommonDenominatorUnit.SelectedValue = .CommonDenominatorUnit
+            Me.numYield.Value = .Yield
+            Me.txtExport_Labour_ID.Text = .Export_Labour_ID
+            Me.txtExternalAccountingCode.Text = .ExternalAccounting_Code
+
+            'max first, so that loading min never pushes max past its saved value
+            If .TemperatureThreshold_Max.HasValue Then Me.numTemperatureProtection_Max.Value = .TemperatureThreshold_Max.Value
+            If .TemperatureThreshold_Min.HasValue Then Me.numTemperatureProtection_Min.Value = .TemperatureThreshold_Min.Value
+            Me.chkTemperatureProtection_Override.Checked = .TemperatureThreshold_Max.HasValue Or .TemperatureThreshold_Min.HasValue
+
+        End With
+
+    End Sub
+
+    ''' <summary>
+    ''' Check the code and name, save the Product Group and close the form with OK
+    ''' </summary>
+    ''' <param name="sender"></param>
+    ''' <param name="e"></param>
+    ''' <remarks>Wired in Sub New.</remarks>
+    Private Sub cmdSave_Click(sender As Object, e As EventArgs)
+
+        Try
+
+            Dim Code As String = Me.txtProductGroupCode.Text.Trim
+
+            'code and name are required
+            If Code.Length = 0 Then
+                MessageBox.Show(My.Resources.Strings.CodeRequired, My.Resources.Strings.Required, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
+                Me.txtProductGroupCode.Focus()
+                Exit Sub
+            End If
+
+            If Me.txtName.Text.Trim.Length = 0 Then
+                MessageBox.Show(My.Resources.Strings.NameRequired, My.Resources.Strings.Required, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
+                Me.txtName.Focus()
+                Exit Sub
+            End If
+
+            'a new or changed code must not belong to another group
+            If Code <> Me.ProductGroup.GroupCode AndAlso Me.ProductGroup.ProductGroupExists(Code) Then
+                MessageBox.Show(String.Format(My.Resources.Strings.ProductGroupExists, Code), My.Resources.Strings.Duplicate, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
+                Me.txtProductGroupCode.Focus()
+                Exit Sub
+            End If
+
+            Me.Cursor = Cursors.WaitCursor
+
+            With Me.ProductGroup
+
+                .GroupCode = Code
+                .Name = Me.txtName.Text.Trim
+                .Produce = Me.optProduce.Checked
+                .Packaging = Me.optPackaging.Checked
+                ' The raw material box is hidden and ticked, so produce groups are raw material and
+                ' packaging groups are not (the packaging lists ask for RawMaterial False).
+                .RawMaterial = Me.optProduce.Checked And Me.chkRawMaterial.Checked
+                .Enabled = Me.chkEnabled.Checked
+                .CommonDenominator = Me.numCommonDenominator.Value
+                If TypeOf Me.cboCommonDenominatorUnit.SelectedValue Is Guid Then
+                    .CommonDenominatorUnit = CType(Me.cboCommonDenominatorUnit.SelectedValue, Guid)
+                Else
+                    .CommonDenominatorUnit = Guid.Empty
+                End If
+                .Yield = Me.numYield.Value
+                .Export_Labour_ID = Me.txtExport_Labour_ID.Text.Trim
+                .ExternalAccounting_Code = Me.txtExternalAccountingCode.Text.Trim
+
+                'thresholds are only kept when the custom thresholds are ticked
+                If Me.chkTemperatureProtection_Override.Checked Then
+                    .TemperatureThreshold_Max = Me.numTemperatureProtection_Max.Value
+                    .TemperatureThreshold_Min = Me.numTemperatureProtection_Min.Value
+                Else
+                    .TemperatureThreshold_Max = Nothing
+                    .TemperatureThreshold_Min = Nothing
+                End If
+
+            End With
+
+            Me.ProductGroup.Save()
+
+            Me.DialogResult = DialogResult.OK
+
+        Catch ex As Exception
+
+            'Display error
+            MessageBox.Show(ex.Message, "frmProductGroupDetails.cmdSave_Click")
+
+            'log to file
+            DalviTra.Log.Exception(frmProductGroups.CurrentUser, ex)
+
+        Finally
+
+            Me.Cursor = Cursors.Arrow
+
+        End Try
+
+    End Sub
+
+    ''' <summary>
     ''' Modify image according to the text length
     ''' </summary>
     ''' <param name="sender"></param>

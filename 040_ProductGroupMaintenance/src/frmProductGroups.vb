@@ -74,14 +74,13 @@ Public Class frmProductGroups
             ' A new view is built on each load, so any search filter on the old view is lost. This
             ' happens after toggling Enabled and after each add, edit or delete.
             dvProductGroup = New DataView(Product_Group.ProductGroups(Nothing, Nothing, Nothing, chkEnabled.Checked))
-            dgProductGroups.DataSource = dvProductGroup
-
-            dgProductGroups.Select()
-
             ' The Spacer column must be added before AddFormatColumns runs, which reads
             ' Columns("Spacer") without a null check. Set to Fill, it takes up the width left over
             ' by the content-sized columns.
             dvProductGroup.Table.Columns.Add("Spacer")
+            dgProductGroups.DataSource = dvProductGroup
+
+            dgProductGroups.Select()
 
             AddFormatColumns()
 

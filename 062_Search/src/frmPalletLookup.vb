@@ -53,7 +53,7 @@ Public Class frmPalletLookup
                     Dim dDespatch As New DalviTra.Despatch_Detail(odespPallet.LineID)
                     Dim oOrderLine As New DalviTra.Sales_Order_Detail(dDespatch.SalesLine)
                     Dim Order As New DalviTra.Sales_Order(oOrderLine.Header, False)
-                    Dim objDespatch As New DalviTra.Despatch(Order.ID)
+                    Dim objDespatch As New DalviTra.Despatch(Order)
 
                     ' Accepts only a despatch within the last five minutes. For example, at 10:00
                     ' a despatch at 09:54 is rejected and one at 09:56 is accepted.

@@ -47,12 +47,12 @@ Partial Public Class frmPalletSearch
 	''' Filled by VerifyPalletQA as a side effect. Every pallet here is covered by a single
 	''' supervisor approval in QA_Amber_Status_Overide.
 	''' </summary>
-	Protected AmberFailedPallets As List(Of Pallet)
+	Protected AmberFailedPallets As New List(Of Pallet)
 	''' <summary>
 	''' Filled by VerifyPallet. Every pallet here is covered by a single approval in
 	''' Depot_Date_Expired_Override.
 	''' </summary>
-	Protected DepotDateFailedPallets As List(Of Pallet)
+	Protected DepotDateFailedPallets As New List(Of Pallet)
 
 	Private Sub frmPalletSearch_Load(sender As Object, e As EventArgs) Handles Me.Load
 		Try
@@ -67,7 +67,7 @@ Partial Public Class frmPalletSearch
 			dvPallets.Table.Columns.Add("Spacer")
 
 			For Each objDR As DataRow In dvPallets.Table.Rows
-				Dim objPallet As New Pallet(objDR.Item("ID"))
+				Dim objPallet As New Pallet(CType(objDR.Item("ID"), Guid))
 				' Looks up each pallet separately, so the load takes one lookup per listed pallet.
 				If New PreDespatch_Pallet(objPallet).ID <> Nothing Then objDR("Already On Pre Despatch") = True Else objDR("Already On Pre Despatch") = False
 			Next
@@ -237,6 +237,17 @@ Partial Public Class frmPalletSearch
 		Return True
 	End Function
 
+	''' <summary>
+	''' A pallet without a depot date passes. One with a depot date passes when that date is not
+	''' before the required date of the despatch the pre-despatch line belongs to.
+	''' </summary>
+	Private Function CheckPalletDepotDate(Pallet As Pallet) As Boolean
+		If Not Pallet.DepotDate.HasValue Then Return True
+
+		Dim objDespatch As New Despatch(New PreDespatch_Header(PreDespatchLine.HeaderID).Despatch)
+		Return Pallet.DepotDate.Value >= objDespatch.RequiredDate
+	End Function
+
 	Private Function VerifyPalletQA(Pallet As Pallet) As KeyValuePair(Of Boolean, String)
 		Dim RedStatus As New Status("RED", "QA_RAG")
 		Dim AmberStatus As New Status("AMBER", "QA_RAG")
@@ -331,6 +342,58 @@ Partial Public Class frmPalletSearch
 
 		Return False
 	End Function
+
+	''' <summary>
+	''' Verifies every ticked pallet, hidden ones included, offers one supervisor override for the
+	''' amber and depot date failures, adds the pallets that pass to the pre-despatch line and
+	''' closes with OK when any was added. The pallets that failed are listed in one message.
+	''' </summary>
+	Private Sub cmdSelect_Click(sender As Object, e As EventArgs) Handles cmdSelect.Click
+		Try
+			Me.Cursor = Cursors.WaitCursor
+			dgPallets.EndEdit()
+
+			dicFailLoaded.Clear()
+			AmberFailedPallets.Clear()
+			DepotDateFailedPallets.Clear()
+
+			Dim PalletsToLoad As New List(Of Pallet)
+			For Each objDR As DataRow In dvPallets.Table.Rows
+				If Not IsDBNull(objDR.Item("Load")) AndAlso CBool(objDR.Item("Load")) Then
+					Dim objPallet As New Pallet(CType(objDR.Item("ID"), Guid))
+					If VerifyPallet(objPallet) Then PalletsToLoad.Add(objPallet)
+				End If
+			Next
+
+			' Overridden pallets are loaded after all, so their failures are no longer reported.
+			Dim OverriddenPallets As New List(Of Pallet)
+			If QA_Amber_Status_Overide() Then OverriddenPallets.AddRange(AmberFailedPallets)
+			If Depot_Date_Expired_Override() Then OverriddenPallets.AddRange(DepotDateFailedPallets)
+			For Each objPallet As Pallet In OverriddenPallets
+				dicFailLoaded.Remove(objPallet.Number)
+				PalletsToLoad.Add(objPallet)
+			Next
+
+			For Each objPallet As Pallet In PalletsToLoad
+				Dim objPreDespatchPallet As New PreDespatch_Pallet With {.LineID = PreDespatchLine.ID, .Pallet = objPallet.ID, .Quantity = objPallet.CurrentQuantity}
+				objPreDespatchPallet.Save()
+			Next
+
+			If dicFailLoaded.Count > 0 Then
+				MessageBox.Show(My.Resources.Strings.PalletsNotLoadedBody & Environment.NewLine & String.Join(Environment.NewLine, dicFailLoaded.Values), My.Resources.Strings.PalletsNotLoadedTitle, MessageBoxButtons.OK, MessageBoxIcon.Warning)
+			End If
+
+			If PalletsToLoad.Count > 0 Then
+				Me.DialogResult = DialogResult.OK
+			End If
+
+		Catch ex As Exception
+			Interfaces.ErrorMessageBox.Show(ex, "Search.frmPalletSearch.cmdSelect_Click", My.Resources.Strings.ErrorTitle)
+			Log.Exception(CurrentUser, ex)
+		Finally
+			Me.Cursor = Cursors.Arrow
+		End Try
+	End Sub
 
 	Private Sub chkAll_CheckedChanged(sender As Object, e As EventArgs) Handles chkAll.CheckedChanged
 		Try

@@ -78,7 +78,7 @@ namespace EvtaVio
                             }
                             this._Rows = this._DisplayMamber.Split(new char[] { ';' });
                             this._NewDataSource = (DataTable) NewLateBinding.LateGet(base.DataSource, null, "copy", new object[0], null, null, null);
-                            this._NewDataSource.Columns.Add("WELTERAJoin");
+                            if (!this._NewDataSource.Columns.Contains("WELTERAJoin")) this._NewDataSource.Columns.Add("WELTERAJoin");
                             iOne = 0;
                             foreach (string strColname in this._Rows)
                             {
@@ -131,6 +131,7 @@ namespace EvtaVio
                     throw new Exception("WELTERA Combo Error: " + exception.Message);
                 }
             }
+            else base.OnDataSourceChanged(e);
         }
 
         protected override void OnDisplayMemberChanged(EventArgs e)

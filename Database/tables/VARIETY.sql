@@ -8,11 +8,3 @@ CREATE TABLE tblVARIETY (
     LastModifiedBy uuid,
     LastModified timestamp NOT NULL DEFAULT now()
 );
-
--- Plots are grown with one variety; a variety in use can't be deleted.
-CREATE TABLE tblPLOT (
-    ID uuid PRIMARY KEY DEFAULT gen_random_uuid(),
-    Code text NOT NULL,
-    Name text NOT NULL,
-    Variety uuid REFERENCES tblVARIETY (ID)
-);

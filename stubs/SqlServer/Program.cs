@@ -425,7 +425,7 @@ sealed class Session
             }
             sb.Append(c); i++;
         }
-        string sql = sb.ToString();
+        string sql = ConvertToCast(sb.ToString());
         if (sql.Contains("stand_in_serverproperty"))
         {
             string host = Environment.MachineName.Replace("'", "''");
@@ -435,6 +435,24 @@ sealed class Session
                 $"WHEN 'edition' THEN 'SQL Server stand-in over PostgreSQL' WHEN 'engineedition' THEN '3' " +
                 $"WHEN 'machinename' THEN '{host}' WHEN 'servername' THEN '{host}' WHEN 'collation' THEN 'Latin1_General_CI_AS' " +
                 $"WHEN 'isclustered' THEN '0' WHEN 'isintegratedsecurityonly' THEN '0' ELSE NULL END)");
+        }
+        return sql;
+    }
+
+    /// <summary>T-SQL CONVERT(type, expression[, style]) becomes CAST(expression AS type); the style is dropped.</summary>
+    static string ConvertToCast(string sql)
+    {
+        for (var m = Regex.Match(sql, @"\bCONVERT\s*\(", RegexOptions.IgnoreCase); m.Success; m = Regex.Match(sql, @"\bCONVERT\s*\(", RegexOptions.IgnoreCase))
+        {
+            int start = m.Index + m.Length, depth = 0, end = -1;
+            var commas = new List<int>();
+            for (int i = start; i < sql.Length && end < 0; i++)
+                if (sql[i] == '(') depth++;
+                else if (sql[i] == ')') { if (depth == 0) end = i; else depth--; }
+                else if (sql[i] == ',' && depth == 0) commas.Add(i);
+            if (commas.Count == 0 || end < 0) break;
+            int exprEnd = commas.Count > 1 ? commas[1] : end;
+            sql = $"{sql[..m.Index]}CAST({sql[(commas[0] + 1)..exprEnd].Trim()} AS {sql[start..commas[0]].Trim()}){sql[(end + 1)..]}";
         }
         return sql;
     }

@@ -1,7 +1,4 @@
-using AForge.Video;
-using AForge.Video.DirectShow;
 using DalviTra;
-using DalviTra.WELTERA_Extensions;
 using System;
 using System.Collections.Generic;
 using System.ComponentModel;
@@ -104,12 +101,12 @@ namespace TimeOfAttendance.Windows
 
                 if (CurrentUser == null)
                 {
-                    MessageBox.Show(Template.TemplateValue("Application_Invalid_StartUp"), PritaRia.Licensed_Modules.InvalidStartup_Title, System.Windows.MessageBoxButton.OK, System.Windows.MessageBoxImage.Warning);
+                    MessageBox.Show(DalviTra.Template.TemplateValue("Application_Invalid_StartUp"), PritaRia.Licensed_Modules.InvalidStartup_Title, System.Windows.MessageBoxButton.OK, System.Windows.MessageBoxImage.Warning);
                     this.Close();
                 }
                 else if (!CurrentUser.IsInRole("Admin") && !CurrentUser.IsInRole("Labour") && !CurrentUser.IsInRole("HR"))
                 {
-                    MessageBox.Show(Template.TemplateValue("Application_Access_Denied"), PritaRia.Licensed_Modules.Access_Denied_Title, System.Windows.MessageBoxButton.OK, System.Windows.MessageBoxImage.Information);
+                    MessageBox.Show(DalviTra.Template.TemplateValue("Application_Access_Denied"), PritaRia.Licensed_Modules.Access_Denied_Title, System.Windows.MessageBoxButton.OK, System.Windows.MessageBoxImage.Information);
                     this.Close();
                 }
                 
@@ -367,6 +364,25 @@ namespace TimeOfAttendance.Windows
             lblPerson_Status.Text = Localisation.Strings.Clocked_out_Successfully;
         }
 
+        private void FailedClockingMessage(Logic.Clocking.Clocking_Status Status, Time_of_Attendance_Clocking Clocking)
+        {
+            timClearUI.Interval = timer_Fail_Message_Delay;
+            if (Clocking.ID == Guid.Empty)
+            {
+                //Never clocked
+                lblPerson_Status.Text = string.Format(Localisation.Strings.Clocking_Failed, Localisation.Strings.Never, string.Empty, Status.Person.FirstName + " " + Status.Person.Surname);
+                return;
+            }
+            if (Clocking.Clocked_Out > DateTime.MinValue)
+            {
+                //Already Out
+                lblPerson_Status.Text = string.Format(Localisation.Strings.Clocking_Failed, Localisation.Strings.Out, $"{Clocking.Clocked_Out.ToLongDateString()} {Clocking.Clocked_Out.ToLongTimeString()}", Status.Person.FirstName + " " + Status.Person.Surname);
+                return;
+            }
+            //Already In
+            lblPerson_Status.Text = string.Format(Localisation.Strings.Clocking_Failed, Localisation.Strings.In, $"{Clocking.Clocked_In.ToLongDateString()} {Clocking.Clocked_In.ToLongTimeString()}", Status.Person.FirstName + " " + Status.Person.Surname);
+        }
+
         private void btnClock_Clear_Click(object sender, RoutedEventArgs e)
         {
             try
@@ -524,7 +540,7 @@ namespace TimeOfAttendance.Windows
             {
                 txtPerson_ID.Text = Localisation.Strings.Face_Detected;
 
-                DalviTra.Person person = new DalviTra.Person(result, DalviTra.Person.IDType.Face_Key);
+                DalviTra.Person person = new DalviTra.Person(result, DalviTra.Person.IDType.Face);
                 if (person.ID == Guid.Empty)
                 {
                     //Face Key not found - Trigger removal of face key in people collection

@@ -218,7 +218,7 @@ namespace TimeOfAttendance.Windows
                 else
                 {
                     txtPersonID.Text = TimeOfAttendance.Localisation.Strings.Face_Detected;
-                    DalviTra.Person person = new DalviTra.Person(ID, DalviTra.Person.IDType.ID);
+                    DalviTra.Person person = new DalviTra.Person(ID, DalviTra.Person.IDType.Face);
                     logicPerson = new Logic.Person(person);
                     ValidPersonFound(logicPerson);
                 }

@@ -126,6 +126,37 @@ namespace Overlay_Screens.Windows
             return new TimeSpan(0, 0, second);
         }
 
+        /// <summary>
+        /// Shows the line's name and the last count of its counter sensor against the line's
+        /// target, and adds both to the chart's history (which starts again each day).
+        /// </summary>
+        private void UpdateUI()
+        {
+            DalviTra.Production_Line productionLine = new DalviTra.Production_Line(guidProductionLine);
+            int count = 0;
+            if (productionLine.Counter != Guid.Empty)
+            {
+                DalviTra.External.Remote_Sensor counter = new DalviTra.External.Remote_Sensor(productionLine.Counter);
+                if (counter.LastValue != null)
+                {
+                    count = counter.LastValue.Counter;
+                }
+            }
+
+            lblProductionLineName.Content = productionLine.Name;
+            lblNumber.Content = count.ToString();
+            lblTarget.Content = productionLine.CounterTarget.ToString();
+
+            DateTime now = DateTime.Now;
+            if (serHistory.Count > 0 && serHistory[0].DateTime.Date != now.Date)
+            {
+                serHistory.Clear();
+                serHistory_Target.Clear();
+            }
+            serHistory.Add(new LiveCharts.Defaults.DateTimePoint(now, count));
+            serHistory_Target.Add(new LiveCharts.Defaults.DateTimePoint(now, productionLine.CounterTarget));
+        }
+
         #region timer
 
         private void UpdateUI_Tick(object sender, EventArgs e)

@@ -1,0 +1,26 @@
+-- DalviTra.Despatch, in its plainest form: one despatch by number, ID or sales order. The data
+-- layer reads the manifest, haulier and despatcher as Guids, so one not yet set is the empty Guid.
+CREATE FUNCTION rppsp_DESPATCH_HEADER_Detail_Select(Number integer DEFAULT NULL, ID uuid DEFAULT NULL,
+    SalesOrder uuid DEFAULT NULL)
+RETURNS TABLE ("ID" uuid, "Number" integer, "Manifest" uuid, "Customer" uuid, "Depot" uuid, "SalesOrder" uuid,
+               "Required Date" timestamp, "Status" uuid, "DespatchedBy" uuid, "Haulier" uuid, "Vehicle Reg" text,
+               "Trailer" text, "Haulage Charge" numeric, "LastModified" timestamp, "LastModifiedBy" uuid,
+               "Comments" text, "Keys On Hook" boolean, "Unit Present" boolean, "Trailer Clean" boolean,
+               "Trailer Temperature Front" numeric, "Trailer Temperature Middle" numeric,
+               "Trailer Temperature Back" numeric, "Trailer Temperature Set" boolean,
+               "Trailer Temperature Set To" numeric, "Time Loaded" timestamp, "Despatched Date" timestamp,
+               "PalletCount" integer)
+LANGUAGE sql AS $$
+    SELECT h.ID, h.Number, coalesce(h.Manifest, '00000000-0000-0000-0000-000000000000'), h.Customer, h.Depot,
+           h.SalesOrder, h.RequiredDate, h.Status, coalesce(h.DespatchedBy, '00000000-0000-0000-0000-000000000000'),
+           coalesce(h.Haulier, '00000000-0000-0000-0000-000000000000'), h.VehicleReg, h.Trailer, h.HaulageCharge,
+           h.LastModified, h.LastModifiedBy, h.Comments, h.KeysOnHook, h.UnitPresent, h.TrailerClean,
+           h.TrailerTemperatureFront, h.TrailerTemperatureMiddle, h.TrailerTemperatureBack, h.TrailerTemperatureSet,
+           h.TrailerTemperature, h.TimeLoaded, h.DespatchedDate,
+           (SELECT count(*)::integer FROM tblDESPATCH_PALLET p JOIN tblDESPATCH_DETAIL d ON d.ID = p.LineID
+            WHERE d.HeaderID = h.ID)
+    FROM tblDESPATCH_HEADER h
+    WHERE ($1 IS NOT NULL OR $2 IS NOT NULL OR $3 IS NOT NULL)
+      AND ($1 IS NULL OR h.Number = $1) AND ($2 IS NULL OR h.ID = $2) AND ($3 IS NULL OR h.SalesOrder = $3)
+    ORDER BY h.Number
+$$;

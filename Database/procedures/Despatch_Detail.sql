@@ -1,0 +1,11 @@
+-- DalviTra.Despatch_Detail, in its plainest form: one despatch line by ID or sales order line,
+-- with the sales line's price.
+CREATE FUNCTION rppsp_DESPATCH_DETAIL_Detail_Select(ID uuid DEFAULT NULL, SalesLine uuid DEFAULT NULL)
+RETURNS TABLE ("ID" uuid, "HeaderID" uuid, "Product" uuid, "QuantityRequired" numeric, "DespatchedQuantity" numeric,
+               "PriceExVat" numeric, "SalesLine" uuid, "PalletType" uuid, "TrayType" uuid)
+LANGUAGE sql AS $$
+    SELECT d.ID, d.HeaderID, d.Product, d.QuantityRequired, d.DespatchedQuantity, s.PriceExVAT, d.SalesLine,
+           d.PalletType, d.TrayType
+    FROM tblDESPATCH_DETAIL d JOIN tblSALES_ORDER_DETAIL s ON s.ID = d.SalesLine
+    WHERE d.ID = $1 OR ($1 IS NULL AND d.SalesLine = $2)
+$$;

@@ -1,0 +1,68 @@
+-- People: what the clocking terminal (052) calls. 019_PeopleMaintenance owns this file.
+CREATE FUNCTION rppsp_PEOPLE_Detail_Select(ID uuid, PeopleEncryptionKey text DEFAULT NULL)
+RETURNS TABLE ("ID" uuid, "Number" integer, "ExternalNumber" text, "Salut" text, "FirstName" text,
+               "MiddleName" text, "Surname" text, "Gender" text, "DateOfBirth" timestamp,
+               "AddressLine1" text, "AddressLine2" text, "AddressLine3" text, "Town" text,
+               "County" text, "PostCode" text, "HourlyPayrate" numeric, "Salary" numeric,
+               "Enabled" boolean, "CreatedDate" timestamp, "LastModifiedBy" uuid,
+               "LastModified" timestamp, "PayType" text, "OvertimePayRate" numeric,
+               "NormalHours" numeric, "ClockedIn" boolean, "HoursBeforeOvertime_Monday" integer,
+               "HoursBeforeOvertime_Tuesday" integer, "HoursBeforeOvertime_Wednesday" integer,
+               "HoursBeforeOvertime_Thursday" integer, "HoursBeforeOvertime_Friday" integer,
+               "HoursBeforeOvertime_Saturday" integer, "HoursBeforeOvertime_Sunday" integer,
+               "HoursBeforeOvertime_Weekly" integer, "FieldWorker" boolean, "JobRole" uuid,
+               "Site" uuid, "Identifier" text, "Gang" uuid, "Photo" bytea,
+               "FacialRecognition_PersonID" text)
+LANGUAGE sql AS $$
+    SELECT p.ID, p.Number, p.ExternalNumber, p.Salut, p.FirstName, p.MiddleName, p.Surname, p.Gender,
+           p.DateOfBirth, p.AddressLine1, p.AddressLine2, p.AddressLine3, p.Town, p.County, p.PostCode,
+           p.HourlyPayRate, p.Salary, p.Enabled, p.CreatedDate, p.LastModifiedBy, p.LastModified,
+           p.PayType, p.OvertimePayRate, p.NormalHours, p.ClockedIn, p.HoursBeforeOvertime_Monday,
+           p.HoursBeforeOvertime_Tuesday, p.HoursBeforeOvertime_Wednesday, p.HoursBeforeOvertime_Thursday,
+           p.HoursBeforeOvertime_Friday, p.HoursBeforeOvertime_Saturday, p.HoursBeforeOvertime_Sunday,
+           p.HoursBeforeOvertime_Weekly, p.FieldWorker, p.JobRole, p.Site, p.Identifier, p.Gang, p.Photo,
+           p.FacialRecognition_PersonID
+    FROM tblPEOPLE p WHERE p.ID = $1
+$$;
+
+CREATE FUNCTION rppsp_PEOPLE_Detail_Update(ID uuid, PeopleEncryptionKey text, Salut text, FirstName text,
+    MiddleName text, Surname text, Gender text, DateofBirth timestamp, Enabled boolean,
+    AddressLine1 text, AddressLine2 text, AddressLine3 text, Town text, County text, PostCode text,
+    HourlyPay numeric, Salary numeric, ClockedIn boolean, HoursBeforeOvertime_Weekly integer,
+    ExternalPayCode text, LastModifiedBy uuid, PayType text, OvertimePayRate numeric,
+    NormalHours numeric, Identifier text, HoursBeforeOvertime_Monday integer,
+    HoursBeforeOvertime_Tuesday integer, HoursBeforeOvertime_Wednesday integer,
+    HoursBeforeOvertime_Thursday integer, HoursBeforeOvertime_Friday integer,
+    HoursBeforeOvertime_Saturday integer, HoursBeforeOvertime_Sunday integer, FieldWorker boolean,
+    JobRole uuid, Site uuid, Gang uuid, Photo bytea, FacialRecognition_PersonID text)
+RETURNS void LANGUAGE sql AS $$
+    UPDATE tblPEOPLE SET Salut = $3, FirstName = $4, MiddleName = $5, Surname = $6, Gender = $7,
+        DateOfBirth = $8, Enabled = $9, AddressLine1 = $10, AddressLine2 = $11, AddressLine3 = $12,
+        Town = $13, County = $14, PostCode = $15, HourlyPayRate = $16, Salary = $17, ClockedIn = $18,
+        HoursBeforeOvertime_Weekly = $19, ExternalNumber = $20, LastModifiedBy = $21, PayType = $22,
+        OvertimePayRate = $23, NormalHours = $24, Identifier = $25, HoursBeforeOvertime_Monday = $26,
+        HoursBeforeOvertime_Tuesday = $27, HoursBeforeOvertime_Wednesday = $28,
+        HoursBeforeOvertime_Thursday = $29, HoursBeforeOvertime_Friday = $30,
+        HoursBeforeOvertime_Saturday = $31, HoursBeforeOvertime_Sunday = $32, FieldWorker = $33,
+        JobRole = $34, Site = $35, Gang = $36, Photo = $37, FacialRecognition_PersonID = $38,
+        LastModified = now()
+    WHERE tblPEOPLE.ID = $1
+$$;
+
+-- True when the person has a clocking (at the site, when one is given) that had begun by
+-- CheckTime_In and had not ended by CheckTime_Out; either time left out means now.
+CREATE FUNCTION rppsp_Person_On_Site(Person uuid, Site uuid DEFAULT NULL, CheckTime_In timestamp DEFAULT NULL,
+    CheckTime_Out timestamp DEFAULT NULL)
+RETURNS boolean LANGUAGE sql AS $$
+    SELECT EXISTS (
+        SELECT 1 FROM tblPERSON_TIME_OF_ATTENDANCE_SITE c
+        WHERE c.Person = $1 AND ($2 IS NULL OR c.Site = $2)
+          AND c.Clocked_In <= coalesce($3, now())
+          AND (c.Clocked_Out IS NULL OR c.Clocked_Out >= coalesce($4, now())))
+$$;
+
+-- The person whose face-service key this is.
+CREATE FUNCTION rppsp_PEOPLE_Face_GetPerson_Select(FaceID text)
+RETURNS TABLE ("ID" uuid) LANGUAGE sql AS $$
+    SELECT ID FROM tblPEOPLE WHERE tblPEOPLE.FacialRecognition_PersonID = $1
+$$;

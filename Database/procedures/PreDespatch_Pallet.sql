@@ -1,0 +1,13 @@
+-- DalviTra.PreDespatch_Pallet, in its plainest form: a pallet put aside on a pre-despatch line,
+-- found by its ID or by the pallet, and a new one (a pallet already put aside is refused).
+CREATE FUNCTION rppsp_PreDespatch_Pallet_Select(ID uuid DEFAULT NULL, Pallet uuid DEFAULT NULL)
+RETURNS TABLE ("ID" uuid, "LineID" uuid, "Pallet" uuid, "Quantity" numeric)
+LANGUAGE sql AS $$
+    SELECT p.ID, p.LineID, p.Pallet, p.Quantity FROM tblPREDESPATCH_PALLET p
+    WHERE ($1 IS NOT NULL OR $2 IS NOT NULL) AND ($1 IS NULL OR p.ID = $1) AND ($2 IS NULL OR p.Pallet = $2)
+$$;
+
+CREATE FUNCTION rppsp_PreDespatch_Pallet_Insert(LineID uuid, Pallet uuid, Quantity numeric)
+RETURNS uuid LANGUAGE sql AS $$
+    INSERT INTO tblPREDESPATCH_PALLET (LineID, Pallet, Quantity) VALUES ($1, $2, $3) RETURNING ID
+$$;

@@ -1,0 +1,9 @@
+-- By ID, or by report and setting name.
+CREATE FUNCTION rppsp_SETTINGS_REPORTS_Detail_Select(ID uuid DEFAULT NULL, Report text DEFAULT NULL, Setting text DEFAULT NULL)
+RETURNS TABLE ("ID" uuid, "Report" text, "Setting" text, "Value" text, "HasBinary" boolean, "Binary" bytea,
+               "ModifiedBy" uuid, "ModifiedDate" timestamp)
+LANGUAGE sql AS $$
+    SELECT s.ID, s.Report, s.Setting, s.Value, s.HasBinary, s."Binary", s.ModifiedBy, s.ModifiedDate
+    FROM tblSETTINGS_REPORTS s
+    WHERE ($1 IS NULL OR s.ID = $1) AND ($2 IS NULL OR s.Report = $2) AND ($3 IS NULL OR s.Setting = $3)
+$$;

@@ -1,0 +1,30 @@
+-- Suppliers: growers (produce), hauliers and labour gangs. The account code is held once, so a
+-- second supplier with the same code is refused ("already exists").
+CREATE TABLE tblSUPPLIER (
+    ID uuid PRIMARY KEY DEFAULT gen_random_uuid(),
+    Code text NOT NULL UNIQUE,
+    Name text NOT NULL,
+    Enabled boolean NOT NULL DEFAULT true,
+    AddressLine1 text,
+    AddressLine2 text,
+    City text,
+    County text,
+    Country text,
+    PostCode text,
+    Telephone text,
+    MainContact text,
+    MainContactEmail text,
+    AccountsContact text,
+    AccountsEmail text,
+    Haulier boolean NOT NULL DEFAULT false,
+    Produce boolean NOT NULL DEFAULT false,
+    AccountingCode text,
+    HomeGrown boolean NOT NULL DEFAULT false,
+    Gang boolean NOT NULL DEFAULT false,
+    GangOnCost numeric(18, 2) NOT NULL DEFAULT 0,
+    DefaultProduceCountry uuid REFERENCES tblCOUNTRY (ID),
+    DefaultProduceRegion uuid REFERENCES tblREGION (ID),
+    ManifestEmail text,
+    LastModifiedBy uuid,
+    LastModified timestamp NOT NULL DEFAULT now()
+);
