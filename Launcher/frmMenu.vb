@@ -21,6 +21,8 @@ Public Class frmMenu
         Add("Varieties || Farming | Variety Maintenance | Varieties", Sub(User) Call New Variety_Maintenance.frmVarieties().Show(User))
         Add("Plots || Farming | Plot Maintenance | Plots", Sub(User) Call New Plot_Maintenance.frmPlots().Show(User))
         Add("Product Groups || Stock | Product Group Maintenance | Product Group", Sub(User) Call New Product_Group_Maintenance.frmProductGroups().Show(User))
+        Add("Fields || Farming | Field Maintenance | Fields", Sub(User) Call New Field_Maintenance.frmFields().Show(User))
+        Add("Suppliers || Purchase | Supplier Maintenance | Suppliers", Sub(User) Call New Supplier_Maintenance.frmSuppliers().Show(User))
     End Sub
 
     Public Overloads Function ShowDialog(User As DalviTra.User) As DialogResult

@@ -89,6 +89,47 @@ Public Class frmSupplierDetails
     End Sub
 
     '======================================================================
+    'Function: Load data
+    'Parameter: None
+    'Returns: none
+    'Description: fills the controls from the supplier loaded by Load
+    '======================================================================
+    Private Sub LoadData()
+
+        Try
+            Me.txtSupplierCode.Text = Me.Supplier.AccountCode
+            Me.txtName.Text = Me.Supplier.Name
+            Me.chkEnabled.Checked = Me.Supplier.Enabled
+            Me.chkHaulier.Checked = Me.Supplier.Haulier
+            ' Produce before HomeGrown, and Gang before its on-cost: unticking either clears the
+            ' other.
+            Me.chkProduce.Checked = Me.Supplier.Produce
+            Me.chkHomeGrown.Checked = Me.Supplier.HomeGrown
+            Me.chkGang.Checked = Me.Supplier.Gang
+            Me.numGangOnCost.Value = Me.Supplier.GangOnCost
+            ' The country rebuilds the region list, so the region is chosen after it.
+            Me.cboCountry.SelectedValue = Me.Supplier.ProduceCountry
+            Me.cboRegion.SelectedValue = Me.Supplier.ProduceRegion
+            Me.txtSupplierAccountingCode.Text = Me.Supplier.AccountingCode
+            Me.txtAddressLine1.Text = Me.Supplier.AddressLine1
+            Me.txtAddressLine2.Text = Me.Supplier.AddressLine2
+            Me.txtCity.Text = Me.Supplier.City
+            Me.txtCounty.Text = Me.Supplier.County
+            Me.txtCountry.Text = Me.Supplier.Country
+            Me.txtPostcode.Text = Me.Supplier.PostCode
+            Me.txtMainContact.Text = Me.Supplier.MainContact
+            Me.txtMainContactEmail.Text = Me.Supplier.MainContactEmail
+            Me.txtAccountsContact.Text = Me.Supplier.AccountsContact
+            Me.txtAccountsEmail.Text = Me.Supplier.AccountsEmail
+            Me.txtManifestEmail.Text = Me.Supplier.ManifestEmail
+        Catch ex As Exception
+            MessageBox.Show(ex.Message, "Supplier_Maintenance.frmSuppliersDetails.LoadData", MessageBoxButtons.OK, MessageBoxIcon.Error)
+            DalviTra.Log.Exception(Me.CurrentUser, ex)
+        End Try
+
+    End Sub
+
+    '======================================================================
     'Function: Check the supplier code text box value
     'Parameter: sender;
     '           e;

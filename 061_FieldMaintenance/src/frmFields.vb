@@ -114,11 +114,12 @@ Public Class frmFields
         Try
             If Me.Supplier IsNot Nothing Then
                     dvFields = New DataView(DalviTra.Field.List(chkEnabled.Checked, Supplier.ID))
+                ' Added before binding (Mono's grid takes no column added later) so the grid gets a
+                ' column for AddFormatColumns to stretch; a second column named Spacer on the same
+                ' table would throw.
+                dvFields.Table.Columns.Add("Spacer")
                     dgFields.DataSource = dvFields
                 dgFields.Select()
-                ' Added after binding so the grid gets a column for AddFormatColumns to stretch; a
-                ' second column named Spacer on the same table would throw.
-                dvFields.Table.Columns.Add("Spacer")
 
                 AddFormatColumns()
             End If
@@ -179,7 +180,7 @@ Public Class frmFields
                 dvoutput = CType(dgFields.DataSource, DataView)
                 ' Replaces any earlier filter on the current view rather than narrowing it
                 ' further.
-                dvoutput.RowFilter = WELTERA_Functions.Search(dvoutput, txtSearch.Text)
+                dvoutput.RowFilter = DalviTra.WELTERA_Functions.Search(dvoutput, txtSearch.Text)
             End If
 
             txtSearch.Focus()
