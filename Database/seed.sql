@@ -5,8 +5,9 @@
 INSERT INTO tblSETTINGS (Setting, Value) VALUES ('Database_Version', '1.0.18.9');
 
 INSERT INTO tblROLES (Role) VALUES
-    ('Admin'), ('Costings'), ('Despatch'), ('Farming'), ('HR'), ('Labour'), ('Production'),
-    ('Purchase'), ('QA'), ('Sales'), ('Settings'), ('Stock'), ('Supervisor');
+    ('Admin'), ('Costings'), ('Customer_Admin'), ('Despatch'), ('Farming'), ('HR'), ('Labour'),
+    ('Production'), ('Purchase'), ('QA'), ('Sales'), ('Settings'), ('Stock'), ('Supervisor'),
+    ('TouchScreen_User');
 
 INSERT INTO tblUSERS (ID, Username, Name, Enabled, Password, PasswordSalt, PasswordVersion)
 VALUES ('00000000-0000-0000-0000-000000000001', 'Admin.Strator', 'Administrator', true,
@@ -292,3 +293,7 @@ INSERT INTO tblSTATUS (Code, Type, Display, SortOrder) VALUES
 INSERT INTO tblCONTROL_DATA (Application, Value, Display) VALUES
     ('Costings_Standard_Costs', 'Overheads', 'Overheads'),
     ('Costings_Standard_Costs', 'Transport', 'Transport');
+
+-- How often customers are invoiced (035 offers them; the accounts export, 008, reads them by
+-- these names): a fixed list that no screen enters.
+INSERT INTO tblSALES_INVOICE_FREQUENCY (Frequency) VALUES ('Daily'), ('Weekly'), ('Monthly');

@@ -23,6 +23,12 @@ Public Class frmMenu
         Add("Product Groups || Stock | Product Group Maintenance | Product Group", Sub(User) Call New Product_Group_Maintenance.frmProductGroups().Show(User))
         Add("Fields || Farming | Field Maintenance | Fields", Sub(User) Call New Field_Maintenance.frmFields().Show(User))
         Add("Suppliers || Purchase | Supplier Maintenance | Suppliers", Sub(User) Call New Supplier_Maintenance.frmSuppliers().Show(User))
+        Add("Customers || Sales | Customer Maintenance | Customers", Sub(User) Call New Customer_Maintenance.frmCustomers().Show(User))
+        Add("Mass Stock || External | Manual Mass Stock | Mass Stock Report", Sub(User) Call New MassStockReports.frmMassStock().Show(User))
+        Add("Stock Write Off || Stock | Stock Adjustments | Stock Write Off", Sub(User) Call New Stock_Adjustments.frmStock_Write_Off().Show(User))
+        Add("Customer Returns || Stock | Stock_Adjustments | Customer Returns", Sub(User) Call New Stock_Adjustments.frmCustomer_Returns().Show(User))
+        Add("Pallet Quantity Transfer || Stock | Stock Adjustments | Pallet Quantity Transfer", Sub(User) Call New Stock_Adjustments.frmPallet_Quantity_Transfer().ShowDialog(User))
+        Add("Booked In Date Adjustment || Stock | Stock Adjustments | Booked In Date Adjustment", Sub(User) Call New Stock_Adjustments.frmBookedInDateAdjustment().ShowDialog(User))
     End Sub
 
     Public Overloads Function ShowDialog(User As DalviTra.User) As DialogResult

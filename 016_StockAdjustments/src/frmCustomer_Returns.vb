@@ -126,17 +126,16 @@ Public Class frmCustomer_Returns
             If Me.cboDeliveryNote.SelectedValue IsNot Nothing AndAlso Me.cboDeliveryNote.SelectedValue.GetType Is GetType(Guid) Then
                 Me.dgPallets.DataSource = Nothing
                 dvPallets = New DataView(Customer_Return.List(Me.cboDeliveryNote.SelectedValue))
+
+                ' Columns added before binding show up in the grid (Mono's grid ignores a column
+                ' added after), so they can be looked up by name here.
+                dvPallets.Table.Columns.Add("Select", GetType(Boolean))
+                dvPallets.Table.Columns.Add("Return Qty", GetType(Integer))
+                dvPallets.Table.Columns.Add("Reason", GetType(String))
                 Me.dgPallets.DataSource = dvPallets
 
-                ' Columns added after binding show up in the grid, so they can be looked up by
-                ' name here.
-                dvPallets.Table.Columns.Add("Select", GetType(Boolean))
                 Me.dgPallets.Columns("Select").DisplayIndex = 1
-
-                dvPallets.Table.Columns.Add("Return Qty", GetType(Integer))
                 Me.dgPallets.Columns("Return Qty").DisplayIndex = 2
-
-                dvPallets.Table.Columns.Add("Reason", GetType(String))
                 Me.dgPallets.Columns("Reason").DisplayIndex = 3
 
                 dgPallets.Columns("Product Name").ReadOnly = True
@@ -254,8 +253,8 @@ Public Class frmCustomer_Returns
 
                     ' Settings are compared in upper case, so any casing of "true" turns the
                     ' option on.
-                    Dim booEnableTrayPalletStock As Boolean = IIf(Settings.Setting("EnableTrayPalletStock", False).ToUpper = "TRUE", True, False)
-                    Dim booDeductTrayPalletDuringProduction As Boolean = IIf(Settings.Setting("DeductTrayPalletDuringProduction", False).ToUpper = "TRUE", True, False)
+                    Dim booEnableTrayPalletStock As Boolean = IIf(DalviTra.Settings.Setting("EnableTrayPalletStock", False).ToUpper = "TRUE", True, False)
+                    Dim booDeductTrayPalletDuringProduction As Boolean = IIf(DalviTra.Settings.Setting("DeductTrayPalletDuringProduction", False).ToUpper = "TRUE", True, False)
 
                     If booEnableTrayPalletStock = True Then
 

@@ -102,4 +102,87 @@ Public Class frmPallet_Quantity_Transfer
         Return lReturn
     End Function
 
+    Private Sub cmdPalletFromSearch_Click(sender As Object, e As EventArgs) Handles cmdPalletFromSearch.Click
+        PalletFrom = FindPallet(txtPalletFromNumber, pnlPalletFrom, lblPalletFromProduct, lblPalletFromCurrentQuantity)
+        CheckPalletsCompatible(sender)
+    End Sub
+
+    Private Sub cmdPalletToSearch_Click(sender As Object, e As EventArgs) Handles cmdPalletToSearch.Click
+        PalletTo = FindPallet(txtPalletToNumber, pnlPalletTo, lblPalletToProduct, lblPalletToCurrentQuantity)
+        CheckPalletsCompatible(sender)
+    End Sub
+
+    ''' <summary>
+    ''' The on-stock pallet with the number typed in the box, its product and quantity shown in its
+    ''' panel; Nothing (and the panel hidden) when the number is not valid, no pallet has it, or the
+    ''' pallet is off stock.
+    ''' </summary>
+    Private Function FindPallet(NumberBox As TextBox, Details As Panel, ProductLabel As Label, QuantityLabel As Label) As Pallet
+        Details.Visible = False
+        Try
+            Dim Number As Integer
+            If Not Integer.TryParse(NumberBox.Text.Trim, Number) OrElse Number <= 0 Then
+                MessageBox.Show(My.Resources.Strings.EnterAValidNumber, My.Resources.Strings.EnterAValidNumberCaption, MessageBoxButtons.OK, MessageBoxIcon.Warning)
+                Return Nothing
+            End If
+            Dim Found As New Pallet(Number)
+            If Found.ID = Guid.Empty Then
+                MessageBox.Show(String.Format(My.Resources.Strings.PalletNotFound, Number), My.Resources.Strings.PalletNotFoundCaption, MessageBoxButtons.OK, MessageBoxIcon.Warning)
+                Return Nothing
+            End If
+            If Found.Status <> New Status("ONSTOCK", "Pallet").ID Then
+                MessageBox.Show(String.Format(My.Resources.Strings.PalletOfStock, Number), My.Resources.Strings.PalletOfStockCaption, MessageBoxButtons.OK, MessageBoxIcon.Warning)
+                Return Nothing
+            End If
+            ProductLabel.Text = New Product(Found.Product).Name
+            QuantityLabel.Text = Found.CurrentQuantity.ToString("0.####")
+            Details.Visible = True
+            Return Found
+        Catch ex As Exception
+            MessageBox.Show(ex.Message, "Stock_Adjustments.frmPallet_Quantity_Transfer.FindPallet", MessageBoxButtons.OK, MessageBoxIcon.Error)
+            Log.Exception(CurrentUser, ex)
+            Return Nothing
+        End Try
+    End Function
+
+    ''' <summary>
+    ''' Moves the quantity to transfer from the first pallet to the second, then saves and logs both.
+    ''' A pallet emptied by the transfer goes off stock.
+    ''' </summary>
+    Private Sub cmdSave_Click(sender As Object, e As EventArgs) Handles cmdSave.Click
+        Try
+            Cursor = Cursors.WaitCursor
+            Dim Quantity As Decimal = numQuantityToTransfer.Value
+            If Quantity <= 0 Then
+                MessageBox.Show(My.Resources.Strings.CannotTransferQuantityOfZero, My.Resources.Strings.CannotTransferQuantiyOfZeroCaption, MessageBoxButtons.OK, MessageBoxIcon.Warning)
+                Exit Sub
+            End If
+            If Quantity > PalletFrom.CurrentQuantity Then
+                MessageBox.Show(String.Format(My.Resources.Strings.CannotTransferQuantityTooHigh, PalletFrom.CurrentQuantity.ToString("0.####"), PalletFrom.Number), My.Resources.Strings.CannotTransferQuantityTooHighCaption, MessageBoxButtons.OK, MessageBoxIcon.Warning)
+                Exit Sub
+            End If
+
+            PalletFrom.CurrentQuantity -= Quantity
+            If PalletFrom.CurrentQuantity = 0 Then PalletFrom.Status = New Status("OFFSTOCK", "Pallet").ID
+            PalletTo.CurrentQuantity += Quantity
+            For Each Changed As Pallet In {PalletFrom, PalletTo}
+                Dim Result As WELTERA_Functions.Save_Return_Struct = Changed.Save(CurrentUser)
+                If Result.Status = WELTERA_Functions.Save_Return_Status.Failed Then
+                    MessageBox.Show(Result.Message, My.Resources.Strings.Save_Failed, MessageBoxButtons.OK, MessageBoxIcon.Error)
+                    Exit Sub
+                End If
+            Next
+            PalletFrom.Log(CurrentUser, String.Format(My.Resources.Strings.PalletTransferQuantityFromLogNotes, Quantity, PalletTo.Number), My.Resources.Strings.PalletTransferQuantityFromLogTask)
+            PalletTo.Log(CurrentUser, String.Format(My.Resources.Strings.PalletTransferQuantityToLogNotes, Quantity, PalletFrom.Number), My.Resources.Strings.PalletTransferQuantityToLogTask)
+
+            DialogResult = DialogResult.OK
+            Close()
+        Catch ex As Exception
+            MessageBox.Show(ex.Message, "Stock_Adjustments.frmPallet_Quantity_Transfer.cmdSave_Click", MessageBoxButtons.OK, MessageBoxIcon.Error)
+            Log.Exception(CurrentUser, ex)
+        Finally
+            Cursor = Cursors.Default
+        End Try
+    End Sub
+
 End Class

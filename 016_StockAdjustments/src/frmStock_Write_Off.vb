@@ -8,8 +8,8 @@ Public Class frmStock_Write_Off
     ''' this form. Load checks it before building anything.
     ''' </summary>
     Public Shared Property CurrentUser As DalviTra.User
-    Protected ProductGroup As Product_Group
-    Protected Stock As Stock
+    Protected ProductGroup As DalviTra.Product_Group
+    Protected Stock As DalviTra.Stock
     Protected booIsFormLoaded As Boolean
     Protected dvStock As DataView
 
@@ -29,17 +29,17 @@ Public Class frmStock_Write_Off
             End If
             'If Not user is nothing then this is a live environment..and not via the stand alone debug...
             If Debugger.IsAttached And CurrentUser Is Nothing Then
-                CurrentUser = New User(User.UserIDFromUsername("Admin.Strator"))
+                CurrentUser = New DalviTra.User(DalviTra.User.UserIDFromUsername("Admin.Strator"))
             ElseIf CurrentUser Is Nothing Then
-                MessageBox.Show(Template.TemplateValue("Application_Invalid_StartUp"), "Invalid start up", MessageBoxButtons.OK, MessageBoxIcon.Warning)
+                MessageBox.Show(DalviTra.Template.TemplateValue("Application_Invalid_StartUp"), "Invalid start up", MessageBoxButtons.OK, MessageBoxIcon.Warning)
                 Close()
             ElseIf Not (CurrentUser.IsInRole("Admin") Or CurrentUser.IsInRole("Stock")) Then
-                MessageBox.Show(Template.TemplateValue("Application_Access_Denied"), "Access Denied", MessageBoxButtons.OK, MessageBoxIcon.Warning)
+                MessageBox.Show(DalviTra.Template.TemplateValue("Application_Access_Denied"), "Access Denied", MessageBoxButtons.OK, MessageBoxIcon.Warning)
                 Close()
             End If
 
             ' Filters the product groups to the "ALL" row.
-            cboProductGroup.DataSource = Product_Group.ProductGroups(Nothing, False, Nothing, True)
+            cboProductGroup.DataSource = DalviTra.Product_Group.ProductGroups(Nothing, False, Nothing, True)
             Dim drNewRow As DataRow = CType(cboProductGroup.DataSource, DataTable).NewRow
             ' Guid.Empty marks the "ALL" row. filterData skips any Guid.Empty selection, so "ALL"
             ' adds no condition.
@@ -66,12 +66,12 @@ Public Class frmStock_Write_Off
             Log.Exception(CurrentUser, ex)
         End Try
     End Sub
-    Public Overloads Function ShowDialog(User As User) As DialogResult
+    Public Overloads Function ShowDialog(User As DalviTra.User) As DialogResult
         CurrentUser = User
         Return MyBase.ShowDialog()
     End Function
 
-    Public Overloads Sub Show(User As User)
+    Public Overloads Sub Show(User As DalviTra.User)
         CurrentUser = User
         MyBase.Show()
     End Sub
@@ -80,7 +80,7 @@ Public Class frmStock_Write_Off
             ' Only rebuilds the products list when the selected value is a Guid. Other values and
             ' Nothing leave the current list in place.
             If Not cboProductGroup.SelectedValue Is Nothing AndAlso cboProductGroup.SelectedValue.GetType Is GetType(Guid) Then
-                cboProducts.DataSource = Product.List(True, CType(cboProductGroup.SelectedValue, Guid), True, False, True, Nothing, True, Nothing)
+                cboProducts.DataSource = DalviTra.Product.List(True, CType(cboProductGroup.SelectedValue, Guid), True, False, True, Nothing, True, Nothing)
                 Dim drNewRow As DataRow = CType(cboProducts.DataSource, DataTable).NewRow
                 drNewRow("ID") = Guid.Empty
                 drNewRow("Name") = "ALL"
@@ -136,18 +136,18 @@ Public Class frmStock_Write_Off
                 If optWriteOff.Checked Then
                     dvStock = New DataView(Stock.List(True, True, "PALLET", Date.MinValue, Nothing, Nothing, Nothing, False, Nothing, Nothing, Nothing, Nothing))
                     dvStock.RowFilter = filterData()
-                    dgStock.DataSource = dvStock
 
                 Else
                     ' The reversal list is already limited by the group and product chosen at
                     ' fetch time. Later combo changes only filter this view.
                     dvStock = New DataView(Stock.List_Reversals(CType(cboProductGroup.SelectedValue, Guid), CType(cboProducts.SelectedValue, Guid)))
-                    dgStock.DataSource = dvStock
                 End If
 
-                ' The column is added after binding, so the grid generates it at the end.
-                ' DisplayIndex 0 then moves it to the front.
+                ' The columns are added before binding (Mono's grid ignores a column added after),
+                ' so the grid generates them at the end. DisplayIndex 0 then moves Select to the front.
                 dvStock.Table.Columns.Add("Select", GetType(Boolean))
+                dvStock.Table.Columns.Add("imgQAStatus", GetType(Bitmap))
+                dgStock.DataSource = dvStock
                 dgStock.Columns("Select").DisplayIndex = 0
                 For Each dgcColumn As DataGridViewColumn In dgStock.Columns
                     If dgcColumn.ValueType Is GetType(Guid) Then
@@ -171,7 +171,7 @@ Public Class frmStock_Write_Off
                 dgStock.Columns("Location").ReadOnly = True
 
 
-                If Not Licensed_Modules.QA Then
+                If Not PritaRia.Licensed_Modules.QA Then
                     dgStock.Columns("QA Status").Visible = False
                     dgStock.Columns("QA Code").Visible = False
                     dgStock.Columns("LastQACheck").Visible = False
@@ -184,7 +184,6 @@ Public Class frmStock_Write_Off
 
                 ' The image column is positioned at QA Status, so QA Status must exist in both
                 ' lists even when QA is not licensed.
-                dvStock.Table.Columns.Add("imgQAStatus", GetType(Bitmap))
                 dgStock.Columns("imgQAStatus").DisplayIndex = dgStock.Columns("QA Status").DisplayIndex
                 dgStock.Columns("imgQAStatus").HeaderText = String.Empty
                 ' Hidden whether or not QA is licensed. The image column stands in for the code.
@@ -233,7 +232,7 @@ Public Class frmStock_Write_Off
                 ' The search clause is wrapped in brackets so it combines with the AND conditions
                 ' before it.
                 strbFilter.Append("(")
-                strbFilter.Append(WELTERA_Functions.Search(dvStock, txtSearch.Text))
+                strbFilter.Append(DalviTra.WELTERA_Functions.Search(dvStock, txtSearch.Text))
                 strbFilter.Append(")")
             End If
 
@@ -286,6 +285,45 @@ Public Class frmStock_Write_Off
         Catch ex As Exception
             MessageBox.Show($"{ex.Message}{vbNewLine}({GetType(frmStock_Write_Off).FullName}.{System.Reflection.MethodBase.GetCurrentMethod.Name})")
             Log.Exception(CurrentUser, ex)
+        End Try
+    End Sub
+
+    ''' <summary>
+    ''' WRITE OFF takes each ticked pallet shown off stock and marks it written off; REVERSE puts
+    ''' each ticked written-off pallet back on stock. Each pallet is logged, then the list reloads.
+    ''' </summary>
+    Private Sub cmdWriteOff_Click(sender As Object, e As EventArgs)
+        Try
+            Cursor = Cursors.WaitCursor
+            If dvStock Is Nothing Then Exit Sub
+            dgStock.EndEdit()
+            Dim Ticked As List(Of DataRowView) = dvStock.Cast(Of DataRowView).Where(Function(Row) Row("Select") IsNot DBNull.Value AndAlso CBool(Row("Select"))).ToList()
+            If Ticked.Count = 0 Then
+                MessageBox.Show("Please tick the pallets to " & cmdWriteOff.Text.ToLower & ".", cmdWriteOff.Text, MessageBoxButtons.OK, MessageBoxIcon.Information)
+                Exit Sub
+            End If
+            Dim NewStatus As New DalviTra.Status(If(optWriteOff.Checked, "OFFSTOCK", "ONSTOCK"), "Pallet")
+            For Each Row As DataRowView In Ticked
+                Dim StockPallet As New DalviTra.Pallet(CType(Row("Pallet ID"), Guid))
+                StockPallet.WrittenOff = optWriteOff.Checked
+                StockPallet.Status = NewStatus.ID
+                Dim Result As DalviTra.WELTERA_Functions.Save_Return_Struct = StockPallet.Save(CurrentUser)
+                If Result.Status = DalviTra.WELTERA_Functions.Save_Return_Status.Failed Then
+                    MessageBox.Show(Result.Message, cmdWriteOff.Text, MessageBoxButtons.OK, MessageBoxIcon.Error)
+                    Exit For
+                End If
+                If optWriteOff.Checked Then
+                    StockPallet.Log(CurrentUser, "Written off", "Stock Write Off")
+                Else
+                    StockPallet.Log(CurrentUser, "Write off reversed", "Stock Write Off Reversal")
+                End If
+            Next
+            LoadData()
+        Catch ex As Exception
+            MessageBox.Show($"{ex.Message}{vbNewLine}({GetType(frmStock_Write_Off).FullName}.{System.Reflection.MethodBase.GetCurrentMethod.Name})")
+            Log.Exception(CurrentUser, ex)
+        Finally
+            Cursor = Cursors.Arrow
         End Try
     End Sub
 End Class

@@ -125,8 +125,8 @@ Public Class frmCustomers
 
         Try
 
-            ' Passing Nothing opens the details dialog for a new customer.
-            If frmCustomerDetails.ShowDialog(Nothing) = DialogResult.OK Then
+            ' Passing Guid.Empty opens the details dialog for a new customer.
+            If frmCustomerDetails.ShowDialog(Guid.Empty) = DialogResult.OK Then
 
                 chkActive_CheckedChanged(Me, e)
 

@@ -31,8 +31,9 @@ Public Class frmMassStock
     End Function
 
     Public Overloads Sub Show(ByVal CurrentUser_ As DalviTra.User)
+        Me.CurrentUser = CurrentUser_
 
-
+        MyBase.Show()
     End Sub
 #End Region
 
@@ -219,7 +220,7 @@ Public Class frmMassStock
                     ElseIf optReportMode_Detail.Checked = True Then
                         ReportMode = Mass_Stock_Count.ReportMode.Detail
                     ElseIf optReportMode_Depot.Checked = True Then
-                        ReportMode = Mass_Stock_Count.ReportMode.SummaryByDepotDay
+                        ReportMode = Mass_Stock_Count.ReportMode.Depot
                     End If
 
                     ' Convert the strings to Guids and null value for the database function
@@ -240,14 +241,14 @@ Public Class frmMassStock
                     'get the report data
                     dvReportData = New DataView(Mass_Stock_Count.Report(ReportMode, CustomerId, ColdStoreId, SiteId, ProductGroupId, Date_))
 
-                    'set the reports grid's data source
-                    dgvReport.DataSource = dvReportData
-
                     'Add Spacer Column to View
                     Dim Column As DataColumn = New DataColumn("Spacer")
                     ' The column is added to the bound table, so the grid generates it as the last
                     ' column. Fill mode lets it absorb spare width.
                     dvReportData.Table.Columns.Add(Column)
+
+                    'set the reports grid's data source
+                    dgvReport.DataSource = dvReportData
 
                     With dgvReport.Columns("Spacer")
                         .AutoSizeMode = DataGridViewAutoSizeColumnMode.Fill
@@ -363,13 +364,13 @@ Public Class frmMassStock
 
                 If optReportMode_Summary.Checked Then
                     ' The time uses hyphens because colons are not allowed in Windows file names.
-                    SaveFileDialog.FileName = $"{My.Resources.Strings.Report_Filename_Summary} {Format(Now, "yyyy-MM-dd HH-mm-ss")}.pdf"
+                    SaveFileDialog.FileName = $"{My.Resources.Strings.Report_Filename_Summary} {Strings.Format(Now, "yyyy-MM-dd HH-mm-ss")}.pdf"
 
                 ElseIf optReportMode_Detail.Checked Then
-                    SaveFileDialog.FileName = $"{My.Resources.Strings.Report_Filename_Detail} {Format(Now, "yyyy-MM-dd HH-mm-ss")}.pdf"
+                    SaveFileDialog.FileName = $"{My.Resources.Strings.Report_Filename_Detail} {Strings.Format(Now, "yyyy-MM-dd HH-mm-ss")}.pdf"
 
                 ElseIf optReportMode_Depot.Checked Then
-                    SaveFileDialog.FileName = $"{My.Resources.Strings.Report_Filename_Depot} {Format(Now, "yyyy-MM-dd HH-mm-ss")}.pdf"
+                    SaveFileDialog.FileName = $"{My.Resources.Strings.Report_Filename_Depot} {Strings.Format(Now, "yyyy-MM-dd HH-mm-ss")}.pdf"
 
                 End If
 

@@ -116,3 +116,35 @@ RETURNS TABLE ("ID" uuid, "Number" integer, "Created" timestamp)
 LANGUAGE sql AS $$
     SELECT p.ID, p.Number, p.CreatedDate FROM tblPALLET p WHERE p.Product = $1 ORDER BY p.CreatedDate
 $$;
+
+-- A pallet's history, newest first, with the name of who entered each entry (016: a booked in
+-- date is adjusted once only). The key is taken, not used.
+CREATE FUNCTION rppsp_PALLET_History_List_Select(Pallet uuid, EncryptionKey text DEFAULT NULL)
+RETURNS TABLE ("ID" uuid, "Date" timestamp, "Pallet Number" integer, "Qty" numeric, "Task" text, "Notes" text,
+               "Entered By" text)
+LANGUAGE sql AS $$
+    SELECT h.ID, h.EnteredDate, h.PalletNumber, h.Qty, h.Task, h.Notes, coalesce(u.Name, '')
+    FROM tblPALLET_HISTORY h LEFT JOIN tblUSERS u ON u.ID = h.EnteredBy
+    WHERE h.Pallet = $1
+    ORDER BY h.EnteredDate DESC
+$$;
+
+-- The pallets made on a production order (046: the pallets of the order being traced).
+CREATE FUNCTION rppsp_PALLET_PRODUCTION_ORDER_List_Select(Production uuid)
+RETURNS TABLE ("ID" uuid, "Number" integer, "Product" text, "Quantity" numeric, "Status" text, "Created" timestamp)
+LANGUAGE sql AS $$
+    SELECT p.ID, p.Number, pr.Name, p.OriginalQuanity, s.Display, p.CreatedDate
+    FROM tblPALLET p JOIN tblPRODUCT pr ON pr.ID = p.Product LEFT JOIN tblSTATUS s ON s.ID = p.Status
+    WHERE p.Production = $1
+    ORDER BY p.Number
+$$;
+
+-- A pallet's last temperature and humidity (Pallet.CurrentEnvriomentalData, called as a table
+-- function from the data layer's SQL text): no row when none is held. The sensor location
+-- override is taken, not used.
+CREATE FUNCTION rppfn_PalletEnvriomentalData(Pallet uuid, SensorLocationOverride text)
+RETURNS TABLE ("Temperature" numeric, "Humidity" numeric)
+LANGUAGE sql AS $$
+    SELECT p.Temperature, p.Humidity FROM tblPALLET p
+    WHERE p.ID = $1 AND (p.Temperature IS NOT NULL OR p.Humidity IS NOT NULL)
+$$;

@@ -124,3 +124,14 @@ CREATE FUNCTION rppsp_PRODUCT_Delete(ID uuid)
 RETURNS void LANGUAGE sql AS $$
     DELETE FROM tblPRODUCT WHERE tblPRODUCT.ID = $1
 $$;
+
+-- The products a customer can be given (Customer Maintenance's product list, 035): the enabled
+-- finished produce.
+CREATE FUNCTION rppsp_PRODUCT_FOR_CUSTOMER_USE_List_Select()
+RETURNS TABLE ("ID" uuid, "Code" text, "Name" text, "Unit" numeric, "U.O.M" text)
+LANGUAGE sql AS $$
+    SELECT p.ID, p.ProductCode, p.Name, p.Units, u.Name
+    FROM tblPRODUCT p LEFT JOIN tblPRODUCT_UOM u ON u.ID = p.UnitOfMeasure
+    WHERE p.Enabled AND p.Produce AND p.Finished
+    ORDER BY p.Name
+$$;
