@@ -48,7 +48,7 @@ Public Class frmPallets
             LoadData()
 
 
-            If Settings.TabletMode Or EnforceTabletMode Then
+            If Common_Tasks.Settings.TabletMode Or EnforceTabletMode Then
                 TabletMode.ResizeControls(Me)
             End If
 
@@ -134,6 +134,50 @@ Public Class frmPallets
         Catch ex As Exception
             MessageBox.Show(ex.Message, "Pallet-Merger.frmPallets.cmdMerge_Click", MessageBoxButtons.OK, MessageBoxIcon.Error)
             DalviTra.Log.Exception(CurrentUser, ex)
+        End Try
+    End Sub
+
+    ''' <summary>
+    ''' Takes the chosen mixed pallet apart: each pallet merged into it goes back on stock and its
+    ''' link is removed; the mixed pallet is left empty and off stock. Every pallet is logged.
+    ''' </summary>
+    Private Sub cmdUnMerge_Click(sender As Object, e As EventArgs)
+        Try
+            Me.Cursor = Cursors.WaitCursor
+            If dgMergedPallets.CurrentRow Is Nothing Then Exit Sub
+
+            Dim Primary As New Pallet(New Guid(dgMergedPallets.CurrentRow.Cells("ID").Value.ToString))
+            Dim OnStock As New Status("ONSTOCK", "PALLET")
+            Dim Result As Save_Return_Struct
+            For Each Row As DataRow In Pallet_Mixed.List(Primary.ID).Rows
+                Dim Mix As New Pallet_Mixed(CType(Row("ID"), Guid))
+                Dim Secondary As New Pallet(Mix.SecondaryPallet)
+                Secondary.Status = OnStock.ID
+                Result = Secondary.Save(CurrentUser)
+                If Result.Status <> Save_Return_Status.OK Then
+                    MessageBox.Show(Result.Message, My.Resources.UnMerge_Caption, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
+                    Exit Sub
+                End If
+                Mix.Delete()
+                Secondary.Log(CurrentUser, String.Format(Pallet_Mixed.Messages_PalletUnMerged, Primary.Number), My.Resources.Task_UnMerged)
+            Next
+
+            Primary.CurrentQuantity = 0
+            Primary.Status = New Status("OFFSTOCK", "PALLET").ID
+            Result = Primary.Save(CurrentUser)
+            If Result.Status <> Save_Return_Status.OK Then
+                MessageBox.Show(Result.Message, My.Resources.UnMerge_Caption, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
+                Exit Sub
+            End If
+            Primary.Log(CurrentUser, Pallet_Mixed.Messages_PrimaryPalletEmpty, My.Resources.Task_UnMerged)
+
+            dgMergedPalletDetails.DataSource = Nothing
+            LoadData()
+        Catch ex As Exception
+            MessageBox.Show(ex.Message, "Pallet-Merger.frmPallets.cmdUnMerge_Click", MessageBoxButtons.OK, MessageBoxIcon.Error)
+            DalviTra.Log.Exception(CurrentUser, ex)
+        Finally
+            Me.Cursor = Cursors.Arrow
         End Try
     End Sub
 
