@@ -297,3 +297,18 @@ INSERT INTO tblCONTROL_DATA (Application, Value, Display) VALUES
 -- How often customers are invoiced (035 offers them; the accounts export, 008, reads them by
 -- these names): a fixed list that no screen enters.
 INSERT INTO tblSALES_INVOICE_FREQUENCY (Frequency) VALUES ('Daily'), ('Weekly'), ('Monthly');
+
+-- The field-labour service's partner: blank, so users and people are not pushed to it.
+INSERT INTO tblSETTINGS (Setting, Value) VALUES ('FieldLabourPartner', '');
+
+-- Sales orders (075): the statuses of orders and their lines that the program names in its code
+-- (NEW, HOLD and PROGRESS are the list's default filter; complete and in-progress lines are
+-- locked), and whether saving an order makes its despatch and production orders at once (off;
+-- the sales order screens read it as a true/false value).
+INSERT INTO tblSTATUS (Code, Type, Display, SortOrder) VALUES
+    ('NEW', 'SalesOrder', 'New', 1),
+    ('HOLD', 'SalesOrder', 'On Hold', 2),
+    ('PROGRESS', 'SalesOrder', 'In Progress', 3),
+    ('COMPLETE', 'SalesOrder', 'Complete', 4),
+    ('CANCELLED', 'SalesOrder', 'Cancelled', 5);
+INSERT INTO tblSETTINGS (Setting, Value) VALUES ('Despatch_Auto_Create', 'False');

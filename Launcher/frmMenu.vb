@@ -30,6 +30,7 @@ Public Class frmMenu
         Add("Pallet Quantity Transfer || Stock | Stock Adjustments | Pallet Quantity Transfer", Sub(User) Call New Stock_Adjustments.frmPallet_Quantity_Transfer().ShowDialog(User))
         Add("Booked In Date Adjustment || Stock | Stock Adjustments | Booked In Date Adjustment", Sub(User) Call New Stock_Adjustments.frmBookedInDateAdjustment().ShowDialog(User))
         Add("Merged/Unmerge Pallets || Stock | Pallet Merger | Pallets", Sub(User) Call New Pallet_Merger.frmPallets().Show(Me, User))
+        Add("Users || System | User Mainteneance | User List", Sub(User) Call New User_Maintenance.frmUserList().Show(User))
     End Sub
 
     Public Overloads Function ShowDialog(User As DalviTra.User) As DialogResult

@@ -35,9 +35,11 @@ Public Class frmUserList
       ElseIf CurrentUser Is Nothing Then
         MessageBox.Show(Template.TemplateValue("Application_Invalid_StartUp"), "Invalid start up", MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
         Me.Close()
+        Exit Sub
       ElseIf Not CurrentUser.IsInRole("Admin") Then
         MessageBox.Show(Template.TemplateValue("Application_Access_Denied"), "Access Denied", MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
         Me.Close()
+        Exit Sub
       End If
 
       ' Fills the grid at load, because CheckedChanged fires only when the box changes; the

@@ -27,3 +27,13 @@ CREATE FUNCTION rppsp_CUSTOMER_PRODUCT_Delete(ID uuid)
 RETURNS void LANGUAGE sql AS $$
     DELETE FROM tblCUSTOMER_PRODUCT WHERE tblCUSTOMER_PRODUCT.ID = $1
 $$;
+
+-- The products of a group on a customer's list (075 offers them on a sales order line).
+CREATE FUNCTION rppsp_CUSTOMER_SELECTED_PRODUCTS_Select(Customer uuid, ProductGroup uuid)
+RETURNS TABLE ("ID" uuid, "Code" text, "Name" text)
+LANGUAGE sql AS $$
+    SELECT p.ID, p.ProductCode, p.Name
+    FROM tblCUSTOMER_PRODUCT cp JOIN tblPRODUCT p ON p.ID = cp.Product
+    WHERE cp.Customer = $1 AND p.ProductGroup = $2
+    ORDER BY p.Name
+$$;

@@ -1,5 +1,6 @@
--- Sales order lines (075_SalesOrders), in their plainest form: a product, quantity and price of
--- an order.
+-- Sales order lines (075_SalesOrders): a product, quantity, price (VAT as a rate in per cent) of an
+-- order, with its tray and pallet types and place in the order. A line imported from an order file
+-- keeps its line number, once per order.
 CREATE TABLE tblSALES_ORDER_DETAIL (
     ID uuid PRIMARY KEY DEFAULT gen_random_uuid(),
     Header uuid NOT NULL REFERENCES tblSALES_ORDER_HEADER (ID) ON DELETE CASCADE,
@@ -15,5 +16,6 @@ CREATE TABLE tblSALES_ORDER_DETAIL (
     EnteredBy uuid NOT NULL,
     EnteredDate timestamp NOT NULL DEFAULT now(),
     ModifiedBy uuid NOT NULL,
-    ModifiedDate timestamp NOT NULL DEFAULT now()
+    ModifiedDate timestamp NOT NULL DEFAULT now(),
+    UNIQUE (Header, ImportLineNo)
 );

@@ -1,6 +1,6 @@
 CREATE TABLE tblUSERS (
     ID uuid PRIMARY KEY DEFAULT gen_random_uuid(),
-    Username text NOT NULL UNIQUE,
+    Username text NOT NULL,
     Name text NOT NULL DEFAULT '',
     Enabled boolean NOT NULL DEFAULT true,
     Password text NOT NULL DEFAULT '',
@@ -9,6 +9,9 @@ CREATE TABLE tblUSERS (
     eMailAddress text NOT NULL DEFAULT '',
     Field_User boolean NOT NULL DEFAULT false
 );
+
+-- The data layer finds a user by name without regard to case, so no two names may differ only in case.
+CREATE UNIQUE INDEX ixUSERS_Username ON tblUSERS (lower(Username));
 
 CREATE TABLE tblROLES (
     ID uuid PRIMARY KEY DEFAULT gen_random_uuid(),
