@@ -31,6 +31,7 @@ Public Class frmMenu
         Add("Booked In Date Adjustment || Stock | Stock Adjustments | Booked In Date Adjustment", Sub(User) Call New Stock_Adjustments.frmBookedInDateAdjustment().ShowDialog(User))
         Add("Merged/Unmerge Pallets || Stock | Pallet Merger | Pallets", Sub(User) Call New Pallet_Merger.frmPallets().Show(Me, User))
         Add("Users || System | User Mainteneance | User List", Sub(User) Call New User_Maintenance.frmUserList().Show(User))
+        Add("Marketing Organisations || Sales | Marketing Organisation | Marketing Organisation", Sub(User) Call New Marketing_Organisation.frmMarketing_Organisation().Show(User))
     End Sub
 
     Public Overloads Function ShowDialog(User As DalviTra.User) As DialogResult

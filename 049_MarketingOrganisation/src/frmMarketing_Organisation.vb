@@ -74,6 +74,7 @@ Public Class frmMarketing_Organisation
             ' width left over by the other columns.
             dvMarketingOrgs.Table.Columns.Add("Spacer")
             dgMarketingOrgs.DataSource = dvMarketingOrgs
+            AddFormatColumns()
         Catch ex As Exception
             MessageBox.Show(ex.Message, "Marketing_Organisation.frmMarketing_Organisation.LoadData", MessageBoxButtons.OK, MessageBoxIcon.Error)
             Log.Exception(CurrentUser, ex)

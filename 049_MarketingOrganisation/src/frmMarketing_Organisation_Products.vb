@@ -105,6 +105,7 @@ Public Class frmMarketing_Organisation_Products
             ' AddFormatColumns sets to fill the remaining grid width.
             dvProducts.Table.Columns.Add("Spacer")
             dgProducts.DataSource = dvProducts
+            AddFormatColumns()
         Catch ex As Exception
             MessageBox.Show(ex.Message,
                             "Marketing_Organisation.frmMarketing_Organisation_Products.LoadData",
