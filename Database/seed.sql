@@ -312,3 +312,15 @@ INSERT INTO tblSTATUS (Code, Type, Display, SortOrder) VALUES
     ('COMPLETE', 'SalesOrder', 'Complete', 4),
     ('CANCELLED', 'SalesOrder', 'Cancelled', 5);
 INSERT INTO tblSETTINGS (Setting, Value) VALUES ('Despatch_Auto_Create', 'False');
+
+-- The production order and consignment statuses the screens name.
+INSERT INTO tblSTATUS (Code, Type, Display, SortOrder) VALUES
+    ('NEW', 'ProductionOrder', 'New', 1), ('HOLD', 'ProductionOrder', 'On Hold', 2),
+    ('PROGRESS', 'ProductionOrder', 'In Progress', 3), ('COMPLETE', 'ProductionOrder', 'Complete', 4),
+    ('CANCELLED', 'ProductionOrder', 'Cancelled', 5),
+    ('NEW', 'Consignment', 'New', 1), ('HOLD', 'Consignment', 'On Hold', 2),
+    ('PROGRESS', 'Consignment', 'In Progress', 3), ('COMPLETE', 'Consignment', 'Complete', 4),
+    ('CANCELLED', 'Consignment', 'Cancelled', 5);
+
+-- The face-recognition service's key: blank, so people are saved without it.
+INSERT INTO tblSETTINGS (Setting, Value) VALUES ('FaceAzureSubscriptionKey', '');

@@ -32,6 +32,7 @@ Public Class frmMenu
         Add("Merged/Unmerge Pallets || Stock | Pallet Merger | Pallets", Sub(User) Call New Pallet_Merger.frmPallets().Show(Me, User))
         Add("Users || System | User Mainteneance | User List", Sub(User) Call New User_Maintenance.frmUserList().Show(User))
         Add("Marketing Organisations || Sales | Marketing Organisation | Marketing Organisation", Sub(User) Call New Marketing_Organisation.frmMarketing_Organisation().Show(User))
+        Add("People || HR | People Maintenance | People", Sub(User) Call New People_Maintenance.frmPeople().Show(User))
     End Sub
 
     Public Overloads Function ShowDialog(User As DalviTra.User) As DialogResult

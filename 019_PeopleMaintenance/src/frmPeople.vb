@@ -9,14 +9,14 @@ Public Class frmPeople
     ''' Shared, so every instance sees the same user. It is set only by the Show and ShowDialog
     ''' overloads that take a User.
     ''' </summary>
-    Public Shared Property CurrentUser As User
+    Public Shared Property CurrentUser As DalviTra.User
 
-    Protected Person As Person
+    Protected Person As DalviTra.Person
 
     Private dvPeople As New DataView
     Private PeopleRecognitionNeedTraining As Boolean = False
 
-    Public Overloads Function ShowDialog(User As User) As DialogResult
+    Public Overloads Function ShowDialog(User As DalviTra.User) As DialogResult
 
         CurrentUser = User
 
@@ -24,7 +24,7 @@ Public Class frmPeople
 
     End Function
 
-    Public Overloads Sub Show(User As User)
+    Public Overloads Sub Show(User As DalviTra.User)
 
         CurrentUser = User
 
@@ -41,11 +41,11 @@ Public Class frmPeople
 
             ' With no subscription key, the train button is hidden. FormClosed reads that
             ' visibility, so this also turns off retraining on close.
-            If Settings.Setting("FaceAzureSubscriptionKey") = String.Empty Then
+            If DalviTra.Settings.Setting("FaceAzureSubscriptionKey") = String.Empty Then
                 btnTrainFace.Visible = False
             Else
-                FacialRecognition.setDatacentre = Settings.Setting("FacialRecognitionLocation")
-                FacialRecognition.setSubscriptionKey = Settings.Setting("FaceAzureSubscriptionKey")
+                FacialRecognition.setDatacentre = DalviTra.Settings.Setting("FacialRecognitionLocation")
+                FacialRecognition.setSubscriptionKey = DalviTra.Settings.Setting("FaceAzureSubscriptionKey")
 
             End If
 
@@ -59,7 +59,7 @@ Public Class frmPeople
             ' form can open.
             If Debugger.IsAttached And CurrentUser Is Nothing Then
 
-                CurrentUser = New User(User.UserIDFromUsername("Admin.Strator"))
+                CurrentUser = New DalviTra.User(DalviTra.User.UserIDFromUsername("Admin.Strator"))
 
             ElseIf CurrentUser Is Nothing Then
 
@@ -81,7 +81,7 @@ Public Class frmPeople
 
             End If
 
-            If Not Licensed_Modules.HumanResources Then
+            If Not PritaRia.Licensed_Modules.HumanResources Then
 
                 MessageBox.Show(My.Resources.Strings.License_Body,
                                 My.Resources.Strings.License_Caption,
@@ -202,7 +202,7 @@ Public Class frmPeople
         Try
 
             'Create new
-            Dim NewPerson As New Person
+            Dim NewPerson As New DalviTra.Person
             Dim frmDetails As New frmPeople_Details
 
             If frmDetails.ShowDialog(CurrentUser, NewPerson) = DialogResult.OK Then
@@ -273,7 +273,7 @@ Public Class frmPeople
             Me.Cursor = Cursors.WaitCursor
 
             ' The delete runs only after the user answers Yes.
-            Call New Person(PersonID).Delete
+            Call New DalviTra.Person(PersonID).Delete
 
             MessageBox.Show(My.Resources.Strings.Person_Deleted_Body,
                        My.Resources.Strings.Delete_Person_Caption,
@@ -309,17 +309,17 @@ Public Class frmPeople
             If Not dgPeople.Rows.Count > 0 Then Exit Sub
 
             'Set Person
-            Dim EditPerson As Person
+            Dim EditPerson As DalviTra.Person
 
             If Not IsNothing(dgPeople.CurrentRow) Then
 
-                EditPerson = New Person(New Guid(dgPeople.CurrentRow.
+                EditPerson = New DalviTra.Person(New Guid(dgPeople.CurrentRow.
                                       Cells("ID").
                                       Value.ToString))
 
             Else
 
-                EditPerson = New Person(New Guid(dgPeople.Rows(0).Cells("ID").
+                EditPerson = New DalviTra.Person(New Guid(dgPeople.Rows(0).Cells("ID").
                                       Value.ToString))
 
             End If
@@ -382,7 +382,7 @@ Public Class frmPeople
                 Dim dv As DataView = dgPeople.DataSource
                 ' The filter is applied to the view currently bound to the grid and lasts only
                 ' until the next LoadData.
-                dv.RowFilter = WELTERA_Functions.Search(dv, txtSearch.Text)
+                dv.RowFilter = DalviTra.WELTERA_Functions.Search(dv, txtSearch.Text)
 
             End If
 

@@ -1,4 +1,54 @@
--- People: what the clocking terminal (052) calls. 019_PeopleMaintenance owns this file.
+-- DalviTra.Person: the people list, one person, and their insert, update and delete (019), and
+-- what the clocking terminal (052) calls. 019_PeopleMaintenance owns this file.
+
+-- Enabled = true lists enabled people only, false lists everyone; AlwaysInclude is listed whatever
+-- its state; ClockedIn, when given, keeps only those clocked in (or out).
+CREATE FUNCTION rppsp_PEOPLE_List_Select(Enabled boolean, PeopleEncryptionKey text DEFAULT NULL,
+    AlwaysInclude uuid DEFAULT NULL, ClockedIn boolean DEFAULT NULL)
+RETURNS TABLE ("ID" uuid, "Number" integer, "Payroll Code" text, "Salut" text, "First Name" text,
+               "Middle Name" text, "Surname" text, "Full Name" text, "Gender" text, "Job Role" text,
+               "Site" text, "Gang" text, "Pay Type" text, "Field Worker" boolean, "Clocked In" boolean,
+               "Enabled" boolean)
+LANGUAGE sql AS $$
+    SELECT p.ID, p.Number, p.ExternalNumber, p.Salut, p.FirstName, p.MiddleName, p.Surname,
+           p.FirstName || ' ' || p.Surname, p.Gender, coalesce(j.Name, ''), coalesce(s.Name, ''),
+           coalesce(g.Name, 'OWN LABOUR'), p.PayType, p.FieldWorker, p.ClockedIn, p.Enabled
+    FROM tblPEOPLE p
+    LEFT JOIN tblJOB_ROLES j ON j.ID = p.JobRole
+    LEFT JOIN tblSITE s ON s.ID = p.Site
+    LEFT JOIN tblSUPPLIER g ON g.ID = p.Gang
+    WHERE p.ID = $3 OR ((p.Enabled OR NOT $1) AND ($4 IS NULL OR p.ClockedIn = $4))
+    ORDER BY p.Surname, p.FirstName, p.Number
+$$;
+
+-- A new person: their ID and the number they were given.
+CREATE FUNCTION rppsp_PEOPLE_Detail_Insert(PeopleEncryptionKey text, Salut text, FirstName text,
+    MiddleName text, Surname text, Gender text, DateofBirth timestamp, Enabled boolean,
+    AddressLine1 text, AddressLine2 text, AddressLine3 text, Town text, County text, PostCode text,
+    HourlyPay numeric, Salary numeric, ClockedIn boolean, HoursBeforeOvertime_Weekly integer,
+    ExternalPayCode text, LastModifiedBy uuid, PayType text, OvertimePayRate numeric,
+    NormalHours numeric, Identifier text, HoursBeforeOvertime_Monday integer,
+    HoursBeforeOvertime_Tuesday integer, HoursBeforeOvertime_Wednesday integer,
+    HoursBeforeOvertime_Thursday integer, HoursBeforeOvertime_Friday integer,
+    HoursBeforeOvertime_Saturday integer, HoursBeforeOvertime_Sunday integer, FieldWorker boolean,
+    JobRole uuid, Site uuid, Gang uuid, Photo bytea, FacialRecognition_PersonID text)
+RETURNS TABLE ("ID" uuid, "Number" integer) LANGUAGE sql AS $$
+    INSERT INTO tblPEOPLE (Salut, FirstName, MiddleName, Surname, Gender, DateOfBirth, Enabled,
+        AddressLine1, AddressLine2, AddressLine3, Town, County, PostCode, HourlyPayRate, Salary, ClockedIn,
+        HoursBeforeOvertime_Weekly, ExternalNumber, LastModifiedBy, PayType, OvertimePayRate, NormalHours,
+        Identifier, HoursBeforeOvertime_Monday, HoursBeforeOvertime_Tuesday, HoursBeforeOvertime_Wednesday,
+        HoursBeforeOvertime_Thursday, HoursBeforeOvertime_Friday, HoursBeforeOvertime_Saturday,
+        HoursBeforeOvertime_Sunday, FieldWorker, JobRole, Site, Gang, Photo, FacialRecognition_PersonID)
+    VALUES ($2, $3, $4, $5, $6, $7, $8, $9, $10, $11, $12, $13, $14, $15, $16, $17, $18, $19, $20, $21,
+        $22, $23, $24, $25, $26, $27, $28, $29, $30, $31, $32, $33, $34, $35, $36, $37)
+    RETURNING ID, Number
+$$;
+
+CREATE FUNCTION rppsp_PEOPLE_Detail_Delete(ID uuid)
+RETURNS void LANGUAGE sql AS $$
+    DELETE FROM tblPEOPLE WHERE tblPEOPLE.ID = $1
+$$;
+
 CREATE FUNCTION rppsp_PEOPLE_Detail_Select(ID uuid, PeopleEncryptionKey text DEFAULT NULL)
 RETURNS TABLE ("ID" uuid, "Number" integer, "ExternalNumber" text, "Salut" text, "FirstName" text,
                "MiddleName" text, "Surname" text, "Gender" text, "DateOfBirth" timestamp,

@@ -1,6 +1,7 @@
--- People (staff), in their plainest form: what the clocking terminal (052) reads, and the clocked-in
--- flag it sets. 019_PeopleMaintenance owns them. A person's face-service key is
--- FacialRecognition_PersonID.
+-- People (staff and labour), maintained by 019_PeopleMaintenance and read by the clocking terminal
+-- (052), which sets the clocked-in flag. A person's face-service key is FacialRecognition_PersonID.
+-- The external payroll code, where one is given, is held once, so a second person with it is
+-- refused ("already exists"); a person's site and gang are in use while the person names them.
 CREATE TABLE tblPEOPLE (
     ID uuid PRIMARY KEY DEFAULT gen_random_uuid(),
     Number serial UNIQUE,
@@ -35,7 +36,7 @@ CREATE TABLE tblPEOPLE (
     Enabled boolean NOT NULL DEFAULT true,
     JobRole uuid,
     Site uuid REFERENCES tblSITE (ID),
-    Gang uuid,
+    Gang uuid REFERENCES tblSUPPLIER (ID),
     Identifier text,
     Photo bytea,
     FacialRecognition_PersonID text,
@@ -43,3 +44,4 @@ CREATE TABLE tblPEOPLE (
     LastModifiedBy uuid NOT NULL,
     LastModified timestamp NOT NULL DEFAULT now()
 );
+CREATE UNIQUE INDEX tblPEOPLE_ExternalNumber ON tblPEOPLE (ExternalNumber) WHERE ExternalNumber <> '';

@@ -61,6 +61,12 @@ Namespace My.Resources
             End Get
         End Property
 
+        Friend Shared ReadOnly Property ErrorTitle() As String
+            Get
+                Return ResourceManager.GetString("ErrorTitle", resourceCulture)
+            End Get
+        End Property
+
         Friend Shared ReadOnly Property Help() As String
             Get
                 Return ResourceManager.GetString("Help", resourceCulture)
