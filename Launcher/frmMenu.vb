@@ -33,6 +33,7 @@ Public Class frmMenu
         Add("Users || System | User Mainteneance | User List", Sub(User) Call New User_Maintenance.frmUserList().Show(User))
         Add("Marketing Organisations || Sales | Marketing Organisation | Marketing Organisation", Sub(User) Call New Marketing_Organisation.frmMarketing_Organisation().Show(User))
         Add("People || HR | People Maintenance | People", Sub(User) Call New People_Maintenance.frmPeople().Show(User))
+        Add("RFID Tags || HR | RFID Tag Maintenance | RFID Tags", Sub(User) Call New RFID_Tag_Maintenance.frmRFID_Tags().ShowDialog(Me, User))
     End Sub
 
     Public Overloads Function ShowDialog(User As DalviTra.User) As DialogResult

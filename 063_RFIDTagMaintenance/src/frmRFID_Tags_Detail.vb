@@ -41,7 +41,7 @@ Public Class frmRFID_Tags_Detail
 
     Try
 
-      Dim cboPeople As DataTable = Person.List(True, RFID_Tag.Person, Nothing, Nothing)
+      Dim cboPeople As DataTable = DalviTra.Person.List(True, RFID_Tag.Person, Nothing, Nothing)
       Dim row As DataRow = cboPeople.NewRow()
       ' The "None" row carries Guid.Empty, so choosing it saves the tag with no holder. It is
       ' inserted at index 0 so it is listed first.
@@ -59,7 +59,7 @@ Public Class frmRFID_Tags_Detail
       Else
 
         Dim personName As String = String.Empty
-        Dim _person As New Person(RFID_Tag.Person)
+        Dim _person As New DalviTra.Person(RFID_Tag.Person)
         If Not _person.ID = Guid.Empty Then
           personName = String.Format("{0} {1}", _person.FirstName, _person.Surname)
         End If

@@ -1,7 +1,7 @@
--- Indirect (non-production) labour tasks, in their plainest form. 047_IndirectTasks owns them.
+-- Indirect (non-production) labour tasks. 047_IndirectTasks owns them.
 CREATE TABLE tblLABOUR_INDIRECT_TASKS (
     ID uuid PRIMARY KEY DEFAULT gen_random_uuid(),
-    Name text NOT NULL UNIQUE,
+    Name text NOT NULL,
     AccountingCode text NOT NULL DEFAULT '',
     Enabled boolean NOT NULL DEFAULT true,
     IncludeInCostings boolean NOT NULL DEFAULT false,
@@ -9,3 +9,9 @@ CREATE TABLE tblLABOUR_INDIRECT_TASKS (
     LastModifiedBy uuid NOT NULL,
     LastModified timestamp NOT NULL DEFAULT now()
 );
+
+-- The data layer finds a task by name or accounting code without regard to case, and refuses a
+-- second task with the same name, or the same accounting code where one is given.
+CREATE UNIQUE INDEX ixLABOUR_INDIRECT_TASKS_Name ON tblLABOUR_INDIRECT_TASKS (lower(Name));
+CREATE UNIQUE INDEX ixLABOUR_INDIRECT_TASKS_AccountingCode ON tblLABOUR_INDIRECT_TASKS (lower(AccountingCode))
+    WHERE AccountingCode <> '';
