@@ -243,5 +243,11 @@ Public Class frmIndirect_Tasks
             Call Log.Exception(CurrentUser, ex)
         End Try
     End Sub
+
+    Private Sub cmdCancel_Click(sender As Object, e As EventArgs) Handles cmdCancel.Click
+        ' The button's DialogResult closes the form only when it is shown as a dialog; shown with
+        ' Show it is closed here.
+        Me.Close()
+    End Sub
 #End Region
 End Class

@@ -66,7 +66,7 @@ Public Class frmIndirect_Tasks_Detail
 
 
                 Dim saveResult As WELTERA_Functions.Save_Return_Struct = IndirectTask.Save(CurrentUser)
-                If saveResult.Status = WELTERA_Functions.Save_Return_Status.FAIL Then
+                If saveResult.Status = WELTERA_Functions.Save_Return_Status.Failed Then
                     MessageBox.Show(String.Format(My.Resources.Strings.SaveFailedGeneral, Environment.NewLine, saveResult.Message), My.Resources.Strings.SaveFailedCaption, MessageBoxButtons.OK, MessageBoxIcon.Error)
                     Exit Sub
                 End If

@@ -32,3 +32,37 @@ RETURNS TABLE ("ID" uuid) LANGUAGE sql AS $$
         TotalPay = $11, TotalOvertimePay = $12, LastModified = now()
     WHERE tblPERSON_TIME_OF_ATTENDANCE_INDIRECT_TASKS.ID = $1 RETURNING ID
 $$;
+
+-- The task times (of a task, of a person, or all) that overlap DateFrom to DateTo; an open one has
+-- no end. Minutes are those worked so far, less lunch. People Allocation Maintenance (029) shows
+-- them by day, and the labour costing counts and splits them.
+CREATE FUNCTION rppsp_Person_Time_Of_Attendance_Indirect_Tasks_List(PeopleEncryptionKey text DEFAULT NULL,
+    EncryptionKey text DEFAULT NULL, Task uuid DEFAULT NULL, Person uuid DEFAULT NULL, DateFrom timestamp DEFAULT NULL,
+    DateTo timestamp DEFAULT NULL)
+RETURNS TABLE ("ID" uuid, "Person" uuid, "Name" text, "Task" uuid, "Task Name" text, "Clocked In" timestamp,
+               "Clocked Out" timestamp, "Lunch Minutes" integer, "Minutes" integer, "Last Modified" timestamp,
+               "LastModifiedBy" uuid)
+LANGUAGE sql AS $$
+    SELECT t.ID, t.Person, p.FirstName || ' ' || p.Surname, t.Task, k.Name, t.ClockedIn, t.ClockedOut, t.LunchMinutes,
+           greatest(0, floor(extract(epoch FROM coalesce(t.ClockedOut, localtimestamp) - t.ClockedIn) / 60) - t.LunchMinutes)::integer,
+           t.LastModified, t.LastModifiedBy
+    FROM tblPERSON_TIME_OF_ATTENDANCE_INDIRECT_TASKS t
+    JOIN tblPEOPLE p ON p.ID = t.Person
+    JOIN tblLABOUR_INDIRECT_TASKS k ON k.ID = t.Task
+    WHERE ($3 IS NULL OR t.Task = $3) AND ($4 IS NULL OR t.Person = $4)
+      AND ($5 IS NULL OR coalesce(t.ClockedOut, 'infinity') >= $5) AND ($6 IS NULL OR t.ClockedIn <= $6)
+    ORDER BY t.ClockedIn, p.Surname, p.FirstName
+$$;
+
+-- The person's task times that overlap DateFrom to DateTo (an open period has no end).
+CREATE FUNCTION rppsp_Person_Time_Of_Attendance_Indirect_Tasks_Validate_Dates(Person uuid, DateFrom timestamp,
+    DateTo timestamp DEFAULT NULL)
+RETURNS TABLE ("ID" uuid) LANGUAGE sql AS $$
+    SELECT t.ID FROM tblPERSON_TIME_OF_ATTENDANCE_INDIRECT_TASKS t
+    WHERE t.Person = $1 AND t.ClockedIn < coalesce($3, 'infinity') AND coalesce(t.ClockedOut, 'infinity') > $2
+$$;
+
+CREATE FUNCTION rppsp_Person_Time_Of_Attendance_Indirect_Tasks_Delete(ID uuid)
+RETURNS void LANGUAGE sql AS $$
+    DELETE FROM tblPERSON_TIME_OF_ATTENDANCE_INDIRECT_TASKS WHERE tblPERSON_TIME_OF_ATTENDANCE_INDIRECT_TASKS.ID = $1
+$$;

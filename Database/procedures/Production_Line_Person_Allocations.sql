@@ -32,3 +32,39 @@ RETURNS TABLE ("ID" uuid) LANGUAGE sql AS $$
         EndDate = $5, LastModified = now()
     WHERE tblPRODUCTION_LINE_PERSON_ALLOCATIONS.ID = $1 RETURNING ID
 $$;
+
+-- The allocations (of a line, of a person, or all) that overlap a period: begun before DateTo's
+-- day is out (DateTo comes a day on, so its midnight ends the period) and not ended before
+-- DateFrom; Active, when given, keeps only the open (or only the ended) ones. People Allocation
+-- Maintenance (029) shows them by day and checks a bulk edit of clockings against them.
+CREATE FUNCTION rppsp_Production_Line_Person_Allocations_List(PeopleEncryptionKey text DEFAULT NULL,
+    EncryptionKey text DEFAULT NULL, ProductionLine uuid DEFAULT NULL, Person uuid DEFAULT NULL,
+    DateFrom timestamp DEFAULT NULL, DateTo timestamp DEFAULT NULL, Active boolean DEFAULT NULL)
+RETURNS TABLE ("ID" uuid, "Person" uuid, "Name" text, "Production Line" text, "Start" timestamp, "End" timestamp,
+               "Lunch Minutes" integer, "Entered By" text, "Last Modified" timestamp)
+LANGUAGE sql AS $$
+    SELECT a.ID, a.Person, p.FirstName || ' ' || p.Surname, l.Name, a.StartDate, a.EndDate, a.Lunch_Minutes,
+           coalesce(u.Name, ''), a.LastModified
+    FROM tblPRODUCTION_LINE_PERSON_ALLOCATIONS a
+    JOIN tblPEOPLE p ON p.ID = a.Person
+    JOIN tblPRODUCTION_LINE l ON l.ID = a.ProductionLine
+    LEFT JOIN tblUSERS u ON u.ID = a.EnteredBy
+    WHERE ($3 IS NULL OR a.ProductionLine = $3) AND ($4 IS NULL OR a.Person = $4)
+      AND ($5 IS NULL OR coalesce(a.EndDate, 'infinity') >= $5)
+      AND ($6 IS NULL OR a.StartDate < CAST($6 AS date))
+      AND ($7 IS NULL OR (a.EndDate IS NULL) = $7)
+    ORDER BY a.StartDate, p.Surname, p.FirstName
+$$;
+
+-- The person's allocations that overlap DateFrom to DateTo (an open period has no end).
+CREATE FUNCTION rppsp_Production_Line_Person_Allocation_Validate_Dates(Person uuid, DateFrom timestamp,
+    DateTo timestamp DEFAULT NULL)
+RETURNS TABLE ("ID" uuid) LANGUAGE sql AS $$
+    SELECT a.ID FROM tblPRODUCTION_LINE_PERSON_ALLOCATIONS a
+    WHERE a.Person = $1 AND a.StartDate < coalesce($3, 'infinity') AND coalesce(a.EndDate, 'infinity') > $2
+$$;
+
+CREATE FUNCTION rppsp_Production_Line_Person_Allocations_Delete(ID uuid)
+RETURNS void LANGUAGE sql AS $$
+    DELETE FROM tblPRODUCTION_LINE_PERSON_ALLOCATIONS WHERE tblPRODUCTION_LINE_PERSON_ALLOCATIONS.ID = $1
+$$;

@@ -26,3 +26,48 @@ RETURNS uuid LANGUAGE sql AS $$
         Last_Updated_By = $5, Site = $6, Last_Updated = now()
     WHERE tblPERSON_TIME_OF_ATTENDANCE_SITE.ID = $1 RETURNING ID
 $$;
+
+-- The clockings (of a person, or everyone's) that overlap DateFrom to DateTo; an open clocking has
+-- no end. People Allocation Maintenance (029) shows them by day.
+CREATE FUNCTION rppsp_Person_Time_Of_Attendance_Site_List(PeopleEncryptionKey text DEFAULT NULL, Person uuid DEFAULT NULL,
+    DateFrom timestamp DEFAULT NULL, DateTo timestamp DEFAULT NULL)
+RETURNS TABLE ("ID" uuid, "Person" uuid, "Name" text, "Site" text, "Clocked In" timestamp, "Clocked Out" timestamp,
+               "Lunch Minutes" integer, "Last Updated" timestamp)
+LANGUAGE sql AS $$
+    SELECT c.ID, c.Person, p.FirstName || ' ' || p.Surname, s.Name, c.Clocked_In, c.Clocked_Out, c.Lunch_Minutes,
+           c.Last_Updated
+    FROM tblPERSON_TIME_OF_ATTENDANCE_SITE c
+    JOIN tblPEOPLE p ON p.ID = c.Person
+    JOIN tblSITE s ON s.ID = c.Site
+    WHERE ($2 IS NULL OR c.Person = $2) AND ($3 IS NULL OR coalesce(c.Clocked_Out, 'infinity') >= $3)
+      AND ($4 IS NULL OR c.Clocked_In <= $4)
+    ORDER BY c.Clocked_In, p.Surname, p.FirstName
+$$;
+
+-- The person's clockings that overlap DateFrom to DateTo (an open period has no end).
+CREATE FUNCTION rppsp_Person_Time_Of_Attendance_Site_Validate_Dates(Person uuid, DateFrom timestamp,
+    DateTo timestamp DEFAULT NULL)
+RETURNS TABLE ("ID" uuid) LANGUAGE sql AS $$
+    SELECT c.ID FROM tblPERSON_TIME_OF_ATTENDANCE_SITE c
+    WHERE c.Person = $1 AND c.Clocked_In < coalesce($3, 'infinity') AND coalesce(c.Clocked_Out, 'infinity') > $2
+$$;
+
+CREATE FUNCTION rppsp_Person_Time_Of_Attendance_Site_Detail_Delete(ID uuid)
+RETURNS void LANGUAGE sql AS $$
+    DELETE FROM tblPERSON_TIME_OF_ATTENDANCE_SITE WHERE tblPERSON_TIME_OF_ATTENDANCE_SITE.ID = $1
+$$;
+
+-- The clockings begun between DateFrom and DateTo (at a site, of a person, when given), for the
+-- bulk edit of a day's clockings.
+CREATE FUNCTION rppsp_Person_Time_Of_Attendance_Site_Bulk_Edit_List(PeopleEncryptionKey text DEFAULT NULL,
+    DateFrom timestamp DEFAULT NULL, DateTo timestamp DEFAULT NULL, Site uuid DEFAULT NULL, Person uuid DEFAULT NULL)
+RETURNS TABLE ("ID" uuid, "Person ID" uuid, "Person" text, "Site" text, "Clocked In" timestamp, "Clocked Out" timestamp,
+               "Lunch Minutes" integer)
+LANGUAGE sql AS $$
+    SELECT c.ID, c.Person, p.FirstName || ' ' || p.Surname, s.Name, c.Clocked_In, c.Clocked_Out, c.Lunch_Minutes
+    FROM tblPERSON_TIME_OF_ATTENDANCE_SITE c
+    JOIN tblPEOPLE p ON p.ID = c.Person
+    JOIN tblSITE s ON s.ID = c.Site
+    WHERE c.Clocked_In BETWEEN $2 AND $3 AND ($4 IS NULL OR c.Site = $4) AND ($5 IS NULL OR c.Person = $5)
+    ORDER BY p.Surname, p.FirstName, c.Clocked_In
+$$;
