@@ -157,4 +157,8 @@ Public Class frmJob_Roles
             Cursor = Cursors.Arrow
         End Try
     End Sub
+
+    Private Sub cmdCancel_Click(sender As Object, e As EventArgs) Handles cmdCancel.Click
+        Me.Close()
+    End Sub
 End Class
