@@ -36,6 +36,7 @@ Public Class frmMenu
         Add("RFID Tags || HR | RFID Tag Maintenance | RFID Tags", Sub(User) Call New RFID_Tag_Maintenance.frmRFID_Tags().ShowDialog(Me, User))
         Add("Indirect Tasks || Labour | Indirect Tasks", Sub(User) Call New Indirect_Tasks.frmIndirect_Tasks().Show(Me, User))
         Add("Job Roles || HR | Job Roles", Sub(User) Call New Job_Roles.frmJob_Roles().Show(Me, User))
+        Add("Cold Stores || Stock | Cold Store Maintenance | Cold Store", Sub(User) Call New Cold_Store_Maintenance.frmColdStore().Show(User))
     End Sub
 
     Public Overloads Function ShowDialog(User As DalviTra.User) As DialogResult

@@ -228,7 +228,7 @@ namespace DalviTra
                 // no longer enabled, hence the prompt to check that list.
                 if (ex.Number == 2627 || ex.Number == 2601)
                 {
-                    throw new Exception("This cold store already exists, please check the inactive supplier list.", ex);
+                    throw new Exception("This cold store already exists, please check the inactive cold store list.", ex);
                 }
                 else
                 {

@@ -152,6 +152,37 @@ Public Class frmColdStore_Header_Detail
 
 #End Region
 
+    ''' <summary>
+    ''' Saves the store when both the code and the name are filled in (as the lights show); with
+    ''' either empty nothing is saved and the form stays open. Closes the form with OK only when
+    ''' the Save button itself was pressed, since cmdRacks_Click also saves through here.
+    ''' </summary>
+    Private Sub cmdSave_Click(sender As Object, e As EventArgs) Handles cmdSave.Click
+
+        Try
+
+            If Not (Me.txtColdStoreCode.Text.Length > 0 And Me.txtName.Text.Length > 0) Then Return
+
+            Me.ColdStore.Code = Me.txtColdStoreCode.Text
+            Me.ColdStore.Name = Me.txtName.Text
+            Me.ColdStore.Enabled = chkEnabled.Checked
+            Me.ColdStore.Organic = chkOrganic.Checked
+            Me.ColdStore.Site = cboSite.SelectedValue
+            Me.ColdStore.Sensor = cboRemoteSensor.SelectedValue
+            Me.ColdStore.LastModifiedBy = Cold_Store_Maintenance.frmColdStore.CurrentUser.ID
+            Me.ColdStore.Save()
+
+            If sender Is cmdSave Then Me.DialogResult = DialogResult.OK
+
+        Catch ex As Exception
+
+            MessageBox.Show(ex.Message, "Cold_Store_Maintenance.frmCold_Store_Header_Detail.cmdSave_Click", MessageBoxButtons.OK, MessageBoxIcon.Error)
+            DalviTra.Log.Exception(Cold_Store_Maintenance.frmColdStore.CurrentUser, ex)
+
+        End Try
+
+    End Sub
+
     Private Sub cmdRacks_Click(sender As Object, e As EventArgs) Handles cmdRacks.Click
 
         Try

@@ -58,6 +58,8 @@ Public Class frmRacks
     Private Sub frmRacks_Load(sender As Object, e As EventArgs) Handles MyBase.Load
         Try
             LoadData()
+            ' Added once here, not in LoadData, which runs again after every add, edit and delete.
+            AddHandler dgRacks.KeyUp, AddressOf Common_Tasks.DataGridView.DataGrid_KeyUp
         Catch ex As Exception
             MessageBox.Show(ex.Message, "Cold_Store_Maintenance.frmRacks.frmRacks_Load", MessageBoxButtons.OK, MessageBoxIcon.Error)
             Log.Exception(Me.CurrentUser, ex)
@@ -69,17 +71,14 @@ Public Class frmRacks
 
             ' Each reload builds a new DataView, so any search filter applied earlier is dropped.
             dvRacks = New DataView(DalviTra.Rack.List(Me.ColdStore.ID))
+            'Add a dummy column as a spacer
+            dvRacks.Table.Columns.Add("Spacer")
             dgRacks.DataSource = dvRacks
             ' Gives the grid focus so keyboard handling works straight after loading.
             dgRacks.Select()
 
-            'Add a dummy column as a spacer
-            dvRacks.Table.Columns.Add("Spacer")
-
             'FORMAT DATAGRID VIEW
             AddFormatColumns()
-
-            AddHandler dgRacks.KeyUp, AddressOf Common_Tasks.DataGridView.DataGrid_KeyUp
 
         Catch ex As Exception
             MessageBox.Show(ex.Message, "Cold_Store_Maintenance.frmRacks.LoadData", MessageBoxButtons.OK, MessageBoxIcon.Error)
