@@ -37,6 +37,7 @@ Public Class frmMenu
         Add("Indirect Tasks || Labour | Indirect Tasks", Sub(User) Call New Indirect_Tasks.frmIndirect_Tasks().Show(Me, User))
         Add("Job Roles || HR | Job Roles", Sub(User) Call New Job_Roles.frmJob_Roles().Show(Me, User))
         Add("Cold Stores || Stock | Cold Store Maintenance | Cold Store", Sub(User) Call New Cold_Store_Maintenance.frmColdStore().Show(User))
+        Add("Labour Export || Labour | Labour Export", Sub(User) Call New Labour_Export.frmLabour_Export().ShowDialog(User, Me))
     End Sub
 
     Public Overloads Function ShowDialog(User As DalviTra.User) As DialogResult

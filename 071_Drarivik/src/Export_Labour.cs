@@ -23,7 +23,7 @@ namespace Drarivik
 					// included: a DateTo of 5 March at any time becomes 5 March 23:59:59.
 					da.SelectCommand.Parameters.AddWithValue("@DateTo", DateTo.Date.AddDays(1).AddSeconds(-1));
 
-					// An empty Guid means all gangs, so the parameter is left off and the
+					// An empty Guid means people in no gang, so the parameter is left off and the
 					// procedure's own default applies.
 					if (Gang != Guid.Empty)
 					{

@@ -46,3 +46,18 @@ CREATE FUNCTION rppsp_PLOT_Delete(ID uuid)
 RETURNS void LANGUAGE sql AS $$
     DELETE FROM tblPLOT WHERE tblPLOT.ID = $1
 $$;
+
+-- The plots of a field (all fields without one) growing between two dates (068: a consignment line's
+-- plots on its expected date). OwnSupplier is taken, not used: the field names the plots.
+CREATE FUNCTION rppsp_PLOT_Field_List_Select(Enabled boolean, StartDate timestamp, EndDate timestamp,
+    FieldID uuid DEFAULT NULL, OwnSupplier boolean DEFAULT NULL)
+RETURNS TABLE ("ID" uuid, "Code" text, "Name" text, "Product Group" text, "Variety" text)
+LANGUAGE sql AS $$
+    SELECT p.ID, p.Code, p.Name, g.Name, v.Name
+    FROM tblPLOT p
+    LEFT JOIN tblPRODUCT_GROUP g ON g.ID = p.ProductGroup
+    LEFT JOIN tblVARIETY v ON v.ID = p.Variety
+    WHERE ($4 IS NULL OR p.FieldID = $4) AND (p.Enabled OR NOT coalesce($1, false))
+      AND (p.StartDate IS NULL OR p.StartDate <= $3::date) AND (p.EndDate IS NULL OR p.EndDate >= $2::date)
+    ORDER BY p.Code, p.Name
+$$;

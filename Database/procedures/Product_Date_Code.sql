@@ -58,3 +58,15 @@ CREATE FUNCTION rppsp_PRODUCT_DATE_CODE_Delete(ID uuid)
 RETURNS void LANGUAGE sql AS $$
     DELETE FROM tblPRODUCT_DATE_CODE WHERE tblPRODUCT_DATE_CODE.ID = $1
 $$;
+
+-- The fewest and most days of life a customer's product must have at the depot on a depot day
+-- (068: a consignment line's pallet dates): an undated date code, then one in force that day, which
+-- comes last and so wins.
+CREATE FUNCTION rppsp_PRODUCT_DATE_CODE_DATES_Select(Product uuid, DepotDate timestamp, Customer uuid)
+RETURNS TABLE ("MinDays" integer, "MaxDays" integer)
+LANGUAGE sql AS $$
+    SELECT d.MinDays, d.MaxDays FROM tblPRODUCT_DATE_CODE d
+    WHERE d.Product = $1 AND d.Customer = $3
+      AND (d.DepotDateFrom IS NULL OR d.DepotDateFrom <= $2) AND (d.DepotDateTo IS NULL OR d.DepotDateTo >= $2)
+    ORDER BY d.DepotDateFrom NULLS FIRST
+$$;

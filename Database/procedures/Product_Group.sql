@@ -54,3 +54,17 @@ CREATE FUNCTION rppsp_PRODUCT_GROUP_Delete(ID uuid)
 RETURNS void LANGUAGE sql AS $$
     DELETE FROM tblPRODUCT_GROUP WHERE tblPRODUCT_GROUP.ID = $1
 $$;
+
+-- The product group a plot grows, and always the one named by AlwaysInlcude (068: the groups a
+-- consignment line on a plot may take).
+CREATE FUNCTION rppsp_PRODUCT_GROUP_Plot_List_Select(PlotId uuid, AlwaysInlcude uuid DEFAULT NULL,
+    Enabled boolean DEFAULT NULL)
+RETURNS TABLE ("ID" uuid, "GroupCode" text, "Name" text, "RawMaterial" boolean, "Packaging" boolean,
+               "CommonDenominator" numeric, "Enabled" boolean)
+LANGUAGE sql AS $$
+    SELECT g.ID, g.GroupCode, g.Name, g.RawMaterial, g.Packaging, g.CommonDenominator, g.Enabled
+    FROM tblPRODUCT_GROUP g
+    WHERE g.ID = $2
+       OR (g.ID = (SELECT p.ProductGroup FROM tblPLOT p WHERE p.ID = $1) AND (g.Enabled OR NOT coalesce($3, false)))
+    ORDER BY g.Name
+$$;
