@@ -38,6 +38,7 @@ Public Class frmMenu
         Add("Job Roles || HR | Job Roles", Sub(User) Call New Job_Roles.frmJob_Roles().Show(Me, User))
         Add("Cold Stores || Stock | Cold Store Maintenance | Cold Store", Sub(User) Call New Cold_Store_Maintenance.frmColdStore().Show(User))
         Add("Labour Export || Labour | Labour Export", Sub(User) Call New Labour_Export.frmLabour_Export().ShowDialog(User, Me))
+        Add("Bill of Materials || Production | Bill Of Material Maintenance | Bill Of Materials", Sub(User) Call New Bill_Of_Material_Maintenance.frmBillOfMaterials().Show(User))
     End Sub
 
     Public Overloads Function ShowDialog(User As DalviTra.User) As DialogResult

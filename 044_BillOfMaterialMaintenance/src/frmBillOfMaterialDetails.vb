@@ -55,7 +55,7 @@ Public Class frmBillOfMaterialDetails
                 lblGrams.Visible = True
                 lblByPackWarning.Visible = True
             End If
-            lblProduct.Text = New Product(BillOfMaterial.Product).Name
+            lblProduct.Text = New Product(ProductID).Name
             ' Setting DataSource raises SelectedValueChanged while booIsFormLoad is still False,
             ' so the handler skips it.
             cboProductGroup.DataSource = Product_Group.ProductGroups(True, , BillOfMaterial.ProductGroup, True)
@@ -100,7 +100,7 @@ Public Class frmBillOfMaterialDetails
                 Exit Sub
             End If
             oProduct = New Product(ProductID)
-            BillOfMaterial.Product = BillOfMaterial.Product
+            BillOfMaterial.Product = ProductID
             BillOfMaterial.Material = New Guid(cboMaterial.SelectedValue.ToString)
             BillOfMaterial.LastModifiedBy = frmBillOfMaterials.CurrentUser.ID
             BillOfMaterial.ProductGroup = New Guid(cboProductGroup.SelectedValue.ToString)
@@ -164,6 +164,8 @@ Public Class frmBillOfMaterialDetails
                     ' existing line shows its stored share scaled by 100.
                     numProducePercentage.Value = Convert.ToDecimal(IIf(BillOfMaterial.ProducePercentage = 0, numProducePercentage.Maximum, BillOfMaterial.ProducePercentage * 100))
                     cboPrductGroup_SelectedValueChanged(Me, New EventArgs)
+                    ' The handler has rebuilt the material list, so the line's own material is chosen again.
+                    cboMaterial.SelectedValue = BillOfMaterial.Material
                 Else
                     ' With no other lines, preallocation fixes the share at exactly 100; other
                     ' modes allow 1 to 100.

@@ -73,7 +73,6 @@ Partial Class frmBillOfMaterials_Packaging
         'cmdSave
         '
         Me.cmdSave.BackColor = System.Drawing.Color.PowderBlue
-        Me.cmdSave.DialogResult = System.Windows.Forms.DialogResult.Cancel
         Me.cmdSave.FlatStyle = System.Windows.Forms.FlatStyle.Flat
         Me.cmdSave.Font = New System.Drawing.Font("Microsoft Sans Serif", 8.25!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
         Me.cmdSave.Image = My.Resources.Resources.save_small

@@ -82,8 +82,8 @@ Public Class frmBillOfMaterials_Packaging
             BillOfMaterialPackaging.Product = Product.ID
             BillOfMaterialPackaging.Quantity = numQty.Value
             BillOfMaterialPackaging.Save()
-            ' The Save button's own DialogResult is Cancel, so a failed save still closes the
-            ' dialog with Cancel; only a successful save returns OK.
+            ' Only a successful save closes the dialog, returning OK; after a failed one it stays
+            ' open with the entries as they were.
             DialogResult = Windows.Forms.DialogResult.OK
             Close()
         Catch ex As Exception
