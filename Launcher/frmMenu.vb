@@ -39,6 +39,7 @@ Public Class frmMenu
         Add("Cold Stores || Stock | Cold Store Maintenance | Cold Store", Sub(User) Call New Cold_Store_Maintenance.frmColdStore().Show(User))
         Add("Labour Export || Labour | Labour Export", Sub(User) Call New Labour_Export.frmLabour_Export().ShowDialog(User, Me))
         Add("Bill of Materials || Production | Bill Of Material Maintenance | Bill Of Materials", Sub(User) Call New Bill_Of_Material_Maintenance.frmBillOfMaterials().Show(User))
+        Add("Product Labels || Specifications | Product Labels | Product Labels", Sub(User) Call New Product_Labels.frmProduct_Labels().Show(User))
     End Sub
 
     Public Overloads Function ShowDialog(User As DalviTra.User) As DialogResult

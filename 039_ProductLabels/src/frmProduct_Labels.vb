@@ -14,23 +14,23 @@ Public Class frmProduct_Labels
     ''' Shared by every instance of this form, so opening another copy replaces the user for all of
     ''' them.
     ''' </summary>
-    Private Shared _CurrentUser As User
-    Public Shared Property CurrentUser() As User
+    Private Shared _CurrentUser As DalviTra.User
+    Public Shared Property CurrentUser() As DalviTra.User
         Get
             Return _CurrentUser
         End Get
-        Set(ByVal Value As User)
+        Set(ByVal Value As DalviTra.User)
             _CurrentUser = Value
         End Set
     End Property
     ''' <summary>
     ''' The user must be set before the base dialog opens, because Load reads it.
     ''' </summary>
-    Public Function ShowDialog(ByVal User As User) As DialogResult
+    Public Function ShowDialog(ByVal User As DalviTra.User) As DialogResult
         CurrentUser = User
         Return MyBase.ShowDialog()
     End Function
-    Shadows Sub Show(ByVal User As User)
+    Shadows Sub Show(ByVal User As DalviTra.User)
         CurrentUser = User
         MyBase.Show()
     End Sub
@@ -51,19 +51,19 @@ Public Class frmProduct_Labels
             If Debugger.IsAttached And CurrentUser Is Nothing Then
                 CurrentUser = New DalviTra.User(DalviTra.User.UserIDFromUsername("Admin.Strator"))
             ElseIf CurrentUser Is Nothing Then
-                MessageBox.Show(Template.TemplateValue("Application_Invalid_StartUp"), "Invalid start up", MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
+                MessageBox.Show(DalviTra.Template.TemplateValue("Application_Invalid_StartUp"), "Invalid start up", MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
                 ' Close does not leave this method; the checks below still run.
                 Me.Close()
             Else
                 ' Any one of the Admin, Production or QA roles is enough.
                 If (Not CurrentUser.IsInRole("Admin") And Not CurrentUser.IsInRole("Production") And Not CurrentUser.IsInRole("QA")) Then
-                    MessageBox.Show(Template.TemplateValue("Application_Access_Denied"), "Access Denied", MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
+                    MessageBox.Show(DalviTra.Template.TemplateValue("Application_Access_Denied"), "Access Denied", MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
                     Me.Close()
                 End If
             End If
             ' Applies to every user, including the one filled in under the debugger.
-            If Not Licensed_Modules.LabelChecks Then
-                MessageBox.Show(Licensed_Modules.Not_Licensed_Module_Message, "License", MessageBoxButtons.OK, MessageBoxIcon.Information)
+            If Not PritaRia.Licensed_Modules.LabelChecks Then
+                MessageBox.Show(PritaRia.Licensed_Modules.Not_Licensed_Module_Message, "License", MessageBoxButtons.OK, MessageBoxIcon.Information)
                 Me.Close()
                 Exit Sub
             End If
