@@ -324,3 +324,12 @@ INSERT INTO tblSTATUS (Code, Type, Display, SortOrder) VALUES
 
 -- The face-recognition service's key: blank, so people are saved without it.
 INSERT INTO tblSETTINGS (Setting, Value) VALUES ('FaceAzureSubscriptionKey', '');
+
+-- Label types the screens name (no screen enters them), and whether pack labels are replaced.
+INSERT INTO tblCONTROL_DATA (Application, Value, Display) VALUES
+    ('PRODUCT_LABEL_TYPE', 'Pack Label', 'Pack Label'),
+    ('PRODUCT_LABEL_TYPE', 'Pre-Printed Film', 'Pre-Printed Film'),
+    ('PRODUCT_LABEL_TYPE', 'Punnet Label', 'Punnet Label'),
+    ('PRODUCT_LABEL_TYPE', 'Flash Label', 'Flash Label'),
+    ('PRODUCT_LABEL_TYPE', 'Box End Label', 'Box End Label');
+INSERT INTO tblSETTINGS (Setting, Value) VALUES ('ReplacePackLabelType', 'False');

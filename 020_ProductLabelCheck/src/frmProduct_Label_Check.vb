@@ -9,7 +9,7 @@ Public Class frmProduct_Label_Check
 
 #Region "PROPERTIES"
 
-    Public CurrentUser As User
+    Public CurrentUser As DalviTra.User
 
 #End Region
 
@@ -21,7 +21,7 @@ Public Class frmProduct_Label_Check
     ''' <param name="CurrentUser_">User value passed from main form</param>
     ''' <returns>Dialog Result</returns>
     ''' <remarks></remarks>
-    Public Overloads Function ShowDialog(ByVal CurrentUser_ As User, ByVal Parent As Form) As DialogResult
+    Public Overloads Function ShowDialog(ByVal CurrentUser_ As DalviTra.User, ByVal Parent As Form) As DialogResult
         Try
             'PASS LOGGED IN USER TO PUBLIC OBJECT
             CurrentUser = CurrentUser_
@@ -47,7 +47,7 @@ Public Class frmProduct_Label_Check
     ''' <param name="CurrentUser_">Logged in user object</param>
     ''' <param name="Parent">Parent form object(needed to raise message boxes to front of form)</param>
     ''' <remarks></remarks>
-    Public Overloads Sub Show(ByVal CurrentUser_ As User, ByVal Parent As Form)
+    Public Overloads Sub Show(ByVal CurrentUser_ As DalviTra.User, ByVal Parent As Form)
         Try
             CurrentUser = CurrentUser_
             ' ESTABLISH PARENT FOR SHOW METHOD, IN ORDER TO CLOSE WITH PARENT FORM
@@ -64,22 +64,24 @@ Public Class frmProduct_Label_Check
     Private Sub frmProduct_Label_Check_Load(sender As Object, e As EventArgs) Handles Me.Load
         Try
             If CurrentUser Is Nothing Then
-                MessageBox.Show(Template.TemplateValue("Application_Invalid_StartUp"), Licensed_Modules.InvalidStartup_Title, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
+                MessageBox.Show(DalviTra.Template.TemplateValue("Application_Invalid_StartUp"), PritaRia.Licensed_Modules.InvalidStartup_Title, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
                 Me.Close()
+                Exit Sub
             ElseIf CurrentUser.IsInRole("Admin") = False AndAlso CurrentUser.IsInRole("QA") = False Then
-                MessageBox.Show(Template.TemplateValue("Application_Access_Denied"), Licensed_Modules.Access_Denied_Title, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
+                MessageBox.Show(DalviTra.Template.TemplateValue("Application_Access_Denied"), PritaRia.Licensed_Modules.Access_Denied_Title, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
                 Me.Close()
+                Exit Sub
             End If
 
             ' The licence check closes the form and stops before any data is loaded.
-            If Licensed_Modules.LabelChecks = False Then
-                MessageBox.Show(Licensed_Modules.Missing_Licensed_Message, "Licence Invalid", MessageBoxButtons.OK, MessageBoxIcon.Error)
+            If PritaRia.Licensed_Modules.LabelChecks = False Then
+                MessageBox.Show(PritaRia.Licensed_Modules.Missing_Licensed_Message, "Licence Invalid", MessageBoxButtons.OK, MessageBoxIcon.Error)
                 Me.Close()
                 Exit Sub
             End If
 
             'REQUIRES EDIT PERMISSIONS
-            If IIf(Settings.Setting("QA_AllowProductLabelCheckEdit", False).ToUpper = "TRUE", True, False) Then
+            If IIf(DalviTra.Settings.Setting("QA_AllowProductLabelCheckEdit", False).ToUpper = "TRUE", True, False) Then
                 ' Only a setting value of "TRUE" in any letter case enables editing; a missing
                 ' setting defaults to False and the button shows VIEW.
                 cmdEdit.Text = My.Resources.Strings.Edit.ToUpper
@@ -122,7 +124,7 @@ Public Class frmProduct_Label_Check
             dgvProduct_Label_Checks.DataSource = DalviTra.Product_Label_Check.List(dtpCreatedFrom.Value, dtpCreatedTo.Value).DefaultView
             ' Each load builds a new view, so the search filter is reapplied here rather than kept
             ' from the previous load.
-            DirectCast(dgvProduct_Label_Checks.DataSource, DataView).RowFilter = WELTERA_Functions.Search(dgvProduct_Label_Checks.DataSource, txtSearch.Text)
+            DirectCast(dgvProduct_Label_Checks.DataSource, DataView).RowFilter = DalviTra.WELTERA_Functions.Search(dgvProduct_Label_Checks.DataSource, txtSearch.Text)
 
             ' Runs after every rebinding, because new data can bring new Guid columns.
             AddFormatToColumns()
@@ -301,10 +303,10 @@ Public Class frmProduct_Label_Check
                 report_doc.SetParameterValue("@EncryptionKey", Encryption.Key_Users)
 
                 '### COMPANY LOGO
-                Settings_Reports.AddToReport(report_doc, "ALL", "Company Logo", "strLogo")
+                DalviTra.Settings_Reports.AddToReport(report_doc, "ALL", "Company Logo", "strLogo")
 
                 '### FOOTER INFORMATION
-                Settings_Reports.AddToReport(report_doc, "Product Label Check", "Product Label Check Footer", "FooterInformation")
+                DalviTra.Settings_Reports.AddToReport(report_doc, "Product Label Check", "Product Label Check Footer", "FooterInformation")
 
                 ' A nonzero row count converts to True; an empty grid skips the export.
                 If dgvProduct_Label_Checks.RowCount Then

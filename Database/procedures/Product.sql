@@ -2,7 +2,8 @@
 -- both are NULL, else raw materials and/or finished products as asked), produce only, the mixed
 -- product WELTERA_MIXED left out when IncludeMixed is false, the group; AlwaysInclude is listed
 -- whatever the filters say. Customer is taken but narrows nothing. QA ages are stored in hours
--- and listed in days unless the setting QA_Age_IsHours is true; not set (-1) lists as empty.
+-- and listed in days unless the setting QA_Age_IsHours is true; not set (-1) lists as empty. Each
+-- row ends with its group's ID (068's tray scan filters the products by it).
 CREATE FUNCTION rppsp_PRODUCT_List_Select(Enabled boolean DEFAULT NULL, CustomerEncryptionKey text DEFAULT NULL,
         RAWProducts boolean DEFAULT NULL, FinishedProducts boolean DEFAULT NULL, ProduceOnly boolean DEFAULT NULL,
         IncludeMixed boolean DEFAULT true, ProductGroup uuid DEFAULT NULL, Customer uuid DEFAULT NULL,
@@ -11,14 +12,14 @@ RETURNS TABLE ("ID" uuid, "Code" text, "Name" text, "Group" text, "Unit" numeric
                "Preferred Customer" text, "Raw Material" boolean, "Finished Goods" boolean, "Produce" boolean,
                "Pallet" text, "Tray" text, "Default Trays Per Pallet" integer, "UnitsInTray" integer,
                "QA Re-Test Days" integer, "Old Stock Days" integer, "Accounting Code" text, "Vat Code" text,
-               "Enabled" boolean)
+               "Enabled" boolean, "ProductGroup" uuid)
 LANGUAGE sql AS $$
     WITH h AS (SELECT coalesce((SELECT lower(Value) IN ('true', '1') FROM tblSETTINGS WHERE Setting = 'QA_Age_IsHours'), false) AS Hours)
     SELECT p.ID, p.ProductCode, p.Name, g.Name, p.Units, u.Name, c.Name, p.RawMaterial, p.Finished, p.Produce,
            pt.Name, tt.Code, p.DefaultTraysPerPallet, p.UnitsInTray,
            CASE WHEN p.QARetestDays < 0 THEN NULL WHEN h.Hours THEN p.QARetestDays ELSE round(p.QARetestDays / 24.0)::integer END,
            CASE WHEN p.OldStockDays < 0 THEN NULL WHEN h.Hours THEN p.OldStockDays ELSE round(p.OldStockDays / 24.0)::integer END,
-           p.AccountingCode, v.Code, p.Enabled
+           p.AccountingCode, v.Code, p.Enabled, p.ProductGroup
     FROM tblPRODUCT p CROSS JOIN h
     JOIN tblPRODUCT_GROUP g ON g.ID = p.ProductGroup
     LEFT JOIN tblPRODUCT_UOM u ON u.ID = p.UnitOfMeasure

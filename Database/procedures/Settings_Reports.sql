@@ -7,3 +7,11 @@ LANGUAGE sql AS $$
     FROM tblSETTINGS_REPORTS s
     WHERE ($1 IS NULL OR s.ID = $1) AND ($2 IS NULL OR s.Report = $2) AND ($3 IS NULL OR s.Setting = $3)
 $$;
+
+-- Writes a setting's value (and binary, cleared when null) by its ID.
+CREATE FUNCTION rppsp_SETTINGS_REPORTS_Detail_Update(ID uuid, Value text, ModifiedBy uuid, "binary" bytea DEFAULT NULL)
+RETURNS void LANGUAGE sql AS $$
+    UPDATE tblSETTINGS_REPORTS SET Value = coalesce($2, ''), ModifiedBy = $3, "Binary" = $4, HasBinary = $4 IS NOT NULL,
+        ModifiedDate = now()
+    WHERE tblSETTINGS_REPORTS.ID = $1
+$$;
