@@ -333,3 +333,12 @@ INSERT INTO tblCONTROL_DATA (Application, Value, Display) VALUES
     ('PRODUCT_LABEL_TYPE', 'Flash Label', 'Flash Label'),
     ('PRODUCT_LABEL_TYPE', 'Box End Label', 'Box End Label');
 INSERT INTO tblSETTINGS (Setting, Value) VALUES ('ReplacePackLabelType', 'False');
+
+-- Product screens' settings (no screen enters them) and the units of measure.
+INSERT INTO tblSETTINGS (Setting, Value) VALUES
+    ('QA_Age_IsHours', 'False'), ('Product_Code_Edit', 'False'),
+    ('Product_QA_Template_ID', '00000000-0000-0000-0000-000000000000');
+INSERT INTO tblPRODUCT_UOM (Name, Type) VALUES
+    ('Kg(s)', 'Produce'), ('Head(s)', 'Produce'), ('Unit(s)', 'Produce'), ('Bunches', 'Produce'),
+    ('MIXED', 'Produce'), ('Unit(s)', 'Packaging');
+INSERT INTO tblSETTINGS (Setting, Value) VALUES ('EnableTrayPalletStock', 'TRUE');

@@ -143,6 +143,15 @@ namespace EvtaVio
             }
         }
 
+        /// <summary>
+        /// .NET raises SelectedValueChanged when ValueMember is set; Mono does not, so it is raised here.
+        /// </summary>
+        protected override void OnValueMemberChanged(EventArgs e)
+        {
+            base.OnValueMemberChanged(e);
+            if (Type.GetType("Mono.Runtime") != null) this.OnSelectedValueChanged(e);
+        }
+
         protected override void OnSelectedValueChanged(EventArgs e)
         {
             if (this.SelectedValue == null)

@@ -425,7 +425,7 @@ sealed class Session
             }
             sb.Append(c); i++;
         }
-        string sql = ConvertToCast(sb.ToString());
+        string sql = TopToLimit(ConvertToCast(sb.ToString()));
         if (sql.Contains("stand_in_serverproperty"))
         {
             string host = Environment.MachineName.Replace("'", "''");
@@ -437,6 +437,13 @@ sealed class Session
                 $"WHEN 'isclustered' THEN '0' WHEN 'isintegratedsecurityonly' THEN '0' ELSE NULL END)");
         }
         return sql;
+    }
+
+    /// <summary>A leading T-SQL SELECT TOP (n) becomes a LIMIT n at the end.</summary>
+    static string TopToLimit(string sql)
+    {
+        var m = Regex.Match(sql, @"^(\s*SELECT\s+)TOP\s*\(?\s*(\d+)\s*\)?\s+", RegexOptions.IgnoreCase);
+        return m.Success ? m.Groups[1].Value + sql[m.Length..].TrimEnd().TrimEnd(';') + " LIMIT " + m.Groups[2].Value : sql;
     }
 
     /// <summary>T-SQL CONVERT(type, expression[, style]) becomes CAST(expression AS type); the style is dropped.</summary>
