@@ -42,6 +42,7 @@ Public Class frmMenu
         Add("Product Labels || Specifications | Product Labels | Product Labels", Sub(User) Call New Product_Labels.frmProduct_Labels().Show(User))
         Add("Product Label Check || QA | Product Label Check", Sub(User) Call New Product_Label_Check.frmProduct_Label_Check().Show(User, Me))
         Add("Tray/Pallet Stock Maintenance || Stock | Tray Pallet Stock Maintenance", Sub(User) Call New Tray_Pallet_Stock_Maintenance.frmTray_Pallet_Stock_Maintenance().Show(User))
+        Add("People Allocation Maintenance || HR | People Allocation Maintenance", Sub(User) Call New People_Allocation_Maintenance.frmPeople_Allocation_Maintenance().Show(Me, User))
     End Sub
 
     Public Overloads Function ShowDialog(User As DalviTra.User) As DialogResult

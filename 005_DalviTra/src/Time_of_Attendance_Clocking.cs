@@ -126,7 +126,7 @@ namespace DalviTra
                     if(OverrideInsertForMainentance == true)
                     {
                         dcmd.Parameters.AddWithValue("@ClockedIn", this.Clocked_In);
-                        dcmd.Parameters.AddWithValue("@ClockedOut", this.Clocked_Out);
+                        if (this.Clocked_Out > DateTime.MinValue) dcmd.Parameters.AddWithValue("@ClockedOut", this.Clocked_Out);
                         dcmd.Parameters.AddWithValue("@LunchMinutes", this.LunchMinutes);
                     }
 
@@ -137,7 +137,7 @@ namespace DalviTra
                     dcmd.Parameters.AddWithValue("@ID", this.ID);
                     dcmd.Parameters.AddWithValue("@ClockedIn", this.Clocked_In);
                     dcmd.Parameters.AddWithValue("@LunchMinutes", this.LunchMinutes);
-                    if (this.Clocked_Out != null)
+                    if (this.Clocked_Out > DateTime.MinValue)
                     {
                         dcmd.Parameters.AddWithValue("@ClockedOut", this.Clocked_Out);
                     }

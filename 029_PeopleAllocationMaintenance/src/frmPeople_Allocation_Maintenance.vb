@@ -298,6 +298,45 @@ Public Class frmPeople_Allocation_Maintenance
         End Try
     End Sub
 
+    Private Sub cmdDelete_Click(sender As Object, e As EventArgs)
+        Try
+            ' Deletes the selected entry of the shown mode, after a confirmation. Its day is queued
+            ' for the labour costing recalculation like an edited one.
+            If dgvPeopleAllocation.SelectedRows Is Nothing OrElse dgvPeopleAllocation.SelectedRows.Count = 0 Then Exit Sub
+
+            Dim ID As New Guid(dgvPeopleAllocation.SelectedRows(0).Cells("ID").Value.ToString)
+
+            If MessageBox.Show(My.Resources.Strings.Delete_Body, My.Resources.Strings.Delete_Caption, MessageBoxButtons.YesNo, MessageBoxIcon.Question) <> DialogResult.Yes Then Exit Sub
+
+            Dim dtm As Date
+            If optDirect.Checked Then
+                Dim ent As New Production_Line_Person_Allocations(ID)
+                dtm = ent.StartDate
+                ent.Delete()
+            ElseIf optIndirect.Checked Then
+                Dim ent As New Time_of_Attendance_Clocking(ID)
+                dtm = ent.Clocked_In
+                ent.Delete()
+            ElseIf optIndirectTasks.Checked Then
+                Dim ent As New Person_Time_Of_Attendance_Indirect_Tasks(ID)
+                dtm = ent.ClockedIn
+                ent.Delete()
+            Else
+                Exit Sub
+            End If
+
+            If Not lstCostingsDatesEffectedByChanges.Contains(dtm.Date) Then
+                lstCostingsDatesEffectedByChanges.Add(dtm.Date)
+            End If
+
+            LoadData()
+
+        Catch ex As Exception
+            MessageBox.Show(ex.Message, "frmPeople_Allocation_Maintenance.cmdDelete_Click", MessageBoxButtons.OK, MessageBoxIcon.Error)
+            Log.Exception(CurrentUser, ex)
+        End Try
+    End Sub
+
     Private Sub frmPeople_Allocation_Maintenance_FormClosing(sender As Object, e As FormClosingEventArgs) Handles MyBase.FormClosing
         ' The recalculation runs while the form closes. An error is shown and logged, but closing
         ' is not cancelled. The cursor is restored either way.

@@ -97,6 +97,98 @@ Public Class frmPeople_Allocation_Maintenance_Detail
 #End Region
 
 #Region "Form Events"
+    ''' <summary>
+    ''' Fills the lists, then shows an existing clocking. Its person stays fixed, since an update
+    ''' changes only the site, times and lunch minutes.
+    ''' </summary>
+    Private Sub frmPeople_Allocation_Maintenance_Detail_Load(ByVal sender As Object, ByVal e As EventArgs)
+        Try
+            cboPerson.ValueMember = "ID"
+            cboPerson.DisplayMember = "Full Name"
+            cboPerson.DataSource = Person.List(True, Allocation.Person)
+
+            cboSite.ValueMember = "ID"
+            cboSite.DisplayMember = "Name"
+            cboSite.DataSource = DalviTra.Site.List()
+
+            If Allocation.ID <> Guid.Empty Then
+                cboPerson.SelectedValue = Allocation.Person
+                cboPerson.Enabled = False
+                cboSite.SelectedValue = Allocation.Site
+
+                dtpStartDate.Value = Allocation.Clocked_In
+                dtpStartTime.Value = Allocation.Clocked_In
+
+                If Allocation.Clocked_Out > Date.MinValue Then
+                    dtpFinishDate.Value = Allocation.Clocked_Out
+                    dtpFinishTime.Value = Allocation.Clocked_Out
+                End If
+                chkStillActive.Checked = (Allocation.Clocked_Out = Date.MinValue)
+
+                numLunchBreakMinutes.Value = Allocation.LunchMinutes
+            End If
+
+        Catch ex As Exception
+            MessageBox.Show(ex.Message, _
+                            "frmPeople_Allocation_Maintenance_Detail.frmPeople_Allocation_Maintenance_Detail_Load", _
+                            MessageBoxButtons.OK, _
+                            MessageBoxIcon.Error)
+
+            Log.Exception(Me.CurrentUser, ex)
+        End Try
+    End Sub
+
+    ''' <summary>
+    ''' Saves the clocking with the times given here (the maintenance save, which leaves the
+    ''' person's tasks and line allocations as they are). The days touched are listed for the
+    ''' labour costing recalculation.
+    ''' </summary>
+    Private Sub cmdSave_Click(ByVal sender As Object, ByVal e As EventArgs)
+        Try
+            If cboPerson.SelectedValue Is Nothing OrElse cboSite.SelectedValue Is Nothing Then
+                MessageBox.Show(My.Resources.Strings.Required_Body, _
+                                My.Resources.Strings.Required_Caption, _
+                                MessageBoxButtons.OK, _
+                                MessageBoxIcon.Exclamation)
+                Exit Sub
+            End If
+
+            Dim DateFrom As Date = dtpStartDate.Value.Date.Add(New TimeSpan(dtpStartTime.Value.Hour, dtpStartTime.Value.Minute, dtpStartTime.Value.Second))
+            Dim DateTo As Date? = Nothing
+            If Not chkStillActive.Checked Then DateTo = dtpFinishDate.Value.Date.Add(New TimeSpan(dtpFinishTime.Value.Hour, dtpFinishTime.Value.Minute, dtpFinishTime.Value.Second))
+
+            If Not ValidateDatesDoNotOverlap(DateFrom, DateTo) Then Exit Sub
+
+            Dim lstDates As New List(Of Date) From {DateFrom.Date}
+            If Allocation.ID = Guid.Empty Then
+                Allocation.Person = New Guid(cboPerson.SelectedValue.ToString)
+            Else
+                lstDates.Add(Allocation.Clocked_In.Date)
+            End If
+            If DateTo.HasValue Then lstDates.Add(DateTo.Value.Date)
+
+            Allocation.Site = New Guid(cboSite.SelectedValue.ToString)
+            Allocation.Clocked_In = DateFrom
+            Allocation.Clocked_Out = If(DateTo, Date.MinValue)
+            Allocation.LunchMinutes = CInt(numLunchBreakMinutes.Value)
+            Allocation.Save(Me.CurrentUser, True)
+
+            For Each dtm In lstDates
+                If Not lstCostingsDatesEffectedByChanges.Contains(dtm) Then lstCostingsDatesEffectedByChanges.Add(dtm)
+            Next
+
+            DialogResult = DialogResult.OK
+
+        Catch ex As Exception
+            MessageBox.Show(ex.Message, _
+                            "frmPeople_Allocation_Maintenance_Detail.cmdSave_Click", _
+                            MessageBoxButtons.OK, _
+                            MessageBoxIcon.Error)
+
+            Log.Exception(Me.CurrentUser, ex)
+        End Try
+    End Sub
+
     Private Sub chkStillActive_CheckedChanged(ByVal sender As Object, ByVal e As EventArgs) Handles chkStillActive.CheckedChanged
         Try
             ' A still-allocated entry has no finish, so the finish pickers are locked.

@@ -511,6 +511,35 @@ Public Class frmPeople_Allocation_Maintenance_Detail_BulkEdit
         End Try
     End Function
 
+    ''' <summary>
+    ''' Writes the ticked clockings with the ticked new start time, end time and lunch minutes,
+    ''' the times on the selected day as ValidateDataChanges takes them, then deletes the clockings
+    ''' removed from the grid.
+    ''' </summary>
+    Protected Sub SaveTheRecords(Changes As DataTable, Deletions As DataTable)
+        Try
+            Dim StartDate As Date = dtpStartDate.Value.Date.Add(New TimeSpan(dtpStartTime.Value.Hour, dtpStartTime.Value.Minute, dtpStartTime.Value.Second))
+            Dim EndDate As Date = dtpStartDate.Value.Date.Add(New TimeSpan(dtpEndTime.Value.Hour, dtpEndTime.Value.Minute, dtpEndTime.Value.Second))
+
+            For Each row As DataRow In Changes.Rows
+                Dim Clocking As New DalviTra.Time_of_Attendance_Clocking(New Guid(row("ID").ToString))
+                If chkStartTime.Checked Then Clocking.Clocked_In = StartDate
+                If chkEndTime.Checked Then Clocking.Clocked_Out = EndDate
+                If chkLunchMinutes.Checked Then Clocking.LunchMinutes = CInt(numLunchMinutes.Value)
+                ' The maintenance save writes the times and lunch minutes as given, without
+                ' closing the person's tasks or line allocations again.
+                Clocking.Save(CurrentUser, True)
+            Next
+
+            For Each row As DataRow In Deletions.Rows
+                Call New DalviTra.Time_of_Attendance_Clocking(New Guid(row("ID").ToString)).Delete()
+            Next
+        Catch ex As Exception
+            Throw New Exception(ex.Message & Environment.NewLine _
+                & "(" & "frmPeople_Allocation_Maintenance_Detail_BulkEdit.SaveTheRecords" & ")", ex)
+        End Try
+    End Sub
+
     Private Sub chkStartTime_CheckedChanged(sender As Object, e As EventArgs) Handles chkStartTime.CheckedChanged
         Try
             dtpStartTime.Enabled = chkStartTime.Checked
