@@ -92,4 +92,43 @@ Partial Public Class frmPackagingTraceability
 
     End Sub
 
+    ''' <summary>
+    ''' Traces the packaging batch whose number is entered: its details, its history and its QA
+    ''' checks.
+    ''' </summary>
+    Private Sub cmdTrace_Click(sender As Object, e As EventArgs)
+        Try
+            Cursor = Cursors.WaitCursor
+            Dim Number As Integer
+            PackagingStock = Nothing
+            If Integer.TryParse(txtPackagingNumber.Text.Trim, Number) AndAlso Number > 0 Then PackagingStock = New Packaging_Stock(Number)
+            If PackagingStock Is Nothing OrElse PackagingStock.ID = Guid.Empty Then
+                PackagingStock = Nothing
+                MessageBox.Show(My.Resources.Strings.InvalidBatchNumber_Body, My.Resources.Strings.InvalidBatchNumber_Caption, MessageBoxButtons.OK, MessageBoxIcon.Warning)
+                Exit Sub
+            End If
+
+            lblBatchNumber.Text = PackagingStock.Number.ToString
+            lblProduct.Text = New Product(PackagingStock.Product).Name
+            lblValidFrom.Text = PackagingStock.ValidFrom.ToString("dd/MM/yyyy")
+            lblValidTo.Text = PackagingStock.ValidTo.ToString("dd/MM/yyyy")
+            lblOriginalQuantity.Text = PackagingStock.OriginalQuantity.ToString("#,##0.##")
+            lblQuantity.Text = PackagingStock.Quantity.ToString("#,##0.##")
+            lblManufacturerBatchNumber.Text = PackagingStock.ManufacturerBatchNo
+            lblCreatedDate.Text = PackagingStock.Created.ToString("dd/MM/yyyy HH:mm")
+            lblCreatedBy.Text = New User(PackagingStock.CreatedBy).Name
+            lblSupplier.Text = New Supplier(PackagingStock.Supplier).Name
+            chkValid.Checked = PackagingStock.Valid
+
+            dgvBatchHistory.DataSource = New DataView(Logs_PackagingStock.List(PackagingStock.ID))
+            dgvQAChecks.DataSource = New DataView(QA_Checks_Packaging.List(Nothing, Nothing, False, PackagingStock.ID))
+            AddFormatToColumn()
+
+        Catch ex As Exception
+            MessageBox.Show(ex.Message, "Traceability.frmPackagingTraceability.cmdTrace_Click", MessageBoxButtons.OK, MessageBoxIcon.Error)
+            Log.Exception(CurrentUser, ex)
+        Finally
+            Cursor = Cursors.Default
+        End Try
+    End Sub
 End Class

@@ -3,7 +3,6 @@ Imports DalviTra.Functions
 Imports DalviTra.Product
 Imports System.Windows.Forms
 Imports DalviTra.Enums
-Imports PritaRia
 Imports Common_Tasks.DataGridView
 
 Public Class frmPallet_Temperature_Alerts

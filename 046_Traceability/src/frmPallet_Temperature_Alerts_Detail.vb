@@ -62,4 +62,23 @@ Partial Public Class frmPallet_Temperature_Alerts_Detail
         End Try
     End Sub
 
+    ''' <summary>
+    ''' Shows the alert: the pallet and its product, the temperature that raised it and the
+    ''' pallet's current temperature.
+    ''' </summary>
+    Private Sub frmPallet_Temperature_Alerts_Detail_Load(sender As Object, e As EventArgs)
+        Try
+            lblPallet.Text = String.Format("{0} {1}", My.Resources.Strings.Pallet.ToUpper, Pallet_Temperature_Alert.PalletNumber)
+            lblPalletNumber.Text = Pallet_Temperature_Alert.PalletNumber.ToString
+            lblProductCode.Text = Pallet_Temperature_Alert.ProductCode
+            lblProductName.Text = Pallet_Temperature_Alert.ProductName
+            lblTempOnAlert.Text = Pallet_Temperature_Alert.Temperature.ToString("0.0")
+            Dim Reading As DalviTra.Pallet.EnvriomentalData? = New DalviTra.Pallet(Pallet_Temperature_Alert.Pallet).CurrentEnvriomentalData()
+            lblCurrentTemperature.Text = If(Reading.HasValue, Reading.Value.Temperature.ToString("0.0"), String.Empty)
+            chkActive.Checked = Pallet_Temperature_Alert.CurrentlyActive
+        Catch ex As Exception
+            MessageBox.Show(ex.Message, "Traceability.Forms.frmPallet_Temperature_Alerts_Detail.frmPallet_Temperature_Alerts_Detail_Load", MessageBoxButtons.OK, MessageBoxIcon.Error)
+            DalviTra.Log.Exception(User, ex)
+        End Try
+    End Sub
 End Class

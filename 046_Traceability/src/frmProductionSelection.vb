@@ -1,6 +1,5 @@
 Imports System.Text
 Imports DalviTra
-Imports DalviTra.Production_Order
 Public Class frmProductionSelection
 
 #Region " PROPERTIES "

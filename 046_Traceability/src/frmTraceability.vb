@@ -402,7 +402,7 @@ Public Class frmTraceability
 
             Me.tabctrlMain.SelectTab("tabProductionChecks")
             AddFormatColumns(dgSelectedDetails)
-            dgvProductionOrderChecks.DataSource = QA_Product_Check.List(Now, Now, False, Nothing, Nothing, Nothing,
+            dgvProductionOrderChecks.DataSource = QA_Product_Check.List(ProdOrder.CreatedDate, Now, False, Nothing, Nothing, Nothing,
                                                                         ProdOrder)
             AddFormatColumns(dgvProductionOrderChecks)
             tabProductionChecks.Visible = True
@@ -542,7 +542,7 @@ Public Class frmTraceability
 
                     'Display history
                     Me.tabctrlMain.SelectTab("tabHistory")
-                    AddFormatColumns(dgSelectedDetails)
+                    AddFormatColumns(dgHistory)
                 End If
 
             End If
@@ -770,6 +770,267 @@ Public Class frmTraceability
             Throw New Exception(String.Format("{1}{0}({2})", vbCr, ex.Message, "Traceabiliy.frmTraceability.UpdateLabelTotals"))
         End Try
     End Sub
+
+    ''' <summary>
+    ''' Refuses a start without a user, shows the time machine to administrators, lists the pallets
+    ''' of the production order, consignment or sales order the form was opened with, and traces
+    ''' on load when the opening overload asked for it (the first listed pallet when a list is
+    ''' shown). cmdProductionTrace_Click and the other trace buttons call it again after a choice.
+    ''' </summary>
+    Private Sub frmTraceability_Load(sender As Object, e As EventArgs)
+        Try
+            If CurrentUser Is Nothing Then
+                MessageBox.Show(Template.TemplateValue("Application_Invalid_StartUp"), "Invalid start up", MessageBoxButtons.OK, MessageBoxIcon.Warning)
+                Me.Close()
+                Exit Sub
+            End If
+
+            cmdTimeMachine.Visible = CurrentUser.IsInRole("Admin")
+
+            pnlProductionOrder.Visible = False
+            If ProductionOrder IsNot Nothing Then
+                ShowOrderPallets("Production Order", ProductionOrder.Number, "Product", New Product(ProductionOrder.Product).Name,
+                                 DalviTra.Pallet.List(ProductionOrder.ID))
+                LoadProductionPallets(ProductionOrder.Number)
+            ElseIf Consignment IsNot Nothing Then
+                LoadConsignmentPallets()
+            ElseIf SalesOrder IsNot Nothing Then
+                ShowOrderPallets("Sales Order", SalesOrder.Number, "Customer", New Customer(SalesOrder.Customer).Name,
+                                 DespatchPallets(New Despatch(SalesOrder)))
+            End If
+
+            If TraceOnceLoaded Then
+                If pnlProductionOrder.Visible AndAlso dgvProductionOrder.Rows.Count > 0 Then
+                    txtPallet.Text = dgvProductionOrder.Rows(0).Cells("Number").Value.ToString
+                End If
+                If txtPallet.Text.Length > 0 Then cmdTrace_Click(Me, e)
+            End If
+
+        Catch ex As Exception
+            MessageBox.Show(ex.Message, "Traceabiliy.frmTraceability.frmTraceability_Load", MessageBoxButtons.OK, MessageBoxIcon.Error)
+            Log.Exception(CurrentUser, ex)
+        End Try
+    End Sub
+
+    ''' <summary>
+    ''' Traces the pallet whose number is in txtPallet: its product, quantities, statuses and last
+    ''' QA check, where it came from (parent pallet, production order, consignment), where it went
+    ''' (production orders that used it, its despatch), its last temperature and its history.
+    ''' </summary>
+    Private Sub cmdTrace_Click(sender As Object, e As EventArgs)
+        Try
+            Me.Cursor = Cursors.WaitCursor
+            ClearLabels()
+            Pallet = Nothing
+
+            Dim Number As Integer
+            Dim Traced As Pallet = Nothing
+            If Integer.TryParse(txtPallet.Text.Trim, Number) AndAlso Number > 0 Then Traced = New Pallet(Number)
+            If Traced Is Nothing OrElse Traced.ID = Guid.Empty Then
+                MessageBox.Show(My.Resources.Strings.InvalidNumber_Body, My.Resources.Strings.InvalidNumber_Caption, MessageBoxButtons.OK, MessageBoxIcon.Warning)
+                Exit Sub
+            End If
+            Pallet = Traced
+
+            'Details
+            Dim PalletProduct As New Product(Pallet.Product)
+            lblCode.Text = PalletProduct.ProductCode
+            lblProduct.Text = PalletProduct.Name
+            lblCurrentQty.Text = Pallet.CurrentQuantity.ToString("#,##0.##")
+            lblOriginalQuantity.Text = Pallet.OriginalQuanity.ToString("#,##0.##")
+            If Pallet.Status <> Guid.Empty Then lblStatus.Text = New Status(Pallet.Status).Display
+            If Pallet.QAStatus <> Guid.Empty Then
+                Dim QAStatus As New Status(Pallet.QAStatus)
+                lblQAStatus.Text = QAStatus.Display
+                If QAStatus.Code.ToUpper = "GREEN" Then imgQAStatus.Image = My.Resources.Resources.GreenTick
+            End If
+            If Pallet.LastQACheck.HasValue Then lblLastQACheck.Text = Pallet.LastQACheck.Value.ToString("dd/MM/yyyy HH:mm")
+            If Pallet.QACheck <> Guid.Empty Then lblLastQACheckNo.Text = New QA_Product_Check(Pallet.QACheck).Number.ToString
+            lblProductClass.Text = If(Pallet.SecondClass, My.Resources.Strings.SecondClassProduct, My.Resources.Strings.FirstClassProduct)
+            If Pallet.Lot <> Guid.Empty Then lblLot.Text = New Consignment_Lot(Pallet.Lot).Lot.ToString
+
+            Dim Reading As Pallet.EnvriomentalData? = Pallet.CurrentEnvriomentalData()
+            If Reading.HasValue Then
+                lblTempLabel.Visible = True
+                lblTemperature.Text = Reading.Value.Temperature.ToString("0.0")
+                lblHumidityLabel.Visible = True
+                lblHumidity.Text = Reading.Value.Humidity.ToString("0.0")
+            End If
+
+            'Source
+            If Pallet.ParentPallet <> Guid.Empty Then lblParentPallet.Text = New Pallet(Pallet.ParentPallet).Number.ToString
+            If Pallet.Production <> Guid.Empty Then lblProductionOrder.Text = New Production_Order(Pallet.Production).Number.ToString
+            If Pallet.ConsignmentHeader <> Guid.Empty Then lblConsignment.Text = New Consignment(Pallet.ConsignmentHeader).ConsNo.ToString
+
+            'Destination: the production orders that used the pallet as raw material, and its despatch
+            For Each Usage As DataRow In Production_Raw_Material_Allocation.List(Guid.Empty, Pallet.ID, Guid.Empty, Guid.Empty, Guid.Empty).Rows
+                Dim OrderNumber As String = Usage("Production Order").ToString
+                If Not lstProductionOrders.Items.Contains(OrderNumber) Then lstProductionOrders.Items.Add(OrderNumber)
+            Next
+            Dim Despatched As New Despatch_Pallet(Pallet)
+            If Despatched.LineID <> Guid.Empty Then
+                lblDespatch.Text = New Despatch(New Despatch_Detail(Despatched.LineID).HeaderID).Number.ToString
+            End If
+
+            'History
+            dvHistory = New DataView(DalviTra.Pallet.History(Pallet.ID))
+            dgHistory.DataSource = dvHistory
+            AddFormatColumns(dgHistory)
+
+            If tabQA.Visible Then tabQA_VisibleChanged(tabQA, e)
+
+            cmdTimeMachine.Enabled = True
+
+        Catch ex As Exception
+            MessageBox.Show(ex.Message, "Traceabiliy.frmTraceability.cmdTrace_Click", MessageBoxButtons.OK, MessageBoxIcon.Error)
+            Log.Exception(CurrentUser, ex)
+        Finally
+            Me.Cursor = Cursors.Default
+        End Try
+    End Sub
+
+    ''' <summary>
+    ''' Lists the pallets of the traced pallet's consignment.
+    ''' </summary>
+    Private Sub lblConsignment_Click(sender As Object, e As EventArgs)
+        Try
+            If Pallet IsNot Nothing AndAlso Pallet.ConsignmentHeader <> Guid.Empty Then
+                Consignment = New Consignment(Pallet.ConsignmentHeader)
+                LoadConsignmentPallets()
+            End If
+        Catch ex As Exception
+            MessageBox.Show(ex.Message, "Traceabiliy.frmTraceability.lblConsignment_Click", MessageBoxButtons.OK, MessageBoxIcon.Error)
+            Log.Exception(CurrentUser, ex)
+        End Try
+    End Sub
+
+    ''' <summary>
+    ''' Lists the pallets that went on the traced pallet's despatch.
+    ''' </summary>
+    Private Sub lblDespatch_Click(sender As Object, e As EventArgs)
+        Try
+            If IsNumeric(lblDespatch.Text) Then
+                Dim Despatched As New Despatch(CInt(lblDespatch.Text))
+                ShowOrderPallets("Despatch", Despatched.Number, "Customer", New Customer(Despatched.Customer).Name,
+                                 DespatchPallets(Despatched))
+            End If
+        Catch ex As Exception
+            MessageBox.Show(ex.Message, "Traceabiliy.frmTraceability.lblDespatch_Click", MessageBoxButtons.OK, MessageBoxIcon.Error)
+            Log.Exception(CurrentUser, ex)
+        End Try
+    End Sub
+
+    ''' <summary>
+    ''' Chooses a consignment and lists its pallets, tracing the first.
+    ''' </summary>
+    Private Sub cmdConsignmentTrace_Click(sender As Object, e As EventArgs)
+        Try
+            Dim Selection As New frmConsignmentSelection()
+
+            If Selection.ShowDialog(CurrentUser, Me) = Windows.Forms.DialogResult.OK Then
+                ClearLabels()
+                ProductionOrder = Nothing
+                SalesOrder = Nothing
+                Consignment = Selection.Consignment
+                TraceOnceLoaded = True
+                frmTraceability_Load(sender, e)
+            End If
+        Catch ex As Exception
+            MessageBox.Show(ex.Message, "Traceabiliy.frmTraceability.cmdConsignmentTrace_Click", MessageBoxButtons.OK, MessageBoxIcon.Error)
+            Log.Exception(CurrentUser, ex)
+        End Try
+    End Sub
+
+    ''' <summary>
+    ''' Chooses a sales order and lists the pallets despatched on it, tracing the first.
+    ''' </summary>
+    Private Sub cmdSalesOrder_Click(sender As Object, e As EventArgs)
+        Try
+            Dim Selection As New frmSalesOrderSelction()
+
+            If Selection.ShowDialog(CurrentUser) = Windows.Forms.DialogResult.OK Then
+                ClearLabels()
+                ProductionOrder = Nothing
+                Consignment = Nothing
+                SalesOrder = Selection.SalesOrder
+                TraceOnceLoaded = True
+                frmTraceability_Load(sender, e)
+            End If
+        Catch ex As Exception
+            MessageBox.Show(ex.Message, "Traceabiliy.frmTraceability.cmdSalesOrder_Click", MessageBoxButtons.OK, MessageBoxIcon.Error)
+            Log.Exception(CurrentUser, ex)
+        End Try
+    End Sub
+
+    ''' <summary>
+    ''' Prints the traced pallet's traceability report (to the printer when Auto Print is ticked,
+    ''' else as a PDF file the user names), then offers the accompanying reports.
+    ''' </summary>
+    Private Sub cmdPrint_Click(sender As Object, e As EventArgs)
+        Try
+            Me.Cursor = Cursors.WaitCursor
+            If Pallet Is Nothing Then
+                MessageBox.Show(My.Resources.Strings.InvalidNumber_Body, My.Resources.Strings.InvalidNumber_Caption, MessageBoxButtons.OK, MessageBoxIcon.Warning)
+                Exit Sub
+            End If
+
+            Dim Report As CrystalDecisions.CrystalReports.Engine.ReportDocument = TraceabilityReports.TraceabilityReport(Pallet)
+            If Report IsNot Nothing AndAlso
+               TraceabilityReports.Output(Report, chkAutoPrint.Checked, String.Format("Traceability Report - Pallet {0}", Pallet.Number)) Then
+                Dim Options As New frmTraceability_Report_Options()
+                Options.ShowDialog(Me, CurrentUser, Pallet, chkAutoPrint.Checked)
+            End If
+
+        Catch ex As CrystalDecisions.CrystalReports.Engine.DataSourceException
+            MessageBox.Show(String.Format("{0}{1}({2})", ex.Message, vbCrLf, "Traceabiliy.frmTraceability.cmdPrint_Click"))
+            Log.Exception(CurrentUser, ex)
+        Catch ex As Exception
+            MessageBox.Show(ex.Message, "Traceabiliy.frmTraceability.cmdPrint_Click", MessageBoxButtons.OK, MessageBoxIcon.Error)
+            Log.Exception(CurrentUser, ex)
+        Finally
+            Me.Cursor = Cursors.Default
+        End Try
+    End Sub
+
+    ''' <summary>
+    ''' Shows the pallets of an order, consignment or despatch in the panel on the left; a double
+    ''' click on one traces it (dgvProductionOrder_CellDoubleClick reads its Number).
+    ''' </summary>
+    Private Sub ShowOrderPallets(Title As String, Number As Integer, DetailHeader As String, Detail As String, Pallets As DataTable)
+        grpProductionOrder.Text = Title
+        lblProdOrderNo.Text = Number.ToString
+        lblProductionProductHeader.Text = DetailHeader
+        lblProdOrderProduct.Text = Detail
+        dgvProductionOrder.DataSource = New DataView(Pallets)
+        AddFormatColumns(dgvProductionOrder)
+        pnlProductionOrder.Visible = True
+    End Sub
+
+    ''' <summary>
+    ''' The pallets received on the lines of the consignment in Consignment, shown in the panel.
+    ''' </summary>
+    Private Sub LoadConsignmentPallets()
+        Dim Pallets As New DataTable("tblPallets")
+        For Each Line As DataRow In Consignment_Detail.List(Consignment.ID).Rows
+            Pallets.Merge(DalviTra.Pallet.List(ConsignmentLine:=CType(Line("ID"), Guid), ShowAllStatuses:=True))
+        Next
+        ShowOrderPallets("Consignment", Consignment.ConsNo, "Supplier", New Supplier(Consignment.Supplier).Name, Pallets)
+    End Sub
+
+    ''' <summary>
+    ''' The pallets loaded on the lines of a despatch, their number in the column "Number" that
+    ''' dgvProductionOrder_CellDoubleClick reads.
+    ''' </summary>
+    Private Function DespatchPallets(Despatched As Despatch) As DataTable
+        Dim Pallets As New DataTable("tblPallets")
+        If Despatched.ID <> Guid.Empty Then
+            For Each Line As DataRow In Despatch_Detail.List(Despatched.ID).Rows
+                Pallets.Merge(Despatch_Pallet.List(CType(Line("ID"), Guid)))
+            Next
+        End If
+        If Pallets.Columns.Contains("Pallet Number") Then Pallets.Columns("Pallet Number").ColumnName = "Number"
+        Return Pallets
+    End Function
 
 #End Region
 

@@ -41,4 +41,36 @@ Partial Public Class frmTraceability_Footer_Details
         ' Disposing on close means each instance can be shown only once.
         MyBase.Dispose()
     End Sub
+
+    ''' <summary>
+    ''' Saves the footer for its dates, which must run forwards and must not overlap another
+    ''' footer's, and answers OK.
+    ''' </summary>
+    Private Sub cmdSave_Click(sender As Object, e As EventArgs)
+        Try
+            If dtpDateTo.Value.Date < dtpDateFrom.Value.Date Then
+                MessageBox.Show(My.Resources.Strings.ToDate_Before_FromDate_Body, My.Resources.Strings.ToDate_Before_FromDate_Caption, MessageBoxButtons.OK, MessageBoxIcon.Warning)
+                Exit Sub
+            End If
+
+            For Each Existing As DataRow In DalviTra.Traceability_Footer.List(dtpDateFrom.Value.Date, dtpDateTo.Value.Date).Rows
+                If New Guid(Existing("ID").ToString) <> Traceability_Footer.ID Then
+                    MessageBox.Show(My.Resources.Strings.Existing_Date_Range_Body, My.Resources.Strings.Existing_Date_Range_Caption, MessageBoxButtons.OK, MessageBoxIcon.Warning)
+                    Exit Sub
+                End If
+            Next
+
+            Traceability_Footer.Footer_Text = txtFooter.Text
+            Traceability_Footer.DateFrom = dtpDateFrom.Value.Date
+            Traceability_Footer.DateTo = dtpDateTo.Value.Date
+            Traceability_Footer.LastModifiedBy = User.ID
+            Traceability_Footer.Save()
+
+            DialogResult = DialogResult.OK
+
+        Catch ex As Exception
+            Call MessageBox.Show(ex.Message, "Traceability.frmTraceability_Footer_Details.cmdSave_Click", MessageBoxButtons.OK, MessageBoxIcon.Error)
+            Call Log.Exception(User, ex)
+        End Try
+    End Sub
 End Class

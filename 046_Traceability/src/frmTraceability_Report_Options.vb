@@ -82,7 +82,7 @@ Public Class frmTraceability_Report_Options
                 'Pallet is the child of another load. Need to find origional.
                 _OrigionlParentPallet = FindOrigionalParentPallet(Pallet)
             End If
-            Dim _SourcePallets As DataTable = DalviTra.Production_Raw_Material_Allocation.List(Guid.Empty, _OrigionlParentPallet, _OrigionlParentPallet, Guid.Empty, Guid.Empty)
+            Dim _SourcePallets As DataTable = DalviTra.Production_Raw_Material_Allocation.List(Guid.Empty, Guid.Empty, _OrigionlParentPallet, Guid.Empty, Guid.Empty)
             If Not _SourcePallets Is Nothing AndAlso _SourcePallets.Rows.Count > 0 Then
                 chkSourcePalletTraceabilityReports.Enabled = True
                 chkSourcePalletTraceabilityReports.Text &= String.Format(" ({0})", _SourcePallets.Rows.Count)
@@ -165,6 +165,101 @@ Public Class frmTraceability_Report_Options
             End If
         Catch ex As Exception
             Throw
+        End Try
+    End Sub
+
+    ''' <summary>
+    ''' Prints each ticked set of accompanying reports (to the printer when the traceability report
+    ''' went there, else each as a PDF file the user names): the pallet's QA checks, its shelf life
+    ''' check, the audit of each packaging batch used on it, the traceability report of each source
+    ''' pallet, its positive release and the receipt of each source consignment.
+    ''' </summary>
+    Private Sub cmdPrint_Click(sender As Object, e As EventArgs)
+        Try
+            Cursor = Cursors.WaitCursor
+            Dim Saved As Integer = 0
+            Dim Report As CrystalDecisions.CrystalReports.Engine.ReportDocument
+
+            If chkQAReports.Checked AndAlso dtQAReports IsNot Nothing Then
+                For Each Check As DataRow In dtQAReports.Rows
+                    Report = LoadReport("QA_Product_Checks_2016.rpt")
+                    If Report Is Nothing Then Exit Sub
+                    Report.SetParameterValue("@CheckNumber", Check("Number"))
+                    Report.SetParameterValue("@EncryptionKey", Encryption.Key_Users)
+                    Settings_Reports.AddToReport(Report, "ALL", "Company Logo", "strLogo")
+                    If Output(Report, PrintToPrinter, String.Format("QA Check {0}", Check("Number"))) Then Saved += 1
+                Next
+            End If
+
+            If chkSelfLife.Checked AndAlso ShelfLife IsNot Nothing Then
+                Report = LoadReport("Shelf_Life.rpt")
+                If Report Is Nothing Then Exit Sub
+                Report.SetParameterValue("@CheckNumber", ShelfLife.Number)
+                Settings_Reports.AddToReport(Report, "ALL", "Company Logo", "strLogo")
+                Settings_Reports.AddToReport(Report, "ALL", "Footer Information", "FooterInformation")
+                If Output(Report, PrintToPrinter, String.Format("Shelf Life Report - {0}", ShelfLife.Number)) Then Saved += 1
+            End If
+
+            If chkPackagingReport.Checked AndAlso dtPackagingBatches IsNot Nothing Then
+                For Each Batch As DataRow In dtPackagingBatches.Rows
+                    Report = LoadReport("Packaging_Stock_Audit.rpt")
+                    If Report Is Nothing Then Exit Sub
+                    Report.SetParameterValue("@EncryptionKey", Encryption.Key_Users)
+                    Report.SetParameterValue("@DateFrom", CDate(Batch("Created")).Date)
+                    Report.SetParameterValue("@DateTo", Today.AddDays(1).AddSeconds(-1))
+                    Report.SetParameterValue("@ProductID", DBNull.Value)
+                    Report.SetParameterValue("strProductName", Batch("Product").ToString)
+                    Report.SetParameterValue("strBatchNumber", Batch("Number").ToString)
+                    Report.SetParameterValue("@BatchID", Batch("ID"))
+                    Settings_Reports.AddToReport(Report, "ALL", "Footer Information", "FooterInformation")
+                    Settings_Reports.AddToReport(Report, "ALL", "Company Logo", "imgLogo")
+                    If Output(Report, PrintToPrinter, String.Format("Packaging Batch {0}", Batch("Number"))) Then Saved += 1
+                Next
+            End If
+
+            If chkSourcePalletTraceabilityReports.Checked AndAlso dtSourcePallets IsNot Nothing Then
+                For Each Source As DataRow In dtSourcePallets.Rows
+                    Dim SourcePallet As New DalviTra.Pallet(New Guid(Source("RAW Pallet ID").ToString))
+                    Report = TraceabilityReport(SourcePallet)
+                    If Report Is Nothing Then Exit Sub
+                    If Output(Report, PrintToPrinter, String.Format("Traceability Report - Pallet {0}", SourcePallet.Number)) Then Saved += 1
+                Next
+            End If
+
+            If chkPositiveRelease.Checked AndAlso PositiveRelease IsNot Nothing Then
+                Report = LoadReport("QA_Positive_Release.rpt")
+                If Report Is Nothing Then Exit Sub
+                Report.SetParameterValue("@PositiveReleaseNumber", PositiveRelease.Number)
+                Settings_Reports.AddToReport(Report, "ALL", "Company Logo", "strLogo")
+                Settings_Reports.AddToReport(Report, "ALL", "Footer Information", "FooterInformation")
+                If Output(Report, PrintToPrinter, String.Format("Positive Release {0}", PositiveRelease.Number)) Then Saved += 1
+            End If
+
+            If chkConsignmentReceipt.Checked AndAlso lstConsignments IsNot Nothing Then
+                For Each Received As Consignment In lstConsignments
+                    Report = LoadReport("Consignment_Receipt.rpt")
+                    If Report Is Nothing Then Exit Sub
+                    Report.SetParameterValue("@ConsignmentNumber", Received.ConsNo)
+                    Settings_Reports.AddToReport(Report, "ALL", "Company Logo", "strLogo")
+                    Settings_Reports.AddToReport(Report, "ALL", "Footer Information", "FooterInformation")
+                    If Output(Report, PrintToPrinter, String.Format("Consignment Receipt {0}", Received.ConsNo)) Then Saved += 1
+                Next
+            End If
+
+            If Not PrintToPrinter AndAlso Saved > 0 Then
+                MessageBox.Show(My.Resources.Strings.Exported, My.Resources.Strings.Export_Complete, MessageBoxButtons.OK, MessageBoxIcon.Information)
+            End If
+            DialogResult = DialogResult.OK
+
+        Catch ex As CrystalDecisions.CrystalReports.Engine.DataSourceException
+            MessageBox.Show(String.Format("{0}{1}({2})", ex.Message, Environment.NewLine, "frmTraceability_Report_Options.cmdPrint_Click"))
+            DalviTra.Log.Exception(CurrentUser, ex)
+        Catch ex As Exception
+            MessageBox.Show(String.Format("{0}{1}({2})", ex.Message, Environment.NewLine, "frmTraceability_Report_Options.cmdPrint_Click"),
+                            My.Resources.Strings.Export_Failed_Caption, MessageBoxButtons.OK, MessageBoxIcon.Error)
+            DalviTra.Log.Exception(CurrentUser, ex)
+        Finally
+            Cursor = Cursors.Default
         End Try
     End Sub
 End Class

@@ -168,7 +168,7 @@ Public Class frmPackaging_Products
             Dim Product As New DalviTra.Product_Packaging
 
             If frmPackaging_Products_Details.ShowDialog(CurrentUser, Product) = System.Windows.Forms.DialogResult.OK Then
-                Call LoadData(True)
+                Call LoadData(chkActive.Checked)
             End If
 
         Catch ex As Exception
@@ -191,7 +191,7 @@ Public Class frmPackaging_Products
                 End If
 
                 If frmPackaging_Products_Details.ShowDialog(CurrentUser, Product) = System.Windows.Forms.DialogResult.OK Then
-                    Call LoadData(True)
+                    Call LoadData(chkActive.Checked)
                 End If
             End If
 
@@ -218,7 +218,7 @@ Public Class frmPackaging_Products
                     Me.Cursor = Cursors.WaitCursor
                     Dim Product As New DalviTra.Product_Packaging(ProductID)
                     Product.Delete()
-                    Call LoadData(True)
+                    Call LoadData(chkActive.Checked)
                     MessageBox.Show("Product as been deleted", "Deleted", MessageBoxButtons.OK, MessageBoxIcon.Information)
                 End If
             End If

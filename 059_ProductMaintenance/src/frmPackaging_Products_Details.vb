@@ -296,7 +296,7 @@ Public Class frmPackaging_Products_Details
                     lblLabelType.Visible = False
                     ' A non-label group resets the hidden label type to the "None" row, so the
                     ' product saves Guid.Empty as its type.
-                    cboLabelType.SelectedValue = Guid.Empty.ToString
+                    cboLabelType.SelectedValue = Guid.Empty
                 End If
 
                 ' Unit of Measure

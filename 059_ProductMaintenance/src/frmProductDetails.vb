@@ -220,7 +220,7 @@ Public Class frmProductDetails
                 Me.chkQARaw.Checked = True
 
                 'If there is a pre selected product group then default to that.
-                cboGroup.SelectedValue = DefaultProductGroup.ToString
+                cboGroup.SelectedValue = DefaultProductGroup
 
             Else
                 Product = New DalviTra.Product(ProductID)
@@ -688,8 +688,8 @@ Public Class frmProductDetails
 #Region "QA Button Click"
     Private Sub cmdQAAttributes_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdQAAttributes.Click
         Try
-            If Not Licensed_Modules.QA Then
-                MessageBox.Show(Licensed_Modules.Missing_Licensed_Message, "Licence Invalid", MessageBoxButtons.OK, MessageBoxIcon.Error)
+            If Not PritaRia.Licensed_Modules.QA Then
+                MessageBox.Show(PritaRia.Licensed_Modules.Missing_Licensed_Message, "Licence Invalid", MessageBoxButtons.OK, MessageBoxIcon.Error)
                 Exit Sub
             End If
             'product attribute maintenanance

@@ -15,8 +15,8 @@ Public Class frmProducts
     ''' This is Shared, so the last user passed to any instance stays set for every later instance.
     ''' It is also the user the error log receives.
     ''' </summary>
-    Public Shared Property CurrentUser() As User
-    Protected Property PalletType() As PalletType
+    Public Shared Property CurrentUser() As DalviTra.User
+    Protected Property PalletType() As DalviTra.PalletType
     Protected booIsFormLOaded As Boolean = False
     Dim dvProducts As New DataView()
 #End Region
@@ -25,13 +25,13 @@ Public Class frmProducts
 
 
     Public Overloads Function ShowDialog(
-                         ByVal User As User) As DialogResult
+                         ByVal User As DalviTra.User) As DialogResult
         CurrentUser = User
         Return MyBase.ShowDialog()
     End Function
 
     Public Overloads Sub Show(
-                         ByVal User As User)
+                         ByVal User As DalviTra.User)
 
         CurrentUser = User
         MyBase.Show()
@@ -60,7 +60,7 @@ Public Class frmProducts
             Me.Cursor = Cursors.WaitCursor
 
             If Debugger.IsAttached() = True And (CurrentUser Is Nothing) Then
-                CurrentUser = New User(User.UserIDFromUsername("Admin.Strator"))
+                CurrentUser = New DalviTra.User(DalviTra.User.UserIDFromUsername("Admin.Strator"))
             ElseIf CurrentUser Is Nothing Then
                 MessageBox.Show(DalviTra.Template.TemplateValue("Application_Invalid_StartUp"), "Invalid start up", MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
                 Me.Close()
@@ -71,7 +71,7 @@ Public Class frmProducts
 
             ' Setting DataSource raises SelectedIndexChanged before ValueMember is set. At that
             ' point SelectedValue is not an ID string, so the TryParse guard skips the load.
-            cboProductGroup.DataSource = Product_Group.ProductGroups(True, Nothing, Nothing, True)
+            cboProductGroup.DataSource = DalviTra.Product_Group.ProductGroups(True, Nothing, Nothing, True)
             cboProductGroup.DisplayMember = "Name"
             cboProductGroup.ValueMember = "ID"
 
@@ -139,7 +139,7 @@ Public Class frmProducts
             ' only runs once rows are bound.
             If Me.booIsFormLOaded AndAlso dgProducts.Rows.Count > 0 Then
 
-                dgProducts.Columns("Default Trays Per pallet").HeaderCell.Style.Alignment = DataGridViewContentAlignment.MiddleRight
+                dgProducts.Columns("Default Trays Per Pallet").HeaderCell.Style.Alignment = DataGridViewContentAlignment.MiddleRight
                 dgProducts.Columns("Default Trays Per Pallet").DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleRight
 
                 dgProducts.Columns("Spacer").AutoSizeMode = DataGridViewAutoSizeColumnMode.Fill
@@ -170,7 +170,7 @@ Public Class frmProducts
 
                 ' The columns are hidden rather than removed, so the lookups by name above still
                 ' find them.
-                If Licensed_Modules.QA = False Then
+                If PritaRia.Licensed_Modules.QA = False Then
                     dgProducts.Columns("QA Re-Test Days").Visible = False
                     dgProducts.Columns("Old Stock Days").Visible = False
                 End If
@@ -277,7 +277,7 @@ Public Class frmProducts
                 Dim dv As DataView = DirectCast(dgProducts.DataSource, DataView)
                 ' The filter applies to the view bound to the grid and lasts until the next
                 ' LoadData.
-                dv.RowFilter = WELTERA_Functions.Search(dv, txtSearch.Text)
+                dv.RowFilter = DalviTra.WELTERA_Functions.Search(dv, txtSearch.Text)
             End If
             txtSearch.Focus()
 

@@ -7,18 +7,18 @@ Imports PritaRia
 Imports DalviTra.Enumerations
 
 Public Class frmProducts_EDI
-    Protected CurrentUser As User
+    Protected CurrentUser As DalviTra.User
     Protected dvProducts As New DataView
 
     ''' <summary>
     ''' The user must be set before the base call, because Load reads CurrentUser.
     ''' </summary>
-    Public Shadows Function ShowDialog(User As User) As DialogResult
+    Public Shadows Function ShowDialog(User As DalviTra.User) As DialogResult
         CurrentUser = User
         Return MyBase.ShowDialog()
     End Function
 
-    Public Shadows Sub Show(User As User)
+    Public Shadows Sub Show(User As DalviTra.User)
         CurrentUser = User
         MyBase.Show()
     End Sub
@@ -35,19 +35,19 @@ Public Class frmProducts_EDI
             ' When a debugger is attached and no user was passed in, it falls back to the user
             ' found by this username instead of refusing to start.
             If Debugger.IsAttached And CurrentUser Is Nothing Then
-                CurrentUser = New User(User.UserIDFromUsername("Admin.Strator"))
+                CurrentUser = New DalviTra.User(DalviTra.User.UserIDFromUsername("Admin.Strator"))
             ElseIf CurrentUser Is Nothing Then
-                MessageBox.Show(Template.TemplateValue("Application_Invalid_StartUp"), "Invalid start up", MessageBoxButtons.OK, MessageBoxIcon.Warning)
+                MessageBox.Show(DalviTra.Template.TemplateValue("Application_Invalid_StartUp"), "Invalid start up", MessageBoxButtons.OK, MessageBoxIcon.Warning)
                 Me.Close()
             ElseIf Not (CurrentUser.IsInRole("Admin") Or CurrentUser.IsInRole("Stock")) Then
-                MessageBox.Show(Template.TemplateValue("Application_Access_Denied"), "Access Denied", MessageBoxButtons.OK, MessageBoxIcon.Warning)
+                MessageBox.Show(DalviTra.Template.TemplateValue("Application_Access_Denied"), "Access Denied", MessageBoxButtons.OK, MessageBoxIcon.Warning)
                 Me.Close()
             End If
 
             ' The license check runs after the user checks, and Exit Sub keeps the grid from
             ' loading once the form is closing.
-            If Not Licensed_Modules.EDI Then
-                MessageBox.Show(Licensed_Modules.Not_Licensed_Module_Message, "License", MessageBoxButtons.OK, MessageBoxIcon.Information)
+            If Not PritaRia.Licensed_Modules.EDI Then
+                MessageBox.Show(PritaRia.Licensed_Modules.Not_Licensed_Module_Message, "License", MessageBoxButtons.OK, MessageBoxIcon.Information)
                 Close()
                 Exit Sub
             End If
@@ -86,7 +86,7 @@ Public Class frmProducts_EDI
 
     Protected Sub LoadData(ByVal Enabled As Boolean)
         Try
-            dvProducts = New DataView(Product_EDI.List(Enabled))
+            dvProducts = New DataView(DalviTra.Product_EDI.List(Enabled))
 
             'adds spacer column to fill freespace
             dvProducts.Table.Columns.Add("Spacer")
@@ -153,7 +153,7 @@ Public Class frmProducts_EDI
                 If Guid.TryParse(Row.Cells("ID").Value.ToString, Product_ID) Then
                     ' Button2 makes "No" the default answer.
                     If MessageBox.Show(My.Resources.Strings.DeleteConfirm, My.Resources.Strings.DeleteConfirm_Title, MessageBoxButtons.YesNo, MessageBoxIcon.Question, MessageBoxDefaultButton.Button2) = DialogResult.Yes Then
-                        Dim Product As New Product_EDI(Product_ID)
+                        Dim Product As New DalviTra.Product_EDI(Product_ID)
                         Product.Delete(CurrentUser)
 
                         'reload grid
@@ -183,7 +183,7 @@ Public Class frmProducts_EDI
             If Row IsNot Nothing Then
                 Dim Product_ID As Guid
                 If Guid.TryParse(Row.Cells("ID").Value.ToString, Product_ID) Then
-                    Dim EDI_Product As New Product_EDI(Product_ID)
+                    Dim EDI_Product As New DalviTra.Product_EDI(Product_ID)
                     Dim frmDetail As New frmProducts_EDI_Detail
 
                     If frmDetail.ShowDialog(CurrentUser, EDI_Product) = DialogResult.OK Then LoadData(chkActive.Checked)
@@ -193,6 +193,26 @@ Public Class frmProducts_EDI
         Catch ex As Exception
             MessageBox.Show(ex.Message, "Product_Maintenance.frmProducts_EDI.cmdEdit_Click", MessageBoxButtons.OK, MessageBoxIcon.Error)
             Log.Exception(CurrentUser, ex)
+        End Try
+    End Sub
+
+    Private Sub cmdSearch_Click(sender As Object, e As EventArgs) Handles cmdSearch.Click
+        Try
+            Me.Cursor = Cursors.WaitCursor
+
+            ' Filters the view bound to the grid until the next LoadData.
+            If dgProducts.DataSource IsNot Nothing Then
+                Dim dv As DataView = DirectCast(dgProducts.DataSource, DataView)
+                dv.RowFilter = DalviTra.WELTERA_Functions.Search(dv, txtSearch.Text)
+            End If
+
+            txtSearch.Focus()
+
+        Catch ex As Exception
+            MessageBox.Show(ex.Message, "Product_Maintenance.frmProducts_EDI.cmdSearch_Click", MessageBoxButtons.OK, MessageBoxIcon.Error)
+            Log.Exception(CurrentUser, ex)
+        Finally
+            Me.Cursor = Cursors.Arrow
         End Try
     End Sub
 

@@ -1,8 +1,8 @@
 Public Class frmQA_Attributes
 
-    Private _CurrentUser As DalviTra.User
+    Private Shared _CurrentUser As DalviTra.User
     Private _Product As DalviTra.Product
-    Property CurrentUser As DalviTra.User
+    Shared Property CurrentUser As DalviTra.User
         Get
             Return _CurrentUser
         End Get

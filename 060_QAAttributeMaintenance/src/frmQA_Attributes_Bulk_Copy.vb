@@ -7,7 +7,7 @@ Public Class frmQA_Attributes_Bulk_Copy
 
     Public Shadows Function ShowDialog(ByVal User As User, ByVal Product_ As Product) As DialogResult
 
-        frmQA_Attributes.CurrentUser = User
+        CurrentUser = User
         Me.Product = Product_
         Return MyBase.ShowDialog()
 
@@ -15,7 +15,7 @@ Public Class frmQA_Attributes_Bulk_Copy
 
     Public Overloads Sub Show(ByVal User As User, ByVal Product_ As Product)
 
-        frmQA_Attributes.CurrentUser = User
+        CurrentUser = User
         Me.Product = Product_
         MyBase.Show()
 
@@ -64,8 +64,8 @@ Public Class frmQA_Attributes_Bulk_Copy
                 ' scratch each time. The Spacer column is added to the bound table so the grid
                 ' gains a column that can fill the remaining width.
                 dvAttributes = New DataView(QA_Product_Attribute.List(True, Me.Product.ID, optFin.Checked))
-                dgAttributes.DataSource = dvAttributes
                 dvAttributes.Table.Columns.Add("Spacer")
+                dgAttributes.DataSource = dvAttributes
                 LoadProducts()
                 ' Formatting runs after both grids are bound, because it needs the Spacer and Copy
                 ' columns on each.

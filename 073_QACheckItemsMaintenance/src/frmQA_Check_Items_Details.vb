@@ -166,9 +166,9 @@ Public Class frmQA_Check_Items_Details
 
     Protected Sub LoadData()
         Try
-            ' blShowInactive is False, so disabled details are not listed.
-            Me.dvDetailItems = New DataView(QA_Check_Item_Detail.List(blShowInactive:=False,
-                                                                      QACheckItem:=QA_Check_Item.ID))
+            ' Enabled is True, so disabled details are not listed.
+            Me.dvDetailItems = New DataView(QA_Check_Item_Detail.List(Enabled:=True,
+                                                                      HeaderID:=QA_Check_Item.ID))
             dgItem_Details.DataSource = dvDetailItems
         Catch ex As Exception
             MessageBox.Show(ex.Message, "QA_Check_Items_Maintenance.frmQA_Check_Items_Details.LoadData", MessageBoxButtons.OK, MessageBoxIcon.Error)

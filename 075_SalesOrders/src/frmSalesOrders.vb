@@ -25,11 +25,11 @@ Public Class frmSalesOrders
         End Set
     End Property
 
-    Protected Sales_Order As Sales_Order
-    Protected Sales_Order_Detail As Sales_Order_Detail
-    Protected Customer As Customer
-    Protected Depot As Customer_Depot
-    Protected CustomerProduct As Customer_Product
+    Protected Sales_Order As DalviTra.Sales_Order
+    Protected Sales_Order_Detail As DalviTra.Sales_Order_Detail
+    Protected Customer As DalviTra.Customer
+    Protected Depot As DalviTra.Customer_Depot
+    Protected CustomerProduct As DalviTra.Customer_Product
     Protected Settings As DalviTra.Settings
     ''' <summary>
     ''' Stays False while Load fills the filter controls. Binding, selecting and checking them
@@ -75,19 +75,19 @@ Public Class frmSalesOrders
             ' Without a user, or with a user in neither the Admin nor the Sales role, a warning is
             ' shown and Close is requested.
             If Debugger.IsAttached And CurrentUser Is Nothing Then
-                CurrentUser = New User(User.UserIDFromUsername("Admin.Strator"))
+                CurrentUser = New DalviTra.User(DalviTra.User.UserIDFromUsername("Admin.Strator"))
             ElseIf CurrentUser Is Nothing Then
                 ' Detect improper run of app
-                MessageBox.Show(Template.TemplateValue("Application_Invalid_StartUp"), "Invalid start up", MessageBoxButtons.OK, MessageBoxIcon.Warning)
+                MessageBox.Show(DalviTra.Template.TemplateValue("Application_Invalid_StartUp"), "Invalid start up", MessageBoxButtons.OK, MessageBoxIcon.Warning)
                 Me.Close()
             ElseIf Not CurrentUser.IsInRole("Admin") And Not CurrentUser.IsInRole("Sales") Then
-                MessageBox.Show(Template.TemplateValue("Application_Access_Denied"), "Access Denied", MessageBoxButtons.OK, MessageBoxIcon.Warning)
+                MessageBox.Show(DalviTra.Template.TemplateValue("Application_Access_Denied"), "Access Denied", MessageBoxButtons.OK, MessageBoxIcon.Warning)
                 Me.Close()
             End If
 
             ' The screen also requires the Core licensed module.
-            If Not Licensed_Modules.Core Then
-                MessageBox.Show(Licensed_Modules.Missing_Licensed_Message, "Licence Invalid", MessageBoxButtons.OK, MessageBoxIcon.Error)
+            If Not PritaRia.Licensed_Modules.Core Then
+                MessageBox.Show(PritaRia.Licensed_Modules.Missing_Licensed_Message, "Licence Invalid", MessageBoxButtons.OK, MessageBoxIcon.Error)
                 Me.Close()
             End If
 
@@ -168,7 +168,7 @@ Public Class frmSalesOrders
                     ' The filter applies only to the DataView bound now. LoadData binds a new
                     ' DataView, so after any filter change or reload the search text has to be
                     ' applied again.
-                    .RowFilter = WELTERA_Functions.Search(CType(dgSalesOrders.DataSource, DataView), txtSearch.Text)
+                    .RowFilter = DalviTra.WELTERA_Functions.Search(CType(dgSalesOrders.DataSource, DataView), txtSearch.Text)
                 End With
             End If
 
@@ -385,7 +385,7 @@ Public Class frmSalesOrders
 
     Private Sub cmdBulkEntry_Click(sender As Object, e As EventArgs) Handles btnBulkNew.Click
 
-        Dim objSalesOrder As New Sales_Order
+        Dim objSalesOrder As New DalviTra.Sales_Order
         Try
             Cursor = Cursors.WaitCursor
 
@@ -464,7 +464,7 @@ Public Class frmSalesOrders
 
     Private Sub cmdTrace_Click(sender As Object, e As EventArgs) Handles cmdTrace.Click
 
-        Dim soCurrentSalesOrder As Sales_Order = Nothing
+        Dim soCurrentSalesOrder As DalviTra.Sales_Order = Nothing
         Dim objFormTrace As Traceability.frmTraceability
 
         Try
@@ -478,11 +478,11 @@ Public Class frmSalesOrders
                     If Not dgSalesOrders.CurrentRow Is Nothing Then
 
                         ' Use Currentrow
-                        soCurrentSalesOrder = New Sales_Order(New Guid(dgSalesOrders.CurrentRow.Cells("ID").Value.ToString), False)
+                        soCurrentSalesOrder = New DalviTra.Sales_Order(New Guid(dgSalesOrders.CurrentRow.Cells("ID").Value.ToString), False)
 
                     Else
                         ' Use firstrow
-                        soCurrentSalesOrder = New Sales_Order(New Guid(dgSalesOrders.Rows(0).Cells("ID").Value.ToString), False)
+                        soCurrentSalesOrder = New DalviTra.Sales_Order(New Guid(dgSalesOrders.Rows(0).Cells("ID").Value.ToString), False)
                     End If
 
                     objFormTrace = New Traceability.frmTraceability
@@ -504,7 +504,7 @@ Public Class frmSalesOrders
 
     Private Sub btnBulkEdit_Click(sender As Object, e As EventArgs) Handles btnBulkEdit.Click
 
-        Dim soCurrentSalesOrder As Sales_Order
+        Dim soCurrentSalesOrder As DalviTra.Sales_Order
         Dim objFormBulkEntry As frmSalesOrders_BulkEntry
 
         Try
@@ -516,10 +516,10 @@ Public Class frmSalesOrders
                 ' Set current sales order
                 If Not IsNothing(dgSalesOrders.CurrentRow) Then
                     ' Use Currentrow
-                    soCurrentSalesOrder = New Sales_Order(New Guid(dgSalesOrders.CurrentRow.Cells("ID").Value.ToString), False)
+                    soCurrentSalesOrder = New DalviTra.Sales_Order(New Guid(dgSalesOrders.CurrentRow.Cells("ID").Value.ToString), False)
                 Else
                     ' Use firstrow
-                    soCurrentSalesOrder = New Sales_Order(New Guid(dgSalesOrders.Rows.Item(0).Cells("ID").Value.ToString), False)
+                    soCurrentSalesOrder = New DalviTra.Sales_Order(New Guid(dgSalesOrders.Rows.Item(0).Cells("ID").Value.ToString), False)
                 End If
 
                 objFormBulkEntry = New frmSalesOrders_BulkEntry

@@ -18,7 +18,7 @@ Public Class frmSalesOrders_BulkEntry
             '------------------------------------------------------------
             'Populate the combo box of haulier manifests based on the manifest already set for this Sales Order
             '------------------------------------------------------------
-            Dim HaulierManifests As DataTable = DalviTra.Haulier_Manifest.List(False, Sales_Order.HaulierManifest(), Nothing, Nothing, Nothing, Nothing, Nothing)
+            Dim HaulierManifests As DataTable = DalviTra.Haulier_Manifest.List(False, Sales_Order.HaulierManifest, Nothing, Nothing, Nothing, Nothing, Nothing)
             HaulierManifests.Columns.Add("DespatchDateString", GetType(String))
             For Each HaulierManifest As DataRow In HaulierManifests.Rows
                 ' CDate throws if any manifest has a null Despatch Date, and that aborts the rest
@@ -128,7 +128,7 @@ Public Class frmSalesOrders_BulkEntry
             Me.cboCustomer.SelectedValue = Sales_Order.Customer()
             Me.cboDepot.SelectedValue = Sales_Order.Depot()
             Me.cboMarketingOrganisation.SelectedValue = Sales_Order.MarketingOrg()
-            Me.cboHaulierManifest.SelectedValue = Sales_Order.HaulierManifest()
+            Me.cboHaulierManifest.SelectedValue = Sales_Order.HaulierManifest
             'We don't want to be changing Customers at this point, so disable the controls
             Me.cboCustomer.Enabled = False
             Me.cboDepot.Enabled = False
@@ -507,6 +507,77 @@ Public Class frmSalesOrders_BulkEntry
 
 #Region "Save Methods"
 
+    ''' <summary>
+    ''' Saves the header, then one line for each product with a quantity (an existing line is
+    ''' updated, one brought down to 0 is deleted), and closes with OK. The order needs a depot and a
+    ''' quantity on at least one product.
+    ''' </summary>
+    Private Sub btnSave_Click(sender As Object, e As EventArgs)
+        Try
+            Me.Cursor = Cursors.WaitCursor
+            ' The cell being typed in counts too.
+            Me.dgProducts.EndEdit()
+
+            If dvProducts Is Nothing OrElse dvProducts.Table.Rows.Count = 0 Then
+                MessageBox.Show(My.Resources.Strings.NoSalesLines_BulkOrderEntry, My.Resources.Strings.Not_Saved, MessageBoxButtons.OK, MessageBoxIcon.Error)
+                Exit Sub
+            End If
+
+            If Me.cboDepot.SelectedValue Is Nothing Then
+                MessageBox.Show(My.Resources.Strings.Depot_Missing, My.Resources.Strings.Not_Saved, MessageBoxButtons.OK, MessageBoxIcon.Error)
+                Exit Sub
+            End If
+
+            If Not dvProducts.Table.Rows.Cast(Of DataRow).Any(Function(Row) CDec(Row("Quantity")) > 0) Then
+                MessageBox.Show(My.Resources.Strings.OrderQuantitesAllZero_BulkOrderEntry, My.Resources.Strings.Not_Saved, MessageBoxButtons.OK, MessageBoxIcon.Error)
+                Exit Sub
+            End If
+
+            Sales_Order.Customer = CType(Me.cboCustomer.SelectedValue, Guid)
+            Sales_Order.Depot = CType(Me.cboDepot.SelectedValue, Guid)
+            Sales_Order.OrderDate = Me.dtpOrderDate.Value
+            Sales_Order.RequiredDate = Me.dtpRequiredDate.Value
+            Sales_Order.CustomerRef = Me.txtCustomerRef.Text
+            Sales_Order.Comments = Me.txtComments.Text
+            Sales_Order.MarketingOrg = If(TypeOf Me.cboMarketingOrganisation.SelectedValue Is Guid, CType(Me.cboMarketingOrganisation.SelectedValue, Guid), Guid.Empty)
+            Sales_Order.HaulierManifest = If(TypeOf Me.cboHaulierManifest.SelectedValue Is Guid, CType(Me.cboHaulierManifest.SelectedValue, Guid), Guid.Empty)
+            Sales_Order.ModifiedBy = CurrentUser.ID
+            Sales_Order.Save()
+
+            For Each Row As DataRow In dvProducts.Table.Rows
+                Dim Quantity As Decimal = CDec(Row("Quantity"))
+                Dim LineID As Guid = If(IsDBNull(Row("DetailLineID")), Guid.Empty, CType(Row("DetailLineID"), Guid))
+                If Quantity > 0 Then
+                    Dim Line As DalviTra.Sales_Order_Detail
+                    If LineID = Guid.Empty Then
+                        Line = New DalviTra.Sales_Order_Detail With {.Header = Sales_Order.ID}
+                    Else
+                        Line = New DalviTra.Sales_Order_Detail(LineID)
+                    End If
+                    Line.Product = CType(Row("Product"), Guid)
+                    Line.Qty = Quantity
+                    Line.PriceExVAT = CDec(Row("Unit Price"))
+                    Line.VAT = If(IsDBNull(Row("Vat Rate")), 0D, New DalviTra.Vat(CType(Row("Vat Rate"), Guid)).Rate)
+                    Line.TrayType = If(IsDBNull(Row("Tray Type")), Guid.Empty, CType(Row("Tray Type"), Guid))
+                    Line.PalletType = If(IsDBNull(Row("Pallet Type")), Guid.Empty, CType(Row("Pallet Type"), Guid))
+                    Line.SortOrder = CInt(Row("Sort Order"))
+                    Line.ModifiedBy = CurrentUser.ID
+                    Line.Save()
+                ElseIf LineID <> Guid.Empty Then
+                    Dim Line As New DalviTra.Sales_Order_Detail(LineID)
+                    Line.Delete()
+                End If
+            Next
+
+            Me.DialogResult = DialogResult.OK
+
+        Catch ex As Exception
+            Interfaces.ErrorMessageBox.Show(ex, "Sales_Orders.btnSave_Click", My.Resources.Strings.ErrorTitle)
+            DalviTra.Log.Exception(CurrentUser, ex)
+        Finally
+            Me.Cursor = Cursors.Arrow
+        End Try
+    End Sub
 
 #End Region
 

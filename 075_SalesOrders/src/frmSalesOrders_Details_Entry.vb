@@ -333,7 +333,7 @@ Partial Public Class frmSalesOrders_Details_Entry
                 If Me.cboProduct.SelectedValue IsNot Nothing AndAlso Me.cboProduct.SelectedValue.GetType = GetType(Guid) Then
 
                     ' get and set the default tray type and pallet type from the product record
-                    Dim oProduct As New DalviTra.Product(Me.cboProduct.SelectedValue)
+                    Dim oProduct As New DalviTra.Product(CType(Me.cboProduct.SelectedValue, Guid))
                     Dim oTrayType As New DalviTra.TrayType(oProduct.TrayType)
                     Me.cboTrayType.SelectedValue = oTrayType.ID
                     Dim oPalletType As New DalviTra.PalletType(oProduct.PalletType)

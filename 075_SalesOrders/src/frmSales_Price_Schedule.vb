@@ -124,6 +124,55 @@ Public Class frmSales_Price_Schedule
     Private Sub cmdCancel_Click(sender As Object, e As EventArgs) Handles cmdCancel.Click
         Me.Dispose()
     End Sub
+    ''' <summary>
+    ''' Shows the stored schedule: customer and group first (each reloads the products), then the
+    ''' product, its dates (none for a default price) and unit price.
+    ''' </summary>
+    Private Sub LoadDetails()
+        Me.cboCustomer.SelectedValue = Me.Sales_Price_Schedule.Customer
+        Me.cboProductGroup.SelectedValue = Me.Sales_Price_Schedule.Product_Group
+        Me.cboProductCode.SelectedValue = Me.Sales_Price_Schedule.Product
+        If Me.Sales_Price_Schedule.DateFrom.HasValue Then
+            Me.dtpDateFrom.Value = Me.Sales_Price_Schedule.DateFrom.Value
+            Me.dtpDateTo.Value = Me.Sales_Price_Schedule.DateTo.Value.Date
+        Else
+            Me.chkDefaultPrice.Checked = True
+        End If
+        Me.numUnitPrice.Value = Me.Sales_Price_Schedule.UnitPrice
+    End Sub
+    ''' <summary>
+    ''' Saves the schedule once a product is chosen and its dates neither run backwards nor clash
+    ''' with another schedule of the customer's product; a default price is saved without dates.
+    ''' </summary>
+    Private Sub cmdSave_Click(sender As Object, e As EventArgs) Handles cmdSave.Click
+        Try
+            If Me.cboProductCode.SelectedValue Is Nothing Then
+                Me.cboProductCode.Focus()
+                Exit Sub
+            End If
+            Dim Customer As Guid = CType(Me.cboCustomer.SelectedValue, Guid)
+            Dim Product As Guid = CType(Me.cboProductCode.SelectedValue, Guid)
+            If Me.ValidateDatesDoNotOverlap(Me.dtpDateFrom.Value, Me.dtpDateTo.Value, Customer, Product) Then
+                Me.Sales_Price_Schedule.Customer = Customer
+                Me.Sales_Price_Schedule.Product_Group = CType(Me.cboProductGroup.SelectedValue, Guid)
+                Me.Sales_Price_Schedule.Product = Product
+                If Me.chkDefaultPrice.Checked Then
+                    Me.Sales_Price_Schedule.DateFrom = Nothing
+                    Me.Sales_Price_Schedule.DateTo = Nothing
+                Else
+                    Me.Sales_Price_Schedule.DateFrom = Me.dtpDateFrom.Value
+                    Me.Sales_Price_Schedule.DateTo = Me.dtpDateTo.Value
+                End If
+                Me.Sales_Price_Schedule.UnitPrice = Me.numUnitPrice.Value
+                Me.Sales_Price_Schedule.LastModifiedBy = Me.CurrentUser.ID
+                Me.Sales_Price_Schedule.Save()
+                Me.DialogResult = DialogResult.OK
+            End If
+        Catch ex As Exception
+            Interfaces.ErrorMessageBox.Show(ex, "Sales_Orders.frmSales_Price_Schedule.cmdSave_Click", My.Resources.Strings.ErrorTitle)
+            DalviTra.Log.Exception(CurrentUser, ex)
+        End Try
+    End Sub
 
     Private Sub chkDefaultPrice_CheckedChanged(sender As Object, e As EventArgs) Handles chkDefaultPrice.CheckedChanged
         Try

@@ -230,6 +230,15 @@ Namespace My.Resources
         End Property
         
         '''<summary>
+        '''  Looks up a localized string similar to Sales Orders Error.
+        '''</summary>
+        Friend Shared ReadOnly Property ErrorTitle() As String
+            Get
+                Return ResourceManager.GetString("ErrorTitle", resourceCulture)
+            End Get
+        End Property
+        
+        '''<summary>
         '''  Looks up a localized string similar to Import this Price List.
         '''</summary>
         Friend Shared ReadOnly Property Import_Price_Schedule_Body() As String

@@ -1,0 +1,308 @@
+Imports System.Data.SqlClient
+Imports QA_Attribute_Maintenance
+
+''' <summary>
+''' Jobs of 060_QAAttributeMaintenance, driven through frmQA_Attributes as the product details
+''' screen opens it (Show(User, Product)); NEW, EDIT, copy and bulk copy open their dialogs from there.
+''' </summary>
+Public Class QAAttributeMaintenanceTests
+
+    Public Sub New()
+        TestDatabase.Connect()
+    End Sub
+
+    Private Shared Function Admin() As DalviTra.User
+        Return New DalviTra.User(TestDatabase.AdminUsername)
+    End Function
+
+    Private Shared Function NewCode() As String
+        Return Guid.NewGuid.ToString("N").Substring(0, 8)
+    End Function
+
+    Private Shared Function Query(Sql As String, ParamArray Values As Object()) As DataTable
+        Using Connection As New SqlConnection(DalviTra.Database_Connection.ConnectionString)
+            Dim Command As New SqlCommand(Sql, Connection)
+            For i As Integer = 0 To Values.Length - 1
+                Command.Parameters.AddWithValue("@p" & i, Values(i))
+            Next
+            Dim Result As New DataTable
+            Connection.Open()
+            Using Reader = Command.ExecuteReader()
+                Result.Load(Reader)
+            End Using
+            Return Result
+        End Using
+    End Function
+
+    Private Shared Function AddGroup() As Guid
+        Dim ID As Guid = Guid.NewGuid
+        Dim Code As String = NewCode()
+        Query("INSERT INTO tblPRODUCT_GROUP (ID, GroupCode, Name) VALUES (@p0, @p1, @p2)", ID, Code, "Group " & Code)
+        Return ID
+    End Function
+
+    Private Shared Function AddProduct(Group As Guid) As DalviTra.Product
+        Dim ID As Guid = Guid.NewGuid
+        Dim Code As String = NewCode()
+        Query("INSERT INTO tblPRODUCT (ID, ProductCode, Name, ProductGroup, RawMaterial, Finished, LastModifiedBy) " &
+              "VALUES (@p0, @p1, @p2, @p3, true, true, @p4)", ID, Code, "Product " & Code, Group, Admin().ID)
+        Return New DalviTra.Product(ID)
+    End Function
+
+    ''' <summary>An attribute saved through the data layer.</summary>
+    Private Shared Function SavedAttribute(Product As DalviTra.Product, Name As String, Optional Despatchable As Boolean = False) As DalviTra.QA_Product_Attribute
+        Dim Attribute As New DalviTra.QA_Product_Attribute With {.Product = Product.ID, .Name = Name, .DataType = "Numeric",
+            .LastModifiedBy = Admin().ID, .Enabled = True, .DecimalPlaces = 1, .Status_GreenMinValue = 2, .Status_GreenMaxValue = 4,
+            .Status_AmberMinValue = 1, .Status_AmberMaxValue = 5, .MinNumber = 0, .MaxNumber = 10, .BooleanFailsRAGOn = "",
+            .DespatchableTypeCheck = Despatchable, .SortOrder = 1, .LevelOfCheck = "None"}
+        Attribute.Save()
+        Return Attribute
+    End Function
+
+    Private Shared Function Names(Product As DalviTra.Product) As List(Of String)
+        Return Query("SELECT Name FROM tblQA_ATTRIBUTES WHERE Product = @p0 ORDER BY Name", Product.ID).Rows.Cast(Of DataRow).Select(Function(r) CStr(r(0))).ToList()
+    End Function
+
+    Private Shared Function Grid(Window As Form, Name As String) As DataGridView
+        Return DirectCast(Window.Controls.Find(Name, True).Single(), DataGridView)
+    End Function
+
+    Private Shared Function Shown(Window As Form) As List(Of String)
+        Return Grid(Window, "dgAttributes").Rows.Cast(Of DataGridViewRow).Select(Function(r) CStr(r.Cells("Name").Value)).ToList()
+    End Function
+
+    <Fact>
+    Public Sub ListShowsTheAttributesSearchFiltersAndDeleteRemovesOne()
+        Dim Product As DalviTra.Product = AddProduct(AddGroup())
+        SavedAttribute(Product, "Brix")
+        SavedAttribute(Product, "Firmness")
+        Dim Listed, Found, After As New List(Of String)
+        Dim Driver As New QADialogs()
+        Driver.Answers.Enqueue("Yes")
+        Driver.Run(Admin(), Product, Sub(List)
+                                         Listed.AddRange(Shown(List))
+                                         ModalDialogs.Type(List, "txtSearch", "Brix")
+                                         ModalDialogs.Press(List, "cmdSearch")
+                                         Found.AddRange(Shown(List))
+                                         ModalDialogs.Press(List, "cmdDelete")
+                                         After.AddRange(Shown(List))
+                                         List.Close()
+                                     End Sub)
+
+        Assert.Equal({"Brix", "Firmness"}, Listed)
+        Assert.Equal({"Brix"}, Found)
+        Assert.Single(Driver.Dialogs)
+        Assert.Contains("Delete Attribute", Driver.Dialogs(0))
+        Assert.Equal({"Firmness"}, Names(Product))
+        Assert.Equal({"Firmness"}, After)
+    End Sub
+
+    <Fact>
+    Public Sub NewAttributeIsSavedWithItsLimitsAndEditChangesIt()
+        Dim Product As DalviTra.Product = AddProduct(AddGroup())
+        Dim Listed As New List(Of String)
+        Dim Driver As New QADialogs()
+        Driver.Answer(Sub(Details As Form)
+                                   ModalDialogs.Type(Details, "txtName", "Colour")
+                                   DirectCast(Details.Controls.Find("cboDataType", True).Single(), ComboBox).SelectedItem = "Boolean"
+                                   DirectCast(Details.Controls.Find("cboBooleanFailsOn", True).Single(), ComboBox).SelectedItem = "False"
+                                   DirectCast(Details.Controls.Find("optCheckLevel_Major", True).Single(), RadioButton).Checked = True
+                                   ModalDialogs.Press(Details, "cmdSave")
+                               End Sub)
+        Driver.Answer(Sub(Details As Form)
+                                   ModalDialogs.Type(Details, "txtName", "Colour Check")
+                                   ModalDialogs.Press(Details, "cmdSave")
+                               End Sub)
+        Driver.Run(Admin(), Product, Sub(List)
+                                         ModalDialogs.Press(List, "cmdNew")
+                                         Listed.AddRange(Shown(List))
+                                         ModalDialogs.Press(List, "cmdEdit")
+                                         Listed.AddRange(Shown(List))
+                                         List.Close()
+                                     End Sub)
+
+        Assert.Equal(2, Driver.Dialogs.Count)
+        Assert.Equal({"Colour", "Colour Check"}, Listed)
+        Dim Row As DataRow = Query("SELECT DataType, BooleanFailsOn, LevelOfCheck FROM tblQA_ATTRIBUTES WHERE Product = @p0", Product.ID).Rows.Cast(Of DataRow).Single()
+        Assert.Equal({"Boolean", "False", "Major"}, {Row(0), Row(1), Row(2)})
+    End Sub
+
+    <Fact>
+    Public Sub DuplicateNameIsRefusedAndEmptyNameIsNotSaved()
+        Dim Product As DalviTra.Product = AddProduct(AddGroup())
+        SavedAttribute(Product, "Brix")
+        Dim Driver As New QADialogs()
+        Driver.Answer(Sub(Details As Form)
+                                   ModalDialogs.Press(Details, "cmdSave")
+                                   ModalDialogs.Type(Details, "txtName", "Brix")
+                                   ModalDialogs.Press(Details, "cmdSave")
+                                   Details.Close()
+                               End Sub)
+        Driver.Run(Admin(), Product, Sub(List)
+                                         ModalDialogs.Press(List, "cmdNew")
+                                         List.Close()
+                                     End Sub)
+
+        Assert.Equal(2, Driver.Dialogs.Count)
+        Assert.Contains("already exists", Driver.Dialogs(1))
+        Assert.Equal({"Brix"}, Names(Product))
+    End Sub
+
+    <Fact>
+    Public Sub CopyPutsTheAttributeOnTheTickedProductsOfTheGroup()
+        Dim Group As Guid = AddGroup()
+        Dim Product As DalviTra.Product = AddProduct(Group)
+        Dim Other As DalviTra.Product = AddProduct(Group)
+        Dim Outside As DalviTra.Product = AddProduct(AddGroup())
+        SavedAttribute(Product, "Brix")
+        Dim Driver As New QADialogs()
+        Driver.Answer(Sub(Details As Form)
+                          ModalDialogs.Press(Details, "cmdCopy")
+                          If Not Details.IsDisposed Then Details.Close()
+                      End Sub)
+        Driver.Answer(Sub(Copy As Form) ModalDialogs.Press(Copy, "cmdSave"))
+        Driver.Answers.Enqueue("OK")
+        Driver.Run(Admin(), Product, Sub(List)
+                                         ModalDialogs.Press(List, "cmdEdit")
+                                         List.Close()
+                                     End Sub)
+
+        Assert.Contains(Driver.Dialogs, Function(d) d.Contains("Attribute Copied To Selected Products"))
+        Assert.Equal({"Brix"}, Names(Other))
+        Assert.Empty(Names(Outside))
+        Assert.Equal({"Brix"}, Names(Product))
+    End Sub
+
+    <Fact>
+    Public Sub BulkCopyCopiesEveryAttributeToTheTickedProducts()
+        Query("INSERT INTO tblSETTINGS (Setting, Value) VALUES ('QA_Allow_Bulk_Attribute_Copy', 'False') ON CONFLICT DO NOTHING")
+        Dim Group As Guid = AddGroup()
+        Dim Product As DalviTra.Product = AddProduct(Group)
+        Dim Other As DalviTra.Product = AddProduct(Group)
+        SavedAttribute(Product, "Brix", True)
+        SavedAttribute(Product, "Firmness", True)
+        SavedAttribute(Product, "Raw Only", False)
+        Dim Driver As New QADialogs()
+        Driver.Answer(Sub(Bulk As Form)
+                          ' The form may still be laying out its lists when it first shows.
+                          For Wait As Integer = 1 To 5
+                              Application.DoEvents()
+                              System.Threading.Thread.Sleep(100)
+                          Next
+                          DirectCast(Bulk.Controls.Find("optFin", True).Single(), RadioButton).Checked = True
+                                   For Each Row As DataRowView In DirectCast(Grid(Bulk, "dgProducts").DataSource, DataView)
+                                       If Row("ID").ToString = Other.ID.ToString Then Row("Copy") = True
+                                   Next
+                                   ModalDialogs.Press(Bulk, "cmdSave")
+                                   If Not Bulk.IsDisposed Then Bulk.Close()
+                               End Sub)
+        Driver.Answers.Enqueue("Yes")
+        Driver.Run(Admin(), Product, Sub(List)
+                                         ModalDialogs.Press(List, "cmdQAAttributes_Bulk_Copy")
+                                         List.Close()
+                                     End Sub)
+
+        Assert.Equal({"Brix", "Firmness"}, Names(Other))
+    End Sub
+
+    <Fact>
+    Public Sub UserWithoutQARoleIsRefusedAndNoUserIsAnInvalidStart()
+        Dim Product As DalviTra.Product = AddProduct(AddGroup())
+        Dim ID As Guid = Guid.NewGuid
+        Query("INSERT INTO tblUSERS (ID, Username, Name) VALUES (@p0, @p1, @p1)", ID, "Packer." & NewCode())
+        Dim Refused As New QADialogs()
+        Refused.Run(New DalviTra.User(ID), Product, Sub(List) List.Close())
+        Dim NoUser As New QADialogs()
+        NoUser.Run(Nothing, Product, Sub(List) List.Close())
+
+        Assert.Equal({"Access Denied | " & DalviTra.Template.TemplateValue("Application_Access_Denied")}, Refused.Dialogs)
+        Assert.Equal({"Invalid start up | " & DalviTra.Template.TemplateValue("Application_Invalid_StartUp")}, NoUser.Dialogs)
+    End Sub
+End Class
+
+''' <summary>
+''' Opens frmQA_Attributes with Show(User, Product) on its own UI thread and drives it once shown.
+''' Every other window is recorded; it is answered in turn from Answers: a String presses the
+''' button with that text (a MessageBox), an Action drives a nested dialog; with no answer left it is closed.
+''' </summary>
+Friend Class QADialogs
+    Public ReadOnly Dialogs As New List(Of String)
+    Public ReadOnly Answers As New Queue(Of Object)
+
+    ''' <summary>Queues the driving of the next window opened.</summary>
+    Public Sub Answer(Drive As Action(Of Form))
+        Answers.Enqueue(Drive)
+    End Sub
+
+    Public Sub Run(User As DalviTra.User, Product As DalviTra.Product, Drive As Action(Of Form))
+        Dim Failure As Exception = Nothing
+        Dim UiThread As New System.Threading.Thread(
+            Sub()
+                Try
+                    Dim Target As New frmQA_Attributes()
+                    Dim Seen As New HashSet(Of Form)
+                    Dim Started As DateTime = DateTime.Now
+                    Dim Answerer As New System.Windows.Forms.Timer With {.Interval = 100}
+                    AddHandler Answerer.Tick,
+                        Sub()
+                            For Each OpenForm As Form In Application.OpenForms.Cast(Of Form).ToList()
+                                If OpenForm Is Target Then
+                                    If (DateTime.Now - Started).TotalSeconds > 40 Then
+                                        Dialogs.Add("time limit")
+                                        For Each Other As Form In Application.OpenForms.Cast(Of Form).Reverse().ToList()
+                                            Other.Close()
+                                        Next
+                                    End If
+                                ElseIf OpenForm.Visible AndAlso Seen.Add(OpenForm) Then
+                                    Dialogs.Add(Describe(OpenForm))
+                                    Dim Window As Form = OpenForm
+                                    Dim Answer As Object = If(Answers.Count > 0, Answers.Dequeue(), Nothing)
+                                    If TypeOf Answer Is String Then
+                                        Dim Pressed = AllControls(Window).OfType(Of Button).FirstOrDefault(Function(b) b.Text.Replace("&", "") = CStr(Answer))
+                                        If Pressed IsNot Nothing Then Window.BeginInvoke(Sub() Pressed.PerformClick()) Else Window.Close()
+                                    ElseIf TypeOf Answer Is Action(Of Form) Then
+                                        Window.BeginInvoke(Sub()
+                                                               Try
+                                                                   DirectCast(Answer, Action(Of Form))(Window)
+                                                               Catch ex As Exception
+                                                                   Dialogs.Add("driver: " & ex.Message)
+                                                                   Window.Close()
+                                                               End Try
+                                                           End Sub)
+                                    Else
+                                        Window.Close()
+                                    End If
+                                End If
+                            Next
+                        End Sub
+                    AddHandler Target.Shown, Sub() Drive(Target)
+                    Answerer.Start()
+                    Target.Show(User, Product)
+                    If Not Target.IsDisposed Then Application.Run(New ApplicationContext(Target))
+                    Answerer.Stop()
+                Catch ex As Exception
+                    Failure = ex
+                End Try
+            End Sub)
+        UiThread.SetApartmentState(System.Threading.ApartmentState.STA)
+        UiThread.Start()
+        UiThread.Join()
+        If Failure IsNot Nothing Then Throw New Exception(Failure.Message & " | dialogs: " & String.Join(" ## ", Dialogs), Failure)
+    End Sub
+
+    Private Shared Function Describe(Window As Form) As String
+        Dim Parts As New List(Of String) From {Window.Text}
+        Dim MonoText = Window.GetType.GetField("msgbox_text", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic)
+        If MonoText IsNot Nothing Then Parts.Add(CStr(MonoText.GetValue(Window)))
+        Return String.Join(" | ", Parts)
+    End Function
+
+    Private Shared Iterator Function AllControls(Parent As Control) As IEnumerable(Of Control)
+        For Each Child As Control In Parent.Controls
+            Yield Child
+            For Each Inner In AllControls(Child)
+                Yield Inner
+            Next
+        Next
+    End Function
+End Class

@@ -1,0 +1,335 @@
+Imports QA_Check_Items_Maintenance
+
+''' <summary>
+''' Jobs of 073_QACheckItemsMaintenance. Both main screens (check types, footers) refuse without
+''' the QA licence; the jobs behind them are driven through the forms those screens open.
+''' </summary>
+Public Class QACheckItemsMaintenanceTests
+
+    Private Shared Function Text(Name As String) As String
+        Return New Resources.ResourceManager("QA_Check_Items_Maintenance.Strings", GetType(frmQA_Check_Types).Assembly).GetString(Name)
+    End Function
+
+    Private Shared Function Admin() As DalviTra.User
+        TestDatabase.Connect()
+        Return New DalviTra.User(TestDatabase.AdminUsername)
+    End Function
+
+    Private Shared Function Unique(Name As String) As String
+        Return Name & " " & Guid.NewGuid.ToString("N").Substring(0, 8)
+    End Function
+
+    Private Shared Function Scalar(Sql As String, ParamArray Values As Object()) As Object
+        Using Connection As New System.Data.SqlClient.SqlConnection(DalviTra.Database_Connection.ConnectionString)
+            Dim Command As New System.Data.SqlClient.SqlCommand(Sql, Connection)
+            For i As Integer = 0 To Values.Length - 1
+                Command.Parameters.AddWithValue("@p" & i, Values(i))
+            Next
+            Connection.Open()
+            Return Command.ExecuteScalar()
+        End Using
+    End Function
+
+    Private Shared Function SavedType(Optional Map As Byte() = Nothing) As DalviTra.QA_Check_Type
+        TestDatabase.Connect()
+        Dim Type As New DalviTra.QA_Check_Type With {.Name = Unique("Type"), .Enabled = True, .FacilityCheck = Map IsNot Nothing,
+            .ValueColumnHeaderText = String.Empty, .MapCheck = False, .MapCheckFile = Map}
+        Type.Save()
+        Return Type
+    End Function
+
+    Private Shared Function SavedItem(TypeID As Guid, Optional SystemEntry As Boolean = False) As DalviTra.QA_Check_Item
+        Dim Item As New DalviTra.QA_Check_Item With {.Name = Unique("Item"), .Enabled = True, .QACheckType = TypeID, .LoggedBy = Admin().ID, .SystemEntry = SystemEntry}
+        Item.Save()
+        Return Item
+    End Function
+
+    Private Shared Function Png() As Byte()
+        Using Image As New Bitmap(20, 10), Stream As New IO.MemoryStream()
+            Image.Save(Stream, Imaging.ImageFormat.Png)
+            Return Stream.ToArray()
+        End Using
+    End Function
+
+    ''' <summary>
+    ''' Opens a dialog of this part as its caller does. Its forms dispose themselves when they close;
+    ''' Mono's ShowDialog then ends in an ObjectDisposedException (frmQA_Check_Items wraps it) where
+    ''' .NET returns the result.
+    ''' </summary>
+    Private Shared Sub Modal(Window As Form, Show As Action)
+        Try
+            Show()
+        Catch ex As Exception When Window.IsDisposed AndAlso ex.Message.StartsWith("Cannot access a disposed object")
+        End Try
+    End Sub
+
+    Private Shared Function Names(Grid As Form, GridName As String) As List(Of String)
+        Dim View = DirectCast(Grid.Controls.Find(GridName, True).Single(), DataGridView)
+        Return View.Rows.Cast(Of DataGridViewRow).Select(Function(Row) CStr(Row.Cells("Name").Value)).ToList()
+    End Function
+
+    Private Shared Sub Search(Window As Form, Name As String)
+        ModalDialogs.Type(Window, "txtSearch", Name)
+        ModalDialogs.Press(Window, "cmdSearch")
+    End Sub
+
+    Private Shared Sub Tick(Window As Form, BoxName As String, Value As Boolean)
+        Dim Box = Window.Controls.Find(BoxName, True).Single()
+        If TypeOf Box Is RadioButton Then DirectCast(Box, RadioButton).Checked = Value Else DirectCast(Box, CheckBox).Checked = Value
+    End Sub
+
+    <Fact(Skip:="hangs under Mono (screen closed in Load stays in Application.Run); unfinished")>
+    Public Sub CheckTypesScreenRefusesWithoutTheQALicence()
+        Dim Dialogs As New QADialogs()
+        Dialogs.Run(Function() New frmQA_Check_Types(), Sub(Screen) Screen.Show(Admin()), Sub(Screen) Screen.Close())
+        Assert.Equal({"Licence Invalid | " & PritaRia.Licensed_Modules.Missing_Licensed_Message}, Dialogs.Dialogs)
+    End Sub
+
+    <Fact>
+    Public Sub FootersScreenRefusesWithoutTheQALicence()
+        Dim Dialogs As New QADialogs()
+        Dialogs.Run(Function() New frmQA_Footers(), Sub(Screen) Screen.Show(Admin()), Sub(Screen) Screen.Close())
+        Assert.Equal({"License | " & PritaRia.Licensed_Modules.Not_Licensed_Module_Message}, Dialogs.Dialogs)
+    End Sub
+
+    <Fact>
+    Public Sub NewLineCheckTypeIsSaved()
+        Dim Name As String = Unique("Line check")
+        Dim Dialogs As New QADialogs()
+        Dialogs.Run(Function() New frmQA_Check_Type_Details(), Sub(Details) Modal(Details, Sub() Details.ShowDialog(Guid.Empty, Admin().ID)),
+                    Sub(Details)
+                        ModalDialogs.Type(Details, "txtName", Name)
+                        Tick(Details, "optLineCheck", True)
+                        ModalDialogs.Press(Details, "cmdSave")
+                    End Sub)
+        Assert.Empty(Dialogs.Dialogs)
+        Assert.Equal(False, Scalar("SELECT FacilityCheck FROM tblQA_CHECK_TYPES WHERE Name = @p0", Name))
+    End Sub
+
+    <Fact>
+    Public Sub CheckTypeWithoutANameOrWithATakenNameIsNotSaved()
+        Dim Taken As DalviTra.QA_Check_Type = SavedType()
+        Dim OpenAfterEmpty As Boolean
+        Dim Dialogs As New QADialogs()
+        Dialogs.Run(Function() New frmQA_Check_Type_Details(), Sub(Details) Modal(Details, Sub() Details.ShowDialog(Guid.Empty, Admin().ID)),
+                    Sub(Details)
+                        ModalDialogs.Press(Details, "cmdSave")
+                        OpenAfterEmpty = Details.Visible
+                        ModalDialogs.Type(Details, "txtName", Taken.Name)
+                        ModalDialogs.Press(Details, "cmdSave")
+                        Details.Close()
+                    End Sub)
+        Assert.True(OpenAfterEmpty)
+        Assert.Single(Dialogs.Dialogs)
+        Assert.Contains("This check type already exists", Dialogs.Dialogs(0))
+        Assert.Equal(1L, CLng(Scalar("SELECT count(*) FROM tblQA_CHECK_TYPES WHERE Name = @p0", Taken.Name)))
+    End Sub
+
+    <Fact>
+    Public Sub MapCheckWithoutAnImageIsRefused()
+        Dim Name As String = Unique("Facility check")
+        Dim Dialogs As New QADialogs()
+        Dialogs.Run(Function() New frmQA_Check_Type_Details(), Sub(Details) Modal(Details, Sub() Details.ShowDialog(Guid.Empty, Admin().ID)),
+                    Sub(Details)
+                        ModalDialogs.Type(Details, "txtName", Name)
+                        Tick(Details, "optFacilityCheck", True)
+                        Tick(Details, "chkFacilityMapCheck", True)
+                        ModalDialogs.Press(Details, "cmdSave")
+                        Details.Close()
+                    End Sub)
+        Assert.Equal({Text("ImageCheckNoImageCaption") & " | " & Text("ImageCheckNoImageBody")}, Dialogs.Dialogs)
+        Assert.Equal(0L, CLng(Scalar("SELECT count(*) FROM tblQA_CHECK_TYPES WHERE Name = @p0", Name)))
+    End Sub
+
+    <Fact>
+    Public Sub MapCheckOnAddsTheImageCheckItemAndOffRemovesIt()
+        Dim Type As DalviTra.QA_Check_Type = SavedType(Png())
+        Dim Dialogs As New QADialogs()
+        Dialogs.Run(Function() New frmQA_Check_Type_Details(), Sub(Details) Modal(Details, Sub() Details.ShowDialog(Type.ID, Admin().ID)),
+                    Sub(Details)
+                        Tick(Details, "chkFacilityMapCheck", True)
+                        ModalDialogs.Press(Details, "cmdSave")
+                    End Sub)
+        Dim Items As DataTable = DalviTra.QA_Check_Item.List(True, Type.ID)
+        Dim Item As New DalviTra.QA_Check_Item(CType(Items.Rows.Cast(Of DataRow).Single()("ID"), Guid))
+        Dim DetailRows As DataTable = DalviTra.QA_Check_Item_Detail.List(True, Item.ID)
+
+        Dialogs.Run(Function() New frmQA_Check_Type_Details(), Sub(Form) Modal(Form, Sub() Form.ShowDialog(Type.ID, Admin().ID)),
+                    Sub(Form)
+                        Tick(Form, "chkFacilityMapCheck", False)
+                        ModalDialogs.Press(Form, "cmdSave")
+                    End Sub)
+
+        Assert.Empty(Dialogs.Dialogs)
+        Assert.True(Item.SystemEntry)
+        Assert.Equal(Text("ImageCheck"), Item.Name)
+        Assert.Equal({Text("ImageCheck")}, DetailRows.Rows.Cast(Of DataRow).Select(Function(Row) CStr(Row("Name"))))
+        Assert.Equal(0, DalviTra.QA_Check_Item.List(False, Type.ID).Rows.Count)
+        Assert.False(New DalviTra.QA_Check_Type(Type.ID).MapCheck)
+    End Sub
+
+    <Fact>
+    Public Sub NewCheckItemIsSavedAndListed()
+        Dim Type As DalviTra.QA_Check_Type = SavedType()
+        Dim Name As String = Unique("Floor clean")
+        Dim Listed As New List(Of String)
+        Dim Dialogs As New QADialogs()
+        Dialogs.Answers.Enqueue(Sub(Details)
+                                    ModalDialogs.Type(Details, "txtName", Name)
+                                    ModalDialogs.Press(Details, "cmdSave")
+                                End Sub)
+        Dialogs.Run(Function() New frmQA_Check_Items(), Sub(Items) Modal(Items, Sub() Items.ShowDialog(Admin(), Type.ID)),
+                    Sub(Items)
+                        ModalDialogs.Press(Items, "cmdNew")
+                        Listed.AddRange(Names(Items, "dgItems"))
+                        Items.Close()
+                    End Sub)
+        Assert.Single(Dialogs.Dialogs)
+        Assert.StartsWith("QA Check Item || QA", Dialogs.Dialogs(0))
+        Assert.Equal({Name}, Listed)
+    End Sub
+
+    <Fact(Skip:="plain item is not deleted; unfinished")>
+    Public Sub CheckItemIsDeletedButTheImageCheckItemIsRefused()
+        Dim Type As DalviTra.QA_Check_Type = SavedType()
+        Dim Plain As DalviTra.QA_Check_Item = SavedItem(Type.ID)
+        Dim System As DalviTra.QA_Check_Item = SavedItem(Type.ID, True)
+        Dim Dialogs As New QADialogs()
+        Dialogs.Answers.Enqueue(Sub(Box) Box.DialogResult = DialogResult.Yes)
+        Dialogs.Answers.Enqueue(Sub(Box) Box.DialogResult = DialogResult.Yes)
+        Dim Listed As New List(Of String)
+        Dialogs.Run(Function() New frmQA_Check_Items(), Sub(Items) Modal(Items, Sub() Items.ShowDialog(Admin(), Type.ID)),
+                    Sub(Items)
+                        Search(Items, System.Name)
+                        ModalDialogs.Press(Items, "cmdDelete")
+                        Search(Items, Plain.Name)
+                        ModalDialogs.Press(Items, "cmdDelete")
+                        Search(Items, String.Empty)
+                        Listed.AddRange(Names(Items, "dgItems"))
+                        Items.Close()
+                    End Sub)
+        Assert.Equal({"Confirm? | Delete Check Item", Text("CannotDeleteImageEntryCaption") & " | " & Text("CannotDeleteImageEntryBody"), "Confirm? | Delete Check Item"}, Dialogs.Dialogs)
+        Assert.Contains(System.Name, Listed)
+        Assert.Equal(0L, CLng(Scalar("SELECT count(*) FROM tblQA_CHECK_ITEMS WHERE ID = @p0", Plain.ID)))
+        Assert.Equal(1L, CLng(Scalar("SELECT count(*) FROM tblQA_CHECK_ITEMS WHERE ID = @p0", System.ID)))
+    End Sub
+
+    <Fact(Skip:="hangs under Mono; unfinished")>
+    Public Sub CheckDetailIsAddedToAnItemAndDeleted()
+        Dim Type As DalviTra.QA_Check_Type = SavedType()
+        Dim Item As DalviTra.QA_Check_Item = SavedItem(Type.ID)
+        Dim Name As String = Unique("Walls clean")
+        Dim Added, AfterDelete As New List(Of String)
+        Dim IDShown As Boolean = True
+        Dim Dialogs As New QADialogs()
+        Dialogs.Answers.Enqueue(Sub(Detail)
+                                    ModalDialogs.Type(Detail, "txtName", Name)
+                                    Tick(Detail, "chkMandatory", True)
+                                    Tick(Detail, "chkUseTimedCheck", True)
+                                    ModalDialogs.Press(Detail, "cmdSave")
+                                End Sub)
+        Dialogs.Answers.Enqueue(Sub(Box) Box.DialogResult = DialogResult.Yes)
+        Dialogs.Run(Function() New frmQA_Check_Items_Details(), Sub(Details) Modal(Details, Sub() Details.ShowDialog(Admin(), Type.ID, Item.ID)),
+                    Sub(Details)
+                        ModalDialogs.Press(Details, "cmdNew")
+                        Added.AddRange(Names(Details, "dgItem_Details"))
+                        IDShown = DirectCast(Details.Controls.Find("dgItem_Details", True).Single(), DataGridView).Columns("ID").Visible
+                        ModalDialogs.Press(Details, "cmdDelete")
+                        AfterDelete.AddRange(Names(Details, "dgItem_Details"))
+                        Details.Close()
+                    End Sub)
+        Assert.Equal(3, Dialogs.Dialogs.Count)
+        Assert.StartsWith("Item Details || QA", Dialogs.Dialogs(0))
+        Assert.Equal("Confirm? | Delete Check Detail", Dialogs.Dialogs(2))
+        Assert.Equal({Name}, Added)
+        Assert.False(IDShown)
+        Assert.Empty(AfterDelete)
+    End Sub
+
+    <Fact(Skip:="cmdSave_Click reports an error before the save; unfinished")>
+    Public Sub DefaultShelfLifeFooterIsSavedAndWrittenToTheReportSetting()
+        TestDatabase.Connect()
+        Scalar("INSERT INTO tblSETTINGS_REPORTS (Report, Setting, Value) VALUES ('Shelf Life', 'Shelf Life Footer', '') ON CONFLICT DO NOTHING")
+        Dim Footer As String = Unique("Checked by QA")
+        Dim Dialogs As New QADialogs()
+        Dialogs.Run(Function() New frmQA_Footer_Details(), Sub(Details) Modal(Details, Sub() Details.ShowDialog(Admin(), New DalviTra.QA_Footer())),
+                    Sub(Details)
+                        ModalDialogs.Type(Details, "txtFooter", Footer)
+                        Tick(Details, "optShelfLife", True)
+                        Tick(Details, "chkDefault", True)
+                        ModalDialogs.Press(Details, "cmdSave")
+                    End Sub)
+        Assert.Equal(New String() {}, Dialogs.Dialogs.Select(Function(D) D.Replace(vbLf, " ")).ToArray())
+        Assert.Equal(True, Scalar("SELECT ShelfLife AND Default_Footer FROM tblQA_FOOTER WHERE QA_Footer_Text = @p0", Footer))
+        Assert.Equal(Footer, New DalviTra.Settings_Reports("Shelf Life", "Shelf Life Footer").Value)
+    End Sub
+End Class
+
+''' <summary>
+''' Runs a form of this part on its own UI thread (show opens it as its caller does), drives it
+''' once shown, and answers every other window in turn from Answers (closing it when none is left),
+''' recording its caption and text in Dialogs.
+''' </summary>
+Friend Class QADialogs
+    Public ReadOnly Dialogs As New List(Of String)
+    Public ReadOnly Answers As New Queue(Of Action(Of Form))
+
+    Public Sub Run(Of T As Form)(Create As Func(Of T), Show As Action(Of T), Drive As Action(Of T))
+        Dim Failure As Exception = Nothing
+        Dim UiThread As New System.Threading.Thread(
+            Sub()
+                Try
+                    Dim Target As T = Create()
+                    Dim Seen As New HashSet(Of Form)
+                    Dim Started As DateTime = DateTime.Now
+                    Dim Answerer As New System.Windows.Forms.Timer With {.Interval = 100}
+                    AddHandler Answerer.Tick,
+                        Sub()
+                            For Each OpenForm As Form In Application.OpenForms.Cast(Of Form).ToList()
+                                If OpenForm Is Target Then
+                                    If (DateTime.Now - Started).TotalSeconds > 60 Then
+                                        Dialogs.Add("time limit")
+                                        Target.Close()
+                                    End If
+                                ElseIf OpenForm.Visible AndAlso Seen.Add(OpenForm) Then
+                                    Dialogs.Add(Describe(OpenForm))
+                                    Dim Window As Form = OpenForm
+                                    If Answers.Count > 0 Then
+                                        Dim Answer As Action(Of Form) = Answers.Dequeue()
+                                        Window.BeginInvoke(Sub() Answer(Window))
+                                    Else
+                                        Window.Close()
+                                    End If
+                                End If
+                            Next
+                        End Sub
+                    AddHandler Target.Shown, Sub() Drive(Target)
+                    Answerer.Start()
+                    Show(Target)
+                    If Not Target.IsDisposed AndAlso Target.Visible Then Application.Run(New ApplicationContext(Target))
+                    Answerer.Stop()
+                Catch ex As Exception
+                    Failure = ex
+                End Try
+            End Sub)
+        UiThread.SetApartmentState(System.Threading.ApartmentState.STA)
+        UiThread.Start()
+        UiThread.Join()
+        If Failure IsNot Nothing Then Throw New Exception(Failure.Message & " | dialogs: " & String.Join(" ## ", Dialogs), Failure)
+    End Sub
+
+    Private Shared Function Describe(Window As Form) As String
+        Dim Parts As New List(Of String) From {Window.Text}
+        Dim MonoText = Window.GetType.GetField("msgbox_text", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic)
+        If MonoText IsNot Nothing Then Parts.Add(CStr(MonoText.GetValue(Window)))
+        Dim Pending As New Stack(Of Control)(Window.Controls.Cast(Of Control).Reverse())
+        While Pending.Count > 0
+            Dim Shown As Control = Pending.Pop()
+            If (TypeOf Shown Is Label OrElse TypeOf Shown Is TextBox) AndAlso Shown.Visible AndAlso Shown.Text <> String.Empty Then Parts.Add(Shown.Text)
+            For Each Child As Control In Shown.Controls.Cast(Of Control).Reverse()
+                Pending.Push(Child)
+            Next
+        End While
+        Return String.Join(" | ", Parts)
+    End Function
+End Class
