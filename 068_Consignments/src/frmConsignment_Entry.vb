@@ -131,6 +131,11 @@ Public Class frmConsignment_Entry
                 dvConsignmentLines.Table.Columns.Add("PreferredCustomer", GetType(Guid))
                 dvConsignmentLines.Table.Columns.Add("Prefered Customer", GetType(String))
                 dvConsignmentLines.Table.Columns.Add("Variety", GetType(Guid))
+                ' These two columns are added in either branch before the grid is bound. For an
+                ' existing consignment they go onto the table from Consignment_Detail.List (in
+                ' LoadData), so that table must not already contain them, or Add throws.
+                dvConsignmentLines.Table.Columns.Add("QA Log Notes", GetType(String))
+                dvConsignmentLines.Table.Columns.Add("Tag", GetType(String))
 
                 ' This binds the grid to the new, empty view. With no rows it neither locks the
                 ' checkbox nor formats the columns.
@@ -168,12 +173,6 @@ Public Class frmConsignment_Entry
                 LoadData()
 
             End If
-
-            ' These two columns are added after either branch. For an existing consignment they go
-            ' onto the table from Consignment_Detail.List, so that table must not already contain
-            ' them, or Add throws.
-            dvConsignmentLines.Table.Columns.Add("QA Log Notes", GetType(String))
-            dvConsignmentLines.Table.Columns.Add("Tag", GetType(String))
 
             ' The flag is set only after the grid is bound and every column exists. Setting
             ' Checked in the branch above raises CheckedChanged, and that handler and
@@ -571,8 +570,10 @@ Public Class frmConsignment_Entry
             cboGang.Enabled = False
 
             ' The view is replaced here, so dvConsignmentLines refers to the loaded table from now
-            ' on, including for the columns added at the end of the load.
+            ' on, including for the two columns added to it before it is bound.
             dvConsignmentLines = New DataView(DalviTra.Consignment_Detail.List(Consignment_Header.ID))
+            dvConsignmentLines.Table.Columns.Add("QA Log Notes", GetType(String))
+            dvConsignmentLines.Table.Columns.Add("Tag", GetType(String))
             dgConsignmentLines.DataSource = dvConsignmentLines
 
             ' [11/11/2011] Tidy up the data loading and allow formatting call to handle column removal

@@ -94,7 +94,7 @@ Public Class frmConsignment_Entry_Details
             cboPreferredCustomer.DisplayColumns = "Name"
             cboPreferredCustomer.ValueMember = "ID"
 
-            cboPalletType.DataSource = PalletType.List()
+            cboPalletType.DataSource = DalviTra.PalletType.List()
             Dim palletNONERow As DataRow = DirectCast(cboPalletType.DataSource, DataTable).NewRow
             palletNONERow("ID") = Guid.Empty
             palletNONERow("Name") = "NONE"
@@ -104,9 +104,9 @@ Public Class frmConsignment_Entry_Details
 
             'both expected and actualised can use the same list
             If Consignment_Line Is Nothing Then
-                cboTrayType.DataSource = TrayType.List(True, Nothing)
+                cboTrayType.DataSource = DalviTra.TrayType.List(True, Nothing)
             Else
-                cboTrayType.DataSource = TrayType.List(True, Consignment_Line.TrayType)
+                cboTrayType.DataSource = DalviTra.TrayType.List(True, Consignment_Line.TrayType)
             End If
 
             Dim trayNONERow As DataRow = DirectCast(cboTrayType.DataSource, DataTable).NewRow
@@ -208,6 +208,51 @@ Public Class frmConsignment_Entry_Details
             Log.Exception(CurrentUser, ex)
         End Try
     End Sub
+
+    ''' <summary>
+    ''' Puts a saved line on the form. Field, plot and plot reference go first because each handler
+    ''' rebuilds the next list, then group and product, whose handler sets the product's defaults;
+    ''' the saved quantities, price, containers, customer and comments then replace those defaults.
+    ''' A line with received quantities is locked by the lockdown of its supplier path instead.
+    ''' </summary>
+    Protected Sub LoadData()
+        lblConsignmentLine.Text = String.Format("CONSIGNMENT LINE: {0}", Consignment_Line.ProductName)
+        chkDespatchable.Checked = Consignment_Line.Despatchable
+
+        If EditRecordWithReceivedQty Then
+            If OwnSupplier Then
+                MessageBox.Show(My.Resources.Strings.CanOnlyChangeFieldAndPlotsOwnSupplier, My.Resources.Strings.CanOnlyChangeFieldAndPlotsOwnSupplier_Caption, MessageBoxButtons.OK, MessageBoxIcon.Information)
+                EditLockdownOwnSupplier()
+            Else
+                EditLockDownNONOwnSupplier()
+            End If
+        Else
+            If OwnSupplier Then
+                cboField.SelectedValue = Consignment_Line.FieldID
+                cboPlot.SelectedValue = Consignment_Line.PlotID
+                cboPlotReference.SelectedValue = Consignment_Line.PlotRefID
+            ElseIf Consignment_Line.PlotID <> Guid.Empty Then
+                cboPlot.SelectedValue = Consignment_Line.PlotID
+            End If
+            cboProductGroup.SelectedValue = Consignment_Line.ProductGroupID
+            cboProduct.SelectedValue = Consignment_Line.ProductID
+        End If
+        ' The product handler does not run when the saved product is already the selected one.
+        If Product Is Nothing OrElse Product.ID <> Consignment_Line.ProductID Then cboProduct_SelectedIndexChanged(Me, EventArgs.Empty)
+
+        numTrays.Value = Math.Max(Consignment_Line.Quantity, numTrays.Minimum)
+        If Consignment_Line.TraysPerPallet > 0 Then numTraysPerPallet.Value = Consignment_Line.TraysPerPallet
+        numPricePerTray.Value = Consignment_Line.UnitPrice
+        cboPalletType.SelectedValue = Consignment_Line.PalletType
+        cboTrayType.SelectedValue = Consignment_Line.TrayType
+        cboPreferredCustomer.SelectedValue = Consignment_Line.PreferredCustomer
+        If Consignment_Line.DepotDate.HasValue Then
+            chkUseDepotDay.Checked = True
+            dtpDepotDay.Value = Consignment_Line.DepotDate.Value
+        End If
+        txtComments.Text = Consignment_Line.Comments
+    End Sub
+
 #End Region
 
 #Region "Fields"
@@ -290,7 +335,7 @@ Public Class frmConsignment_Entry_Details
                     cboPlotReference.DataSource = DalviTra.Plot_Reference.List(True, New Guid(cboPlot.SelectedValue.ToString))
                     cboPlotReference.DisplayColumns = "Name"
                     cboPlotReference.ValueMember = "ID"
-                    Dim oPlot1 As New DalviTra.Plot(If(cboPlot.SelectedValue, New Guid))
+                    Dim oPlot1 As New DalviTra.Plot(CType(If(cboPlot.SelectedValue, New Guid), Guid))
 
                     ' The plot's own variety becomes the default, except on locked lines, where
                     ' the saved variety is kept.
@@ -326,6 +371,32 @@ Public Class frmConsignment_Entry_Details
             Log.Exception(CurrentUser, ex)
         End Try
     End Sub
+
+    ''' <summary>
+    ''' Shows the harvest dates of the chosen plot reference; red lights and no dates without one.
+    ''' </summary>
+    Private Sub cboPlotReference_SelectedIndexChanged(sender As Object, e As EventArgs)
+        Try
+            If cboPlotReference.SelectedValue IsNot Nothing AndAlso TypeOf cboPlotReference.SelectedValue Is Guid Then
+                imgPlotRef_Left.Image = My.Resources.GreenLight_Left
+                imgPlotReference_Right.Image = My.Resources.GreenLight_Right
+                PlotReference = New DalviTra.Plot_Reference(CType(cboPlotReference.SelectedValue, Guid))
+                lblEarliestDate.Text = PlotReference.EarliestHarvestDate.ToShortDateString
+                lblLatestDate.Text = PlotReference.LatestHarvestDate.ToShortDateString
+            Else
+                imgPlotRef_Left.Image = My.Resources.RedLight_Left
+                imgPlotReference_Right.Image = My.Resources.RedLight_Right
+                PlotReference = Nothing
+                lblEarliestDate.Text = String.Empty
+                lblLatestDate.Text = String.Empty
+            End If
+
+        Catch ex As Exception
+            MessageBox.Show(ex.Message, "Consignments.frmConsignment_Entry_Details.cboPlotReference_SelectedIndexChanged")
+            Log.Exception(CurrentUser, ex)
+        End Try
+    End Sub
+
 #End Region
 
 #Region "Product_Group"
@@ -483,6 +554,117 @@ Public Class frmConsignment_Entry_Details
     Private Sub cmdCancel_Click(sender As Object, e As EventArgs) Handles cmdCancel.Click
         Me.Dispose()
     End Sub
+
+    ''' <summary>
+    ''' Fills the line from the form. A saved line is written at once (after its history); a new
+    ''' line joins the entry screen's pending lines and grid, to be saved with the header. A new
+    ''' own-supply line expected outside its plot reference's harvest dates gets a Tag and QA log
+    ''' notes, so the header save logs it; any other new line keeps an empty Tag.
+    ''' </summary>
+    Private Sub cmdSave_Click(sender As Object, e As EventArgs)
+        Try
+            If Not TypeOf cboProduct.SelectedValue Is Guid OrElse (OwnSupplier AndAlso Not TypeOf cboPlot.SelectedValue Is Guid) Then
+                MessageBox.Show(My.Resources.Strings.Consignment_Not_Saved, My.Resources.Strings.Consignment_Not_Saved_Title, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
+                Exit Sub
+            End If
+
+            If EditRecordWithReceivedQty AndAlso OwnSupplier Then
+                If Not EditOwnSupplierDoPlotsMatch() Then
+                    MessageBox.Show(My.Resources.Strings.PlotandConsignmentLineProductGroupMismatch, My.Resources.Strings.Consignment_Not_Saved_Title, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
+                    Exit Sub
+                End If
+                If Not EditOwnSupplierDoVarietyMatch() Then
+                    MessageBox.Show(My.Resources.Strings.PlotandConsignmentLineVarietyMismatch, My.Resources.Strings.Consignment_Not_Saved_Title, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
+                    Exit Sub
+                End If
+            End If
+
+            If Consignment_Line.ID <> Guid.Empty Then History_Log()
+
+            With Consignment_Line
+                .ProductID = CType(cboProduct.SelectedValue, Guid)
+                .ProductGroupID = CType(If(cboProductGroup.SelectedValue, New Guid), Guid)
+                .ProductName = CStr(Chosen(cboProduct, "Name"))
+                .Quantity = numTrays.Value
+                .TraysPerPallet = CInt(numTraysPerPallet.Value)
+                .UnitPrice = numPricePerTray.Value
+                .LineValue = numTrays.Value * numPricePerTray.Value
+                .Vat = If(Vat Is Nothing, 0D, .LineValue * Vat.Rate / 100)
+                .TotalValue = .LineValue + .Vat
+                .Despatchable = chkDespatchable.Checked
+                .Comments = txtComments.Text
+                .FieldID = If(OwnSupplier, CType(If(cboField.SelectedValue, New Guid), Guid), Guid.Empty)
+                .PlotID = If(TypeOf cboPlot.SelectedValue Is Guid, CType(cboPlot.SelectedValue, Guid), Guid.Empty)
+                .PlotRefID = If(OwnSupplier AndAlso TypeOf cboPlotReference.SelectedValue Is Guid, CType(cboPlotReference.SelectedValue, Guid), Guid.Empty)
+                .Variety = CType(If(cboVariety.SelectedValue, New Guid), Guid)
+                .Country = CType(If(cboCountry.SelectedValue, New Guid), Guid)
+                .Region = CType(If(cboRegion.SelectedValue, New Guid), Guid)
+                .PreferredCustomer = CType(If(cboPreferredCustomer.SelectedValue, New Guid), Guid)
+                .PalletType = CType(If(cboPalletType.SelectedValue, New Guid), Guid)
+                .TrayType = CType(If(cboTrayType.SelectedValue, New Guid), Guid)
+                .DepotDate = If(chkUseDepotDay.Checked, dtpDepotDay.Value.Date, CType(Nothing, Date?))
+                ' The labels hold the pallet dates for the depot day, worked out on each product or
+                ' depot day change.
+                Dim PalletDate As Date
+                .PalletMinimumDate = If(Date.TryParse(lblPalletMinimumDate.Text, PalletDate), PalletDate, dtpDepotDay.Value.Date)
+                .PalletMaximumDate = If(Date.TryParse(lblPalletMaximumDate.Text, PalletDate), PalletDate, dtpDepotDay.Value.Date)
+                .LastModifiedBy = CurrentUser.ID
+                If .ID = Guid.Empty Then .CreatedBy = CurrentUser.ID
+            End With
+
+            If Consignment_Line.ID <> Guid.Empty Then
+                Consignment_Line.Save()
+            Else
+                Dim Notes As String = String.Empty
+                If OwnSupplier AndAlso PlotReference IsNot Nothing AndAlso (ExpectedDate.Date < PlotReference.EarliestHarvestDate.Date OrElse ExpectedDate.Date > PlotReference.LatestHarvestDate.Date) Then
+                    Notes = String.Format("Expected {0} outside the harvest dates {1} to {2} of plot reference {3}", ExpectedDate.ToShortDateString, PlotReference.EarliestHarvestDate.ToShortDateString, PlotReference.LatestHarvestDate.ToShortDateString, PlotReference.Name)
+                    Consignment_Line.Tag = Guid.NewGuid.ToString
+                Else
+                    Consignment_Line.Tag = String.Empty
+                End If
+
+                frmConsignment_Entry.Consignment_Details.Add(Consignment_Line)
+                Dim Lines As DataTable = frmConsignment_Entry.dvConsignmentLines.Table
+                Dim Line As DataRow = Lines.NewRow
+                For Each Cell In New Dictionary(Of String, Object) From {
+                        {"ProductID", Consignment_Line.ProductID}, {"Product Name", Consignment_Line.ProductName},
+                        {"Quantity", Consignment_Line.Quantity}, {"Unit Price", Consignment_Line.UnitPrice},
+                        {"Order Line Value", Consignment_Line.LineValue}, {"Vat", Consignment_Line.Vat},
+                        {"Total Value", Consignment_Line.TotalValue}, {"Pallets", numPallets.Value},
+                        {"ProductGroupID", Consignment_Line.ProductGroupID}, {"Product Group", Chosen(cboProductGroup, "Name")},
+                        {"Received", 0}, {"Trays Per Pallet", Consignment_Line.TraysPerPallet},
+                        {"FieldID", Consignment_Line.FieldID}, {"Field Name", Chosen(cboField, "Name")},
+                        {"PlotID", Consignment_Line.PlotID}, {"Plot Name", Chosen(cboPlot, "Name")},
+                        {"PlotRefID", Consignment_Line.PlotRefID}, {"Plot Ref", Chosen(cboPlotReference, "Name")},
+                        {"Country", Consignment_Line.Country}, {"Country Name", Chosen(cboCountry, "Country")},
+                        {"Despatchable", Consignment_Line.Despatchable},
+                        {"Region", Consignment_Line.Region}, {"Region Name", Chosen(cboRegion, "Region")},
+                        {"PreferredCustomer", Consignment_Line.PreferredCustomer}, {"Prefered Customer", Chosen(cboPreferredCustomer, "Name")},
+                        {"Variety", Consignment_Line.Variety}, {"QA Log Notes", Notes}, {"Tag", Consignment_Line.Tag}}
+                    If Lines.Columns.Contains(Cell.Key) Then
+                        Line(Cell.Key) = If(Cell.Value Is Nothing OrElse Guid.Empty.Equals(Cell.Value), DBNull.Value, Cell.Value)
+                    End If
+                Next
+                Lines.Rows.Add(Line)
+            End If
+
+            Me.DialogResult = DialogResult.OK
+
+        Catch ex As Exception
+            MessageBox.Show(ex.Message, "Consignments.frmConsignment_Entry_Details.cmdSave_Click", MessageBoxButtons.OK, MessageBoxIcon.Error)
+            Log.Exception(CurrentUser, ex)
+        End Try
+    End Sub
+
+    ''' <summary>
+    ''' A column of the row chosen in a combo, DBNull when nothing is chosen (or the "NONE" row).
+    ''' </summary>
+    Private Shared Function Chosen(Combo As ComboBox, Column As String) As Object
+        Dim Item As DataRowView = TryCast(Combo.SelectedItem, DataRowView)
+        If Item Is Nothing OrElse Not Item.Row.Table.Columns.Contains(Column) Then Return DBNull.Value
+        If Item.Row.Table.Columns.Contains("ID") AndAlso Guid.Empty.Equals(Item("ID")) Then Return DBNull.Value
+        Return Item(Column)
+    End Function
 #End Region
 
 #Region "Containers"
@@ -686,7 +868,7 @@ Public Class frmConsignment_Entry_Details
 
             If CType(If(cboPreferredCustomer.SelectedValue, New Guid), Guid) <> Guid.Empty Then
 
-                Dim aCustomer As New DalviTra.Customer(If(cboPreferredCustomer.SelectedValue, New Guid))
+                Dim aCustomer As New DalviTra.Customer(CType(If(cboPreferredCustomer.SelectedValue, New Guid), Guid))
 
                 ' The first flag set wins, in the order Display Until, Best Before, Julian. With
                 ' none set, an empty string is returned.
@@ -931,7 +1113,7 @@ Public Class frmConsignment_Entry_Details
     Public Function EditOwnSupplierDoPlotsMatch() As Boolean
         Dim match As Boolean = False
         Try
-            If (New DalviTra.Plot(If(cboPlot.SelectedValue, New Guid))).ProductGroupID = Consignment_Line.ProductGroupID Then
+            If (New DalviTra.Plot(CType(If(cboPlot.SelectedValue, New Guid), Guid))).ProductGroupID = Consignment_Line.ProductGroupID Then
                 match = True
             Else
                 match = False
@@ -950,7 +1132,7 @@ Public Class frmConsignment_Entry_Details
     Public Function EditOwnSupplierDoVarietyMatch() As Boolean
         Dim match As Boolean = False
         Try
-            If (New DalviTra.Plot(If(cboPlot.SelectedValue, New Guid))).Variety = Consignment_Line.Variety Then
+            If (New DalviTra.Plot(CType(If(cboPlot.SelectedValue, New Guid), Guid))).Variety = Consignment_Line.Variety Then
                 match = True
             Else
                 match = False

@@ -22,6 +22,30 @@ Public Class frmConsignment_Field_Plot
         ' cannot be shown again.
         MyBase.Dispose()
     End Sub
+    ''' <summary>
+    ''' Lists the enabled fields and puts the line's field, plot and plot reference back; each list is
+    ''' filled by the handler of the one before it.
+    ''' </summary>
+    Private Sub frmConsignment_Field_Plot_Load(sender As Object, e As EventArgs)
+        Try
+            lblConsignment.Text = String.Format("CHANGE FIELD AND PLOT - {0}", objConsignment_Detail.ProductName)
+
+            cboField.DataSource = DalviTra.Field.List(True, Nothing)
+            cboField.DisplayMember = "Name"
+            cboField.ValueMember = "ID"
+            booIsFormLoad = True
+
+            cboField.SelectedValue = objConsignment_Detail.FieldID
+            cboField_SelectedIndexChanged(cboField, e)
+            cboPlot.SelectedValue = objConsignment_Detail.PlotID
+            cboPlot_SelectedIndexChanged(cboPlot, e)
+            cboPlotReference.SelectedValue = objConsignment_Detail.PlotRefID
+        Catch ex As Exception
+            MessageBox.Show(String.Format("{0}{1}({2})", ex.Message, vbNewLine, "Consignments.frmConsignment_Field_Plot.frmConsignment_Field_Plot_Load"))
+            DalviTra.Log.Exception(objCurrentUser, ex)
+        End Try
+    End Sub
+
     Private Sub cboField_SelectedIndexChanged(sender As Object, e As EventArgs) Handles cboField.SelectedIndexChanged
 
         Try

@@ -22,6 +22,30 @@ Public Class frmConsignment_Gang
 
 #Region "EVENT HANDLERS: CONTROL"
 
+    ''' <summary>
+    ''' Lists the enabled gangs under a "None" row, as the entry screen does, with the consignment's
+    ''' own gang selected.
+    ''' </summary>
+    Private Sub frmConsignment_Gang_Load(sender As Object, e As EventArgs)
+        Try
+            lblConsignment.Text = String.Format("CHANGE GANG FOR CONSIGNMENT - {0}", Me.Consignment_Header.ConsNo)
+
+            Dim dttGangs As DataTable = DalviTra.Supplier.List(True, False, False, , True)
+            Dim drwNew As DataRow = dttGangs.NewRow
+            drwNew.Item("ID") = Guid.Empty
+            drwNew.Item("Name") = "None"
+            dttGangs.Rows.InsertAt(drwNew, 0)
+
+            Me.cboGang.DataSource = dttGangs
+            Me.cboGang.ValueMember = "ID"
+            Me.cboGang.DisplayMember = "Name"
+            Me.cboGang.SelectedValue = Me.Consignment_Header.Gang
+        Catch ex As Exception
+            MessageBox.Show(ex.Message & vbNewLine & "(" & "Consignments.frmConsignment_Gang.frmConsignment_Gang_Load" & ")")
+            Log.Exception(Me.CurrentUser, ex)
+        End Try
+    End Sub
+
     Private Sub cmdCancel_Click(sender As Object, e As EventArgs) Handles cmdCancel.Click
         Me.Dispose()
     End Sub

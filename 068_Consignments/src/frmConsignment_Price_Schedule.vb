@@ -138,6 +138,53 @@ Public Class frmConsignment_Price_Schedule
 
     End Sub
 
+    ''' <summary>
+    ''' Puts the saved schedule on the form; a schedule without dates is the default price.
+    ''' </summary>
+    Private Sub LoadDetails()
+        Me.cboSupplier.SelectedValue = Me.Consignment_Price_Schedule.Supplier
+        Me.cboProductGroup.SelectedValue = Me.Consignment_Price_Schedule.Product_Group
+        Me.cboProductCode.SelectedValue = Me.Consignment_Price_Schedule.Product
+        Me.numUnitPrice.Value = Me.Consignment_Price_Schedule.UnitPrice
+        If Me.Consignment_Price_Schedule.DateFrom.HasValue Then
+            Me.dtpDateFrom.Value = Me.Consignment_Price_Schedule.DateFrom.Value
+            If Me.Consignment_Price_Schedule.DateTo.HasValue Then Me.dtpDateTo.Value = Me.Consignment_Price_Schedule.DateTo.Value
+        Else
+            Me.chkDefaultPrice.Checked = True
+        End If
+    End Sub
+
+    ''' <summary>
+    ''' Saves the schedule once a product is chosen and its dates are in order and clash with no
+    ''' other schedule of the supplier and product; a default price is saved without dates.
+    ''' </summary>
+    Private Sub cmdSave_Click(sender As Object, e As EventArgs)
+        Try
+            If Me.cboSupplier.SelectedValue Is Nothing OrElse Me.cboProductCode.SelectedValue Is Nothing Then Exit Sub
+
+            Dim Supplier As Guid = CType(Me.cboSupplier.SelectedValue, Guid)
+            Dim Product As Guid = CType(Me.cboProductCode.SelectedValue, Guid)
+            If Not ValidateDatesDoNotOverlap(Me.dtpDateFrom.Value, Me.dtpDateTo.Value, Supplier, Product) Then Exit Sub
+
+            With Me.Consignment_Price_Schedule
+                .Supplier = Supplier
+                .Product_Group = CType(Me.cboProductGroup.SelectedValue, Guid)
+                .Product = Product
+                .DateFrom = If(Me.chkDefaultPrice.Checked, CType(Nothing, Date?), Me.dtpDateFrom.Value)
+                .DateTo = If(Me.chkDefaultPrice.Checked, CType(Nothing, Date?), Me.dtpDateTo.Value)
+                .UnitPrice = Me.numUnitPrice.Value
+                .LastModifiedBy = Me.CurrentUser.ID
+                .Save()
+            End With
+
+            Me.DialogResult = DialogResult.OK
+
+        Catch ex As Exception
+            Interfaces.ErrorMessageBox.Show(ex, "Consignments.frmConsignment_Price_Schedule.cmdSave_Click", My.Resources.Strings.ErrorTitle)
+            DalviTra.Log.Exception(CurrentUser, ex)
+        End Try
+    End Sub
+
     Private Sub cmdCancel_Click(sender As Object, e As EventArgs) Handles cmdCancel.Click
         MyBase.Dispose()
     End Sub

@@ -118,6 +118,10 @@ Public Class frmQA_Packaging_Check
         End Try
     End Sub
 
+    Private Sub cmdAccept_Click(sender As Object, e As EventArgs) Handles cmdAccept.Click
+        Me.DialogResult = DialogResult.OK
+    End Sub
+
     Private Sub cmdCancel_Click(sender As Object, e As EventArgs) Handles cmdCancel.Click
         Me.Close()
 

@@ -176,6 +176,12 @@ Namespace My.Resources
             End Get
         End Property
         
+        Friend Shared ReadOnly Property ErrorTitle() As String
+            Get
+                Return ResourceManager.GetString("ErrorTitle", resourceCulture)
+            End Get
+        End Property
+        
         Friend Shared ReadOnly Property Est_Bulker_Weight() As String
             Get
                 Return ResourceManager.GetString("Est_Bulker_Weight", resourceCulture)
