@@ -109,7 +109,7 @@ Public Class MarketingOrganisationTests
     End Sub
 
     ''' <summary>Opens the screen as the start's menu does and drives it; the screen is closed afterwards.</summary>
-    Private Shared Sub OpenScreen(Dialogs As MarketingOrgDialogs, Drive As Action(Of frmMarketing_Organisation))
+    Private Shared Sub OpenScreen(Dialogs As ScreenDialogs, Drive As Action(Of frmMarketing_Organisation))
         Dialogs.Run(Function() New frmMarketing_Organisation(),
                     Sub(Window)
                         Drive(Window)
@@ -125,7 +125,7 @@ Public Class MarketingOrganisationTests
         Dim Name As String = NewCode("MO")
         Dim Listed As List(Of String)
         Dim IDHidden As Boolean
-        Dim Dialogs As New MarketingOrgDialogs()
+        Dim Dialogs As New ScreenDialogs()
         Dialogs.Drivers("frmMarketing_Organisation_Details") =
             Sub(Details)
                 ModalDialogs.Type(Details, "txtName", Name)
@@ -169,7 +169,7 @@ Public Class MarketingOrganisationTests
         Dim Shown As New List(Of String)
         Dim Listed As List(Of String)
         Dim IDHidden As Boolean
-        Dim Dialogs As New MarketingOrgDialogs()
+        Dim Dialogs As New ScreenDialogs()
         Dialogs.Drivers("frmMarketing_Organisation_Details") =
             Sub(Details)
                 For Each Box In {"lblTitle", "txtName", "txtXMLRoot", "chkDespatchXML", "txtInternalEmailAddress", "txtFTPServerAddressInbound",
@@ -213,7 +213,7 @@ Public Class MarketingOrganisationTests
         AddOrganisation(First)
         AddOrganisation(Second)
         Dim All, Found As List(Of String)
-        Dim Dialogs As New MarketingOrgDialogs()
+        Dim Dialogs As New ScreenDialogs()
         OpenScreen(Dialogs,
                    Sub(Window)
                        All = Column(Window, "dgMarketingOrgs", "Name")
@@ -233,7 +233,7 @@ Public Class MarketingOrganisationTests
         Dim Name As String = NewCode("MO")
         AddOrganisation(Name)
         Dim AfterNo, AfterYes As List(Of String)
-        Dim Dialogs As New MarketingOrgDialogs()
+        Dim Dialogs As New ScreenDialogs()
         Dialogs.Answers.Enqueue("No")
         Dialogs.Answers.Enqueue("Yes")
         OpenScreen(Dialogs,
@@ -257,7 +257,7 @@ Public Class MarketingOrganisationTests
     Public Sub NameIsRequired()
         Dim Before As Integer = Count("tblMARKETING_ORG")
         Dim StayedOpen As Boolean
-        Dim Dialogs As New MarketingOrgDialogs()
+        Dim Dialogs As New ScreenDialogs()
         Dialogs.Drivers("frmMarketing_Organisation_Details") =
             Sub(Details)
                 ModalDialogs.Type(Details, "txtXMLRoot", "DespatchNote")
@@ -276,7 +276,7 @@ Public Class MarketingOrganisationTests
     Public Sub DuplicateNameIsRefused()
         Dim Name As String = NewCode("MO")
         AddOrganisation(Name)
-        Dim Dialogs As New MarketingOrgDialogs()
+        Dim Dialogs As New ScreenDialogs()
         Dialogs.Drivers("frmMarketing_Organisation_Details") =
             Sub(Details)
                 ModalDialogs.Type(Details, "txtName", Name)
@@ -295,7 +295,7 @@ Public Class MarketingOrganisationTests
         Dim ID As Guid = AddOrganisation(Name)
         Dim Tray As Guid = AddTray(NewCode("TT"))
         Call New DalviTra.Marketing_Org_TrayType With {.MarketingOrg = ID, .TrayType = Tray, .MarketingOrg_Tray = "T1", .LastModifiedBy = Admin().ID}.Save()
-        Dim Dialogs As New MarketingOrgDialogs()
+        Dim Dialogs As New ScreenDialogs()
         Dialogs.Answers.Enqueue("Yes")
         OpenScreen(Dialogs,
                    Sub(Window)
@@ -313,7 +313,7 @@ Public Class MarketingOrganisationTests
     ''' closes, and so disposes, itself in Load; its Show (a ShowDialog) then ends under Mono in an
     ''' ObjectDisposedException where .NET returns Cancel, which the start's menu reports.
     ''' </summary>
-    Private Shared Function OpenFromMenu(Dialogs As MarketingOrgDialogs, User As DalviTra.User) As Boolean
+    Private Shared Function OpenFromMenu(Dialogs As ScreenDialogs, User As DalviTra.User) As Boolean
         Dim Opened As Boolean
         Dialogs.Run(Function() New frmMarketing_Organisation(),
                     Sub(Window)
@@ -331,7 +331,7 @@ Public Class MarketingOrganisationTests
 
     <Fact>
     Public Sub NoUserIsRefused()
-        Dim Dialogs As New MarketingOrgDialogs()
+        Dim Dialogs As New ScreenDialogs()
 
         Assert.False(OpenFromMenu(Dialogs, Nothing))
         Assert.Equal({"Invalid start up | " & DalviTra.Template.TemplateValue("Application_Invalid_StartUp")}, Dialogs.Dialogs)
@@ -341,7 +341,7 @@ Public Class MarketingOrganisationTests
     Public Sub OnlyAdminOrSettingsUsersAreAdmitted()
         Dim Sales As New DalviTra.User With {.Username = "Sales.Clerk", .Roles = New List(Of String) From {"SALES"}}
         Dim Settings As New DalviTra.User With {.Username = "Settings.Keeper", .Roles = New List(Of String) From {"SETTINGS"}}
-        Dim Refused As New MarketingOrgDialogs(), Admitted As New MarketingOrgDialogs()
+        Dim Refused As New ScreenDialogs(), Admitted As New ScreenDialogs()
 
         Assert.False(OpenFromMenu(Refused, Sales))
         Assert.Equal({"Access Denied | " & DalviTra.Template.TemplateValue("Application_Access_Denied")}, Refused.Dialogs)
@@ -371,7 +371,7 @@ Public Class MarketingOrganisationTests
         Dim Result As New Mapping()
         Dim Code As String = NewCode("C"), Renamed As String = NewCode("R")
         Dim Opened As Integer = 0
-        Dim Dialogs As New MarketingOrgDialogs()
+        Dim Dialogs As New ScreenDialogs()
         Dialogs.Answers.Enqueue("Yes")
         Dialogs.Drivers(DetailsName) =
             Sub(Details)
@@ -523,7 +523,7 @@ Public Class MarketingOrganisationTests
     ''' <summary>Adds through a list of codes with a details driver; returns the dialogs seen.</summary>
     Private Shared Function AddThroughList(Organisation As String, OpenButton As String, ListName As String, DetailsName As String,
                                            Fill As Action(Of Form)) As List(Of String)
-        Dim Dialogs As New MarketingOrgDialogs()
+        Dim Dialogs As New ScreenDialogs()
         Dialogs.Drivers(DetailsName) =
             Sub(Details)
                 Fill(Details)
@@ -595,63 +595,5 @@ Public Class MarketingOrganisationTests
         Assert.Equal(1, Dialogs.Count)
         Assert.EndsWith(" | This haulier already exists", Dialogs(0))
         Assert.Equal({"H1"}, DalviTra.Marketing_Org_Haulier.List(OrgID).Rows.Cast(Of DataRow).Select(Function(Row) CStr(Row("Marketing Org Code"))))
-    End Sub
-End Class
-
-''' <summary>
-''' Test helper in the manner of ModalDialogs for screens that open further dialogs themselves: runs
-''' a form on its own UI thread and drives it once shown; a window named in Drivers is handed to its
-''' driver once it is on screen, and every other window is recorded in Dialogs and answered with the
-''' button captioned as the next of Answers (closed when there is none).
-''' </summary>
-Friend Class MarketingOrgDialogs
-    Public ReadOnly Dialogs As New List(Of String)
-    Public ReadOnly Drivers As New Dictionary(Of String, Action(Of Form))
-    Public ReadOnly Answers As New Queue(Of String)
-
-    Public Sub Run(Of T As Form)(createForm As Func(Of T), drive As Action(Of T), show As Action(Of T))
-        Dim Failure As Exception = Nothing
-        Dim UiThread As New System.Threading.Thread(
-            Sub()
-                Try
-                    Dim Target As T = createForm()
-                    Dim Driven As New HashSet(Of Form) From {Target}
-                    Dim Started As DateTime = DateTime.Now
-                    Dim Answerer As New System.Windows.Forms.Timer With {.Interval = 100}
-                    AddHandler Answerer.Tick,
-                        Sub()
-                            For Each OpenForm As Form In Application.OpenForms.Cast(Of Form).ToList()
-                                If Not OpenForm.Visible Then Continue For
-                                If (DateTime.Now - Started).TotalSeconds > 60 Then
-                                    Dialogs.Add("time limit: " & OpenForm.Name)
-                                    OpenForm.Close()
-                                ElseIf Drivers.ContainsKey(OpenForm.Name) Then
-                                    If Driven.Add(OpenForm) Then OpenForm.BeginInvoke(Drivers(OpenForm.Name), OpenForm)
-                                ElseIf Not Driven.Contains(OpenForm) Then
-                                    Dim MonoText = OpenForm.GetType.GetField("msgbox_text", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic)
-                                    Dialogs.Add(OpenForm.Text & If(MonoText Is Nothing, "", " | " & CStr(MonoText.GetValue(OpenForm))))
-                                    Dim Answer As Button = Nothing
-                                    If Answers.Count > 0 Then Answer = OpenForm.Controls.OfType(Of Button).FirstOrDefault(Function(b) b.Text.Replace("&", "") = Answers.Peek())
-                                    If Answer IsNot Nothing Then
-                                        Answers.Dequeue()
-                                        Answer.PerformClick()
-                                    Else
-                                        OpenForm.Close()
-                                    End If
-                                End If
-                            Next
-                        End Sub
-                    AddHandler Target.Shown, Sub() If Target.IsHandleCreated Then Target.BeginInvoke(New MethodInvoker(Sub() drive(Target)))
-                    Answerer.Start()
-                    show(Target)
-                    Answerer.Stop()
-                Catch ex As Exception
-                    Failure = ex
-                End Try
-            End Sub)
-        UiThread.SetApartmentState(System.Threading.ApartmentState.STA)
-        UiThread.Start()
-        UiThread.Join()
-        If Failure IsNot Nothing Then Throw New Exception(Failure.Message, Failure)
     End Sub
 End Class

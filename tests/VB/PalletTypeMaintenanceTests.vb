@@ -54,7 +54,7 @@ Public Class PalletTypeMaintenanceTests
         AddPalletType(Second)
         Dim All, Found As List(Of String)
         Dim IDHidden As Boolean, SpacerFills As Boolean
-        Dim Dialogs As New PalletTypeDialogs()
+        Dim Dialogs As New ScreenDialogs()
         Dialogs.Run(Function() New frmPalletType(),
                     Sub(Window)
                         All = Codes(Window)
@@ -79,7 +79,7 @@ Public Class PalletTypeMaintenanceTests
     Public Sub NewPalletTypeIsSavedAndListed()
         Dim Code As String = NewCode()
         Dim Listed As List(Of String)
-        Dim Dialogs As New PalletTypeDialogs()
+        Dim Dialogs As New ScreenDialogs()
         Dialogs.Drivers("frmPalletTypeDetails") =
             Sub(Details)
                 ModalDialogs.Type(Details, "txtPalletTypeCode", Code)
@@ -114,7 +114,7 @@ Public Class PalletTypeMaintenanceTests
         Stock.Save()
         Dim Loaded As New List(Of String)
         Dim Listed As List(Of String)
-        Dim Dialogs As New PalletTypeDialogs()
+        Dim Dialogs As New ScreenDialogs()
         Dialogs.Drivers("frmPalletTypeDetails") =
             Sub(Details)
                 For Each Shown In {"lblPalletTypeName", "txtPalletTypeCode", "txtPalletTypeAccountingCode", "numPallet_Hire_Rate", "numWeight"}
@@ -149,7 +149,7 @@ Public Class PalletTypeMaintenanceTests
         Dim Code As String = NewCode()
         AddPalletType(Code)
         Dim AfterNo, AfterYes As List(Of String)
-        Dim Dialogs As New PalletTypeDialogs()
+        Dim Dialogs As New ScreenDialogs()
         Dialogs.Answers.Enqueue("No")
         Dialogs.Answers.Enqueue("Yes")
         Dialogs.Run(Function() New frmPalletType(),
@@ -174,7 +174,7 @@ Public Class PalletTypeMaintenanceTests
     Public Sub CodeIsRequired()
         Dim Before As Integer = DalviTra.PalletType.List().Rows.Count
         Dim StayedOpen As Boolean
-        Dim Dialogs As New PalletTypeDialogs()
+        Dim Dialogs As New ScreenDialogs()
         Dialogs.Drivers("frmPalletTypeDetails") =
             Sub(Details)
                 ModalDialogs.Type(Details, "txtPalletTypeAccountingCode", "4020")
@@ -198,7 +198,7 @@ Public Class PalletTypeMaintenanceTests
     Public Sub DuplicateCodeIsRefused()
         Dim Code As String = NewCode()
         AddPalletType(Code)
-        Dim Dialogs As New PalletTypeDialogs()
+        Dim Dialogs As New ScreenDialogs()
         Dialogs.Drivers("frmPalletTypeDetails") =
             Sub(Details)
                 ModalDialogs.Type(Details, "txtPalletTypeCode", Code)
@@ -219,7 +219,7 @@ Public Class PalletTypeMaintenanceTests
     End Sub
 
     ''' <summary>Opens the list as the start's menu does (Show) and tells whether it stayed open.</summary>
-    Private Shared Function OpenFromMenu(Dialogs As PalletTypeDialogs, User As DalviTra.User) As Boolean
+    Private Shared Function OpenFromMenu(Dialogs As ScreenDialogs, User As DalviTra.User) As Boolean
         Dim Opened As Boolean
         Dialogs.Run(Function() New frmPalletType(),
                     Sub(Window) Window.Close(),
@@ -233,7 +233,7 @@ Public Class PalletTypeMaintenanceTests
 
     <Fact>
     Public Sub NoUserIsRefused()
-        Dim Dialogs As New PalletTypeDialogs()
+        Dim Dialogs As New ScreenDialogs()
 
         Assert.False(OpenFromMenu(Dialogs, Nothing))
         Assert.Equal({"Invalid start up | " & DalviTra.Template.TemplateValue("Application_Invalid_StartUp")}, Dialogs.Dialogs)
@@ -243,69 +243,11 @@ Public Class PalletTypeMaintenanceTests
     Public Sub OnlyAdminOrStockUsersAreAdmitted()
         Dim Sales As New DalviTra.User With {.Username = "Sales.Clerk", .Roles = New List(Of String) From {"SALES"}}
         Dim Stores As New DalviTra.User With {.Username = "Stores.Keeper", .Roles = New List(Of String) From {"STOCK"}}
-        Dim Refused As New PalletTypeDialogs(), Admitted As New PalletTypeDialogs()
+        Dim Refused As New ScreenDialogs(), Admitted As New ScreenDialogs()
 
         Assert.False(OpenFromMenu(Refused, Sales))
         Assert.Equal({"Access Denied | " & DalviTra.Template.TemplateValue("Application_Access_Denied")}, Refused.Dialogs)
         Assert.True(OpenFromMenu(Admitted, Stores))
         Assert.Empty(Admitted.Dialogs)
-    End Sub
-End Class
-
-''' <summary>
-''' Test helper in the manner of ModalDialogs for a list that opens its details dialog itself:
-''' runs a form on its own UI thread and drives it once shown; a window named in Drivers is handed
-''' to its driver once it is on screen, and every other window is recorded in Dialogs and answered
-''' with the button captioned as the next of Answers (closed when there is none).
-''' </summary>
-Friend Class PalletTypeDialogs
-    Public ReadOnly Dialogs As New List(Of String)
-    Public ReadOnly Drivers As New Dictionary(Of String, Action(Of Form))
-    Public ReadOnly Answers As New Queue(Of String)
-
-    Public Sub Run(Of T As Form)(createForm As Func(Of T), drive As Action(Of T), show As Action(Of T))
-        Dim Failure As Exception = Nothing
-        Dim UiThread As New System.Threading.Thread(
-            Sub()
-                Try
-                    Dim Target As T = createForm()
-                    Dim Driven As New HashSet(Of Form) From {Target}
-                    Dim Started As DateTime = DateTime.Now
-                    Dim Answerer As New System.Windows.Forms.Timer With {.Interval = 100}
-                    AddHandler Answerer.Tick,
-                        Sub()
-                            For Each OpenForm As Form In Application.OpenForms.Cast(Of Form).ToList()
-                                If Not OpenForm.Visible Then Continue For
-                                If (DateTime.Now - Started).TotalSeconds > 60 Then
-                                    Dialogs.Add("time limit: " & OpenForm.Name)
-                                    OpenForm.Close()
-                                ElseIf Drivers.ContainsKey(OpenForm.Name) Then
-                                    If Driven.Add(OpenForm) Then OpenForm.BeginInvoke(Drivers(OpenForm.Name), OpenForm)
-                                ElseIf Not Driven.Contains(OpenForm) Then
-                                    Dim MonoText = OpenForm.GetType.GetField("msgbox_text", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic)
-                                    Dialogs.Add(OpenForm.Text & If(MonoText Is Nothing, "", " | " & CStr(MonoText.GetValue(OpenForm))))
-                                    Dim Answer As Button = Nothing
-                                    If Answers.Count > 0 Then Answer = OpenForm.Controls.OfType(Of Button).FirstOrDefault(Function(b) b.Text.Replace("&", "") = Answers.Peek())
-                                    If Answer IsNot Nothing Then
-                                        Answers.Dequeue()
-                                        Answer.PerformClick()
-                                    Else
-                                        OpenForm.Close()
-                                    End If
-                                End If
-                            Next
-                        End Sub
-                    AddHandler Target.Shown, Sub() If Target.IsHandleCreated Then Target.BeginInvoke(New MethodInvoker(Sub() drive(Target)))
-                    Answerer.Start()
-                    show(Target)
-                    Answerer.Stop()
-                Catch ex As Exception
-                    Failure = ex
-                End Try
-            End Sub)
-        UiThread.SetApartmentState(System.Threading.ApartmentState.STA)
-        UiThread.Start()
-        UiThread.Join()
-        If Failure IsNot Nothing Then Throw New Exception(Failure.Message, Failure)
     End Sub
 End Class

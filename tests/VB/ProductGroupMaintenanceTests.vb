@@ -64,7 +64,7 @@ Public Class ProductGroupMaintenanceTests
     End Sub
 
     ''' <summary>Opens the list as the start does, drives it and closes it.</summary>
-    Private Shared Sub RunList(Dialogs As ProductGroupDialogs, Drive As Action(Of Form))
+    Private Shared Sub RunList(Dialogs As ScreenDialogs, Drive As Action(Of Form))
         Dialogs.Run(Function() New frmProductGroups(),
                     Sub(List)
                         Drive(List)
@@ -75,7 +75,7 @@ Public Class ProductGroupMaintenanceTests
 
     ''' <summary>Presses NEW and, in the details, types code and name and presses SAVE, then CANCEL if still open.</summary>
     Private Shared Function SaveNew(Code As String, Name As String) As List(Of String)
-        Dim Dialogs As New ProductGroupDialogs()
+        Dim Dialogs As New ScreenDialogs()
         Dialogs.Drivers("frmProductGroupDetails") =
             Sub(Details)
                 ModalDialogs.Type(Details, "txtProductGroupCode", Code)
@@ -89,7 +89,7 @@ Public Class ProductGroupMaintenanceTests
 
     ''' <summary>Selects the group and presses DELETE, answering the confirmation Yes.</summary>
     Private Shared Function Delete(Code As String) As List(Of String)
-        Dim Dialogs As New ProductGroupDialogs()
+        Dim Dialogs As New ScreenDialogs()
         Dialogs.Answers.Enqueue("Yes")
         RunList(Dialogs, Sub(List)
                              SelectGroup(List, Code)
@@ -106,7 +106,7 @@ Public Class ProductGroupMaintenanceTests
         AddGroup(Code & "OFF", ", Enabled", ", false")
         Dim Enabled, All, Found As List(Of String)
         Dim IDHidden As Boolean
-        Dim Dialogs As New ProductGroupDialogs()
+        Dim Dialogs As New ScreenDialogs()
         RunList(Dialogs, Sub(List)
                              Enabled = Codes(List)
                              IDHidden = Not Find(Of DataGridView)(List, "dgProductGroups").Columns("ID").Visible
@@ -131,7 +131,7 @@ Public Class ProductGroupMaintenanceTests
         Dim Unit As Guid = Guid.NewGuid
         Query("INSERT INTO tblPRODUCT_UOM (ID, Name, Type) VALUES (@p0, @p1, 'Produce')", Unit, "Kg " & Code)
         Dim Listed As List(Of String)
-        Dim Dialogs As New ProductGroupDialogs()
+        Dim Dialogs As New ScreenDialogs()
         Dialogs.Drivers("frmProductGroupDetails") =
             Sub(Details)
                 ModalDialogs.Type(Details, "txtProductGroupCode", Code)
@@ -163,7 +163,7 @@ Public Class ProductGroupMaintenanceTests
         Dim Code As String = NewCode()
         AddGroup(Code, ", Temperature_Max, Temperature_Min, Yield", ", 5, -1, 90")
         Dim Loaded As Object() = Nothing
-        Dim Dialogs As New ProductGroupDialogs()
+        Dim Dialogs As New ScreenDialogs()
         Dialogs.Drivers("frmProductGroupDetails") =
             Sub(Details)
                 Loaded = {Find(Of TextBox)(Details, "txtName").Text,
@@ -240,7 +240,7 @@ Public Class ProductGroupMaintenanceTests
     End Sub
 
     ''' <summary>Opens the list as the start's menu does (Show) and tells whether it stayed open.</summary>
-    Private Shared Function OpenFromMenu(Dialogs As ProductGroupDialogs, User As DalviTra.User) As Boolean
+    Private Shared Function OpenFromMenu(Dialogs As ScreenDialogs, User As DalviTra.User) As Boolean
         Dim Opened As Boolean
         Dialogs.Run(Function() New frmProductGroups(),
                     Sub(List) List.Close(),
@@ -256,7 +256,7 @@ Public Class ProductGroupMaintenanceTests
     Public Sub OnlyAdminOrStockUsersAreAdmitted()
         Dim Sales As New DalviTra.User With {.Username = "Sales.Clerk", .Roles = New List(Of String) From {"SALES"}}
         Dim Storeman As New DalviTra.User With {.Username = "Store.Man", .Roles = New List(Of String) From {"STOCK"}}
-        Dim Refused As New ProductGroupDialogs(), Admitted As New ProductGroupDialogs()
+        Dim Refused As New ScreenDialogs(), Admitted As New ScreenDialogs()
 
         Assert.False(OpenFromMenu(Refused, Sales))
         Assert.Single(Refused.Dialogs)
@@ -264,71 +264,4 @@ Public Class ProductGroupMaintenanceTests
         Assert.True(OpenFromMenu(Admitted, Storeman))
         Assert.Empty(Admitted.Dialogs)
     End Sub
-End Class
-
-''' <summary>
-''' Test helper in the manner of ModalDialogs for a screen that opens a dialog of its own (the
-''' shape of VehicleMaintenanceTests' VehicleDialogs): runs a form modally on its own UI thread and
-''' drives it once shown; a window named in Drivers is handed to its driver once when it is on
-''' screen, and every other window is recorded in Dialogs and answered with the button captioned as
-''' the next of Answers (closed when there is none). Drivers run from the message loop after Shown,
-''' so that a form that disposes itself on closing may be closed by them.
-''' </summary>
-Friend Class ProductGroupDialogs
-    Public ReadOnly Dialogs As New List(Of String)
-    Public ReadOnly Drivers As New Dictionary(Of String, Action(Of Form))
-    Public ReadOnly Answers As New Queue(Of String)
-
-    Public Sub Run(Of T As Form)(createForm As Func(Of T), drive As Action(Of T), show As Action(Of T))
-        Dim Failure As Exception = Nothing
-        Dim UiThread As New System.Threading.Thread(
-            Sub()
-                Try
-                    Dim Target As T = createForm()
-                    Dim Driven As New HashSet(Of Form) From {Target}
-                    Dim Started As DateTime = DateTime.Now
-                    Dim Answerer As New System.Windows.Forms.Timer With {.Interval = 100}
-                    AddHandler Answerer.Tick,
-                        Sub()
-                            For Each OpenForm As Form In Application.OpenForms.Cast(Of Form).ToList()
-                                If Not OpenForm.Visible Then Continue For
-                                If (DateTime.Now - Started).TotalSeconds > 60 Then
-                                    Dialogs.Add("time limit: " & OpenForm.Name)
-                                    OpenForm.Close()
-                                ElseIf Drivers.ContainsKey(OpenForm.Name) Then
-                                    If Driven.Add(OpenForm) Then OpenForm.BeginInvoke(Drivers(OpenForm.Name), OpenForm)
-                                ElseIf Not Driven.Contains(OpenForm) Then
-                                    Dialogs.Add(Describe(OpenForm))
-                                    Dim Answer As Button = Nothing
-                                    If Answers.Count > 0 Then Answer = OpenForm.Controls.OfType(Of Button).FirstOrDefault(Function(b) b.Text.Replace("&", "") = Answers.Peek())
-                                    If Answer IsNot Nothing Then
-                                        Answers.Dequeue()
-                                        Answer.PerformClick()
-                                    Else
-                                        OpenForm.Close()
-                                    End If
-                                End If
-                            Next
-                        End Sub
-                    AddHandler Target.Shown, Sub() If Target.IsHandleCreated Then Target.BeginInvoke(New MethodInvoker(Sub() drive(Target)))
-                    Answerer.Start()
-                    show(Target)
-                    Answerer.Stop()
-                Catch ex As Exception
-                    Failure = ex
-                End Try
-            End Sub)
-        UiThread.SetApartmentState(System.Threading.ApartmentState.STA)
-        UiThread.Start()
-        UiThread.Join()
-        If Failure IsNot Nothing Then Throw New Exception(Failure.Message, Failure)
-    End Sub
-
-    ''' <summary>Caption and text of a window (Mono's MessageBox draws its text itself).</summary>
-    Private Shared Function Describe(Window As Form) As String
-        Dim Parts As New List(Of String) From {Window.Text}
-        Dim MonoText = Window.GetType.GetField("msgbox_text", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic)
-        If MonoText IsNot Nothing Then Parts.Add(CStr(MonoText.GetValue(Window)))
-        Return String.Join(" | ", Parts)
-    End Function
 End Class

@@ -55,7 +55,7 @@ Public Class TrayTypeMaintenanceTests
         AddTrayType(Inactive, False)
         Dim ActiveOnly, All, Found As List(Of String)
         Dim IDHidden As Boolean
-        Dim Dialogs As New TrayTypeDialogs()
+        Dim Dialogs As New ScreenDialogs()
         Dialogs.Run(Function() New frmTrayType(),
                     Sub(Window)
                         ActiveOnly = Codes(Window)
@@ -82,7 +82,7 @@ Public Class TrayTypeMaintenanceTests
     Public Sub NewTrayTypeIsSavedAndListed()
         Dim Code As String = NewCode()
         Dim Listed As List(Of String)
-        Dim Dialogs As New TrayTypeDialogs()
+        Dim Dialogs As New ScreenDialogs()
         Dialogs.Drivers("frmTrayTypeDetails") =
             Sub(Details)
                 ModalDialogs.Type(Details, "txtTrayTypeCode", Code)
@@ -120,7 +120,7 @@ Public Class TrayTypeMaintenanceTests
         Dim LoadedCode As String = Nothing, LoadedAccount As String = Nothing
         Dim LoadedRate As Decimal
         Dim Listed As List(Of String)
-        Dim Dialogs As New TrayTypeDialogs()
+        Dim Dialogs As New ScreenDialogs()
         Dialogs.Drivers("frmTrayTypeDetails") =
             Sub(Details)
                 LoadedCode = Details.Controls.Find("txtTrayTypeCode", True).Single().Text
@@ -158,7 +158,7 @@ Public Class TrayTypeMaintenanceTests
         Dim Code As String = NewCode()
         AddTrayType(Code, True)
         Dim AfterNo, AfterYes As List(Of String)
-        Dim Dialogs As New TrayTypeDialogs()
+        Dim Dialogs As New ScreenDialogs()
         Dialogs.Answers.Enqueue("No")
         Dialogs.Answers.Enqueue("Yes")
         Dialogs.Run(Function() New frmTrayType(),
@@ -183,7 +183,7 @@ Public Class TrayTypeMaintenanceTests
     Public Sub TrayTypeCodeIsRequired()
         Dim Before As Integer = DalviTra.TrayType.List(False).Rows.Count
         Dim StayedOpen As Boolean
-        Dim Dialogs As New TrayTypeDialogs()
+        Dim Dialogs As New ScreenDialogs()
         Dialogs.Drivers("frmTrayTypeDetails") =
             Sub(Details)
                 ModalDialogs.Type(Details, "txtTrayTypeAccountingCode", "4011")
@@ -207,7 +207,7 @@ Public Class TrayTypeMaintenanceTests
     Public Sub DuplicateTrayTypeCodeIsRefused()
         Dim Code As String = NewCode()
         AddTrayType(Code, False)
-        Dim Dialogs As New TrayTypeDialogs()
+        Dim Dialogs As New ScreenDialogs()
         Dialogs.Drivers("frmTrayTypeDetails") =
             Sub(Details)
                 ModalDialogs.Type(Details, "txtTrayTypeCode", Code)
@@ -227,7 +227,7 @@ Public Class TrayTypeMaintenanceTests
     End Sub
 
     ''' <summary>Opens the list as the start's menu does (Show) and tells whether it stayed open.</summary>
-    Private Shared Function OpenFromMenu(Dialogs As TrayTypeDialogs, User As DalviTra.User) As Boolean
+    Private Shared Function OpenFromMenu(Dialogs As ScreenDialogs, User As DalviTra.User) As Boolean
         Dim Opened As Boolean
         Dialogs.Run(Function() New frmTrayType(),
                     Sub(Window) Window.Close(),
@@ -241,7 +241,7 @@ Public Class TrayTypeMaintenanceTests
 
     <Fact>
     Public Sub NoUserIsRefused()
-        Dim Dialogs As New TrayTypeDialogs()
+        Dim Dialogs As New ScreenDialogs()
 
         Assert.False(OpenFromMenu(Dialogs, Nothing))
         Assert.Equal({"Invalid start up | " & DalviTra.Template.TemplateValue("Application_Invalid_StartUp")}, Dialogs.Dialogs)
@@ -251,76 +251,11 @@ Public Class TrayTypeMaintenanceTests
     Public Sub OnlyAdminOrStockUsersAreAdmitted()
         Dim Sales As New DalviTra.User With {.Username = "Sales.Clerk", .Roles = New List(Of String) From {"SALES"}}
         Dim Stockman As New DalviTra.User With {.Username = "Stock.Keeper", .Roles = New List(Of String) From {"STOCK"}}
-        Dim Refused As New TrayTypeDialogs(), Admitted As New TrayTypeDialogs()
+        Dim Refused As New ScreenDialogs(), Admitted As New ScreenDialogs()
 
         Assert.False(OpenFromMenu(Refused, Sales))
         Assert.Equal({"Access Denied | " & DalviTra.Template.TemplateValue("Application_Access_Denied")}, Refused.Dialogs)
         Assert.True(OpenFromMenu(Admitted, Stockman))
         Assert.Empty(Admitted.Dialogs)
     End Sub
-End Class
-
-''' <summary>
-''' Test helper in the manner of ModalDialogs for screens that open a dialog of their own: runs a
-''' form on its own UI thread and drives it once shown; a window named in Drivers is handed to its
-''' driver once when it is on screen, and every other window is recorded in Dialogs and answered
-''' with the button captioned as the next of Answers (closed when there is none).
-''' </summary>
-Friend Class TrayTypeDialogs
-    Public ReadOnly Dialogs As New List(Of String)
-    Public ReadOnly Drivers As New Dictionary(Of String, Action(Of Form))
-    Public ReadOnly Answers As New Queue(Of String)
-
-    Public Sub Run(Of T As Form)(createForm As Func(Of T), drive As Action(Of T), show As Action(Of T))
-        Dim Failure As Exception = Nothing
-        Dim UiThread As New System.Threading.Thread(
-            Sub()
-                Try
-                    Dim Target As T = createForm()
-                    Dim Driven As New HashSet(Of Form) From {Target}
-                    Dim Started As DateTime = DateTime.Now
-                    Dim Answerer As New System.Windows.Forms.Timer With {.Interval = 100}
-                    AddHandler Answerer.Tick,
-                        Sub()
-                            For Each OpenForm As Form In Application.OpenForms.Cast(Of Form).ToList()
-                                If Not OpenForm.Visible Then Continue For
-                                If (DateTime.Now - Started).TotalSeconds > 60 Then
-                                    Dialogs.Add("time limit: " & OpenForm.Name)
-                                    OpenForm.Close()
-                                ElseIf Drivers.ContainsKey(OpenForm.Name) Then
-                                    If Driven.Add(OpenForm) Then OpenForm.BeginInvoke(Drivers(OpenForm.Name), OpenForm)
-                                ElseIf Not Driven.Contains(OpenForm) Then
-                                    Dialogs.Add(Describe(OpenForm))
-                                    Dim Answer As Button = Nothing
-                                    If Answers.Count > 0 Then Answer = OpenForm.Controls.OfType(Of Button).FirstOrDefault(Function(b) b.Text.Replace("&", "") = Answers.Peek())
-                                    If Answer IsNot Nothing Then
-                                        Answers.Dequeue()
-                                        Answer.PerformClick()
-                                    Else
-                                        OpenForm.Close()
-                                    End If
-                                End If
-                            Next
-                        End Sub
-                    AddHandler Target.Shown, Sub() If Target.IsHandleCreated Then Target.BeginInvoke(New MethodInvoker(Sub() drive(Target)))
-                    Answerer.Start()
-                    show(Target)
-                    Answerer.Stop()
-                Catch ex As Exception
-                    Failure = ex
-                End Try
-            End Sub)
-        UiThread.SetApartmentState(System.Threading.ApartmentState.STA)
-        UiThread.Start()
-        UiThread.Join()
-        If Failure IsNot Nothing Then Throw New Exception(Failure.Message, Failure)
-    End Sub
-
-    ''' <summary>Caption and text of a window (Mono's MessageBox draws its text itself).</summary>
-    Private Shared Function Describe(Window As Form) As String
-        Dim Parts As New List(Of String) From {Window.Text}
-        Dim MonoText = Window.GetType.GetField("msgbox_text", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic)
-        If MonoText IsNot Nothing Then Parts.Add(CStr(MonoText.GetValue(Window)))
-        Return String.Join(" | ", Parts)
-    End Function
 End Class
