@@ -43,6 +43,8 @@ Public Class frmMenu
         Add("Product Label Check || QA | Product Label Check", Sub(User) Call New Product_Label_Check.frmProduct_Label_Check().Show(User, Me))
         Add("Tray/Pallet Stock Maintenance || Stock | Tray Pallet Stock Maintenance", Sub(User) Call New Tray_Pallet_Stock_Maintenance.frmTray_Pallet_Stock_Maintenance().Show(User))
         Add("People Allocation Maintenance || HR | People Allocation Maintenance", Sub(User) Call New People_Allocation_Maintenance.frmPeople_Allocation_Maintenance().Show(Me, User))
+        Add("Positive Release KeyChecks Maintenance || QA | Positive Release Key Checks Maintenance | Positive Release Key Checks", Sub(User) Call New Postive_Release_KeyChecks_Maintenance.frmPositive_Release_KeyChecks().Show(User))
+        Add("Positive Release || QA | Positive Release | Pallet Selection", Sub(User) Call New Positive_Release.frmPallet_Selection().ShowDialog(Me, User))
     End Sub
 
     Public Overloads Function ShowDialog(User As DalviTra.User) As DialogResult

@@ -97,6 +97,49 @@ Public Class frmPallet_Selection
 
     End Sub
 
+    ''' <summary>
+    ''' Looks the typed pallet number up and shows the pallet. A pallet that is off stock can only
+    ''' have its existing release viewed; a new release is for pallets still on stock.
+    ''' </summary>
+    Private Sub cmdSearch_Click(sender As Object, e As EventArgs) Handles cmdSearch.Click
+        Dim PalletNumber As Integer
+        Try
+            Me.Cursor = Cursors.WaitCursor
+            Me.Pallet = Nothing
+            Me.cmdPositiveRelease.Enabled = False
+            Me.cmdViewExisting.Enabled = False
+            Me.lblPallet.Text = "None"
+            Me.lblProduct.Text = "None"
+            Me.lblQuantity.Text = "None"
+            Me.lblCreated.Text = "None"
+
+            If Not Integer.TryParse(Me.txtPalletNumber.Text.Trim, PalletNumber) Then
+                MessageBox.Show(My.Resources.Strings.Pallet_Number_Invalid_Body, My.Resources.Strings.Pallet_Number_Invalid_Caption, MessageBoxButtons.OK, MessageBoxIcon.Warning)
+                Exit Sub
+            End If
+
+            Dim Found As New DalviTra.Pallet(PalletNumber)
+            If Found.ID = Guid.Empty Then
+                MessageBox.Show(My.Resources.Strings.Pallet_Not_Found_Body, My.Resources.Strings.Pallet_Not_Found_Caption, MessageBoxButtons.OK, MessageBoxIcon.Warning)
+                Exit Sub
+            End If
+
+            Me.Pallet = Found
+            Me.lblPallet.Text = Found.Number.ToString
+            Me.lblProduct.Text = New DalviTra.Product(Found.Product).Name
+            Me.lblQuantity.Text = Found.CurrentQuantity.ToString("0.##")
+            Me.lblCreated.Text = Found.CreatedDate.ToString("g")
+            Me.cmdPositiveRelease.Enabled = (Found.Status <> Me.OffStockStatus)
+            Me.cmdViewExisting.Enabled = True
+
+        Catch ex As Exception
+            MessageBox.Show(ex.Message & vbNewLine & "(" & "QA.Positive_Release.frmPallet_Selection.cmdSearch_Click" & ")")
+            DalviTra.Log.Exception(Me.CurrentUser, ex)
+        Finally
+            Me.Cursor = Cursors.Arrow
+        End Try
+    End Sub
+
 #End Region
 
 #Region "Private Events"

@@ -11,3 +11,12 @@ CREATE FUNCTION rppsp_PreDespatch_Pallet_Insert(LineID uuid, Pallet uuid, Quanti
 RETURNS uuid LANGUAGE sql AS $$
     INSERT INTO tblPREDESPATCH_PALLET (LineID, Pallet, Quantity) VALUES ($1, $2, $3) RETURNING ID
 $$;
+
+-- The pallets put aside on a pre-despatch line (036's positive release of the line lists them).
+CREATE FUNCTION rppsp_PreDespatch_Pallet_List(LineID uuid)
+RETURNS TABLE ("ID" uuid, "Pallet" uuid, "Number" integer, "Quantity" numeric)
+LANGUAGE sql AS $$
+    SELECT pp.ID, pp.Pallet, p.Number, pp.Quantity
+    FROM tblPREDESPATCH_PALLET pp JOIN tblPALLET p ON p.ID = pp.Pallet
+    WHERE pp.LineID = $1 ORDER BY p.Number
+$$;

@@ -20,9 +20,17 @@ CREATE TABLE tblQA_POSITIVE_RELEASE_HEADER (
     EnteredOn timestamp NOT NULL DEFAULT now()
 );
 
+-- A release's pallet is a pallet on a despatch line (Pallet, a tblDESPATCH_PALLET row) and/or the
+-- stock pallet itself (StockPallet), with the checks made on it.
 CREATE TABLE tblQA_POSITIVE_RELEASE_DETAIL_PALLET (
     ID uuid PRIMARY KEY DEFAULT gen_random_uuid(),
     HeaderID uuid NOT NULL REFERENCES tblQA_POSITIVE_RELEASE_HEADER (ID) ON DELETE CASCADE,
-    Pallet uuid REFERENCES tblPALLET (ID),
-    TrayCount numeric(18, 4) NOT NULL DEFAULT 0
+    Pallet uuid,
+    StockPallet uuid REFERENCES tblPALLET (ID),
+    TrayCount numeric(18, 4) NOT NULL DEFAULT 0,
+    CorrectLabels boolean,
+    CorrectPackaging boolean,
+    MeetsSpecification boolean,
+    MS_RFID boolean,
+    CorrectiveAction text NOT NULL DEFAULT ''
 );
