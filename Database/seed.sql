@@ -342,3 +342,13 @@ INSERT INTO tblPRODUCT_UOM (Name, Type) VALUES
     ('Kg(s)', 'Produce'), ('Head(s)', 'Produce'), ('Unit(s)', 'Produce'), ('Bunches', 'Produce'),
     ('MIXED', 'Produce'), ('Unit(s)', 'Packaging');
 INSERT INTO tblSETTINGS (Setting, Value) VALUES ('EnableTrayPalletStock', 'TRUE');
+
+-- The report footers the QA footers screen (073) writes when a footer is made the default; no
+-- screen adds these settings, only their values.
+INSERT INTO tblSETTINGS_REPORTS (Report, Setting, Value, ModifiedBy) VALUES
+    ('QA Checks', 'QA Checks Main Footer - Finished', '', '00000000-0000-0000-0000-000000000001'),
+    ('QA Checks', 'QA Checks Main Footer - Raw', '', '00000000-0000-0000-0000-000000000001'),
+    ('Shelf Life', 'Shelf Life Footer', '', '00000000-0000-0000-0000-000000000001'),
+    ('Haulage Manifest', 'Haulage Manifest Footer', '', '00000000-0000-0000-0000-000000000001'),
+    ('Label Checks', 'Label Checks Footer', '', '00000000-0000-0000-0000-000000000001'),
+    ('Positive Release', 'Positive Release Footer', '', '00000000-0000-0000-0000-000000000001');

@@ -45,6 +45,8 @@ Public Class frmMenu
         Add("People Allocation Maintenance || HR | People Allocation Maintenance", Sub(User) Call New People_Allocation_Maintenance.frmPeople_Allocation_Maintenance().Show(Me, User))
         Add("Positive Release KeyChecks Maintenance || QA | Positive Release Key Checks Maintenance | Positive Release Key Checks", Sub(User) Call New Postive_Release_KeyChecks_Maintenance.frmPositive_Release_KeyChecks().Show(User))
         Add("Positive Release || QA | Positive Release | Pallet Selection", Sub(User) Call New Positive_Release.frmPallet_Selection().ShowDialog(Me, User))
+        Add("QA Check Types || QA | QA Check Items Maintenance | QA Check Type", Sub(User) Call New QA_Check_Items_Maintenance.frmQA_Check_Types().Show(User))
+        Add("QA Footers || QA | QA_Check_Items_Maintenance | QA_Footers", Sub(User) Call New QA_Check_Items_Maintenance.frmQA_Footers().Show(User))
     End Sub
 
     Public Overloads Function ShowDialog(User As DalviTra.User) As DialogResult

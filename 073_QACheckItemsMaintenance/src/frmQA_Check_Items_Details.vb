@@ -120,11 +120,8 @@ Public Class frmQA_Check_Items_Details
     Sub AddFormatColumns()
         Try
             If dgItem_Details.Columns IsNot Nothing AndAlso dgItem_Details.Columns.Count > 0 Then
-                ' The column is added to the bound table so the grid generates a matching "Spacer"
-                ' column that can be found by name on the next line. Fill makes it take up the
-                ' leftover width. This must run only once per table, because adding the name a
-                ' second time throws.
-                dvDetailItems.Table.Columns.Add("Spacer")
+                ' LoadData adds "Spacer" to the table before binding, so the grid has a matching
+                ' column to find by name. Fill makes it take up the leftover width.
                 dgItem_Details.Columns("Spacer").AutoSizeMode = DataGridViewAutoSizeColumnMode.Fill
                 dgItem_Details.Columns("Spacer").HeaderText = String.Empty
             End If
@@ -169,7 +166,11 @@ Public Class frmQA_Check_Items_Details
             ' Enabled is True, so disabled details are not listed.
             Me.dvDetailItems = New DataView(QA_Check_Item_Detail.List(Enabled:=True,
                                                                       HeaderID:=QA_Check_Item.ID))
+            ' Each load has a new table, so the spacer column is added once per table.
+            Me.dvDetailItems.Table.Columns.Add("Spacer")
             dgItem_Details.DataSource = dvDetailItems
+            ' After new, edit or delete the reloaded grid is formatted again (Load formats the first).
+            If booIsFormLoaded Then AddFormatColumns()
         Catch ex As Exception
             MessageBox.Show(ex.Message, "QA_Check_Items_Maintenance.frmQA_Check_Items_Details.LoadData", MessageBoxButtons.OK, MessageBoxIcon.Error)
             Log.Exception(frmQA_Check_Types.CurrentUser, ex)

@@ -78,10 +78,12 @@ Public Class QACheckItemsMaintenanceTests
         If TypeOf Box Is RadioButton Then DirectCast(Box, RadioButton).Checked = Value Else DirectCast(Box, CheckBox).Checked = Value
     End Sub
 
-    <Fact(Skip:="hangs under Mono (screen closed in Load stays in Application.Run); unfinished")>
+    <Fact>
     Public Sub CheckTypesScreenRefusesWithoutTheQALicence()
+        ' Connected before the screen is built: its designer ticks chkEnabled, which lists the types.
+        Dim User As DalviTra.User = Admin()
         Dim Dialogs As New QADialogs()
-        Dialogs.Run(Function() New frmQA_Check_Types(), Sub(Screen) Screen.Show(Admin()), Sub(Screen) Screen.Close())
+        Dialogs.Run(Function() New frmQA_Check_Types(), Sub(Screen) Screen.Show(User), Sub(Screen) Screen.Close())
         Assert.Equal({"Licence Invalid | " & PritaRia.Licensed_Modules.Missing_Licensed_Message}, Dialogs.Dialogs)
     End Sub
 
@@ -189,13 +191,15 @@ Public Class QACheckItemsMaintenanceTests
         Assert.Equal({Name}, Listed)
     End Sub
 
-    <Fact(Skip:="plain item is not deleted; unfinished")>
+    <Fact>
     Public Sub CheckItemIsDeletedButTheImageCheckItemIsRefused()
         Dim Type As DalviTra.QA_Check_Type = SavedType()
         Dim Plain As DalviTra.QA_Check_Item = SavedItem(Type.ID)
         Dim System As DalviTra.QA_Check_Item = SavedItem(Type.ID, True)
         Dim Dialogs As New QADialogs()
+        ' Yes to the first confirmation, OK to the refusal, Yes to the second confirmation.
         Dialogs.Answers.Enqueue(Sub(Box) Box.DialogResult = DialogResult.Yes)
+        Dialogs.Answers.Enqueue(Sub(Box) Box.DialogResult = DialogResult.OK)
         Dialogs.Answers.Enqueue(Sub(Box) Box.DialogResult = DialogResult.Yes)
         Dim Listed As New List(Of String)
         Dialogs.Run(Function() New frmQA_Check_Items(), Sub(Items) Modal(Items, Sub() Items.ShowDialog(Admin(), Type.ID)),
@@ -214,13 +218,14 @@ Public Class QACheckItemsMaintenanceTests
         Assert.Equal(1L, CLng(Scalar("SELECT count(*) FROM tblQA_CHECK_ITEMS WHERE ID = @p0", System.ID)))
     End Sub
 
-    <Fact(Skip:="hangs under Mono; unfinished")>
+    <Fact>
     Public Sub CheckDetailIsAddedToAnItemAndDeleted()
         Dim Type As DalviTra.QA_Check_Type = SavedType()
         Dim Item As DalviTra.QA_Check_Item = SavedItem(Type.ID)
         Dim Name As String = Unique("Walls clean")
         Dim Added, AfterDelete As New List(Of String)
         Dim IDShown As Boolean = True
+        Dim Saved As Object = Nothing
         Dim Dialogs As New QADialogs()
         Dialogs.Answers.Enqueue(Sub(Detail)
                                     ModalDialogs.Type(Detail, "txtName", Name)
@@ -233,23 +238,26 @@ Public Class QACheckItemsMaintenanceTests
                     Sub(Details)
                         ModalDialogs.Press(Details, "cmdNew")
                         Added.AddRange(Names(Details, "dgItem_Details"))
+                        Saved = Scalar("SELECT MandatoryComment AND UseTimedChecks AND HoursBetweenCheck = 1 FROM tblQA_CHECK_ITEMS_DETAIL WHERE Name = @p0", Name)
                         IDShown = DirectCast(Details.Controls.Find("dgItem_Details", True).Single(), DataGridView).Columns("ID").Visible
                         ModalDialogs.Press(Details, "cmdDelete")
                         AfterDelete.AddRange(Names(Details, "dgItem_Details"))
                         Details.Close()
                     End Sub)
-        Assert.Equal(3, Dialogs.Dialogs.Count)
+        Assert.Equal(2, Dialogs.Dialogs.Count)
         Assert.StartsWith("Item Details || QA", Dialogs.Dialogs(0))
-        Assert.Equal("Confirm? | Delete Check Detail", Dialogs.Dialogs(2))
+        Assert.Equal("Confirm? | Delete Check Detail", Dialogs.Dialogs(1))
         Assert.Equal({Name}, Added)
+        Assert.Equal(True, Saved)
         Assert.False(IDShown)
         Assert.Empty(AfterDelete)
+        Assert.Equal(0L, CLng(Scalar("SELECT count(*) FROM tblQA_CHECK_ITEMS_DETAIL WHERE Name = @p0", Name)))
     End Sub
 
-    <Fact(Skip:="cmdSave_Click reports an error before the save; unfinished")>
+    <Fact>
     Public Sub DefaultShelfLifeFooterIsSavedAndWrittenToTheReportSetting()
-        TestDatabase.Connect()
-        Scalar("INSERT INTO tblSETTINGS_REPORTS (Report, Setting, Value) VALUES ('Shelf Life', 'Shelf Life Footer', '') ON CONFLICT DO NOTHING")
+        ' The report setting is a row no screen enters; Settings_Reports reads who last changed it.
+        Scalar("INSERT INTO tblSETTINGS_REPORTS (Report, Setting, Value, ModifiedBy) VALUES ('Shelf Life', 'Shelf Life Footer', '', @p0) ON CONFLICT (Report, Setting) DO UPDATE SET ModifiedBy = @p0", Admin().ID)
         Dim Footer As String = Unique("Checked by QA")
         Dim Dialogs As New QADialogs()
         Dialogs.Run(Function() New frmQA_Footer_Details(), Sub(Details) Modal(Details, Sub() Details.ShowDialog(Admin(), New DalviTra.QA_Footer())),
