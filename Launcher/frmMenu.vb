@@ -47,6 +47,7 @@ Public Class frmMenu
         Add("Positive Release || QA | Positive Release | Pallet Selection", Sub(User) Call New Positive_Release.frmPallet_Selection().ShowDialog(Me, User))
         Add("QA Check Types || QA | QA Check Items Maintenance | QA Check Type", Sub(User) Call New QA_Check_Items_Maintenance.frmQA_Check_Types().Show(User))
         Add("QA Footers || QA | QA_Check_Items_Maintenance | QA_Footers", Sub(User) Call New QA_Check_Items_Maintenance.frmQA_Footers().Show(User))
+        Add("Product Specifications || Specifications | Product Specification | Specification", Sub(User) Call New Product_Specification.frmSpecifications().Show(User))
     End Sub
 
     Public Overloads Function ShowDialog(User As DalviTra.User) As DialogResult
