@@ -352,3 +352,8 @@ INSERT INTO tblSETTINGS_REPORTS (Report, Setting, Value, ModifiedBy) VALUES
     ('Haulage Manifest', 'Haulage Manifest Footer', '', '00000000-0000-0000-0000-000000000001'),
     ('Label Checks', 'Label Checks Footer', '', '00000000-0000-0000-0000-000000000001'),
     ('Positive Release', 'Positive Release Footer', '', '00000000-0000-0000-0000-000000000001');
+
+-- The production line start-up/close check statuses (015) the code names.
+INSERT INTO tblSTATUS (Code, Type, Display, SortOrder) VALUES
+    ('PASS', 'QA_Production_Line', 'Passed', 1), ('FAIL', 'QA_Production_Line', 'Failed', 2),
+    ('NOTSTARTED', 'QA_Production_Line', 'Not Started', 3), ('NOCHECK', 'QA_Production_Line', 'No Checks', 4);

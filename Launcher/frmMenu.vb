@@ -48,6 +48,7 @@ Public Class frmMenu
         Add("QA Check Types || QA | QA Check Items Maintenance | QA Check Type", Sub(User) Call New QA_Check_Items_Maintenance.frmQA_Check_Types().Show(User))
         Add("QA Footers || QA | QA_Check_Items_Maintenance | QA_Footers", Sub(User) Call New QA_Check_Items_Maintenance.frmQA_Footers().Show(User))
         Add("Product Specifications || Specifications | Product Specification | Specification", Sub(User) Call New Product_Specification.frmSpecifications().Show(User))
+        Add("Production Line Start Up\Close || QA | QA Production Line Checks | QA Production Line Start Up Checks", Sub(User) Call New QA_Production_Line_Checks.frmQA_Production_Line_StartUp_Checks().Show(Me, User))
     End Sub
 
     Public Overloads Function ShowDialog(User As DalviTra.User) As DialogResult

@@ -47,11 +47,11 @@ Public Class frmProduction_Lines
         Try
             dvProductionLines = New DataView(Production_Line.List(True, Nothing))
 
-            dgProductionLines.DataSource = dvProductionLines
-
-            ' Added after binding so the grid also creates a Spacer column, which AddFormatColumns
+            ' Added before binding so the grid also creates a Spacer column, which AddFormatColumns
             ' sets to Fill to take the leftover width.
             dvProductionLines.Table.Columns.Add("Spacer")
+
+            dgProductionLines.DataSource = dvProductionLines
 
             booIsFormLoaded = True
             AddFormatColumns()

@@ -172,10 +172,10 @@ Partial Public Class frmQA_Production_Line_StartUp_Checks
 
                 'display the start up \ close detail
                 Me.CheckMode = frmStartStopCheck.ShowDialog
-                Me.lblHeaderStatus.Text = My.Resources.PleaseSelectAProductionLine
-                ' Quit only closes the form when it was opened for a specific line. Otherwise the
-                ' user can pick again.
-                If CheckMode = frmStartStopCheck.Mode.Quit Then
+                Me.lblHeaderStatus.Text = My.Resources.Strings.PleaseSelectAProductionLine
+                ' Cancel (NoCheck) only closes the form when it was opened for a specific line.
+                ' Otherwise the user can pick again.
+                If CheckMode = frmStartStopCheck.Mode.NoCheck Then
                     If booDirectExternalCheck = True Then
                         Me.Close()
                     End If
@@ -185,7 +185,7 @@ Partial Public Class frmQA_Production_Line_StartUp_Checks
                 'prevent deuplicate start ups \ closes
                 If ProductionLine.Started = True And CheckMode = frmStartStopCheck.Mode.StartCheck Then
                     Dim dg As New Interfaces.TouchMessageboxMedium
-                    dg.Show(My.Resources.ProductionLineAlreadyStarted, My.Resources._Error, MessageBoxButtons.OK, MessageBoxIcon.Error)
+                    dg.Show(My.Resources.Strings.ProductionLineAlreadyStarted, My.Resources.Strings._Error, MessageBoxButtons.OK, MessageBoxIcon.Error)
                     If StartMode = FormWindowState.Maximized Then
                         Me.Close()
                     Else
@@ -194,7 +194,7 @@ Partial Public Class frmQA_Production_Line_StartUp_Checks
                     Exit Sub
                 ElseIf ProductionLine.Started = False And CheckMode = frmStartStopCheck.Mode.StopCheck Then
                     Dim dg As New Interfaces.TouchMessageboxMedium
-                    dg.Show(My.Resources.ProductionLineAlreadyStopped, My.Resources._Error, MessageBoxButtons.OK, MessageBoxIcon.Error)
+                    dg.Show(My.Resources.Strings.ProductionLineAlreadyStopped, My.Resources.Strings._Error, MessageBoxButtons.OK, MessageBoxIcon.Error)
                     If StartMode = FormWindowState.Maximized Then
                         Me.Close()
                     Else
@@ -247,16 +247,16 @@ Partial Public Class frmQA_Production_Line_StartUp_Checks
 
                 'basic sanity check to prevent two users accidently running the same check
                 If QA_Header_Check.DateStarted > Now.AddHours(0 - CInt(LineStartupTimeout)) Then
-                    If ProductionLine.Started = True And ProductionLine.QAStartUpCheck = QA_Header_Check.CheckType Then
+                    If ProductionLine.Started = True And ProductionLine.QAFinishCheck = QA_Header_Check.CheckType Then
                         If QA_Header_Check.DateFinished Is Nothing Then
                             Dim dg As New Interfaces.TouchMessageboxMedium
-                            dg.Show(My.Resources.CheckAlreadyInProgress, My.Resources.CheckAlreadyInProgress_Caption, MessageBoxButtons.OK, MessageBoxIcon.Information)
+                            dg.Show(My.Resources.Strings.CheckAlreadyInProgress, My.Resources.Strings.CheckAlreadyInProgress_Caption, MessageBoxButtons.OK, MessageBoxIcon.Information)
                             Me.ProductionLineQACheckHeader = QA_Header_Check
                         End If
                     ElseIf ProductionLine.Started = False And ProductionLine.QAStartUpCheck = QA_Header_Check.CheckType Then
                         If QA_Header_Check.DateFinished Is Nothing Then
                             Dim dg As New Interfaces.TouchMessageboxMedium
-                            dg.Show(My.Resources.CheckAlreadyInProgress, My.Resources.CheckAlreadyInProgress_Caption, MessageBoxButtons.OK, MessageBoxIcon.Information)
+                            dg.Show(My.Resources.Strings.CheckAlreadyInProgress, My.Resources.Strings.CheckAlreadyInProgress_Caption, MessageBoxButtons.OK, MessageBoxIcon.Information)
                             Me.ProductionLineQACheckHeader = QA_Header_Check
                         End If
                     End If
@@ -323,12 +323,12 @@ ResetStartFlag:
                         'no check has been configured
                         ProductionLine.Started = True
                         Dim dg As New Interfaces.TouchMessageboxMedium
-                        dg.Show(My.Resources.NoChecksLineStarted, My.Resources.NoChecks, MessageBoxButtons.OK, MessageBoxIcon.Information)
+                        dg.Show(My.Resources.Strings.NoChecksLineStarted, My.Resources.Strings.NoChecks, MessageBoxButtons.OK, MessageBoxIcon.Information)
                     ElseIf CheckMode = frmStartStopCheck.Mode.StopCheck Then
                         'no check has been configured
                         ProductionLine.Started = False
                         Dim dg As New Interfaces.TouchMessageboxMedium
-                        dg.Show(My.Resources.NoChecksLineStopped, My.Resources.NoChecks, MessageBoxButtons.OK, MessageBoxIcon.Information)
+                        dg.Show(My.Resources.Strings.NoChecksLineStopped, My.Resources.Strings.NoChecks, MessageBoxButtons.OK, MessageBoxIcon.Information)
                     End If
 
                     'save and log the activity
@@ -357,6 +357,78 @@ ResetStartFlag:
             Next
         Catch ex As Exception
             MessageBox.Show(ex.Message, "QA_Production_Line_Checks.frmQA_Production_Line_StartUp_Checks.cmdSelectLine_Click")
+            Log.Exception(CurrentUser, ex)
+        End Try
+    End Sub
+
+    ''' <summary>
+    ''' Shows the status of the whole check: failed when any group failed, not started while any
+    ''' group is not answered, passed when every group passed or has nothing to check.
+    ''' </summary>
+    Protected Function UpdateStatusHeaderLabel() As Status
+        Dim HeaderStatus As Status = Status_Pass
+        For Each dr As DataRow In dvQACheckHeaders.Table.Rows
+            If Status_Fail.ID.Equals(dr.Item("StatusID")) Then
+                HeaderStatus = Status_Fail
+                Exit For
+            ElseIf Status_NotStatrted.ID.Equals(dr.Item("StatusID")) Then
+                HeaderStatus = Status_NotStatrted
+            End If
+        Next
+        Me.lblHeaderStatus.Text = HeaderStatus.Display
+        Return HeaderStatus
+    End Function
+
+    ''' <summary>
+    ''' The Checks button of a group opens its items. The first group answered makes the line's
+    ''' check header; once every group has passed, the header is finished and the line is started
+    ''' or stopped as chosen, and the start or stop is logged.
+    ''' </summary>
+    Private Sub dgQACheckItems_CellClick(sender As Object, e As DataGridViewCellEventArgs)
+        Try
+            If e.RowIndex < 0 OrElse dgQACheckItems.Columns(e.ColumnIndex).Name <> "cmdLoadCheck" Then Exit Sub
+            Dim drGroup As DataRowView = CType(dgQACheckItems.Rows(e.RowIndex).DataBoundItem, DataRowView)
+            'a group with no items has nothing to answer
+            If CInt(drGroup.Item("Item Count")) = 0 Then Exit Sub
+
+            If ProductionLineQACheckHeader Is Nothing Then
+                ProductionLineQACheckHeader = New Production_Line_QA_Check()
+                ProductionLineQACheckHeader.ProductionLine = ProductionLine.ID
+                If CheckMode = frmStartStopCheck.Mode.StartCheck Then
+                    ProductionLineQACheckHeader.CheckType = ProductionLine.QAStartUpCheck
+                Else
+                    ProductionLineQACheckHeader.CheckType = ProductionLine.QAFinishCheck
+                End If
+                ProductionLineQACheckHeader.Status = Status_NotStatrted.ID
+                ProductionLineQACheckHeader.Save(CurrentUser)
+            End If
+
+            Dim ItemsForm As New frmQA_Production_Line_StartUp_Checks_Items
+            Select Case ItemsForm.ShowDialog(Me, CurrentUser, ProductionLineQACheckHeader, New QA_Check_Item(New Guid(drGroup.Item("ID").ToString)), StartMode)
+                Case Windows.Forms.DialogResult.Yes
+                    drGroup.Item("StatusID") = Status_Pass.ID
+                    drGroup.Item("Status") = Status_Pass.Display
+                Case Windows.Forms.DialogResult.No
+                    drGroup.Item("StatusID") = Status_Fail.ID
+                    drGroup.Item("Status") = Status_Fail.Display
+                Case Else
+                    'closed without saving
+                    Exit Sub
+            End Select
+
+            Dim HeaderStatus As Status = UpdateStatusHeaderLabel()
+            ProductionLineQACheckHeader.Status = HeaderStatus.ID
+            If HeaderStatus Is Status_Pass Then ProductionLineQACheckHeader.DateFinished = Now
+            ProductionLineQACheckHeader.Save(CurrentUser)
+
+            If HeaderStatus Is Status_Pass Then
+                'every check has passed: start or stop the line
+                ProductionLine.Started = (CheckMode = frmStartStopCheck.Mode.StartCheck)
+                ProductionLine.Save()
+                ProductionLine.StartStopLog(CurrentUser, ProductionLine.Started)
+            End If
+        Catch ex As Exception
+            MessageBox.Show(ex.Message, "QA_Production_Line_Checks.frmQA_Production_Line_StartUp_Checks.dgQACheckItems_CellClick")
             Log.Exception(CurrentUser, ex)
         End Try
     End Sub

@@ -46,15 +46,15 @@ Public Class frmQA_Production_Line_StartUp_Checks_Items
     Private Sub frmQA_Production_Line_StartUp_Checks_Itemsvb_Load(sender As Object, e As EventArgs) Handles MyBase.Load
 
         Try
-            dvProductionLine_QA_Check_Details = New DataView(QA_Check_Item_Detail.List(True, QAItemHeader.ID))
+            dvProductionLine_QA_Check_Details = New DataView(DalviTra.QA_Check_Item_Detail.List(True, QAItemHeader.ID))
 
-            dgProductionLine_QA_Check_Details.DataSource = dvProductionLine_QA_Check_Details
-            ' These columns are added to the table after it is bound, and the grid generates a
+            ' These columns are added to the table before it is bound, so the grid generates a
             ' column for each. The loops below must run after this so CheckDetailID is hidden with
             ' the other Guid columns.
             dvProductionLine_QA_Check_Details.Table.Columns.Add("Passed", GetType(Boolean))
             dvProductionLine_QA_Check_Details.Table.Columns.Add("Comments")
             dvProductionLine_QA_Check_Details.Table.Columns.Add("CheckDetailID", GetType(Guid))
+            dgProductionLine_QA_Check_Details.DataSource = dvProductionLine_QA_Check_Details
             For Each c As DataGridViewColumn In dgProductionLine_QA_Check_Details.Columns
                 If c.ValueType Is GetType(Guid) Then
                     ' GUIDs are used for referential integrity and have no meaning for the user.

@@ -21,3 +21,44 @@ LANGUAGE sql AS $$
     WHERE (l.Enabled OR NOT $1) AND ($2 IS NULL OR l.Grading = $2)
     ORDER BY l.Number
 $$;
+
+-- A line's settings and whether it is started (the QA start-up and shut-down checks, 015); a
+-- LastBatchDate left out keeps the one stored. A line set inactive (030) loses the production
+-- orders still waiting for it (new or on hold), as the maintenance screen warns before it saves.
+CREATE FUNCTION rppsp_PRODUCTION_LINE_Detail_Update(ID uuid, Started boolean, Name text, Enabled boolean,
+    Grading boolean, CounterTarget integer, QAStartUpCheck uuid DEFAULT NULL, QAFinishCheck uuid DEFAULT NULL,
+    WeighingMachine_Finished text DEFAULT NULL, WeighingMachine_FinishedType uuid DEFAULT NULL,
+    LabelPrinterAddress text DEFAULT NULL, Sensor uuid DEFAULT NULL, Counter uuid DEFAULT NULL,
+    LastBatchDate timestamp DEFAULT NULL)
+RETURNS void LANGUAGE sql AS $$
+    DELETE FROM tblPRODUCTION_ORDER o USING tblSTATUS s
+    WHERE NOT $4 AND o.ProductionLine = $1 AND s.ID = o.Status AND s.Code IN ('NEW', 'HOLD') AND o.Started IS NULL;
+    UPDATE tblPRODUCTION_LINE SET Started = $2, Name = $3, Enabled = $4, Grading = $5, CounterTarget = $6,
+        QAStartUpCheck = $7, QAFinishCheck = $8, WeighingMachine_Finished = $9, WeighingMachine_FinishedType = $10,
+        LabelPrinterAddress = $11, Sensor = $12, Counter = $13, LastBatchDate = coalesce($14, LastBatchDate)
+    WHERE tblPRODUCTION_LINE.ID = $1
+$$;
+
+-- Logs a start (Start true) or stop of a line by the user who made it.
+CREATE FUNCTION rppsp_PRODUCTION_LINE_START_STOP_Insert(ProductionLine uuid, Start boolean, CurrentUser uuid)
+RETURNS void LANGUAGE sql AS $$
+    INSERT INTO tblPRODUCTION_LINE_START_STOP (ProductionLine, Start, LoggedBy) VALUES ($1, $2, $3)
+$$;
+
+-- A new line (030): saved with the number chosen when it is made; a number already in use is
+-- refused ("already exists"). The new ID comes back as a row.
+CREATE FUNCTION rppsp_PRODUCTION_LINE_Detail_Insert(Started boolean, Number integer, Name text, Enabled boolean,
+    Grading boolean, CounterTarget integer, QAStartUpCheck uuid, QAFinishCheck uuid, WeighingMachine_Finished text,
+    WeighingMachine_FinishedType uuid, LabelPrinterAddress text, Sensor uuid, Counter uuid)
+RETURNS TABLE ("ID" uuid)
+LANGUAGE sql AS $$
+    INSERT INTO tblPRODUCTION_LINE (Started, Number, Name, Enabled, Grading, CounterTarget, QAStartUpCheck,
+        QAFinishCheck, WeighingMachine_Finished, WeighingMachine_FinishedType, LabelPrinterAddress, Sensor, Counter)
+    VALUES ($1, $2, $3, $4, $5, $6, $7, $8, $9, $10, $11, $12, $13) RETURNING ID
+$$;
+
+-- Deleting a line that pallets or other records name is refused ("in use").
+CREATE FUNCTION rppsp_PRODUCTION_LINE_Delete(ID uuid)
+RETURNS void LANGUAGE sql AS $$
+    DELETE FROM tblPRODUCTION_LINE WHERE tblPRODUCTION_LINE.ID = $1
+$$;

@@ -1,8 +1,12 @@
--- Enabled true lists only enabled items; false lists all.
+-- Enabled true lists only enabled items; false lists all. "Item Count" is the number of enabled
+-- details of each item (the production line checks, 015, treat an item with none as no check).
 CREATE FUNCTION rppsp_QA_CHECK_ITEMS_List_Select(Enabled boolean, CheckType uuid)
-RETURNS TABLE ("ID" uuid, "Name" text, "Sort Order" integer, "System Entry" boolean, "Enabled" boolean)
+RETURNS TABLE ("ID" uuid, "Name" text, "Sort Order" integer, "System Entry" boolean, "Enabled" boolean,
+               "Item Count" integer)
 LANGUAGE sql AS $$
-    SELECT i.ID, i.Name, i.SortOrder, i.SystemEntry, i.Enabled FROM tblQA_CHECK_ITEMS i
+    SELECT i.ID, i.Name, i.SortOrder, i.SystemEntry, i.Enabled,
+        (SELECT count(*)::integer FROM tblQA_CHECK_ITEMS_DETAIL d WHERE d.ItemHeader = i.ID AND d.Enabled)
+    FROM tblQA_CHECK_ITEMS i
     WHERE i.QACheckType = $2 AND (i.Enabled OR NOT $1)
     ORDER BY i.SortOrder, i.Name
 $$;
