@@ -49,6 +49,10 @@ Public Class frmMenu
         Add("QA Footers || QA | QA_Check_Items_Maintenance | QA_Footers", Sub(User) Call New QA_Check_Items_Maintenance.frmQA_Footers().Show(User))
         Add("Product Specifications || Specifications | Product Specification | Specification", Sub(User) Call New Product_Specification.frmSpecifications().Show(User))
         Add("Production Line Start Up\Close || QA | QA Production Line Checks | QA Production Line Start Up Checks", Sub(User) Call New QA_Production_Line_Checks.frmQA_Production_Line_StartUp_Checks().Show(Me, User))
+        Add("Production Lines || Production | Production Line Maintenance | Production Lines", Sub(User) Call New Production_Line_Maintenance.frmProduction_Lines().Show(User))
+        Add("Loading Bays || External | Loading_Display | Loading_Bays", Sub(User) Call New Loading_Display.frmLoading_Bays().Show(User))
+        Add("Loading Bay Postings || External | Loading_Display | Loading_Bay_Postings", Sub(User) Call New Loading_Display.frmLoading_Bay_Postings().Show(User))
+        Add("Loading Bay Office || External | Loading_Display | Loading_Bay_Office", Sub(User) Call New Loading_Display.frmLoading_Bay_Office().Show(User))
     End Sub
 
     Public Overloads Function ShowDialog(User As DalviTra.User) As DialogResult

@@ -124,6 +124,52 @@ Public Class frmProduction_Line_Details
             DalviTra.Log.Exception(frmProduction_Lines.CurrentUser, ex)
         End Try
     End Sub
+
+    Private Sub cmdSave_Click(sender As Object, e As EventArgs) Handles cmdSave.Click
+        Try
+            ' A line needs a name: the red light is the only feedback and the dialog stays open.
+            If txtName.Text.Length = 0 Then
+                Exit Sub
+            End If
+
+            ' A line that becomes active counts against the number of lines the licence allows.
+            If chkEnabled.Checked And (Production_Line.ID = Guid.Empty OrElse Not Production_Line.Enabled) Then
+                If intNumberOfActiveLines >= DalviTra.Licensed_Modules.MaxProductionLines Then
+                    MessageBox.Show(My.Resources.Strings.License_Body, My.Resources.Strings.License_Caption, MessageBoxButtons.OK, MessageBoxIcon.Warning)
+                    Exit Sub
+                End If
+            End If
+
+            ' Setting an active line inactive deletes its outstanding production orders, so it is
+            ' saved only when the user answers Yes.
+            If Not chkEnabled.Checked And Production_Line.ID <> Guid.Empty And Production_Line.Enabled Then
+                If MessageBox.Show(My.Resources.Strings.OutstandingProductionOrders, My.Resources.Strings.OutstandingProductionOrders_Caption, MessageBoxButtons.YesNo, MessageBoxIcon.Question) <> System.Windows.Forms.DialogResult.Yes Then
+                    Exit Sub
+                End If
+            End If
+
+            Production_Line.Name = txtName.Text
+            Production_Line.Enabled = chkEnabled.Checked
+            Production_Line.QAStartUpCheck = CType(cboQAStartUpCheck.SelectedValue, Guid)
+            Production_Line.QAFinishCheck = CType(cboQAFinish_check.SelectedValue, Guid)
+            ' The number is only chosen for a new line.
+            If Production_Line.ID = Guid.Empty Then
+                Production_Line.Number = CInt(numLine.Value)
+            End If
+            Production_Line.WeighingMachine_Finished = txtWeighingMachine_Finished.Text
+            Production_Line.WeighingMachine_FinishedType = CType(cboWeighingMachine_FinishedType.SelectedValue, Guid)
+            Production_Line.LabelPrinterAddress = txtPrinterAddress.Text
+            Production_Line.Sensor = CType(cboRemoteSensor.SelectedValue, Guid)
+            Production_Line.Grading = chkGradingLine.Checked
+            Production_Line.Counter = CType(cboRemoteCounterSensor.SelectedValue, Guid)
+            Production_Line.Save()
+
+            Me.DialogResult = System.Windows.Forms.DialogResult.OK
+        Catch ex As Exception
+            MessageBox.Show(ex.Message, "Production_Line_Maintenance.frmProduction_Line_Details.cmdSave_Click", MessageBoxButtons.OK, MessageBoxIcon.Error)
+            DalviTra.Log.Exception(frmProduction_Lines.CurrentUser, ex)
+        End Try
+    End Sub
 #End Region
 
 End Class

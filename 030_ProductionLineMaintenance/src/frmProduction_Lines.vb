@@ -212,7 +212,7 @@ Public Class frmProduction_Lines
 	Private Sub cmdNew_Click(sender As Object, e As EventArgs) Handles cmdNew.Click
 		Try
 
-			If frmProduction_Line_Details.ShowDialog(Nothing) = System.Windows.Forms.DialogResult.OK Then
+			If frmProduction_Line_Details.ShowDialog(Guid.Empty) = System.Windows.Forms.DialogResult.OK Then
 				LoadData(chkEnabled.Checked)
 			End If
 		Catch ex As Exception

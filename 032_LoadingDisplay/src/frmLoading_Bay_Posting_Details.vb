@@ -38,6 +38,69 @@ Public Class frmLoading_Bay_Posting_Details
 
     End Function
 
+    Private Sub frmLoading_Bay_Posting_Details_Load(sender As Object, e As EventArgs)
+
+        Try
+
+            ' The bays in use to post to.
+            cboBay.DataSource = DalviTra.External.Loading_Bay.List(True)
+            cboBay.DisplayMember = "Name"
+            cboBay.ValueMember = "ID"
+
+            ' Customer 1 is required; customers 2 to 4 start on a "NONE" row with Guid.Empty, which
+            ' the posting stores as no customer.
+            cboCustomer1.DataSource = DalviTra.Customer.List(True)
+            cboCustomer1.DisplayMember = "Name"
+            cboCustomer1.ValueMember = "ID"
+            For Each cboCustomer As ComboBox In {cboCustomer2, cboCustomer3, cboCustomer4}
+                Dim Customers As DataTable = DalviTra.Customer.List(True)
+                Dim NoneRow As DataRow = Customers.NewRow()
+                NoneRow("ID") = Guid.Empty
+                NoneRow("Name") = "NONE"
+                Customers.Rows.InsertAt(NoneRow, 0)
+                cboCustomer.DataSource = Customers
+                cboCustomer.DisplayMember = "Name"
+                cboCustomer.ValueMember = "ID"
+            Next
+
+            ' An existing posting is shown as it was saved.
+            If Loading_Bay_Posting.ID <> Guid.Empty Then
+                cboBay.SelectedValue = Loading_Bay_Posting.Bay
+                cboCustomer1.SelectedValue = Loading_Bay_Posting.Customer1
+                cboCustomer2.SelectedValue = Loading_Bay_Posting.Customer2
+                cboCustomer3.SelectedValue = Loading_Bay_Posting.Customer3
+                cboCustomer4.SelectedValue = Loading_Bay_Posting.Customer4
+                txtInstructions1.Text = Loading_Bay_Posting.Instructions1
+                txtInstructions2.Text = Loading_Bay_Posting.Instructions2
+                txtInstructions3.Text = Loading_Bay_Posting.Instructions3
+                txtInstructions4.Text = Loading_Bay_Posting.Instructions4
+                dtpDateOfInstruction.Value = Loading_Bay_Posting.DateOfInstruction
+                dtpDepotDate.Value = Loading_Bay_Posting.DepotDeliveryDate
+            End If
+
+            ' From here a change of customer loads its depots; the depots of the customers now
+            ' chosen are loaded once.
+            booIsFormLoaded = True
+            cboCustomer1_SelectedIndexChanged(cboCustomer1, e)
+            cboCustomer2_SelectedIndexChanged(cboCustomer2, e)
+            cboCustomer3_SelectedIndexChanged(cboCustomer3, e)
+            cboCustomer4_SelectedIndexChanged(cboCustomer4, e)
+            cboBay_SelectedIndexChanged(cboBay, e)
+
+            If Loading_Bay_Posting.ID <> Guid.Empty Then
+                cboDepot1.SelectedValue = Loading_Bay_Posting.Depot1
+                cboDepot2.SelectedValue = Loading_Bay_Posting.Depot2
+                cboDepot3.SelectedValue = Loading_Bay_Posting.Depot3
+                cboDepot4.SelectedValue = Loading_Bay_Posting.Depot4
+            End If
+
+        Catch Ex As Exception
+            MessageBox.Show(Ex.Message, "External.Loading_Display.frmLoading_Bay__Posting_Details.frmLoading_Bay_Posting_Details_Load", MessageBoxButtons.OK, MessageBoxIcon.Error)
+            DalviTra.Log.Exception(User, Ex)
+        End Try
+
+    End Sub
+
     Private Sub cmdCancel_Click(ByVal sender As Object, ByVal e As EventArgs) Handles cmdCancel.Click
 
         Me.Dispose()

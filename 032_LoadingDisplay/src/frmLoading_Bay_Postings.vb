@@ -84,10 +84,49 @@ Public Class frmLoading_Bay_Postings
 
             StockDiff = frmLoading_Bay_Posting_Details.ShowDialog(CurrentUser, objPosting, False)
             If StockDiff = DialogResult.OK Then
-                LoadData(dtpInstuctionDate.Value, False)
+                LoadData(dtpInstuctionDate.Value, chkActiveOnly.Checked)
             End If
         Catch ex As Exception
             MessageBox.Show(ex.Message, "External.Loading_Display.frmLoading_Bay_Postings.cmdNew_Click", MessageBoxButtons.OK, MessageBoxIcon.Error)
+            DalviTra.Log.Exception(CurrentUser, ex)
+        End Try
+    End Sub
+
+    Private Sub cmdEdit_Click(sender As Object, e As EventArgs) Handles cmdEdit.Click
+        Try
+            ' An empty grid opens no dialog; with no current row the first row is edited. Saving
+            ' adds the edited posting after the one it came from. A day in the past (Edit
+            ' disabled) is only shown.
+            If dgBayPostings.Rows.Count > 0 Then
+                Dim Row As DataGridViewRow = If(dgBayPostings.CurrentRow, dgBayPostings.Rows(0))
+                Dim objPosting As New DalviTra.External.Loading_Bay_Posting(New Guid(Row.Cells("ID").Value.ToString))
+                If frmLoading_Bay_Posting_Details.ShowDialog(CurrentUser, objPosting, Not cmdEdit.Enabled) = DialogResult.OK Then
+                    LoadData(dtpInstuctionDate.Value, chkActiveOnly.Checked)
+                End If
+            End If
+        Catch ex As Exception
+            MessageBox.Show(ex.Message, "External.Loading_Display.frmLoading_Bay_Postings.cmdEdit_Click", MessageBoxButtons.OK, MessageBoxIcon.Error)
+            DalviTra.Log.Exception(CurrentUser, ex)
+        End Try
+    End Sub
+
+    Private Sub cmdClearLine_Click(sender As Object, e As EventArgs) Handles cmdClearLine.Click
+        Try
+            ' Clears the chosen posting's bay for its day: a posting of that bay with no customers,
+            ' depots or instructions is added after it, and the earlier postings stay for the audit.
+            If dgBayPostings.Rows.Count > 0 Then
+                Dim Row As DataGridViewRow = If(dgBayPostings.CurrentRow, dgBayPostings.Rows(0))
+                Dim objPosted As New DalviTra.External.Loading_Bay_Posting(New Guid(Row.Cells("ID").Value.ToString))
+                Dim objCleared As New DalviTra.External.Loading_Bay_Posting With {
+                    .Bay = objPosted.Bay, .DateOfInstruction = objPosted.DateOfInstruction,
+                    .DepotDeliveryDate = objPosted.DepotDeliveryDate, .LastModifiedBy = CurrentUser.ID,
+                    .Instructions1 = String.Empty, .Instructions2 = String.Empty,
+                    .Instructions3 = String.Empty, .Instructions4 = String.Empty}
+                objCleared.Save()
+                LoadData(dtpInstuctionDate.Value, chkActiveOnly.Checked)
+            End If
+        Catch ex As Exception
+            MessageBox.Show(ex.Message, "External.Loading_Display.frmLoading_Bay_Postings.cmdClearLine_Click", MessageBoxButtons.OK, MessageBoxIcon.Error)
             DalviTra.Log.Exception(CurrentUser, ex)
         End Try
     End Sub
