@@ -357,3 +357,11 @@ INSERT INTO tblSETTINGS_REPORTS (Report, Setting, Value, ModifiedBy) VALUES
 INSERT INTO tblSTATUS (Code, Type, Display, SortOrder) VALUES
     ('PASS', 'QA_Production_Line', 'Passed', 1), ('FAIL', 'QA_Production_Line', 'Failed', 2),
     ('NOTSTARTED', 'QA_Production_Line', 'Not Started', 3), ('NOCHECK', 'QA_Production_Line', 'No Checks', 4);
+
+-- QA checks (053): the check types templates are made for, the packaging stock log's QA event,
+-- and the bulk amber override e-mail's subject and body ({0} is who overrode).
+INSERT INTO tblQA_TYPES_OF_CHECK (Name) VALUES ('Packaging Check'), ('Product Check');
+INSERT INTO tblCONTROL_DATA (Application, Value, Display) VALUES ('Packaging_Stock_Log_Event_Type', 'QA', 'QA');
+INSERT INTO tblTEMPLATES (Template, Value, DisplayText) VALUES
+    ('QA Bulk Amber Overrides', 'QA Bulk Amber Overrides', 'QA bulk amber override subject'),
+    ('QA_Bulk_Amber_Override_Body', '<p>These amber pallets were overridden by {0}:</p>', 'QA bulk amber override body');

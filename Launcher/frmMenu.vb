@@ -53,6 +53,9 @@ Public Class frmMenu
         Add("Loading Bays || External | Loading_Display | Loading_Bays", Sub(User) Call New Loading_Display.frmLoading_Bays().Show(User))
         Add("Loading Bay Postings || External | Loading_Display | Loading_Bay_Postings", Sub(User) Call New Loading_Display.frmLoading_Bay_Postings().Show(User))
         Add("Loading Bay Office || External | Loading_Display | Loading_Bay_Office", Sub(User) Call New Loading_Display.frmLoading_Bay_Office().Show(User))
+        Add("QA Checks || QA | QA Checks | Check Answer Header", Sub(User) Call New QA_Checks.frmCheck_Answer_Header().Show(User, QA_Checks.frmCheck_Answer_Header.emQAType.Packaging))
+        Add("QA Templates || QA | QA Checks | QA Template Header", Sub(User) Call New QA_Checks.frmQA_Template_Header().Show(User))
+        Add("Amber Status Override || QA | QA Checks | Amber Status Override", Sub(User) Call New QA_Checks.frmQA_Amber_Status_Override().Show(User))
     End Sub
 
     Public Overloads Function ShowDialog(User As DalviTra.User) As DialogResult

@@ -114,11 +114,11 @@ Public Class frmCheck_Answer_Detail
 
             ' Only the text TRUE, in any case, turns the setting on; any other value leaves it
             ' off.
-            If Settings.Setting("SelectiveQAResponses", False).ToString.ToUpper = "TRUE" Then
+            If DalviTra.Settings.Setting("SelectiveQAResponses", False).ToString.ToUpper = "TRUE" Then
                 SelectiveQAChecks = True
             End If
 
-            If Settings.Setting("DisplaySpecificationWithQAChecks", False).ToString.ToUpper = "TRUE" Then
+            If DalviTra.Settings.Setting("DisplaySpecificationWithQAChecks", False).ToString.ToUpper = "TRUE" Then
                 DisplayCheatSheat = True
             End If
 
@@ -149,11 +149,11 @@ Public Class frmCheck_Answer_Detail
             ' later to lock inputs and load stored signatures.
             cmdSave.Enabled = False
             lblTitle.Text = String.Format(lblTitle.Text, PackagingCheck.Number, HeaderProduct)
-            If Settings.Setting("SelectiveQAResponses", False).ToString.ToUpper = "TRUE" Then
+            If DalviTra.Settings.Setting("SelectiveQAResponses", False).ToString.ToUpper = "TRUE" Then
                 SelectiveQAChecks = True
             End If
 
-            If Settings.Setting("DisplaySpecificationWithQAChecks", False).ToString.ToUpper = "TRUE" Then
+            If DalviTra.Settings.Setting("DisplaySpecificationWithQAChecks", False).ToString.ToUpper = "TRUE" Then
                 DisplayCheatSheat = True
             End If
 
@@ -1168,6 +1168,74 @@ Public Class frmCheck_Answer_Detail
         End Try
     End Sub
 
+    ''' <summary>
+    ''' Runs on every answer change (and once with the form as sender when loading): ticks the row's
+    ''' perform box where answers are selective, then works out each row's Red/Amber/Green result
+    ''' into its comments box Tag, and from the rows that are performed and affect the result, the
+    ''' quality score. A score a supervisor has unlocked is left as set; a saved check shows its
+    ''' stored status.
+    ''' </summary>
+    Private Sub dynControl_Change(sender As Object, e As EventArgs)
+        Try
+            If Me.SelectiveQAChecks = True Then SelectiveQAChecksCheckedChanged(sender, e)
+            If dvData Is Nothing Then Exit Sub
+
+            Dim Results As New List(Of String)
+            For Each row As DataRow In dvData.Table.Rows
+                Dim Key As String = row("Name").ToString
+                If Not DynamicControls_Comments.ContainsKey(Key) Then Continue For
+                Dim Limits As String = CStr(DynamicControls_Labels(Key).Tag)
+                Dim Result As String = QA_RAG_Answer.Green
+                If DynamicControls_NumericUpDown.ContainsKey(Key) Then
+                    Result = QA_RAG_Answer.NumericResult(DynamicControls_NumericUpDown(Key).Value, Limits)
+                ElseIf DynamicControls_Checkbox.ContainsKey(Key) Then
+                    Result = QA_RAG_Answer.BooleanResult(DynamicControls_Checkbox(Key).Checked, Limits)
+                ElseIf DynamicControls_CalculatedPercentage.ContainsKey(Key) Then
+                    Dim Calc As strutCalculatedPercentage = DynamicControls_CalculatedPercentage(Key)
+                    Dim Percent As Decimal = QA_RAG_Answer.Percentage(Calc.Value1.Value, Calc.Value2.Value)
+                    Calc.Result.Text = QA_RAG_Answer.PercentageText(Percent)
+                    Result = QA_RAG_Answer.NumericResult(Percent, Limits)
+                End If
+                DynamicControls_Comments(Key).Tag = Result
+
+                If DynamicControls_SelectiveChecks.ContainsKey($"chkQASelective{Key}") AndAlso DynamicControls_SelectiveChecks($"chkQASelective{Key}").Checked = False Then Continue For
+                If dvData.Table.Columns.Contains("Affects RAG Result") AndAlso Not CBool(row("Affects RAG Result")) Then Continue For
+                Results.Add(Result)
+            Next
+
+            If cmdSave.Enabled = False Then
+                If QACheck_Packaging IsNot Nothing Then QA_RAG_Answer.ShowResult(lblQAEstResult, New Status(QACheck_Packaging.Status).Code)
+                Exit Sub
+            End If
+            If numQualityScore.Enabled = False Then numQualityScore.Value = QA_RAG_Answer.QualityScore(QA_RAG_Answer.Overall(Results))
+            numQualityScore_ValueChanged(Me, e)
+        Catch ex As Exception
+            MessageBox.Show(ex.Message, "QA_Checks.frmCheck_Answer_Detail.dynControl_Change", MessageBoxButtons.OK, MessageBoxIcon.Error)
+            Log.Exception(CurrentUser, ex)
+        End Try
+    End Sub
+
+    ''' <summary>
+    ''' Shows the result of the quality score (worked out, or set by a supervisor after the
+    ''' override); the manager signs only for a result that is not green.
+    ''' </summary>
+    Private Sub numQualityScore_ValueChanged(sender As Object, e As EventArgs)
+        Try
+            ' A saved check keeps its stored status (shown by dynControl_Change).
+            If cmdSave.Enabled = False Then Exit Sub
+            Dim Result As String = QA_RAG_Answer.ResultOfScore(numQualityScore.Value)
+            QA_RAG_Answer.ShowResult(lblQAEstResult, Result)
+            For Each Name As String In {"lblSecondSignature2", "imgSignatureBox2"}
+                For Each Found As Control In Me.Controls.Find(Name, True)
+                    Found.Visible = (Result <> QA_RAG_Answer.Green)
+                Next
+            Next
+        Catch ex As Exception
+            MessageBox.Show(ex.Message, "QA_Checks.frmCheck_Answer_Detail.numQualityScore_ValueChanged", MessageBoxButtons.OK, MessageBoxIcon.Error)
+            Log.Exception(CurrentUser, ex)
+        End Try
+    End Sub
+
     Private Sub chkQASelectiveCheckedChanged(ByVal sender As System.Object, ByVal E As System.EventArgs)
         Try
             ' Toggling a selective checkbox reruns the shared change handler.
@@ -1219,10 +1287,11 @@ Public Class frmCheck_Answer_Detail
         Try
             ' The override is offered only while the check can still be saved.
             If cmdSave.Enabled = True And cmdSave.Visible = True Then
-                Dim Override As New frmQAScoreSupervisorOverride()
+                Dim Override As New Interfaces.frmQAProductCheckScoreOverride()
 
                 If Me.QACheckType = emQAType.Packaging Then
-                    Dim Result = Override.ShowDialog(Me.CurrentUser, Me.QACheckType, New Packaging_Stock(Me.StockItemID))
+                    ' A packaging check has no pallet whose history the override is written to.
+                    Dim Result = Override.ShowDialog(Me.CurrentUser, Nothing)
                     If Result = Windows.Forms.DialogResult.OK Then
                         ' The supervisor's approval unlocks the quality score, which the designer
                         ' leaves disabled.

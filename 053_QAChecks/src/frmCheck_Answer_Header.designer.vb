@@ -30,6 +30,7 @@ Partial Class frmCheck_Answer_Header
         Me.dtpDateFrom = New System.Windows.Forms.DateTimePicker()
         Me.chkInvalid = New System.Windows.Forms.CheckBox()
         Me.cmdView = New System.Windows.Forms.Button()
+        Me.cmdNew = New System.Windows.Forms.Button()
         Me.Panel2 = New System.Windows.Forms.Panel()
         Me.lblTitle = New System.Windows.Forms.Label()
         Me.txtSearch = New System.Windows.Forms.TextBox()
@@ -51,6 +52,7 @@ Partial Class frmCheck_Answer_Header
         Me.Panel1.Controls.Add(Me.dtpDateFrom)
         Me.Panel1.Controls.Add(Me.chkInvalid)
         Me.Panel1.Controls.Add(Me.cmdView)
+        Me.Panel1.Controls.Add(Me.cmdNew)
         Me.Panel1.Controls.Add(Me.Panel2)
         Me.Panel1.Location = New System.Drawing.Point(0, 0)
         Me.Panel1.Name = "Panel1"
@@ -119,6 +121,21 @@ Partial Class frmCheck_Answer_Header
         Me.cmdView.Text = "VIEW"
         Me.cmdView.TextAlign = System.Drawing.ContentAlignment.BottomLeft
         Me.cmdView.UseVisualStyleBackColor = false
+        '
+        'cmdNew
+        '
+        Me.cmdNew.BackColor = System.Drawing.Color.Wheat
+        Me.cmdNew.FlatStyle = System.Windows.Forms.FlatStyle.Flat
+        Me.cmdNew.Font = New System.Drawing.Font("Microsoft Sans Serif", 8.25!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(0,Byte))
+        Me.cmdNew.Image = My.Resources.Resources.Add
+        Me.cmdNew.ImageAlign = System.Drawing.ContentAlignment.TopLeft
+        Me.cmdNew.Location = New System.Drawing.Point(108, 44)
+        Me.cmdNew.Name = "cmdNew"
+        Me.cmdNew.Size = New System.Drawing.Size(90, 50)
+        Me.cmdNew.TabIndex = 85
+        Me.cmdNew.Text = "NEW"
+        Me.cmdNew.TextAlign = System.Drawing.ContentAlignment.BottomLeft
+        Me.cmdNew.UseVisualStyleBackColor = false
         '
         'Panel2
         '
@@ -228,6 +245,7 @@ End Sub
     Friend WithEvents dtpDateFrom As DateTimePicker
     Friend WithEvents chkInvalid As CheckBox
     Friend WithEvents cmdView As Button
+    Friend WithEvents cmdNew As Button
     Friend WithEvents Label2 As Label
     Friend WithEvents txtSearch As TextBox
     Friend WithEvents cmdSearch As Button

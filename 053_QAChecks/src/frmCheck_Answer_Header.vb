@@ -150,7 +150,7 @@ Public Class frmCheck_Answer_Header
             DalviTra.Log.Exception(Me.CurrentUser, ex)
         End Try
     End Sub
-    Private Sub cmdNew_Click(sender As Object, e As EventArgs)
+    Private Sub cmdNew_Click(sender As Object, e As EventArgs) Handles cmdNew.Click
         Dim myCheckResult As DialogResult
         Try
             Dim myQa As frmCheck_Answer_Detail = New frmCheck_Answer_Detail

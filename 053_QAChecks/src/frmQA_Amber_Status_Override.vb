@@ -197,7 +197,7 @@ Public Class frmQA_Amber_Status_Override
                     Dim pallet As New DalviTra.Pallet(New Guid(dr("ID").ToString))
                     pallet.QAStatusOverride = True
                     Dim result As DalviTra.WELTERA_Functions.Save_Return_Struct = pallet.Save(CurrentUser.ID, False, False)
-                    If result.Status = DalviTra.WELTERA_Functions.Save_Return_Status.Failed_To_Save Then
+                    If result.Status = DalviTra.WELTERA_Functions.Save_Return_Status.Failed Then
                         MessageBox.Show(result.Message, My.Resources.Strings.Save_Failed, MessageBoxButtons.OK, MessageBoxIcon.Information)
                         ' Pallets saved earlier in this loop stay saved and logged. The reload,
                         ' the e-mail and clearing the reason are skipped.
@@ -225,7 +225,7 @@ Public Class frmQA_Amber_Status_Override
             body.AppendLine(String.Format(DalviTra.Template.TemplateValue("QA_Bulk_Amber_Override_Body"), CurrentUser.Name))
             For Each dr As DataRow In dt.Rows
                 'Build the email meat
-                body.AppendLine($"<strong>{My.Resources.Strings.Amber_QA_Override_Email_Body_Pallet_Desc}</strong> {"Pallet Number"}<br/>")
+                body.AppendLine($"<strong>{My.Resources.Strings.Amber_QA_Override_Email_Body_Pallet_Desc}</strong> {dr("Pallet Number")}<br/>")
                 body.AppendLine($"<strong>{My.Resources.Strings.Amber_QA_Override_Email_Body_Product_Code}</strong> {dr("Product Code")}<br/>")
                 body.AppendLine($"<strong>{My.Resources.Strings.Amber_QA_Override_Email_Body_Product}</strong> {dr("Product")}<br/>")
                 body.AppendLine($"<strong>{My.Resources.Strings.Amber_QA_Override_Email_Body_Quantity}</strong> {dr("Current Quantity")}<br/>")

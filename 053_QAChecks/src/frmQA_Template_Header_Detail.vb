@@ -5,9 +5,9 @@ Imports EvtaVio
 Public Class frmQA_Template_Header_Detail
     Protected Template As QA_Template_Header
 
-    Protected User As User
+    Protected User As DalviTra.User
 
-    Public Overloads Function ShowDialog(ID As Guid, Template_ As QA_Template_Header, User_ As User) As DialogResult
+    Public Overloads Function ShowDialog(ID As Guid, Template_ As QA_Template_Header, User_ As DalviTra.User) As DialogResult
         User = User_
         Template = Template_
         Return MyBase.ShowDialog
@@ -83,8 +83,8 @@ Public Class frmQA_Template_Header_Detail
 
             ' Matches on the displayed check type name, case-insensitively, so renaming a type
             ' changes which ones need the licence.
-            If (cboCheckType.Text.ToUpper.Contains("PACKAGING") AndAlso Not Licensed_Modules.PackagingChecks) Then
-                MessageBox.Show(Licensed_Modules.Not_Licensed_Module_Message, "Licence Invalid", MessageBoxButtons.OK, MessageBoxIcon.Information)
+            If (cboCheckType.Text.ToUpper.Contains("PACKAGING") AndAlso Not PritaRia.Licensed_Modules.PackagingChecks) Then
+                MessageBox.Show(PritaRia.Licensed_Modules.Not_Licensed_Module_Message, "Licence Invalid", MessageBoxButtons.OK, MessageBoxIcon.Information)
                 Return
             End If
 
@@ -116,8 +116,8 @@ Public Class frmQA_Template_Header_Detail
         Try
             ' Repeated here because the save below returns without error when unlicensed, and the
             ' item list would still open.
-            If (cboCheckType.Text.ToUpper.Contains("PACKAGING") AndAlso Not Licensed_Modules.PackagingChecks) Then
-                MessageBox.Show(Licensed_Modules.Not_Licensed_Module_Message, "Licence Invalid", MessageBoxButtons.OK, MessageBoxIcon.Information)
+            If (cboCheckType.Text.ToUpper.Contains("PACKAGING") AndAlso Not PritaRia.Licensed_Modules.PackagingChecks) Then
+                MessageBox.Show(PritaRia.Licensed_Modules.Not_Licensed_Module_Message, "Licence Invalid", MessageBoxButtons.OK, MessageBoxIcon.Information)
                 Return
             End If
 

@@ -1,6 +1,7 @@
 -- DalviTra.QA_Checks_Packaging, in its plainest form: the packaging checks made between two dates
--- (any date without), the invalidated ones too when asked, of one batch when given; and one check
--- by ID, else the check of a batch. The user key is taken, not used.
+-- (any date without), the invalidated ones too when asked, of one batch when given; one check
+-- by ID, else the check of a batch; and a new check (with its template's name). The user key is
+-- taken, not used.
 CREATE FUNCTION rppsp_QA_CHECK_PACKAGING_List(EncryptionKey text, Invalid boolean, DateFrom timestamp DEFAULT NULL,
     DateTo timestamp DEFAULT NULL, PackagingStock uuid DEFAULT NULL)
 RETURNS TABLE ("ID" uuid, "Number" bigint, "Date" timestamp, "Batch" bigint, "Template Name" text, "Status" text,
@@ -24,4 +25,15 @@ LANGUAGE sql AS $$
     SELECT q.ID, q.Number, q.Packaging, q.Created, q.CreatedBy, q.Status, q.Template, q.TemplateName,
            q.MaxComputedCount, q.QualityScore, q.Signature, q.SecondSignature
     FROM tblQA_PACKAGING_CHECK_HEADER q WHERE q.ID = $1 OR ($1 IS NULL AND q.Packaging = $2)
+$$;
+
+CREATE FUNCTION rppsp_QA_PACKAGING_CHECK_HEADER_Insert(Packaging uuid, Template uuid, CreatedBy uuid, Status uuid,
+    Signature bytea DEFAULT NULL, MaxComputedCount integer DEFAULT 0, SecondSignature bytea DEFAULT NULL,
+    QualityScore integer DEFAULT 0)
+RETURNS TABLE ("ID" uuid, "Number" bigint, "Template Name" text)
+LANGUAGE sql AS $$
+    INSERT INTO tblQA_PACKAGING_CHECK_HEADER (Packaging, Template, TemplateName, CreatedBy, Status, Signature,
+        MaxComputedCount, SecondSignature, QualityScore)
+    SELECT $1, $2, coalesce((SELECT h.Name FROM tblQA_CHECK_TEMPLATE_HEADER h WHERE h.ID = $2), ''), $3, $4, $5, $6, $7, $8
+    RETURNING ID, Number, TemplateName
 $$;
