@@ -365,3 +365,12 @@ INSERT INTO tblCONTROL_DATA (Application, Value, Display) VALUES ('Packaging_Sto
 INSERT INTO tblTEMPLATES (Template, Value, DisplayText) VALUES
     ('QA Bulk Amber Overrides', 'QA Bulk Amber Overrides', 'QA bulk amber override subject'),
     ('QA_Bulk_Amber_Override_Body', '<p>These amber pallets were overridden by {0}:</p>', 'QA bulk amber override body');
+
+-- Packaging stock (058): valid-to dates are in use, and the stock log's event types the code names.
+INSERT INTO tblSETTINGS (Setting, Value) VALUES ('PackagingValidToDateInUse', 'True');
+INSERT INTO tblCONTROL_DATA (Application, Value, Display) VALUES
+    ('Packaging_Stock_Log_Event_Type', 'NEW', 'New'), ('Packaging_Stock_Log_Event_Type', 'EDIT', 'Edit'),
+    ('Packaging_Stock_Log_Event_Type', 'INVALIDATE', 'Invalidated'),
+    ('Packaging_Stock_Log_Event_Type', 'ALLOCATE', 'Allocated'),
+    ('Packaging_Stock_Log_Event_Type', 'DEALLOCATE', 'De-allocated'),
+    ('Packaging_Stock_Log_Event_Type', 'USE', 'Used');

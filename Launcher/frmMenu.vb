@@ -56,6 +56,8 @@ Public Class frmMenu
         Add("QA Checks || QA | QA Checks | Check Answer Header", Sub(User) Call New QA_Checks.frmCheck_Answer_Header().Show(User, QA_Checks.frmCheck_Answer_Header.emQAType.Packaging))
         Add("QA Templates || QA | QA Checks | QA Template Header", Sub(User) Call New QA_Checks.frmQA_Template_Header().Show(User))
         Add("Amber Status Override || QA | QA Checks | Amber Status Override", Sub(User) Call New QA_Checks.frmQA_Amber_Status_Override().Show(User))
+        Add("Packaging Stock || Stock | Packaging Stock | Packaging Stocks", Sub(User) Call New Packaging_Stock.frmPackaging_Stock().Show(Me, User))
+        Add("Packaging Reports || Stock | Packaging Stock | Packaging Reports", Sub(User) Call New Packaging_Stock.frmPackaging_Reports().Show(User))
     End Sub
 
     Public Overloads Function ShowDialog(User As DalviTra.User) As DialogResult

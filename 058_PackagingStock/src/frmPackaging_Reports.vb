@@ -136,6 +136,13 @@ Public Class frmPackaging_Reports
         End Try
     End Sub
 
+    ''' <summary>
+    ''' The button's DialogResult closes the screen only when it is shown modally.
+    ''' </summary>
+    Private Sub cmdCancel_Click(ByVal sender As Object, ByVal e As EventArgs) Handles cmdCancel.Click
+        Close()
+    End Sub
+
     Private Sub cmdRefresh_Click(ByVal sender As Object, ByVal e As EventArgs) Handles cmdRefresh.Click
         LoadDetails()
     End Sub

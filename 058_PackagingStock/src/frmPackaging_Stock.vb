@@ -329,6 +329,66 @@ Public Class frmPackaging_Stock
         End Try
 
     End Sub
+    ''' <summary>
+    '''   A batch is not removed from the database: deleting invalidates it (Valid To ends the day
+    '''   before, or today when it only became valid today), logs that, and takes it off every
+    '''   production line it was allocated to.
+    ''' </summary>
+    Private Sub cmdDelete_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+
+        Try
+
+            Me.Cursor = Cursors.WaitCursor
+
+            If dgStock.RowCount = 0 Then
+                MessageBox.Show(My.Resources.Strings.NoStockToEdit, My.Resources.Strings.NoStockToEdit_Title, MessageBoxButtons.OK, MessageBoxIcon.Information)
+                Exit Sub
+            End If
+
+            If MessageBox.Show(My.Resources.Strings.Confirm_Delete, My.Resources.Strings.Confirm_Delete_Title, MessageBoxButtons.YesNo, MessageBoxIcon.Question) <> System.Windows.Forms.DialogResult.Yes Then Exit Sub
+
+            ' get Packaging_Stock
+            Dim objPackaging_Stock As DalviTra.Packaging_Stock = If(dgStock.CurrentRow Is Nothing, New DalviTra.Packaging_Stock(New Guid(dgStock.Rows(0).Cells("ID").Value.ToString)), New DalviTra.Packaging_Stock(New Guid(dgStock.CurrentRow.Cells("ID").Value.ToString)))
+            Dim WasValid As Boolean = objPackaging_Stock.Valid
+
+            objPackaging_Stock.Valid = False
+            objPackaging_Stock.ValidTo = If(objPackaging_Stock.ValidFrom.Date = Now.Date, Now.Date, Now.Date.AddDays(-1))
+            objPackaging_Stock.Save(Me.CurrentUser)
+
+            Dim objLog As New Logs_PackagingStock With {
+                .BatchID = objPackaging_Stock.ID,
+                .EnteredBy = Me.CurrentUser.ID,
+                .EnteredDate = Now,
+                .Event = My.Resources.Strings.Packaging_Stock_Invalidated_Item_Log_Event,
+                .Notes = If(WasValid, String.Format(My.Resources.Strings.Packaging_Stock_Edited_Item_Log_Notes_Valid, True, False), String.Empty),
+                .Quantity = objPackaging_Stock.Quantity,
+                .TransactionValue = 0D,
+                .EventType = (New Control_Data("Packaging_Stock_Log_Event_Type", "INVALIDATE")).ID
+            }
+            objLog.Save()
+
+            Production_Line_Packaging.RemoveFromAllAllocations(objPackaging_Stock)
+
+            LoadData()
+
+        Catch ex As Exception
+
+            MessageBox.Show(String.Format("{1}{0}({2})", Environment.NewLine, ex.Message, "Stock.Packaging_Stock.cmdDelete_Click"), "Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
+            Log.Exception(CurrentUser, ex)
+
+        Finally
+
+            Me.Cursor = Cursors.Arrow
+
+        End Try
+
+    End Sub
+    ''' <summary>
+    '''   The button's DialogResult closes the screen only when it is shown modally.
+    ''' </summary>
+    Private Sub cmdCancel_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdCancel.Click
+        Me.Close()
+    End Sub
     Private Sub cmdSearch_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdSearch.Click
 
         'Search

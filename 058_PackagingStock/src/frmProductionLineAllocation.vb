@@ -98,4 +98,46 @@ Public Class frmProductionLineAllocation
 
 #End Region
 
+    ''' <summary>
+    ''' ADD TO LINE: picks a line for the batch; the grid reloads when one was chosen.
+    ''' </summary>
+    Private Sub cmdNew_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdNew.Click
+        Try
+            Dim LineSelection As New frmProductionLineAllocation_LineSelection
+            If LineSelection.ShowDialog(Me.CurrentUser, Me.PackagingBatch, Me.EnforceTabletMode) = System.Windows.Forms.DialogResult.OK Then Me.LoadData()
+        Catch ProjectError As Exception
+            MessageBox.Show(ProjectError.Message, "Packaging_Stock.frmProductionLineAllocation.cmdNew_Click", MessageBoxButtons.OK, MessageBoxIcon.Error)
+            DalviTra.Log.Exception(Me.CurrentUser, ProjectError)
+        End Try
+    End Sub
+
+    ''' <summary>
+    ''' REMOVE: takes the batch off the selected line and logs it.
+    ''' </summary>
+    Private Sub cmdDelete_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdDelete.Click
+        Try
+            If Me.dgAllocation.CurrentRow Is Nothing Then Exit Sub
+
+            Dim Allocation As New DalviTra.Production_Line_Packaging(New Guid(Me.dgAllocation.CurrentRow.Cells("ID").Value.ToString))
+            Allocation.Delete()
+
+            Dim LogEntry As New DalviTra.Logs_PackagingStock With {
+                .BatchID = Me.PackagingBatch.ID,
+                .EnteredBy = Me.CurrentUser.ID,
+                .EnteredDate = Now,
+                .Event = My.Resources.Strings.Packaging_Stock_Deallocated_Log_Event,
+                .Notes = New DalviTra.Production_Line(Allocation.Line).Name,
+                .Quantity = Me.PackagingBatch.Quantity,
+                .TransactionValue = 0D,
+                .EventType = (New DalviTra.Control_Data("Packaging_Stock_Log_Event_Type", "DEALLOCATE")).ID
+            }
+            LogEntry.Save()
+
+            Me.LoadData()
+        Catch ProjectError As Exception
+            MessageBox.Show(ProjectError.Message, "Packaging_Stock.frmProductionLineAllocation.cmdDelete_Click", MessageBoxButtons.OK, MessageBoxIcon.Error)
+            DalviTra.Log.Exception(Me.CurrentUser, ProjectError)
+        End Try
+    End Sub
+
 End Class

@@ -38,4 +38,39 @@ Public Class frmProductionLineAllocation_LineSelection
     Private Sub cmdDelete_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdDelete.Click
         Me.Close()
     End Sub
+    ''' <summary>
+    ''' SELECT: allocates the batch to the chosen line, logs it and closes with OK.
+    ''' </summary>
+    Private Sub cmdNew_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdNew.Click
+        Try
+            If Me.cboProductionLine.SelectedValue Is Nothing Then
+                System.Windows.Forms.MessageBox.Show(My.Resources.Strings.Invalid_Packaging, My.Resources.Strings.Invalid_Packaging_Title, MessageBoxButtons.OK, MessageBoxIcon.Warning)
+                Exit Sub
+            End If
+
+            Dim Line As New DalviTra.Production_Line(New Guid(Me.cboProductionLine.SelectedValue.ToString))
+            Dim Allocation As New DalviTra.Production_Line_Packaging With {
+                .Line = Line.ID,
+                .PackagingStockID = Me.PackagingBatch.ID
+            }
+            Allocation.Save()
+
+            Dim LogEntry As New DalviTra.Logs_PackagingStock With {
+                .BatchID = Me.PackagingBatch.ID,
+                .EnteredBy = Me.CurrentUser.ID,
+                .EnteredDate = Now,
+                .Event = My.Resources.Strings.Packaging_Stock_Allocated_Log_Event,
+                .Notes = Line.Name,
+                .Quantity = Me.PackagingBatch.Quantity,
+                .TransactionValue = 0D,
+                .EventType = (New DalviTra.Control_Data("Packaging_Stock_Log_Event_Type", "ALLOCATE")).ID
+            }
+            LogEntry.Save()
+
+            Me.DialogResult = System.Windows.Forms.DialogResult.OK
+        Catch ProjectError As Exception
+            System.Windows.Forms.MessageBox.Show(String.Format("{1}{0}({2})", Environment.NewLine, ProjectError.Message, "Stock.frmProductionLineAllocation_LineSelection.cmdNew_Click"))
+            DalviTra.Log.Exception(Me.CurrentUser, ProjectError)
+        End Try
+    End Sub
 End Class

@@ -133,7 +133,7 @@ Public Class QAChecksTests
         Dim Result As DialogResult
         Dim Dialogs As New ScreenDialogs()
         Dialogs.Run(Function() New frmCheck_Answer_Detail(), Sub(Check) Shown = True,
-                    Sub(Check) Result = Check.ShowDialog(Admin(), New Packaging_Stock(), SavedTemplate().ID))
+                    Sub(Check) Result = Check.ShowDialog(Admin(), New DalviTra.Packaging_Stock(), SavedTemplate().ID))
         Assert.Equal(DialogResult.OK, Result)
         Assert.False(Shown)
         Assert.Empty(Dialogs.Dialogs)
