@@ -374,3 +374,6 @@ INSERT INTO tblCONTROL_DATA (Application, Value, Display) VALUES
     ('Packaging_Stock_Log_Event_Type', 'ALLOCATE', 'Allocated'),
     ('Packaging_Stock_Log_Event_Type', 'DEALLOCATE', 'De-allocated'),
     ('Packaging_Stock_Log_Event_Type', 'USE', 'Used');
+
+-- Costing run (048): the longest a pallet may take to pack, in minutes (an hour, as its code says).
+INSERT INTO tblSETTINGS (Setting, Value) VALUES ('CostingsMaxPalletPackTime', '60');

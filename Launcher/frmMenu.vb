@@ -58,6 +58,8 @@ Public Class frmMenu
         Add("Amber Status Override || QA | QA Checks | Amber Status Override", Sub(User) Call New QA_Checks.frmQA_Amber_Status_Override().Show(User))
         Add("Packaging Stock || Stock | Packaging Stock | Packaging Stocks", Sub(User) Call New Packaging_Stock.frmPackaging_Stock().Show(Me, User))
         Add("Packaging Reports || Stock | Packaging Stock | Packaging Reports", Sub(User) Call New Packaging_Stock.frmPackaging_Reports().Show(User))
+        Add("Costing Run || Costings | Costing_Run | Costing Run", Sub(User) Call New Costing_Run.frmCostingRun().Show(User))
+        Add("Manual Import/Export || External | XML Automation | Import Export Data | Main", Sub(User) Call New Import_Export_Data.frmMain().Show(User))
     End Sub
 
     Public Overloads Function ShowDialog(User As DalviTra.User) As DialogResult

@@ -4,19 +4,19 @@ Imports Interfaces
 Public Class frmCostingRun
 
 #Region " Properties "
-    Public Property CurrentUser As User
+    Public Property CurrentUser As DalviTra.User
 #End Region
 
 #Region " Overridden Subs "
     ''' <summary>
     ''' CurrentUser must be set before showing, because Load closes the form without it.
     ''' </summary>
-    Overloads Function ShowDialog(User As User) As DialogResult
+    Overloads Function ShowDialog(User As DalviTra.User) As DialogResult
         CurrentUser = User
         Return MyBase.ShowDialog()
     End Function
 
-    Overloads Sub Show(User As User)
+    Overloads Sub Show(User As DalviTra.User)
         CurrentUser = User
         MyBase.Show()
     End Sub
@@ -37,12 +37,12 @@ Public Class frmCostingRun
                 Me.Close()
             End If
 
-            If Not Licensed_Modules.Costings AndAlso Not Licensed_Modules.Labour Then
+            If Not PritaRia.Licensed_Modules.Costings AndAlso Not PritaRia.Licensed_Modules.Labour Then
                 MessageBox.Show(My.Resources.Strings.License_Body, My.Resources.Strings.License_Caption, MessageBoxButtons.OK, MessageBoxIcon.Information)
                 Me.Close()
                 Exit Sub
             End If
-            If Not Licensed_Modules.Costings Then lblCostingRun.Text = My.Resources.Strings.LabourCalculationRun
+            If Not PritaRia.Licensed_Modules.Costings Then lblCostingRun.Text = My.Resources.Strings.LabourCalculationRun
         Catch ex As Exception
             ErrorMessageBox.Show(ex, "Costings.Costing_Run", "frmCostingRun_Load")
             Log.Exception(CurrentUser, ex)
@@ -56,6 +56,10 @@ Public Class frmCostingRun
         Me.Dispose()
     End Sub
 
+
+    Private Sub cmdCancel_Click(sender As Object, e As EventArgs) Handles cmdCancel.Click
+        Me.Close()
+    End Sub
 
     Private Async Sub cmdRun_Click(sender As Object, e As EventArgs) Handles cmdRun.Click
         Try

@@ -1,4 +1,5 @@
--- DalviTra.Costings, in its plainest form: the labour a costing run (DalviTra.Labour) reads for a
+-- DalviTra.Costings, in its plainest form: the pallets a costing run (048_CostingRun) costs and what
+-- they cost, the costing it saves per pallet, and the labour a costing run (DalviTra.Labour) reads for a
 -- period. 048_CostingRun owns this file. Minutes run to now for what is still open; a person's
 -- rates are those on their record, and their on-cost rate is their gang's (none for own labour).
 
@@ -51,4 +52,98 @@ LANGUAGE sql AS $$
     WHERE EXISTS (SELECT 1 FROM tblPERSON_TIME_OF_ATTENDANCE_SITE c WHERE c.Person = p.ID AND c.Clocked_In BETWEEN $1 AND $2)
        OR EXISTS (SELECT 1 FROM tblPRODUCTION_LINE_PERSON_ALLOCATIONS a WHERE a.Person = p.ID AND a.StartDate BETWEEN $1 AND $2)
     ORDER BY p.Surname, p.FirstName
+$$;
+
+-- The pallets made in the period (those received on a consignment are not produced here), each with
+-- its production order and line, the minutes of the orders that ran on that line in the period, and
+-- its rates: the product's transport and overhead per tray and the price per tray of the sales line
+-- it is despatched on (0 when not despatched). No haulier rate is kept per pallet, so transport is
+-- always the tray rate.
+CREATE FUNCTION rppsp_COSTINGS_Production_PALLETS_Select(DateFrom timestamp, DateTo timestamp)
+RETURNS TABLE ("ID" uuid, "Product" uuid, "Product Name" text, "Units In Tray" numeric, "ParentPallet" uuid,
+               "CreatedDate" timestamp, "OriginalQuantity" numeric, "CurrentQuantity" numeric,
+               "Pallet on Production Line" uuid, "Production Order" uuid, "Production Line" uuid,
+               "Production Start" timestamp, "Production Finish" timestamp, "ProductionLine Minutes" integer,
+               "Haulier Rate" numeric, "Transport_Tray_Rate" numeric, "Overhead_Tray_Rate" numeric,
+               "Sales Order Unit Rate" numeric)
+LANGUAGE sql AS $$
+    WITH o AS (SELECT o.ID, o.ProductionLine, coalesce(o.Started, o.CreatedDate) AS Started, o.Finished,
+                      floor(extract(epoch FROM coalesce(o.Finished, localtimestamp) - coalesce(o.Started, o.CreatedDate)) / 60)::integer AS Minutes
+               FROM tblPRODUCTION_ORDER o)
+    SELECT p.ID, p.Product, pr.Name, pr.UnitsInTray::numeric, p.ParentPallet, p.CreatedDate, p.OriginalQuanity,
+           p.CurrentQuantity, p.ProductionLine, o.ID, o.ProductionLine, o.Started, o.Finished,
+           (SELECT sum(l.Minutes) FROM o l WHERE l.ProductionLine = o.ProductionLine
+               AND l.Started <= $2 AND coalesce(l.Finished, localtimestamp) >= $1)::integer,
+           NULL::numeric, pr.Costing_Transport_Rate_Tray, pr.Costing_Overhead_Rate_Tray, coalesce(s.PriceExVAT, 0)
+    FROM tblPALLET p
+    JOIN tblPRODUCT pr ON pr.ID = p.Product
+    LEFT JOIN o ON o.ID = p.Production
+    LEFT JOIN LATERAL (SELECT sl.PriceExVAT FROM tblDESPATCH_PALLET dp
+                       JOIN tblDESPATCH_DETAIL dd ON dd.ID = dp.LineID
+                       JOIN tblSALES_ORDER_DETAIL sl ON sl.ID = dd.SalesLine
+                       WHERE dp.Pallet = p.ID LIMIT 1) s ON true
+    WHERE p.CreatedDate BETWEEN $1 AND $2 AND p.ConsignmentHeader IS NULL
+    ORDER BY p.CreatedDate
+$$;
+
+-- The pallets are passed as a list of IDs, each followed by a comma. The packaging on a pallet is
+-- its product's bill of materials (per tray) times its trays, at the packaging's unit price.
+CREATE FUNCTION rppsp_COSTINGS_PACKAGING_PALLETS_Select(Pallets text)
+RETURNS TABLE ("Pallet" uuid, "Packaging" uuid, "Quantity" numeric, "UnitPriceExVat" numeric)
+LANGUAGE sql AS $$
+    SELECT p.ID, b.Packaging, b.Quantity * p.OriginalQuanity, k.UnitPriceExVat
+    FROM tblPALLET p
+    JOIN tblBILL_OF_MATERIAL_PACKAGING b ON b.Product = p.Product AND b.Active
+    JOIN tblPRODUCT k ON k.ID = b.Packaging
+    WHERE p.ID::text = ANY (string_to_array($1, ','))
+$$;
+
+-- The hire of a pallet's pallet type (once) and of its trays (per tray), from its product's types.
+CREATE FUNCTION rppsp_COSTINGS_TRAYHIRE_PALLETS_Select(Pallets text)
+RETURNS TABLE ("Pallet" uuid, "Pallet_Hire_Rate" numeric, "Quantity" numeric, "Tray_Hire_Rate" numeric)
+LANGUAGE sql AS $$
+    SELECT p.ID, coalesce(pt.Pallet_Hire_Rate, 0), p.OriginalQuanity, coalesce(tt.TrayHireRate, 0)
+    FROM tblPALLET p
+    JOIN tblPRODUCT pr ON pr.ID = p.Product
+    LEFT JOIN tblPALLET_TYPE pt ON pt.ID = pr.PalletType
+    LEFT JOIN tblTRAY_TYPE tt ON tt.ID = pr.TrayType
+    WHERE p.ID::text = ANY (string_to_array($1, ','))
+      AND (pt.ID IS NOT NULL OR tt.ID IS NOT NULL)
+$$;
+
+-- The raw material that went into each pallet, at the unit price of the consignment line it came in on.
+CREATE FUNCTION rppsp_COSTINGS_CONSIGNMENT_PALLETS_Select(Pallets text)
+RETURNS TABLE ("ProducedPallet" uuid, "RawPallet" uuid, "Raw_Material_Used" numeric, "Unit Price" numeric)
+LANGUAGE sql AS $$
+    SELECT u.ProducedPallet, u.RawPallet, u.Amount, coalesce(cd.UnitPrice, 0)
+    FROM tblPRODUCTION_RAW_MATERIAL_USAGE u
+    JOIN tblPALLET r ON r.ID = u.RawPallet
+    LEFT JOIN tblCONSIGNMENT_DETAIL cd ON cd.ID = r.ConsignmentLine
+    WHERE u.ProducedPallet::text = ANY (string_to_array($1, ','))
+$$;
+
+-- A pallet's costing; a pallet costed again (its day run again) has its costing replaced.
+CREATE FUNCTION rppsp_COSTINGS_Detail_Insert(Pallet uuid, PalletEnd timestamp, PalletQuantity numeric,
+    PalletDuration_Minutes integer, PalletDuration_PercentOfLine numeric, ProductionOrder_Minutes integer,
+    ProductionLine_Minutes integer, RawMaterial numeric, Transport numeric, Overhead numeric, DirectLabour numeric,
+    IndirectLabour numeric, Packaging numeric, TrayHire numeric, Sales numeric, Employee_On_Cost numeric,
+    Operating_Costs numeric, Total_Costs numeric, Profit numeric, LastUpdatedBy uuid, PalletStart timestamp,
+    ProductionOrder uuid DEFAULT NULL, ProductionLine uuid DEFAULT NULL)
+RETURNS void LANGUAGE sql AS $$
+    INSERT INTO tblCOSTINGS_DETAIL (Pallet, PalletEnd, PalletQuantity, PalletDuration_Minutes,
+        PalletDuration_PercentOfLine, ProductionOrder_Minutes, ProductionLine_Minutes, RawMaterial, Transport, Overhead,
+        DirectLabour, IndirectLabour, Packaging, TrayHire, Sales, Employee_On_Cost, Operating_Costs, Total_Costs, Profit,
+        LastUpdatedBy, PalletStart, ProductionOrder, ProductionLine)
+    VALUES ($1, $2, $3, coalesce($4, 0), $5, $6, $7, $8, $9, $10, $11, $12, $13, $14, $15, $16, $17, $18, $19, $20, $21,
+        $22, $23)
+    ON CONFLICT (Pallet) DO UPDATE SET PalletEnd = EXCLUDED.PalletEnd, PalletQuantity = EXCLUDED.PalletQuantity,
+        PalletDuration_Minutes = EXCLUDED.PalletDuration_Minutes,
+        PalletDuration_PercentOfLine = EXCLUDED.PalletDuration_PercentOfLine,
+        ProductionOrder_Minutes = EXCLUDED.ProductionOrder_Minutes, ProductionLine_Minutes = EXCLUDED.ProductionLine_Minutes,
+        RawMaterial = EXCLUDED.RawMaterial, Transport = EXCLUDED.Transport, Overhead = EXCLUDED.Overhead,
+        DirectLabour = EXCLUDED.DirectLabour, IndirectLabour = EXCLUDED.IndirectLabour, Packaging = EXCLUDED.Packaging,
+        TrayHire = EXCLUDED.TrayHire, Sales = EXCLUDED.Sales, Employee_On_Cost = EXCLUDED.Employee_On_Cost,
+        Operating_Costs = EXCLUDED.Operating_Costs, Total_Costs = EXCLUDED.Total_Costs, Profit = EXCLUDED.Profit,
+        LastUpdatedBy = EXCLUDED.LastUpdatedBy, LastUpdated = now(), PalletStart = EXCLUDED.PalletStart,
+        ProductionOrder = EXCLUDED.ProductionOrder, ProductionLine = EXCLUDED.ProductionLine
 $$;

@@ -129,11 +129,14 @@ LANGUAGE sql AS $$
     ORDER BY h.EnteredDate DESC
 $$;
 
--- The pallets made on a production order (046: the pallets of the order being traced).
+-- The pallets made on a production order (046: the pallets of the order being traced; 043: the
+-- order's pallets listed for editing their quantities, locked when off stock or changed).
 CREATE FUNCTION rppsp_PALLET_PRODUCTION_ORDER_List_Select(Production uuid)
-RETURNS TABLE ("ID" uuid, "Number" integer, "Product" text, "Quantity" numeric, "Status" text, "Created" timestamp)
+RETURNS TABLE ("ID" uuid, "Number" integer, "Product" text, "Quantity" numeric, "Status" text, "Created" timestamp,
+               "CurrentQuantity" numeric, "OriginalQuanity" numeric, "Status Code" text)
 LANGUAGE sql AS $$
-    SELECT p.ID, p.Number, pr.Name, p.OriginalQuanity, s.Display, p.CreatedDate
+    SELECT p.ID, p.Number, pr.Name, p.OriginalQuanity, s.Display, p.CreatedDate, p.CurrentQuantity, p.OriginalQuanity,
+           s.Code
     FROM tblPALLET p JOIN tblPRODUCT pr ON pr.ID = p.Product LEFT JOIN tblSTATUS s ON s.ID = p.Status
     WHERE p.Production = $1
     ORDER BY p.Number
@@ -147,4 +150,18 @@ RETURNS TABLE ("Temperature" numeric, "Humidity" numeric)
 LANGUAGE sql AS $$
     SELECT p.Temperature, p.Humidity FROM tblPALLET p
     WHERE p.ID = $1 AND (p.Temperature IS NOT NULL OR p.Humidity IS NOT NULL)
+$$;
+
+-- The pallets whose QA result is a check (067: a check invalidated or reviewed passes to them).
+CREATE FUNCTION rppsp_QA_PRODUCT_CHECK_PALLETS_List_Select(QACheck uuid)
+RETURNS TABLE ("ID" uuid, "Number" integer)
+LANGUAGE sql AS $$
+    SELECT p.ID, p.Number FROM tblPALLET p WHERE p.QACheck = $1 ORDER BY p.Number
+$$;
+
+-- The pallets split off a pallet (its children), for the costing run (048_CostingRun).
+CREATE FUNCTION rppsp_PALLET_Children_List_Select(ID uuid)
+RETURNS TABLE ("ID" uuid, "Number" integer, "OriginalQuanity" numeric, "CurrentQuantity" numeric)
+LANGUAGE sql AS $$
+    SELECT p.ID, p.Number, p.OriginalQuanity, p.CurrentQuantity FROM tblPALLET p WHERE p.ParentPallet = $1 ORDER BY p.Number
 $$;

@@ -68,3 +68,10 @@ RETURNS void LANGUAGE sql AS $$
         AttachmentName = CASE WHEN $3 THEN $11 ELSE h.AttachmentName END
     WHERE h.ID = $1
 $$;
+
+-- The order a marketing organisation knows by its own order number (065_ImportExportData's import).
+CREATE FUNCTION rppsp_SALES_ORDER_Header_Search_ID_Select(MarketingOrg uuid, MarketingOrgPO text)
+RETURNS TABLE ("ID" uuid)
+LANGUAGE sql AS $$
+    SELECT h.ID FROM tblSALES_ORDER_HEADER h WHERE h.MarketingOrg = $1 AND h.MarketingOrgPO = $2
+$$;
