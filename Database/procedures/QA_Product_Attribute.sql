@@ -1,11 +1,19 @@
 -- DalviTra.QA_Product_Attribute, in its plainest form: a product's QA attributes (the finished or
 -- the raw-material ones when DespatchableCheckType is given), one attribute, a new one, a change,
 -- a deletion, and the products (raw or finished, of one group or all) attributes can be copied to.
+-- The list carries the limits a QA check (067) judges its answers by, and the columns a
+-- specification made from the attributes (060) reads.
 CREATE FUNCTION rppsp_QA_ATTRIBUTES_List_Select(Enabled boolean, ProductID uuid, DespatchableCheckType boolean DEFAULT NULL)
-RETURNS TABLE ("ID" uuid, "Name" text, "Data Type" text, "Mandatory" boolean, "Despatchable" boolean,
-               "Sort Order" integer, "Enabled" boolean)
+RETURNS TABLE ("ID" uuid, "Name" text, "Data Type" text, "Mandatory" boolean, "Finished Product Check" boolean,
+               "Sort Order" integer, "Enabled" boolean, "Level of Check" text, "Decimal Places" integer,
+               "Min Number" integer, "Max Number" integer, "Green Min Value" numeric, "Green Max Value" numeric,
+               "Amber Min Value" numeric, "Amber Max Value" numeric, "Boolean Fails On" text,
+               "Boolean Fails To Red" boolean, "Affects RAG Result" boolean, "Product" uuid)
 LANGUAGE sql AS $$
-    SELECT a.ID, a.Name, a.DataType, a.Mandatory, a.DespatchableCheckType, a.SortOrder, a.Enabled
+    SELECT a.ID, a.Name, a.DataType, a.Mandatory, a.DespatchableCheckType, a.SortOrder, a.Enabled, a.LevelOfCheck,
+           a.DecimalPlaces, a.MinNumber, a.MaxNumber, a.Status_GreenMinValue, a.Status_GreenMaxValue,
+           a.Status_AmberMinValue, a.Status_AmberMaxValue, a.BooleanFailsOn, a.BooleanFailsToRed, a.AffectsRAGResult,
+           a.Product
     FROM tblQA_ATTRIBUTES a
     WHERE a.Product = $2 AND (a.Enabled OR NOT $1) AND ($3 IS NULL OR a.DespatchableCheckType = $3)
     ORDER BY a.SortOrder, a.Name

@@ -43,3 +43,52 @@ LANGUAGE sql AS $$
            q.ReviewSignature, q.SecondReviewSignature, q.OriginalQualityScore, q.OriginalStatus, q.Variety
     FROM tblQA_PRODUCT_CHECK_HEADER q WHERE q.ID = $1
 $$;
+
+-- A new check: its number is returned as numeric, the type QA_Product_Check.Save reads it as.
+-- AddedDate and OriginalQACheck come only with a review re-check.
+CREATE FUNCTION rppsp_QA_PRODUCT_CHECK_Header_Insert(Comments text, FinishedProductCheck boolean, MaxComputedCount integer,
+    ForeignMatter_Soil boolean, ForeignMatter_Straw boolean, ForeignMatter_Leaf boolean, ForeignMatter_Insects boolean,
+    ForeignMatter_Other boolean, EatingQuality_Sweet boolean, EatingQuality_Bland boolean, EatingQuality_Watery boolean,
+    EatingQuality_Tainted boolean, EatingQuality_Acidic boolean, ComputedCount1 integer, ComputedCount2 integer,
+    ComputedCount3 integer, ComputedCount4 integer, ReviewCheck boolean, Quantity numeric, QualityScore integer,
+    Status uuid, AddedBy uuid, Pallet uuid DEFAULT NULL, ProductionOrder uuid DEFAULT NULL, Signature bytea DEFAULT NULL,
+    SecondSignature bytea DEFAULT NULL, Variety text DEFAULT NULL, AddedDate timestamp DEFAULT NULL,
+    OriginalQACheck uuid DEFAULT NULL, ReviewComment text DEFAULT NULL)
+RETURNS TABLE ("ID" uuid, "Number" numeric)
+LANGUAGE sql AS $$
+    INSERT INTO tblQA_PRODUCT_CHECK_HEADER (Comments, FinishedProductCheck, MaxComputedCount, ForeignMatter_Soil,
+        ForeignMatter_Straw, ForeignMatter_Leaf, ForeignMatter_Insects, ForeignMatter_Other, EatingQuality_Sweet,
+        EatingQuality_Bland, EatingQuality_Watery, EatingQuality_Tainted, EatingQuality_Acidic, ComputedCount1,
+        ComputedCount2, ComputedCount3, ComputedCount4, ReviewCheck, Quantity, QualityScore, Status, AddedBy, LastModifiedBy,
+        Pallet, ProductionOrder, Signature, SecondSignature, Variety, AddedDate, OriginalQACheck, ReviewComment)
+    VALUES (coalesce($1, ''), $2, $3, $4, $5, $6, $7, $8, $9, $10, $11, $12, $13, $14, $15, $16, $17, $18, $19, $20, $21, $22,
+        $22, $23, $24, $25, $26, $27, coalesce($28, now()), $29, coalesce($30, ''))
+    RETURNING ID, Number::numeric
+$$;
+
+-- A change of a check: its invalid flag, score and status; a review also keeps the original
+-- status and score and adds the reviewer's signatures and comment.
+CREATE FUNCTION rppsp_QA_PRODUCT_CHECK_Header_Update(ID uuid, Invalid boolean, QualityScore integer, Status uuid,
+    AddedBy uuid, OriginalStatus uuid DEFAULT NULL, OriginalQualityScore integer DEFAULT NULL,
+    ReviewSignature bytea DEFAULT NULL, SecondReviewSignature bytea DEFAULT NULL, ReviewComment text DEFAULT NULL)
+RETURNS void LANGUAGE sql AS $$
+    UPDATE tblQA_PRODUCT_CHECK_HEADER q SET Invalidated = $2, QualityScore = $3, Status = $4, LastModifiedBy = $5,
+        LastModified = now(), OriginalStatus = coalesce($6, q.OriginalStatus),
+        OriginalQualityScore = coalesce($7, q.OriginalQualityScore), ReviewSignature = coalesce($8, q.ReviewSignature),
+        SecondReviewSignature = coalesce($9, q.SecondReviewSignature), ReviewComment = coalesce($10, q.ReviewComment)
+    WHERE q.ID = $1
+$$;
+
+-- The pallets on stock whose QA status is amber and not yet overridden, of one product group when
+-- given (053's bulk amber override).
+CREATE FUNCTION rppsp_QA_PRODUCT_CHECK_AMBER_List(ProductGroup uuid DEFAULT NULL)
+RETURNS TABLE ("ID" uuid, "Pallet Number" integer, "Product Code" text, "Product" text, "Current Quantity" numeric)
+LANGUAGE sql AS $$
+    SELECT p.ID, p.Number, pr.ProductCode, pr.Name, p.CurrentQuantity
+    FROM tblPALLET p
+    JOIN tblSTATUS s ON s.ID = p.QAStatus
+    JOIN tblPRODUCT pr ON pr.ID = p.Product
+    WHERE upper(s.Type) = 'QA_RAG' AND upper(s.Code) = 'AMBER' AND NOT p.QAStatusOverride AND p.CurrentQuantity > 0
+      AND ($1 IS NULL OR pr.ProductGroup = $1)
+    ORDER BY p.Number
+$$;
