@@ -18,3 +18,36 @@ LANGUAGE sql AS $$
     WHERE ($1 IS NULL OR dp.LineID = $1) AND ($2 IS NULL OR dp.Pallet = $2)
     ORDER BY dp.Position, dp.AllocatedTime
 $$;
+
+-- A pallet put on a despatch line: the line's despatched quantity becomes the sum of its pallets'
+-- current quantities. Returns the new ID.
+CREATE FUNCTION rppsp_DESPATCH_PALLET_Detail_Insert(Line uuid, Pallet uuid, AllocatedBy uuid, "position" integer DEFAULT 0)
+RETURNS uuid LANGUAGE sql AS $$
+    INSERT INTO tblDESPATCH_PALLET (LineID, Pallet, AllocatedBy, Position) VALUES ($1, $2, $3, $4);
+    UPDATE tblDESPATCH_DETAIL d SET DespatchedQuantity = coalesce((SELECT sum(p.CurrentQuantity)
+        FROM tblDESPATCH_PALLET dp JOIN tblPALLET p ON p.ID = dp.Pallet WHERE dp.LineID = d.ID), 0)
+    WHERE d.ID = $1;
+    SELECT dp.ID FROM tblDESPATCH_PALLET dp WHERE dp.LineID = $1 AND dp.Pallet = $2 ORDER BY dp.AllocatedTime DESC LIMIT 1
+$$;
+
+-- A despatch pallet's position on the load; returns its ID.
+CREATE FUNCTION rppsp_DESPATCH_PALLET_Detail_Update(ID uuid, "position" integer)
+RETURNS uuid LANGUAGE sql AS $$
+    UPDATE tblDESPATCH_PALLET dp SET Position = $2 WHERE dp.ID = $1 RETURNING dp.ID
+$$;
+
+-- A pallet taken off its despatch line; the line's despatched quantity is summed again.
+CREATE FUNCTION rppsp_DESPATCH_PALLET_Detail_Delete(DespatchPallet uuid)
+RETURNS void LANGUAGE sql AS $$
+    WITH gone AS (DELETE FROM tblDESPATCH_PALLET dp WHERE dp.ID = $1 RETURNING dp.LineID)
+    UPDATE tblDESPATCH_DETAIL d SET DespatchedQuantity = coalesce((SELECT sum(p.CurrentQuantity)
+        FROM tblDESPATCH_PALLET dp JOIN tblPALLET p ON p.ID = dp.Pallet WHERE dp.LineID = d.ID AND dp.ID <> $1), 0)
+    WHERE d.ID IN (SELECT LineID FROM gone)
+$$;
+
+-- How many pallets a despatch line carries.
+CREATE FUNCTION rppsp_DESPATCH_PALLET_Count_Select(LineID uuid)
+RETURNS TABLE ("NumberOfPalletsDespatched" integer)
+LANGUAGE sql AS $$
+    SELECT count(*)::integer FROM tblDESPATCH_PALLET dp WHERE dp.LineID = $1
+$$;
