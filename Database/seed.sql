@@ -377,3 +377,8 @@ INSERT INTO tblCONTROL_DATA (Application, Value, Display) VALUES
 
 -- Costing run (048): the longest a pallet may take to pack, in minutes (an hour, as its code says).
 INSERT INTO tblSETTINGS (Setting, Value) VALUES ('CostingsMaxPalletPackTime', '60');
+
+-- Export to accounts (008): the folders its exports are written to (on this machine) and the
+-- first day of an invoicing week.
+INSERT INTO tblSETTINGS (Setting, Value) VALUES
+    ('DespatchExportPath', '/tmp'), ('PODExportPath', '/tmp'), ('Invoicing_FirstDayOfWeek', 'Monday');

@@ -60,6 +60,11 @@ Public Class frmMenu
         Add("Packaging Reports || Stock | Packaging Stock | Packaging Reports", Sub(User) Call New Packaging_Stock.frmPackaging_Reports().Show(User))
         Add("Costing Run || Costings | Costing_Run | Costing Run", Sub(User) Call New Costing_Run.frmCostingRun().Show(User))
         Add("Manual Import/Export || External | XML Automation | Import Export Data | Main", Sub(User) Call New Import_Export_Data.frmMain().Show(User))
+        Add("3rd Party Integration || External | Export Accounts | Menu", Sub(User) Call New Export_Accounts.frmMenu().Show(User))
+        Add("Export POD's || External | Export Accounts | Export POD's", Sub(User) Call New Export_Accounts.frmExportPOD().Show(User))
+        Add("Field Labour Crops || External | Export Accounts | frmFieldLabour_Crops", Sub(User) Call New Export_Accounts.frmFieldLabour_Crops().Show(User))
+        Add("Field Labour Rigs || External | Export Accounts | frmFieldLabour_Riigs", Sub(User) Call New Export_Accounts.frmFieldLabour_Rigs().Show(User))
+        Add("Field Labour Tasks || External | Export Accounts | frmFieldLabour_Tasks", Sub(User) Call New Export_Accounts.frmFieldLabour_Tasks().Show(User))
     End Sub
 
     Public Overloads Function ShowDialog(User As DalviTra.User) As DialogResult

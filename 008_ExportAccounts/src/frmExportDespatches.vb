@@ -264,7 +264,7 @@ Partial Public Class frmExportDespatches
                                 If Settings.Setting("External_Accounting_SUPPLIER_Check", False).ToUpper() = "TRUE" Then
                                     For Each despatch_pallet As DataRow In DalviTra.Despatch_Pallet.List(despatch_detailGuid, Nothing).Rows
                                         Dim despatch_pallet_row_guid As Guid
-                                        If Not IsDBNull(despatch_pallet.Item("ID")) AndAlso Guid.TryParse(despatch_pallet.Item("ID").ToString, despatch_pallet_row_guid) Then
+                                        If Not IsDBNull(despatch_pallet.Item("Pallet")) AndAlso Guid.TryParse(despatch_pallet.Item("Pallet").ToString, despatch_pallet_row_guid) Then
                                             ProcessDespatchedPallet(despatch_pallet_row_guid, Despatch)
                                             ' ProcessDespatchedPallet reports a missing supplier
                                             ' code by adding to dicFailExports, not by throwing.
@@ -278,7 +278,7 @@ Partial Public Class frmExportDespatches
                     End If
                 End If
             End If
-            Dim despatchsave As New DalviTra.Despatch(Despatch)
+            Dim despatchsave As New Export_Accounts.Despatch(Despatch)
             despatchsave.Save(Despatch)
             ActualExports += 1
             Despatch.XMLExported = True
