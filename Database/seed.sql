@@ -273,6 +273,9 @@ INSERT INTO tblCOUNTRY (Country, ISO2, ISO3) VALUES
 -- "<database>_woodstar" by stubs/SqlServer/start; Variety Details lists its varieties.
 INSERT INTO tblSETTINGS (Setting, Value) VALUES ('WoodStarConnection',
     'Data Source=127.0.0.1,1433;Initial Catalog=' || current_database() || '_woodstar;User ID=sa;Password=sa;Pooling=false');
+-- The field-labour database's stand-in (Database/fieldlabour/), made the same way as "<database>_fieldlabour".
+INSERT INTO tblSETTINGS (Setting, Value) VALUES ('FieldLabourConnection',
+    'Data Source=127.0.0.1,1433;Initial Catalog=' || current_database() || '_fieldlabour;User ID=sa;Password=sa;Pooling=false');
 
 -- Message templates the screens show; no screen maintains templates.
 INSERT INTO tblTEMPLATES (Template, Value, DisplayText) VALUES
@@ -353,6 +356,17 @@ INSERT INTO tblSETTINGS_REPORTS (Report, Setting, Value, ModifiedBy) VALUES
     ('Label Checks', 'Label Checks Footer', '', '00000000-0000-0000-0000-000000000001'),
     ('Positive Release', 'Positive Release Footer', '', '00000000-0000-0000-0000-000000000001');
 
+-- Shelf life (014): the sample weight types the check names, a failure comment to choose, and the
+-- header fields whose Mandatory flag the required-headers screen switches (named as the check
+-- screen shows them).
+INSERT INTO tblCONTROL_DATA (Application, Value, Display) VALUES
+    ('Shelf_Life_Samples_Type', 'START', 'Start'), ('Shelf_Life_Samples_Type', 'END', 'End'),
+    ('Shelf_Life_Failure_Comment', 'MOULD', 'Mould');
+INSERT INTO tblSHELF_LIFE_REQUIRED_HEADER (Header) VALUES
+    ('Primary Actions taken'), ('Ambient Temp'), ('Brix'), ('Cold Store Temp'), ('Comments'),
+    ('Eating Quality'), ('End Weight'), ('Julian Date'), ('Packed Weight'), ('Pre Shelf Life Days'),
+    ('Quantity of Samples'), ('Texture Quality'), ('Weight'), ('Weight Loss End BB');
+
 -- The production line start-up/close check statuses (015) the code names.
 INSERT INTO tblSTATUS (Code, Type, Display, SortOrder) VALUES
     ('PASS', 'QA_Production_Line', 'Passed', 1), ('FAIL', 'QA_Production_Line', 'Failed', 2),
@@ -382,3 +396,16 @@ INSERT INTO tblSETTINGS (Setting, Value) VALUES ('CostingsMaxPalletPackTime', '6
 -- first day of an invoicing week.
 INSERT INTO tblSETTINGS (Setting, Value) VALUES
     ('DespatchExportPath', '/tmp'), ('PODExportPath', '/tmp'), ('Invoicing_FirstDayOfWeek', 'Monday');
+
+-- Consignments (025, 068): the days an accreditation stays valid past its end, the weighbridge's
+-- missing-delivery-note warning, the consignment pallet label (its printer on this machine, the
+-- copies, its layout), and the own farm as a supplier with the setting that names it.
+INSERT INTO tblSETTINGS (Setting, Value) VALUES
+    ('SupplierGracePeriod', '0'), ('DelNoteMissingWarning', 'False'),
+    ('Consignment_Pallet_Label_Printer_Address', '127.0.0.1'), ('Consignment_Pallet_Label_Copies', '1');
+INSERT INTO tblTEMPLATES (Template, Value, DisplayText) VALUES
+    ('Pallet_Label_Consignment', 'PALLET {Pallet_No}' || chr(10) || '{Consignment_PurchaseOrderNo}' || chr(10) || '{Product_Name}', 'Consignment pallet label'),
+    ('Help_Own_Supplier', 'Tick when the produce comes from our own farm: the consignment is then received from the own-farm supplier.', 'Own supplier help');
+INSERT INTO tblSUPPLIER (ID, Code, Name, Produce, HomeGrown) VALUES
+    ('00000000-0000-0000-0000-0000000000f1', 'OWN', 'Own Farm', true, true);
+INSERT INTO tblSETTINGS (Setting, Value) VALUES ('OwnSupplier', '00000000-0000-0000-0000-0000000000f1');

@@ -65,6 +65,23 @@ Public Class frmMenu
         Add("Field Labour Crops || External | Export Accounts | frmFieldLabour_Crops", Sub(User) Call New Export_Accounts.frmFieldLabour_Crops().Show(User))
         Add("Field Labour Rigs || External | Export Accounts | frmFieldLabour_Riigs", Sub(User) Call New Export_Accounts.frmFieldLabour_Rigs().Show(User))
         Add("Field Labour Tasks || External | Export Accounts | frmFieldLabour_Tasks", Sub(User) Call New Export_Accounts.frmFieldLabour_Tasks().Show(User))
+        Add("Products || Stock | Product Maintenance | Products", Sub(User) Call New Product_Maintenance.frmProducts().Show(User))
+        Add("Packaging Products || Stock | Product Maintenance | Packaging Products", Sub(User) Call New Product_Maintenance.frmPackaging_Products().Show(User))
+        Add("Products EDI || Stock | Product Maintenance", Sub(User) Call New Product_Maintenance.frmProducts_EDI().Show(User))
+        Add("QA Product Checks || QA | QA Product Checks | QA Checks", Sub(User) Call New QA_Product_Checks.frmQAChecks().Show(User))
+        Add("QA Product Item Template || QA | QA Product Checks | QA Product Item Template", Sub(User) Call New QA_Product_Checks.frmQAProductItemTemplate().Show(User))
+        Add("Traceability || QA | Traceability | Traceability", Sub(User) Call New Traceability.frmTraceability().Show(User))
+        Add("Packaging Traceability || QA | Traceability | PackagingTraceability", Sub(User) Call New Traceability.frmPackagingTraceability().Show(User))
+        Add("Pallet Temperature Alerts || QA | Traceability | Forms | Pallet Temperature Alerts", Sub(User) Call New Traceability.frmPallet_Temperature_Alerts().Show(User))
+        Add("Sales Orders || Sales | Sales Orders | Sales Orders", Sub(User) Call New Sales_Orders.frmSalesOrders().Show(User))
+        Add("Sales Pricing Schedule Overview || Sales | Sales Orders | Sales_Price_Schedule Overview", Sub(User) Call New Sales_Orders.frmSales_Price_Schedule_Overview().Show(User))
+        Add("Product Date Codes || Sales | Sales Orders | Product Date Codes", Sub(User) Call New Sales_Orders.frmProduct_Date_Codes().Show(User))
+        Add("Consignment Receipts || Purchase | Consignment Receipts | Consignments", Sub(User) Call New Consignment_Receipts.frmConsignments().Show(User))
+        Add("Pallet Details Change || Purchase | Consignments | frmPallet_Details_Change", Sub(User) Call New Consignment_Receipts.frmPallet_Details_Change().Show(User))
+        Add("Consignments || Stock | Consignments | Consignments", Sub(User) Call New Consignments.frmConsignments().Show(User))
+        Add("Consignment Pricing Schedule Overview || Stock | Consignments | Consignment_Price_Schedule Overview", Sub(User) Call New Consignments.frmConsignment_Price_Schedule_Overview().Show(User))
+        Add("Shelf Life || QA | Shelf Life | Shelf Life", Sub(User) Call New Global.Shelf_Life.frmShelf_Life().Show(User))
+        Add("Shelf Life Required Headers || QA | Shelf Life | Shelf Life Required Headers", Sub(User) Call New Global.Shelf_Life.frmShelf_Life_Required_Headers().Show(User))
     End Sub
 
     Public Overloads Function ShowDialog(User As DalviTra.User) As DialogResult

@@ -328,7 +328,7 @@ Public Class frmShelf_Life
                                 ' headers count from zero: "Day 1" takes the Day0 text and "Day
                                 ' 14" the Day13 text. The printed report applies the same shift,
                                 ' so both show the same numbering.
-                                If IIf(Settings.Setting("QA_ShelfLifeDay0", False).ToUpper = "TRUE", True, False) Then
+                                If IIf(DalviTra.Settings.Setting("QA_ShelfLifeDay0", False).ToUpper = "TRUE", True, False) Then
                                     If ShelfLifeDV.Table.Select("[Perfotec] = 1").Count > 0 Then 'Data to show
                                         ShelfLifeDV.Table.Columns("Perfotec Day 1 (O2)").ColumnName = String.Format(My.Resources.Strings.Pefortec02, My.Resources.Strings.Day0)
                                         ShelfLifeDV.Table.Columns("Perfotec Day 2 (O2)").ColumnName = String.Format(My.Resources.Strings.Pefortec02, My.Resources.Strings.Day1)
@@ -367,7 +367,7 @@ Public Class frmShelf_Life
                                 ShelfLifeDV.Table.Columns.Remove("Perfotec")
                                 ' With QAShelfLifeHideFields set to "true", Harvest Date and
                                 ' Received to Packhouse are left out of the sheet.
-                                If Settings.Setting("QAShelfLifeHideFields", False).ToUpper = "TRUE" Then
+                                If DalviTra.Settings.Setting("QAShelfLifeHideFields", False).ToUpper = "TRUE" Then
                                     ShelfLifeDV.Table.Columns.Remove("Harvest Date")
                                     ShelfLifeDV.Table.Columns.Remove("Received to Packhouse")
                                 End If
@@ -543,7 +543,7 @@ Public Class frmShelf_Life
                     ' The objects lblDay1 to lblDay14, lbl02_Day1 to lbl02_Day7 and lblC02_Day1 to
                     ' lblC02_Day7 must exist in Shelf_Life.rpt as text objects. The cast fails on
                     ' any that is missing or of another kind.
-                    If IIf(Settings.Setting("QA_ShelfLifeDay0", False).ToUpper = "TRUE", True, False) Then
+                    If IIf(DalviTra.Settings.Setting("QA_ShelfLifeDay0", False).ToUpper = "TRUE", True, False) Then
                         CType(ReportDocument.ReportDefinition.ReportObjects("lblDay1"), TextObject).Text = My.Resources.Strings.Day0
                         CType(ReportDocument.ReportDefinition.ReportObjects("lblDay2"), TextObject).Text = My.Resources.Strings.Day1
                         CType(ReportDocument.ReportDefinition.ReportObjects("lblDay3"), TextObject).Text = My.Resources.Strings.Day2

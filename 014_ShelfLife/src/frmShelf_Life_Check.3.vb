@@ -30,7 +30,7 @@ Partial Public Class frmShelf_Life_Check
             pnlDay13.BackColor = cNone
             pnlDay14.BackColor = cNone
             '
-            If Settings.Setting("EnviromentalSensor_History_Checks", False).ToUpper = Boolean.TrueString.ToUpper Then
+            If DalviTra.Settings.Setting("EnviromentalSensor_History_Checks", False).ToUpper = Boolean.TrueString.ToUpper Then
                 ' The forecast day counts from before shelf life started, so the pre-shelf-life
                 ' days are subtracted to get the panel index. For example, forecast 9 with 3
                 ' pre-shelf-life days highlights day 6. Results outside 1 to 14 highlight no
@@ -207,7 +207,7 @@ Partial Public Class frmShelf_Life_Check
             ' as 0. The returned value is never adjusted.
             If intDayFailed = 0 Then
                 lblResults_DayOfFail.Text = Convert.ToString(My.Resources.Strings.ShelfLifeFailDay_NoFail)
-            ElseIf IIf(Settings.Setting("QA_ShelfLifeDay0", False).ToUpper = "TRUE", True, False) AndAlso intDayFailed <> Nothing Then
+            ElseIf IIf(DalviTra.Settings.Setting("QA_ShelfLifeDay0", False).ToUpper = "TRUE", True, False) AndAlso intDayFailed <> Nothing Then
                 'if there is a fail store it minus 1 for the Day 0 QA setting
                 lblResults_DayOfFail.Text = Convert.ToString(intDayFailed - 1)
             Else
@@ -436,14 +436,14 @@ Partial Public Class frmShelf_Life_Check
             Else
                 ' Figures are recalculated from stored samples only for an active header record.
                 If CType(objShelf_Life, PritaRia.Shelf_Life).Active Then
-                    Dim decTotalValue As Decimal = Shelf_Life_Samples.GetTotalWeightByHeader(CType(objShelf_Life, PritaRia.Shelf_Life).ID, guiStartID)
-                    Dim decAverageValue As Decimal = Shelf_Life_Samples.GetAverageValueByHeader(CType(objShelf_Life, PritaRia.Shelf_Life).ID, guiStartID)
-                    Dim decEndValue As Decimal = Shelf_Life_Samples.GetAverageValueByHeader(CType(objShelf_Life, PritaRia.Shelf_Life).ID, guiEndID)
+                    Dim decTotalValue As Decimal = DalviTra.Shelf_Life_Samples.GetTotalWeightByHeader(CType(objShelf_Life, PritaRia.Shelf_Life).ID, guiStartID)
+                    Dim decAverageValue As Decimal = DalviTra.Shelf_Life_Samples.GetAverageValueByHeader(CType(objShelf_Life, PritaRia.Shelf_Life).ID, guiStartID)
+                    Dim decEndValue As Decimal = DalviTra.Shelf_Life_Samples.GetAverageValueByHeader(CType(objShelf_Life, PritaRia.Shelf_Life).ID, guiEndID)
                     ' End total is the start total minus the entered weight loss, spread over the
                     ' start sample count.
                     Dim decEndAverage As Decimal = decTotalValue - numResults_WeightLossEndOfBB.Value
                     Dim intSampleQuantity As Integer = 1
-                    Dim dtbSamples As DataTable = Shelf_Life_Samples.List(CType(objShelf_Life, PritaRia.Shelf_Life).ID, guiStartID)
+                    Dim dtbSamples As DataTable = DalviTra.Shelf_Life_Samples.List(CType(objShelf_Life, PritaRia.Shelf_Life).ID, guiStartID)
                     If dtbSamples IsNot Nothing AndAlso dtbSamples.Rows.Count > 0 Then
                         intSampleQuantity = dtbSamples.Rows.Count
                     End If
@@ -488,9 +488,9 @@ Partial Public Class frmShelf_Life_Check
                 End If
             Else
                 If CType(objShelf_Life, PritaRia.Shelf_Life).Active Then
-                    Dim decTotalStartValue As Decimal = Shelf_Life_Samples.GetTotalWeightByHeader(CType(objShelf_Life, PritaRia.Shelf_Life).ID, guiStartID)
-                    Dim decAverageStartValue As Decimal = Shelf_Life_Samples.GetAverageValueByHeader(CType(objShelf_Life, PritaRia.Shelf_Life).ID, guiStartID)
-                    Dim decAverageEndValue As Decimal = Shelf_Life_Samples.GetAverageValueByHeader(CType(objShelf_Life, PritaRia.Shelf_Life).ID, guiEndID)
+                    Dim decTotalStartValue As Decimal = DalviTra.Shelf_Life_Samples.GetTotalWeightByHeader(CType(objShelf_Life, PritaRia.Shelf_Life).ID, guiStartID)
+                    Dim decAverageStartValue As Decimal = DalviTra.Shelf_Life_Samples.GetAverageValueByHeader(CType(objShelf_Life, PritaRia.Shelf_Life).ID, guiStartID)
+                    Dim decAverageEndValue As Decimal = DalviTra.Shelf_Life_Samples.GetAverageValueByHeader(CType(objShelf_Life, PritaRia.Shelf_Life).ID, guiEndID)
                     ' The calculation uses the averages only, so 200 start and 180 end give 10.
                     ' The same guards as for start weights force 0.
                     If decAverageStartValue > 0 AndAlso decAverageStartValue >= decAverageEndValue Then
@@ -518,13 +518,13 @@ Partial Public Class frmShelf_Life_Check
             If objShelf_Life IsNot Nothing AndAlso CType(objShelf_Life, PritaRia.Shelf_Life).Active Then
                 Dim guiStartID As Guid = (New DalviTra.Control_Data("Shelf_Life_Samples_Type", "START")).ID
                 Dim guiEndID As Guid = (New DalviTra.Control_Data("Shelf_Life_Samples_Type", "END")).ID
-                Dim decTotalValue As Decimal = Shelf_Life_Samples.GetTotalWeightByHeader(CType(objShelf_Life, PritaRia.Shelf_Life).ID, guiStartID)
-                Dim decAverageValue As Decimal = Shelf_Life_Samples.GetAverageValueByHeader(CType(objShelf_Life, PritaRia.Shelf_Life).ID, guiStartID)
+                Dim decTotalValue As Decimal = DalviTra.Shelf_Life_Samples.GetTotalWeightByHeader(CType(objShelf_Life, PritaRia.Shelf_Life).ID, guiStartID)
+                Dim decAverageValue As Decimal = DalviTra.Shelf_Life_Samples.GetAverageValueByHeader(CType(objShelf_Life, PritaRia.Shelf_Life).ID, guiStartID)
                 Dim decEndAverage As Decimal = decTotalValue - numResults_WeightEndOfBB.Value
                 ' The sample count defaults to 1 so the per-sample division never divides by zero
                 ' when no start samples are listed.
                 Dim intSampleQuantity As Integer = 1
-                Dim dtbSamples As DataTable = Shelf_Life_Samples.List(CType(objShelf_Life, PritaRia.Shelf_Life).ID, guiStartID)
+                Dim dtbSamples As DataTable = DalviTra.Shelf_Life_Samples.List(CType(objShelf_Life, PritaRia.Shelf_Life).ID, guiStartID)
                 If dtbSamples IsNot Nothing AndAlso dtbSamples.Rows.Count > 0 Then
                     intSampleQuantity = dtbSamples.Rows.Count
                 End If
@@ -557,6 +557,371 @@ Partial Public Class frmShelf_Life_Check
             End If
         Catch ex As Exception
             MessageBox.Show(ex.Message, "Shelf_Life.frmShelf_Life_Check.numResults_WeightLossEndOfBB_ValueChanged", MessageBoxButtons.OK, MessageBoxIcon.Error)
+            Log.Exception(CurrentUser, ex)
+        End Try
+    End Sub
+
+#End Region
+
+#Region "Load and Save"
+
+    Private Sub frmShelf_Life_Check_Load(sender As Object, e As EventArgs) Handles MyBase.Load
+        Try
+            Me.Cursor = Cursors.WaitCursor
+            lstDayImages = New Dictionary(Of Integer, Shelf_Life_Day_Image)
+
+            ' The pick lists start with nothing chosen.
+            FillList(cboPalletVariety, DalviTra.Variety.List(True), "Name")
+            FillList(cboSupplier, DalviTra.Supplier.List(True, True), "Name")
+            FillList(cboField, DalviTra.Field.List(True), "Name")
+            FillList(cboCustomer, DalviTra.Customer.List(True), "Name")
+            FillList(cboFailureComment, DalviTra.Control_Data.List("Shelf_Life_Failure_Comment"), "Display")
+
+            ' With QA_ShelfLifeDay0 the first day is day 0, as on the printed check.
+            If DalviTra.Settings.Setting("QA_ShelfLifeDay0", False).ToUpper = "TRUE" Then
+                For intDay As Integer = 1 To 14
+                    Dim strDay As String = My.Resources.Strings.ResourceManager.GetString(String.Format("Day{0}", intDay - 1))
+                    Me.Controls.Find(String.Format("cmdDay{0}_Image", intDay), True)(0).Text = strDay
+                    If intDay <= 7 Then
+                        Me.Controls.Find(String.Format("lbl02_Day{0}", intDay), True)(0).Text = strDay
+                        Me.Controls.Find(String.Format("lblC02_Day{0}", intDay), True)(0).Text = strDay
+                    End If
+                Next
+            End If
+
+            ' The end of best before is entered either as the weight lost or as the weight left.
+            ShelfLifeEndOfBB_ByLoss = DalviTra.Settings.Setting("QA_ShelfLifeEndOfBB_ByLoss", False).ToUpper = "TRUE"
+            numResults_WeightLossEndOfBB.Visible = ShelfLifeEndOfBB_ByLoss
+            numResults_WeightEndOfBB.Visible = Not ShelfLifeEndOfBB_ByLoss
+            lblWeightLossEndOfBB.Text = If(ShelfLifeEndOfBB_ByLoss, My.Resources.Strings.WeightLossEndOfBestBefore, My.Resources.Strings.WeightEndOfBestBefore)
+
+            If objPallet IsNot Nothing Then
+                grpPalletOrProductionOrder.Text = If(objPallet.Production <> Guid.Empty, My.Resources.Strings.ProducedPallet, My.Resources.Strings.PurchasedPallet)
+                lblPalletNumber.Text = objPallet.Number.ToString
+                lblPalletProduct.Text = New DalviTra.Product(objPallet.Product).Name
+                lblPalletQuantity.Text = objPallet.CurrentQuantity.ToString("N0")
+                lblPalletStatus.Text = New DalviTra.Status(objPallet.Status).Display
+                If objPallet.Variety <> Guid.Empty Then cboPalletVariety.SelectedValue = objPallet.Variety
+                If objPallet.HarvestDate.HasValue Then dtpHarvestDate.Value = objPallet.HarvestDate.Value
+            ElseIf ProductionOrder IsNot Nothing Then
+                grpPalletOrProductionOrder.Text = My.Resources.Strings.ProductionOrder
+                Label1.Text = My.Resources.Strings.ProductionOrderNo
+                lblPalletNumber.Text = ProductionOrder.Number.ToString
+                lblPalletProduct.Text = New DalviTra.Product(ProductionOrder.Product).Name
+                lblPalletQuantity.Text = ProductionOrder.RequiredQty.ToString("N0")
+                lblPalletStatus.Text = New DalviTra.Status(ProductionOrder.Status).Display
+                If ProductionOrder.Variety <> Guid.Empty Then cboPalletVariety.SelectedValue = ProductionOrder.Variety
+                If ProductionOrder.Customer <> Guid.Empty Then cboCustomer.SelectedValue = ProductionOrder.Customer
+            End If
+
+            If objShelf_Life Is Nothing Then
+                lblCheck_Number.Text = My.Resources.Strings.NewShelfLifeCheck
+                lblCheck_LoggedBy.Text = CurrentUser.Name
+                dtpCheck_StartDate.Value = Now.Date
+                dtpCheck_CheckUntil.Value = Now.Date.AddDays(14)
+                dtpCheck_DisplayUntil.Value = Now.Date
+                imgSignature.Image = New Bitmap(imgSignature.Width, imgSignature.Height)
+            Else
+                ShowCheck()
+            End If
+            gbPerfotect.Enabled = chkCheck_Perfotec.Checked
+            numDays_1_ValueChanged(Me, EventArgs.Empty)
+            HighlightForcastFailDay()
+        Catch ex As Exception
+            MessageBox.Show(ex.Message, "Shelf_Life.frmShelf_Life_Check.frmShelf_Life_Check_Load", MessageBoxButtons.OK, MessageBoxIcon.Error)
+            Log.Exception(CurrentUser, ex)
+        Finally
+            Me.Cursor = Cursors.Arrow
+        End Try
+    End Sub
+
+    Private Sub FillList(ByVal cboList As ComboBox, ByVal dtList As DataTable, ByVal DisplayMember As String)
+        cboList.DisplayMember = DisplayMember
+        cboList.ValueMember = "ID"
+        cboList.DataSource = dtList
+        cboList.SelectedIndex = -1
+    End Sub
+
+    ''' <summary> Puts the check being worked on into the controls. </summary>
+    Private Sub ShowCheck()
+        Dim objCheck As PritaRia.Shelf_Life = CType(objShelf_Life, PritaRia.Shelf_Life)
+        lblCheck_Number.Text = objCheck.Number.ToString
+        lblCheck_LoggedBy.Text = New DalviTra.User(objCheck.LoggedBy).Name
+        chkCheck_Active.Checked = objCheck.Active
+        dtpCheck_StartDate.Value = objCheck.StartDate
+        dtpCheck_CheckUntil.Value = objCheck.PerformChecksUntil
+        dtpCheck_DisplayUntil.Value = objCheck.DisplayUntilDate
+        numDisplayUntilDate_JulianCode.Value = objCheck.DisplayUntilDate_JulianCode
+        numCheck_QuantitySamples.Value = objCheck.QtyOfSamplesTaken
+        numCheck_PackedWeight.Value = objCheck.PackedWeight
+        numCheck_PreShelfLifeDays.Value = objCheck.PreShelfLifeDays
+        chkCheck_Chilled.Checked = objCheck.Chilled
+        numCheck_ColdStorageTemp.Value = objCheck.ColdStorageTemp
+        numCheck_AmbientTemp.Value = objCheck.AmbientStorageTemp
+        chkCheck_Perfotec.Checked = objCheck.Perfotec
+        SetIfGiven(cboPalletVariety, objCheck.Variety)
+        SetIfGiven(cboSupplier, objCheck.Supplier)
+        SetIfGiven(cboField, objCheck.Field)
+        SetIfGiven(cboCustomer, objCheck.Customer)
+        SetIfGiven(cboFailureComment, objCheck.FailureComment_Control_Data_Code)
+        If objCheck.HarvestDate.HasValue Then dtpHarvestDate.Value = objCheck.HarvestDate.Value
+        Dim arrDays() As Integer = {objCheck.Day1, objCheck.Day2, objCheck.Day3, objCheck.Day4, objCheck.Day5, objCheck.Day6, objCheck.Day7,
+                                    objCheck.Day8, objCheck.Day9, objCheck.Day10, objCheck.Day11, objCheck.Day12, objCheck.Day13, objCheck.Day14}
+        For intDay As Integer = 1 To 14
+            CType(Me.Controls.Find(String.Format("numDays_{0}", intDay), True)(0), NumericUpDown).Value = arrDays(intDay - 1)
+        Next
+        Dim arrO2() As Decimal = {objCheck.PerfotecDay1_O2, objCheck.PerfotecDay2_O2, objCheck.PerfotecDay3_O2, objCheck.PerfotecDay4_O2, objCheck.PerfotecDay5_O2, objCheck.PerfotecDay6_O2, objCheck.PerfotecDay7_O2}
+        Dim arrCO2() As Decimal = {objCheck.PerfotecDay1_CO2, objCheck.PerfotecDay2_CO2, objCheck.PerfotecDay3_CO2, objCheck.PerfotecDay4_CO2, objCheck.PerfotecDay5_CO2, objCheck.PerfotecDay6_CO2, objCheck.PerfotecDay7_CO2}
+        For intDay As Integer = 1 To 7
+            CType(Me.Controls.Find(String.Format("numPerfotecDays_{0}_O2", intDay), True)(0), NumericUpDown).Value = arrO2(intDay - 1)
+            CType(Me.Controls.Find(String.Format("numPerfotecDays_{0}_CO2", intDay), True)(0), NumericUpDown).Value = arrCO2(intDay - 1)
+        Next
+        If objCheck.Weight <> 0 Then lblWeights.Text = objCheck.Weight.ToString("N2")
+        If objCheck.EndWeight <> 0 Then lblEnd_Weights.Text = objCheck.EndWeight.ToString("N2")
+        numResults_MoistureLoss.Value = objCheck.MoistureLoss
+        numResults_Brix.Value = objCheck.Brix
+        txtResults_TextureQuality.Text = objCheck.Texture
+        txtResults_EatingQuality.Text = objCheck.EatingQuality
+        txtResults_Comments.Text = objCheck.Comments
+        txtResults_Defects.Text = objCheck.Defects
+        chkResults_ActionTaken.Checked = objCheck.ActionsTaken
+        ' Checks saved before these fields existed show that they hold nothing.
+        If objCheck.DateOfAction = Nothing Then
+            lblBeforeDateOfAction.Visible = True
+        Else
+            dtpResults_DateOfAction.Value = objCheck.DateOfAction
+        End If
+        If objCheck.WeightLossEndOfBB.HasValue Then
+            numResults_WeightLossEndOfBB.Value = objCheck.WeightLossEndOfBB.Value
+        ElseIf ShelfLifeEndOfBB_ByLoss Then
+            lblNoWeightLossEndOfBB.Visible = True
+        End If
+        If objCheck.WeightEndOffBB.HasValue Then
+            numResults_WeightEndOfBB.Value = objCheck.WeightEndOffBB.Value
+        ElseIf Not ShelfLifeEndOfBB_ByLoss Then
+            lblNoWeightLossEndOfBB.Visible = True
+        End If
+        numResults_MoistureLossEndOfBB.Value = objCheck.MoistureLossEndOfBB
+        If objCheck.Signature IsNot Nothing AndAlso objCheck.Signature.Length > 0 Then
+            imgSignature.Image = New Bitmap(New System.IO.MemoryStream(objCheck.Signature))
+            booSigned = True
+        Else
+            imgSignature.Image = New Bitmap(imgSignature.Width, imgSignature.Height)
+        End If
+        ' A completed (locked down) check can be looked at but no longer saved.
+        If Not objCheck.Active Then
+            cmdSave.Enabled = False
+            imgSignature.Enabled = False
+        End If
+    End Sub
+
+    Private Sub SetIfGiven(ByVal cboList As ComboBox, ByVal ID As Guid)
+        If ID <> Guid.Empty Then cboList.SelectedValue = ID
+    End Sub
+
+    ''' <summary> Average of the samples taken before the check had a record, else the average shown (0 for "(New)"). </summary>
+    Private Function WeightOf(ByVal lblWeight As Label, ByVal Samples As List(Of DalviTra.Shelf_Life_Samples)) As Decimal
+        If Samples IsNot Nothing AndAlso Samples.Count > 0 Then Return Samples.Average(Function(s) s.Weight)
+        If IsNumeric(lblWeight.Text) Then Return CDec(lblWeight.Text)
+        Return 0
+    End Function
+
+    Private Sub cmdSave_Click(sender As Object, e As EventArgs) Handles cmdSave.Click
+        Try
+            If Not (CurrentUser.IsInRole("Admin") Or CurrentUser.IsInRole("QA")) Then
+                MessageBox.Show(String.Format(My.Resources.Strings.NotInRole_Body, "Admin, QA"), My.Resources.Strings.NotInRole_Caption, MessageBoxButtons.OK, MessageBoxIcon.Error)
+                Exit Sub
+            End If
+            If cboPalletVariety.SelectedIndex = -1 Then
+                MessageBox.Show(My.Resources.Strings.No_Variety, My.Resources.Strings.Mandatory_Field_Missing_Header_Caption, MessageBoxButtons.OK, MessageBoxIcon.Error)
+                Exit Sub
+            End If
+
+            ' The header fields the required headers screen marks as mandatory must hold a value.
+            ' (The "Comments" caption stands over txtResults_Defects, "Actions Taken" over
+            ' txtResults_Comments.)
+            Dim dicFields As New Dictionary(Of String, Control) From {
+                {My.Resources.Strings.Mandatory_Field_Actions_Taken, txtResults_Comments},
+                {My.Resources.Strings.Mandatory_Field_Ambient_Temp, numCheck_AmbientTemp},
+                {My.Resources.Strings.Mandatory_Field_Brix, numResults_Brix},
+                {My.Resources.Strings.Mandatory_Field_Cold_Store_Temp, numCheck_ColdStorageTemp},
+                {My.Resources.Strings.Mandatory_Field_Comments, txtResults_Defects},
+                {My.Resources.Strings.Mandatory_Field_Eating_Quality, txtResults_EatingQuality},
+                {My.Resources.Strings.Mandatory_Field_End_Weight, lblEnd_Weights},
+                {My.Resources.Strings.Mandatory_Field_Julian_Date, numDisplayUntilDate_JulianCode},
+                {My.Resources.Strings.Mandatory_Field_Packed_Weight, numCheck_PackedWeight},
+                {My.Resources.Strings.Mandatory_Field_Pre_Shelf_Life_Days, numCheck_PreShelfLifeDays},
+                {My.Resources.Strings.Mandatory_Field_Quantity_Of_Samples, numCheck_QuantitySamples},
+                {My.Resources.Strings.Mandatory_Field_Texture_Quality, txtResults_TextureQuality},
+                {My.Resources.Strings.Mandatory_Field_Weight, lblWeights},
+                {My.Resources.Strings.Mandatory_Field_Weight_Loss_End_BB, If(ShelfLifeEndOfBB_ByLoss, CType(numResults_WeightLossEndOfBB, Control), numResults_WeightEndOfBB)}}
+            Dim booMissing As Boolean = False
+            For Each drHeader As DataRow In DalviTra.Shelf_Life_Required_Headers.List.Rows
+                If dicFields.ContainsKey(drHeader("Header").ToString) Then
+                    Dim ctlField As Control = dicFields(drHeader("Header").ToString)
+                    Dim booEmpty As Boolean
+                    If TypeOf ctlField Is NumericUpDown Then
+                        booEmpty = CType(ctlField, NumericUpDown).Value = 0
+                    ElseIf ctlField Is lblWeights Then
+                        booEmpty = WeightOf(lblWeights, StartWeights) = 0
+                    ElseIf ctlField Is lblEnd_Weights Then
+                        booEmpty = WeightOf(lblEnd_Weights, EndWeights) = 0
+                    Else
+                        booEmpty = ctlField.Text.Trim = String.Empty
+                    End If
+                    If CBool(drHeader("Mandatory")) AndAlso booEmpty Then
+                        ctlField.BackColor = Color.MistyRose
+                        booMissing = True
+                    ElseIf TypeOf ctlField Is Label Then
+                        ctlField.BackColor = Color.Transparent
+                    Else
+                        ctlField.BackColor = SystemColors.Window
+                    End If
+                End If
+            Next
+            If booMissing Then
+                MessageBox.Show(My.Resources.Strings.Mandatory_Field_Missing_Header_Message, My.Resources.Strings.Mandatory_Field_Missing_Header_Caption, MessageBoxButtons.OK, MessageBoxIcon.Error)
+                Exit Sub
+            End If
+
+            ' At least one day must be scored.
+            Dim arrDays(13) As Integer
+            For intDay As Integer = 1 To 14
+                arrDays(intDay - 1) = CInt(CType(Me.Controls.Find(String.Format("numDays_{0}", intDay), True)(0), NumericUpDown).Value)
+            Next
+            If arrDays.Max = 0 Then
+                MessageBox.Show(My.Resources.Strings.Mandatory_Field_Missing_Footer_Message, My.Resources.Strings.Mandatory_Field_Missing_Header_Caption, MessageBoxButtons.OK, MessageBoxIcon.Error)
+                Exit Sub
+            End If
+            Dim intDayFailed As Integer = numDays_1_ValueChanged(Me, EventArgs.Empty)
+            If intDayFailed > 0 AndAlso cboFailureComment.SelectedIndex = -1 Then
+                MessageBox.Show(My.Resources.Strings.Shelf_Life_Failure_Comment_Missing_Body, My.Resources.Strings.Shelf_Life_Failure_Comment_Missing_Caption, MessageBoxButtons.OK, MessageBoxIcon.Error)
+                Exit Sub
+            End If
+
+            ' Completing the check needs a signature and locks it down.
+            If Not chkCheck_Active.Checked Then
+                If Not booSigned Then
+                    MessageBox.Show(My.Resources.Strings.NoSignature, My.Resources.Strings.NoSignature_Title, MessageBoxButtons.OK, MessageBoxIcon.Error)
+                    Exit Sub
+                End If
+                If MessageBox.Show(My.Resources.Strings.LockDown, My.Resources.Strings.LockDown_Title, MessageBoxButtons.YesNo, MessageBoxIcon.Question) <> DialogResult.Yes Then
+                    Exit Sub
+                End If
+            End If
+
+            If objShelf_Life Is Nothing Then
+                If objPallet IsNot Nothing Then
+                    objShelf_Life = New DalviTra.Shelf_Life(objPallet)
+                Else
+                    objShelf_Life = New DalviTra.Shelf_Life(ProductionOrder)
+                End If
+                ' The pallet or production order already has a check.
+                If CType(objShelf_Life, PritaRia.Shelf_Life).ID <> Guid.Empty Then
+                    objShelf_Life = Nothing
+                    MessageBox.Show(My.Resources.Strings.ShelfLifeCheckExists, My.Resources.Strings.ShelfLifeCheckExists_Title, MessageBoxButtons.OK, MessageBoxIcon.Error)
+                    Exit Sub
+                End If
+            End If
+
+            Dim objCheck As PritaRia.Shelf_Life = CType(objShelf_Life, PritaRia.Shelf_Life)
+            objCheck.Active = chkCheck_Active.Checked
+            objCheck.StartDate = dtpCheck_StartDate.Value.Date
+            objCheck.PerformChecksUntil = dtpCheck_CheckUntil.Value.Date
+            objCheck.DisplayUntilDate = dtpCheck_DisplayUntil.Value.Date
+            objCheck.DisplayUntilDate_JulianCode = CInt(numDisplayUntilDate_JulianCode.Value)
+            objCheck.QtyOfSamplesTaken = CInt(numCheck_QuantitySamples.Value)
+            objCheck.Weight = WeightOf(lblWeights, StartWeights)
+            objCheck.PackedWeight = numCheck_PackedWeight.Value
+            objCheck.PreShelfLifeDays = CInt(numCheck_PreShelfLifeDays.Value)
+            objCheck.Chilled = chkCheck_Chilled.Checked
+            objCheck.ColdStorageTemp = numCheck_ColdStorageTemp.Value
+            objCheck.AmbientStorageTemp = numCheck_AmbientTemp.Value
+            objCheck.Perfotec = chkCheck_Perfotec.Checked
+            objCheck.Variety = CType(cboPalletVariety.SelectedValue, Guid)
+            objCheck.Supplier = If(cboSupplier.SelectedIndex = -1, Guid.Empty, CType(cboSupplier.SelectedValue, Guid))
+            objCheck.Field = If(cboField.SelectedIndex = -1, Guid.Empty, CType(cboField.SelectedValue, Guid))
+            objCheck.Customer = If(cboCustomer.SelectedIndex = -1, Guid.Empty, CType(cboCustomer.SelectedValue, Guid))
+            objCheck.HarvestDate = dtpHarvestDate.Value.Date
+            objCheck.Day1 = arrDays(0) : objCheck.Day2 = arrDays(1) : objCheck.Day3 = arrDays(2) : objCheck.Day4 = arrDays(3)
+            objCheck.Day5 = arrDays(4) : objCheck.Day6 = arrDays(5) : objCheck.Day7 = arrDays(6) : objCheck.Day8 = arrDays(7)
+            objCheck.Day9 = arrDays(8) : objCheck.Day10 = arrDays(9) : objCheck.Day11 = arrDays(10) : objCheck.Day12 = arrDays(11)
+            objCheck.Day13 = arrDays(12) : objCheck.Day14 = arrDays(13)
+            objCheck.PerfotecDay1_O2 = numPerfotecDays_1_O2.Value : objCheck.PerfotecDay1_CO2 = numPerfotecDays_1_CO2.Value
+            objCheck.PerfotecDay2_O2 = numPerfotecDays_2_O2.Value : objCheck.PerfotecDay2_CO2 = numPerfotecDays_2_CO2.Value
+            objCheck.PerfotecDay3_O2 = numPerfotecDays_3_O2.Value : objCheck.PerfotecDay3_CO2 = numPerfotecDays_3_CO2.Value
+            objCheck.PerfotecDay4_O2 = numPerfotecDays_4_O2.Value : objCheck.PerfotecDay4_CO2 = numPerfotecDays_4_CO2.Value
+            objCheck.PerfotecDay5_O2 = numPerfotecDays_5_O2.Value : objCheck.PerfotecDay5_CO2 = numPerfotecDays_5_CO2.Value
+            objCheck.PerfotecDay6_O2 = numPerfotecDays_6_O2.Value : objCheck.PerfotecDay6_CO2 = numPerfotecDays_6_CO2.Value
+            objCheck.PerfotecDay7_O2 = numPerfotecDays_7_O2.Value : objCheck.PerfotecDay7_CO2 = numPerfotecDays_7_CO2.Value
+            objCheck.DaysOnShelfLife = CInt(lblCheck_DaysOnShelfLife.Text)
+            objCheck.TotalLife = CInt(CDec(lblCheck_TotalDays.Text))
+            objCheck.DayOfShelfLifeFail = intDayFailed
+            objCheck.EndWeight = WeightOf(lblEnd_Weights, EndWeights)
+            objCheck.MoistureLoss = numResults_MoistureLoss.Value
+            objCheck.Brix = numResults_Brix.Value
+            objCheck.Texture = txtResults_TextureQuality.Text
+            objCheck.EatingQuality = txtResults_EatingQuality.Text
+            objCheck.Comments = txtResults_Comments.Text
+            objCheck.Defects = txtResults_Defects.Text
+            objCheck.ActionsTaken = chkResults_ActionTaken.Checked
+            objCheck.DateOfAction = dtpResults_DateOfAction.Value.Date
+            If cboFailureComment.SelectedIndex = -1 Then
+                objCheck.FailureComment = Nothing
+                objCheck.FailureComment_Control_Data_Code = Guid.Empty
+            Else
+                objCheck.FailureComment = cboFailureComment.Text
+                objCheck.FailureComment_Control_Data_Code = CType(cboFailureComment.SelectedValue, Guid)
+            End If
+            If ShelfLifeEndOfBB_ByLoss Then
+                objCheck.WeightLossEndOfBB = numResults_WeightLossEndOfBB.Value
+            Else
+                objCheck.WeightEndOffBB = numResults_WeightEndOfBB.Value
+            End If
+            objCheck.MoistureLossEndOfBB = numResults_MoistureLossEndOfBB.Value
+            If booSigned AndAlso imgSignature.Image IsNot Nothing Then
+                Dim memSignature As New System.IO.MemoryStream()
+                imgSignature.Image.Save(memSignature, Imaging.ImageFormat.Png)
+                objCheck.Signature = memSignature.ToArray
+            Else
+                objCheck.Signature = Nothing
+            End If
+
+            objShelf_Life.Save(CurrentUser)
+
+            ' Weights and photos taken before the check had a record are saved with it now.
+            For Each lstSamples As List(Of DalviTra.Shelf_Life_Samples) In {StartWeights, EndWeights}
+                If lstSamples IsNot Nothing Then
+                    For Each objSample As DalviTra.Shelf_Life_Samples In lstSamples
+                        objSample.ShelfLifeHeader = objCheck.ID
+                        objSample.Save()
+                    Next
+                End If
+            Next
+            StartWeights = Nothing
+            EndWeights = Nothing
+            For Each objDayImage As Shelf_Life_Day_Image In lstDayImages.Values
+                objDayImage.Header = objCheck.ID
+                objDayImage.Save()
+            Next
+
+            Me.DialogResult = DialogResult.OK
+        Catch ex As Exception
+            MessageBox.Show(ex.Message, "Shelf_Life.frmShelf_Life_Check.cmdSave_Click", MessageBoxButtons.OK, MessageBoxIcon.Error)
+            Log.Exception(CurrentUser, ex)
+        End Try
+    End Sub
+
+    Private Sub cmdTracePallet_Click(sender As Object, e As EventArgs) Handles cmdTracePallet.Click
+        Try
+            ' The trace of the pallet checked, or of the production order when the check is of one.
+            If objPallet IsNot Nothing Then
+                Call New Traceability.frmTraceability().ShowDialog(CurrentUser, objPallet.Number.ToString)
+            ElseIf ProductionOrder IsNot Nothing Then
+                Call New Traceability.frmTraceability().ShowDialog(CurrentUser, ProductionOrder)
+            End If
+        Catch ex As Exception
+            MessageBox.Show(ex.Message, "Shelf_Life.frmShelf_Life_Check.cmdTracePallet_Click", MessageBoxButtons.OK, MessageBoxIcon.Error)
             Log.Exception(CurrentUser, ex)
         End Try
     End Sub

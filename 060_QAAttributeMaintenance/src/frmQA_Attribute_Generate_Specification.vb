@@ -310,6 +310,12 @@ Public Class frmQA_Attribute_Generate_Specification
                 dvSpecifcation.Table.Columns.Add(detailID)
             End If
 
+            ' Under Mono the grid shows no column added to its table after binding: bind it again.
+            If dgSpecificationItemDetails.Columns("DetailID") Is Nothing Then
+                Me.dgSpecificationItemDetails.DataSource = Nothing
+                Me.dgSpecificationItemDetails.DataSource = dvSpecifcation
+            End If
+
             For Each Column As DataGridViewColumn In dgSpecificationItemDetails.Columns
                 ' This hides DetailID along with any other Guid column.
                 If Column.ValueType Is GetType(Guid) Then
@@ -715,6 +721,13 @@ Public Class frmQA_Attribute_Generate_Specification
         Try
             ' The shared key handling is attached once, when the form loads.
             AddHandler Me.dgSpecificationItemDetails.KeyUp, AddressOf Common_Tasks.DataGridView.DataGrid_KeyUp
+            ' Under Mono the grid drops its bound columns when it is shown: bind and format it again.
+            If Me.dgSpecificationItemDetails.Columns("Data Type") Is Nothing Then
+                Me.dgSpecificationItemDetails.AutoGenerateColumns = True
+                Me.dgSpecificationItemDetails.DataSource = Nothing
+                Me.dgSpecificationItemDetails.DataSource = dvSpecifcation
+                AddFormatToColumns()
+            End If
         Catch ex As Exception
             MessageBox.Show(ex.Message, "QA_Attribute_Maintenance.frmQA_Attribute_Generate_Specification.Load", MessageBoxButtons.OK, MessageBoxIcon.Error)
             Log.Exception(Me.CurrentUser, ex)

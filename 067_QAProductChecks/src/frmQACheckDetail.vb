@@ -813,7 +813,7 @@ Partial Public Class frmQACheckDetail
 
 
             If Not QACheck Is Nothing Then
-                If Not QACheck.Signature Is Nothing Then
+                If Not QACheck.SecondSignature Is Nothing Then
                     Dim Data() As Byte = Nothing
                     Data = QACheck.SecondSignature
 

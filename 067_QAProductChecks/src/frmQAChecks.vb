@@ -67,15 +67,18 @@ Public Class frmQAChecks
 			ElseIf CurrentUser Is Nothing Then
 				MessageBox.Show(New Template("Application_Invalid_StartUp").Value, "Invalid start up", MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
 				Me.Close()
+				Exit Sub
 			ElseIf Not (CurrentUser.IsInRole("Admin") Or CurrentUser.IsInRole("QA")) Then
 				MessageBox.Show(New Template("Application_Access_Denied").Value, "Access Denied", MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
 				Me.Close()
+				Exit Sub
 			End If
 
 			' The licence check runs separately from the user and role checks above.
 			If Not PritaRia.Licensed_Modules.QA Then
 				MessageBox.Show(PritaRia.Licensed_Modules.Missing_Licensed_Message, "Licence Invalid", MessageBoxButtons.OK, MessageBoxIcon.Error)
 				Me.Close()
+				Exit Sub
 			End If
 
 			chkPrintToPrinter.Checked = My.Settings.QChecksPrintToPrinter
@@ -88,7 +91,7 @@ Public Class frmQAChecks
 			dtpDateFrom.Value = (Now.AddDays(-7)).Date
 
 			' The setting is compared after ToUpper, so "true" and "True" both show the button.
-			cmdReview.Visible = Settings.Setting("QA_Check_Review", False).ToUpper = "TRUE"
+			cmdReview.Visible = DalviTra.Settings.Setting("QA_Check_Review", False).ToUpper = "TRUE"
 
 			' An unbound column with an empty header takes up the leftover grid width. Its display
 			' index is the column count at load time, which puts it after the columns already
@@ -178,6 +181,46 @@ Public Class frmQAChecks
 	End Sub
 
 	''' <summary>
+	''' Starts a new check of the pallet whose number the user enters.
+	''' </summary>
+	Private Sub cmdNew_Click(sender As Object, e As EventArgs)
+		Try
+			Dim PalletNumber As String = InputBox(My.Resources.Strings.Enter_Pallet_Number, My.Resources.Strings.QA_Check)
+			If PalletNumber.Trim = String.Empty Then Exit Sub
+
+			Dim myPallet As Pallet = Nothing
+			Dim Number As Integer
+			If Integer.TryParse(PalletNumber.Trim, Number) Then myPallet = New Pallet(Number)
+			If myPallet Is Nothing OrElse myPallet.ID = Guid.Empty Then
+				MessageBox.Show(My.Resources.Strings.No_Pallet_Found, My.Resources.Strings.QA_Check, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
+				Exit Sub
+			End If
+
+			Dim myForm As New frmQACheckDetail
+			If myForm.ShowDialog(Me, CurrentUser, myPallet) = DialogResult.OK Then LoadData()
+		Catch ex As Exception
+			MessageBox.Show(ex.Message, "QA_Product_Checks.frmQAChecks.cmdNew_Click", MessageBoxButtons.OK, MessageBoxIcon.Error)
+			Log.Exception(CurrentUser, ex)
+		End Try
+	End Sub
+
+	''' <summary>
+	''' Opens the selected check, or the first row, for review.
+	''' </summary>
+	Private Sub cmdReview_Click(sender As Object, e As EventArgs)
+		Try
+			If dgChecks.RowCount <> 0 Then
+				Dim myRow As DataGridViewRow = If(dgChecks.CurrentRow, dgChecks.Rows(0))
+				Dim myForm As New frmQACheckDetail
+				If myForm.ShowDialog(Me, CurrentUser, New QA_Product_Check(New Guid(myRow.Cells("ID").Value.ToString)), True) = DialogResult.OK Then LoadData()
+			End If
+		Catch ex As Exception
+			MessageBox.Show(ex.Message, "QA_Product_Checks.frmQAChecks.cmdReview_Click", MessageBoxButtons.OK, MessageBoxIcon.Error)
+			Log.Exception(CurrentUser, ex)
+		End Try
+	End Sub
+
+	''' <summary>
 	''' Invalidates the selected check, or the first row if none is selected. Each of its pallets
 	''' then gets RED QA status, no QA check and a next check due now.
 	''' </summary>
@@ -217,15 +260,15 @@ Public Class frmQAChecks
 
 						Dim oReturn As WELTERA_Functions.Save_Return_Struct = myPallet.Save(CurrentUser.ID, False)
 
-						If oReturn.Status = WELTERA_Functions.Save_Return_Status.Failure Then
+						If oReturn.Status = WELTERA_Functions.Save_Return_Status.Failed Then
 							MessageBox.Show(oReturn.Message, My.Resources.Strings.Save_Failed, MessageBoxButtons.OK, MessageBoxIcon.Asterisk)
 							Exit Sub
 						Else
 							myPallet.Log(CurrentUser, "QA Check Invalidated", "QA Check Status")
 						End If
-
-						LoadData()
 					Next
+
+					LoadData()
 				End If
 			Else
 				MessageBox.Show("No checks in current list", "Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
@@ -277,7 +320,7 @@ Public Class frmQAChecks
 				oReport.Load(strPath)
 
 				oReport = Reports.Connections.CrystalConnectionString(oReport)
-				oReport.SetParameterValue("CompanyName", Settings.Setting("LicensedTo", False))
+				oReport.SetParameterValue("CompanyName", DalviTra.Settings.Setting("LicensedTo", False))
 
 				If dgChecks.RowCount <> 0 Then
 					Dim myQACheck As QA_Product_Check
@@ -313,7 +356,7 @@ Public Class frmQAChecks
 
 					' Wraps the setting in braces and upper-cases it. For example, "abc" becomes
 					' "{ABC}".
-					Dim ownSupplier As String = String.Format("{0}{2}{1}", "{", "}", Settings.Setting("OwnSupplier", False).ToString)
+					Dim ownSupplier As String = String.Format("{0}{2}{1}", "{", "}", DalviTra.Settings.Setting("OwnSupplier", False).ToString)
 					oReport.SetParameterValue("OwnSupplierGuid", ownSupplier.ToUpper)
 
 					Settings_Reports.AddToReport(oReport, "QA Checks", "QA Checks Main Footer - Finished", "QAChecksMainFooterFinished")
@@ -324,8 +367,8 @@ Public Class frmQAChecks
 
 					' CBool raises an exception for text it cannot convert, and the catch below
 					' reports it.
-					If CBool(Settings.Setting("QA_EatingQuality", False)) Then boolReportEatQual = True
-					If CBool(Settings.Setting("QA_ForeignMatter", False)) Then boolReportForeignMatt = True
+					If CBool(DalviTra.Settings.Setting("QA_EatingQuality", False)) Then boolReportEatQual = True
+					If CBool(DalviTra.Settings.Setting("QA_ForeignMatter", False)) Then boolReportForeignMatt = True
 
 					Dim boolDisp As Boolean = True
 					' The check boxes are hidden only when both settings are false.

@@ -103,3 +103,15 @@ CREATE FUNCTION rppsp_CONSIGNMENT_Detail_Delete(ID uuid)
 RETURNS void LANGUAGE sql AS $$
     DELETE FROM tblCONSIGNMENT_DETAIL WHERE ID = $1
 $$;
+
+-- The bins labelled on a line over the weighbridge and not yet weighed into a lot (a bin set off
+-- stock is no longer listed), oldest first.
+CREATE FUNCTION rppsp_CONSIGNMENT_BULK_PALLET_List(ID uuid)
+RETURNS TABLE ("ID" uuid, "Pallet No" integer, "Status" text, "Created" timestamp)
+LANGUAGE sql AS $$
+    SELECT p.ID, p.Number, s.Display, p.CreatedDate
+    FROM tblPALLET p
+    LEFT JOIN tblSTATUS s ON s.ID = p.Status
+    WHERE p.ConsignmentLine = $1 AND p.Lot IS NULL AND coalesce(upper(s.Code), '') <> 'OFFSTOCK'
+    ORDER BY p.Number
+$$;

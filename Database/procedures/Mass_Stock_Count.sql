@@ -75,10 +75,11 @@ CREATE FUNCTION rppsp_MASS_STOCK_Counts_List(Site uuid DEFAULT NULL, ColdStore u
                                              Comments boolean DEFAULT NULL, Commited boolean DEFAULT NULL)
 RETURNS TABLE ("ID" uuid, "Site" text, "Cold Store" text, "Rack" text, "Product Code" text, "Product" text,
                "Customer" text, "Depot Day" text, "Quantity" integer, "Recounted" boolean, "Comments" text,
-               "Date Entered" timestamp)
+               "Date Entered" timestamp, "DepotDay" text, "DepotDayDate" timestamp, "DateEntered" timestamp,
+               "ForecastQuantityUsed" numeric)
 LANGUAGE sql AS $$
     SELECT m.ID, s.Name, h.Name, r.RackName, p.ProductCode, p.Name, c.Name, m.DepotDay, m.Quantity, m.Recounted,
-           m.Notes, m.DateEntered
+           m.Notes, m.DateEntered, m.DepotDay, m.DepotDayDate, m.DateEntered, m.ForecastQuantityUsed
     FROM tblMASS_STOCK_COUNT m
     JOIN tblCOLDSTORE_HEADER h ON h.ID = m.ColdStore
     LEFT JOIN tblSITE s ON s.ID = h.Site

@@ -6,3 +6,13 @@ LANGUAGE sql AS $$
     SELECT s.ID, s.Pallet, s.RawPallet, s.Supplier, s.Percentage, s.ProductionBatch
     FROM tblPALLET_SOURCE_DATA s WHERE s.Pallet = $1
 $$;
+
+-- One source link by its ID, or the (last) one of a finished pallet (043: a production pallet's
+-- label looks up where its produce came from).
+CREATE FUNCTION rppsp_PALLET_SOURCE_DATA_Select(FinishedPallet uuid DEFAULT NULL, ID uuid DEFAULT NULL)
+RETURNS TABLE ("ID" uuid, "Pallet" uuid, "RawPallet" uuid, "Supplier" uuid, "Percentage" numeric,
+               "ProductionBatch" uuid)
+LANGUAGE sql AS $$
+    SELECT s.ID, s.Pallet, s.RawPallet, s.Supplier, s.Percentage, s.ProductionBatch
+    FROM tblPALLET_SOURCE_DATA s WHERE s.ID = $2 OR ($2 IS NULL AND s.Pallet = $1)
+$$;

@@ -28,3 +28,22 @@ CREATE FUNCTION rppsp_PreDespatch_Line_Delete(ID uuid)
 RETURNS void LANGUAGE sql AS $$
     DELETE FROM tblPREDESPATCH_LINE WHERE tblPREDESPATCH_LINE.ID = $1
 $$;
+
+-- A new pre-despatch line for a despatch line; returns its ID. The allocated quantity is the sum of
+-- the line's picked pallets, so the one passed is taken, not stored.
+CREATE FUNCTION rppsp_PreDespatch_Line_Insert(HeaderID uuid, Product uuid, QuantityRequired numeric,
+    QuantityAllocated numeric, SalesLine uuid, PalletType uuid DEFAULT NULL, TrayType uuid DEFAULT NULL,
+    DespatchLine uuid DEFAULT NULL)
+RETURNS uuid LANGUAGE sql AS $$
+    INSERT INTO tblPREDESPATCH_LINE (HeaderID, Product, QuantityRequired, SalesLine, PalletType, TrayType, DespatchLine)
+    VALUES ($1, $2, $3, $5, $6, $7, $8) RETURNING ID
+$$;
+
+CREATE FUNCTION rppsp_PreDespatch_Line_Update(ID uuid, HeaderID uuid, Product uuid, QuantityRequired numeric,
+    QuantityAllocated numeric, SalesLine uuid, PalletType uuid DEFAULT NULL, TrayType uuid DEFAULT NULL,
+    DespatchLine uuid DEFAULT NULL)
+RETURNS uuid LANGUAGE sql AS $$
+    UPDATE tblPREDESPATCH_LINE l SET HeaderID = $2, Product = $3, QuantityRequired = $4, SalesLine = $6,
+        PalletType = $7, TrayType = $8, DespatchLine = coalesce($9, l.DespatchLine)
+    WHERE l.ID = $1 RETURNING l.ID
+$$;

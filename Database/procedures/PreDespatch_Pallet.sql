@@ -20,3 +20,14 @@ LANGUAGE sql AS $$
     FROM tblPREDESPATCH_PALLET pp JOIN tblPALLET p ON p.ID = pp.Pallet
     WHERE pp.LineID = $1 ORDER BY p.Number
 $$;
+
+CREATE FUNCTION rppsp_PreDespatch_Pallet_Update(ID uuid, LineID uuid, Pallet uuid, Quantity numeric)
+RETURNS uuid LANGUAGE sql AS $$
+    UPDATE tblPREDESPATCH_PALLET p SET LineID = $2, Pallet = $3, Quantity = $4 WHERE p.ID = $1 RETURNING p.ID
+$$;
+
+-- A picked pallet taken off its pre-despatch line.
+CREATE FUNCTION rppsp_PreDespatch_Pallet_Delete(ID uuid)
+RETURNS void LANGUAGE sql AS $$
+    DELETE FROM tblPREDESPATCH_PALLET p WHERE p.ID = $1
+$$;

@@ -136,3 +136,10 @@ LANGUAGE sql AS $$
     WHERE p.Enabled AND p.Produce AND p.Finished
     ORDER BY p.Name
 $$;
+
+-- The tags given to products (the stock reports' tag filter, 023), each once.
+CREATE FUNCTION rppsp_PRODUCT_TAG_List_Select()
+RETURNS TABLE ("Tag" text)
+LANGUAGE sql AS $$
+    SELECT DISTINCT p.Tag FROM tblPRODUCT p WHERE coalesce(p.Tag, '') <> '' ORDER BY p.Tag
+$$;

@@ -3,9 +3,10 @@
 CREATE FUNCTION rppsp_PRODUCT_GROUP_List_Select(RawMaterial boolean DEFAULT NULL, Packaging boolean DEFAULT NULL,
                                                 AlwaysInlcude uuid DEFAULT NULL, Enabled boolean DEFAULT NULL)
 RETURNS TABLE ("ID" uuid, "GroupCode" text, "Name" text, "RawMaterial" boolean, "Packaging" boolean,
-               "CommonDenominator" numeric, "Enabled" boolean)
+               "CommonDenominator" numeric, "Enabled" boolean, "Yield" numeric, "CommonDenominatorUnit" uuid)
 LANGUAGE sql AS $$
-    SELECT g.ID, g.GroupCode, g.Name, g.RawMaterial, g.Packaging, g.CommonDenominator, g.Enabled
+    SELECT g.ID, g.GroupCode, g.Name, g.RawMaterial, g.Packaging, g.CommonDenominator, g.Enabled, g.Yield,
+           g.CommonDenominatorUnit
     FROM tblPRODUCT_GROUP g
     WHERE g.ID = $3
        OR (($1 IS NULL OR g.RawMaterial = $1) AND ($2 IS NULL OR g.Packaging = $2) AND (g.Enabled OR NOT coalesce($4, false)))

@@ -1,6 +1,8 @@
 -- DalviTra.Production_Order, in its plainest form: one order by ID, sales line or number, and the
 -- orders required between two dates in the given statuses (a list of status IDs, each followed by
--- a comma; all statuses without one). The customer key is taken, not used.
+-- a comma; all statuses without one). The customer key is taken, not used. A new order starts NEW
+-- and takes its product's packaging bill of materials; an update keeps an optional value that is
+-- left out. An order whose pallets were made can't be deleted (in use).
 CREATE FUNCTION rppsp_PRODUCTION_ORDER_Detail_Select(ID uuid DEFAULT NULL, SalesDetail uuid DEFAULT NULL,
     Number integer DEFAULT NULL)
 RETURNS TABLE ("ID" uuid, "Number" integer, "Product" uuid, "Status" uuid, "RequiredQty" numeric,
@@ -20,16 +22,71 @@ $$;
 
 CREATE FUNCTION rppsp_PRODUCTION_ORDER_List_Select(CustomerEncryptionKey text, DateFrom timestamp, DateTo timestamp,
     Status text DEFAULT NULL, ProductionLine text DEFAULT NULL, SalesOrderDetail uuid DEFAULT NULL)
-RETURNS TABLE ("ID" uuid, "Number" integer, "Product" text, "Required Qty" numeric, "Produced Qty" numeric,
-               "Required Date" timestamp, "Status" text, "Status Code" text)
+RETURNS TABLE ("ID" uuid, "Number" integer, "Product" text, "Customer" text, "Production Line" text,
+               "Required" numeric, "Produced" numeric, "Remaining" numeric, "Required Date" timestamp,
+               "Status" text, "Status Code" text)
 LANGUAGE sql AS $$
-    SELECT o.ID, o.Number, pr.Name, o.RequiredQty, o.ProducedQty, o.RequiredDate, s.Display, s.Code
+    SELECT o.ID, o.Number, pr.Name, c.Name, l.Name, o.RequiredQty, o.ProducedQty,
+           greatest(o.RequiredQty - o.ProducedQty, 0), o.RequiredDate, s.Display, s.Code
     FROM tblPRODUCTION_ORDER o
     JOIN tblPRODUCT pr ON pr.ID = o.Product
     JOIN tblSTATUS s ON s.ID = o.Status
+    LEFT JOIN tblCUSTOMER c ON c.ID = o.Customer
+    LEFT JOIN tblPRODUCTION_LINE l ON l.ID = o.ProductionLine
     WHERE o.RequiredDate BETWEEN $2 AND $3
       AND ($4 IS NULL OR o.Status::text = ANY (string_to_array(lower($4), ',')))
       AND ($5 IS NULL OR o.ProductionLine::text = ANY (string_to_array(lower($5), ',')))
       AND ($6 IS NULL OR o.SalesOrderDetail = $6)
     ORDER BY o.Number
+$$;
+
+CREATE FUNCTION rppsp_PRODUCTION_ORDER_Detail_Insert(Product uuid, RequiredQty numeric, RequiredDate timestamp,
+    ModifiedBy uuid, ProductionLine uuid DEFAULT NULL, Customer uuid DEFAULT NULL, SalesOrderDetail uuid DEFAULT NULL,
+    Variety uuid DEFAULT NULL, TrayType uuid DEFAULT NULL, PalletType uuid DEFAULT NULL, DepotDate timestamp DEFAULT NULL,
+    MinimumDepotDate timestamp DEFAULT NULL, MaximumDepotDate timestamp DEFAULT NULL)
+RETURNS uuid
+LANGUAGE sql AS $$
+    INSERT INTO tblPRODUCTION_ORDER (Product, Status, RequiredQty, RequiredDate, ProductionLine, Customer,
+        SalesOrderDetail, Variety, TrayType, PalletType, DepotDate, MinimumDepotDate, MaximumDepotDate,
+        CreatedBy, ModifiedBy)
+    SELECT $1, s.ID, $2, $3, $5, $6, $7, $8, $9, $10, $11, $12, $13, $4, $4
+    FROM tblSTATUS s WHERE upper(s.Code) = 'NEW' AND upper(s.Type) = 'PRODUCTIONORDER'
+    RETURNING ID
+$$;
+
+CREATE FUNCTION rppsp_PRODUCTION_ORDER_Detail_Update(ID uuid, Status uuid, BatchPending boolean,
+    LastBatchDate timestamp, Started timestamp, Finished timestamp, ProducedQty numeric, Product uuid,
+    RequiredQty numeric, RequiredDate timestamp, ModifiedBy uuid, ProductionLine uuid DEFAULT NULL,
+    Customer uuid DEFAULT NULL, SalesOrderDetail uuid DEFAULT NULL, Variety uuid DEFAULT NULL,
+    TrayType uuid DEFAULT NULL, PalletType uuid DEFAULT NULL, DepotDate timestamp DEFAULT NULL,
+    MinimumDepotDate timestamp DEFAULT NULL, MaximumDepotDate timestamp DEFAULT NULL)
+RETURNS uuid
+LANGUAGE sql AS $$
+    UPDATE tblPRODUCTION_ORDER o SET Status = $2, BatchPending = $3, LastBatchDate = $4, Started = $5,
+        Finished = $6, ProducedQty = $7, Product = $8, RequiredQty = $9, RequiredDate = $10, ModifiedBy = $11,
+        ModifiedDate = now(), ProductionLine = coalesce($12, o.ProductionLine), Customer = coalesce($13, o.Customer),
+        SalesOrderDetail = coalesce($14, o.SalesOrderDetail), Variety = coalesce($15, o.Variety),
+        TrayType = coalesce($16, o.TrayType), PalletType = coalesce($17, o.PalletType),
+        DepotDate = coalesce($18, o.DepotDate), MinimumDepotDate = coalesce($19, o.MinimumDepotDate),
+        MaximumDepotDate = coalesce($20, o.MaximumDepotDate)
+    WHERE o.ID = $1
+    RETURNING o.ID
+$$;
+
+CREATE FUNCTION rppsp_PRODUCTION_ORDER_Detail_Delete(ID uuid)
+RETURNS void
+LANGUAGE plpgsql AS $$
+BEGIN
+    IF EXISTS (SELECT 1 FROM tblPALLET p WHERE p.Production = $1) THEN
+        RAISE foreign_key_violation USING MESSAGE = 'The production order has pallets.';
+    END IF;
+    DELETE FROM tblPRODUCTION_ORDER o WHERE o.ID = $1;
+END
+$$;
+
+CREATE FUNCTION rppsp_PRODUCTION_ORDER_PACKAGING_BOM_Insert(ProductionOrder uuid, Product uuid, LastModifiedBy uuid)
+RETURNS void
+LANGUAGE sql AS $$
+    INSERT INTO tblPRODUCTION_ORDER_PACKAGING_BOM (ProductionOrder, Packaging, Quantity, LastModifiedBy)
+    SELECT $1, b.Packaging, b.Quantity, $3 FROM tblBILL_OF_MATERIAL_PACKAGING b WHERE b.Product = $2 AND b.Active
 $$;

@@ -1,9 +1,11 @@
--- Enabled true lists only enabled details; false lists all.
+-- Enabled true lists only enabled details; false lists all. "Last Check" is when the detail was
+-- last answered in a facility check (010 hides a timed detail until its hours have passed).
 CREATE FUNCTION rppsp_QA_CHECK_ITEMS_DETAIL_List_Select(HeaderID uuid, Enabled boolean)
-RETURNS TABLE ("ID" uuid, "Name" text, "Sort Order" integer, "Mandatory Comment" boolean, "Timed Checks" boolean,
-               "Hours Between Checks" integer, "Enabled" boolean)
+RETURNS TABLE ("ID" uuid, "Name" text, "Sort Order" integer, "Mandatory Comment" boolean, "Use Timed Check" boolean,
+               "Hours Between Checks" integer, "Last Check" timestamp, "Enabled" boolean)
 LANGUAGE sql AS $$
-    SELECT d.ID, d.Name, d.SortOrder, d.MandatoryComment, d.UseTimedChecks, d.HoursBetweenCheck, d.Enabled
+    SELECT d.ID, d.Name, d.SortOrder, d.MandatoryComment, d.UseTimedChecks, d.HoursBetweenCheck,
+        (SELECT max(a.LastModified) FROM tblQA_FACILITY_ANSWER_DETAIL a WHERE a.CheckDetail = d.ID), d.Enabled
     FROM tblQA_CHECK_ITEMS_DETAIL d
     WHERE d.ItemHeader = $1 AND (d.Enabled OR NOT $2)
     ORDER BY d.SortOrder, d.Name

@@ -16,16 +16,18 @@ LANGUAGE sql AS $$
     FROM tblSALES_ORDER_HEADER h WHERE h.ID = $1
 $$;
 
+-- StatusID (the status code) comes first: 051's order list colours every cell from it, also while
+-- its grid is still adding the columns.
 CREATE FUNCTION rppsp_SALES_ORDER_Header_List_Select(DateFrom timestamp DEFAULT NULL, DateTo timestamp DEFAULT NULL,
     Customer uuid DEFAULT NULL, AlwaysInclude uuid DEFAULT NULL, CustomerEncryptionKey text DEFAULT NULL,
     DepotEncryptionKey text DEFAULT NULL, Status text DEFAULT NULL, Depot uuid DEFAULT NULL, Product uuid DEFAULT NULL,
     DeliveryDateFrom timestamp DEFAULT NULL, DeliveryDateTo timestamp DEFAULT NULL, Manifest uuid DEFAULT NULL)
-RETURNS TABLE ("ID" uuid, "Number" integer, "Customer" uuid, "Customer Name" text, "Depot" uuid, "Depot Name" text,
-               "Customer Ref" text, "Order Date" timestamp, "Required Date" timestamp, "RequiredDateAsString" text,
-               "Status" text, "StatusID" text)
+RETURNS TABLE ("StatusID" text, "ID" uuid, "Number" integer, "Customer" uuid, "Customer Name" text, "Depot" uuid,
+               "Depot Name" text, "Customer Ref" text, "Order Date" timestamp, "Required Date" timestamp,
+               "RequiredDateAsString" text, "Status" text)
 LANGUAGE sql AS $$
-    SELECT h.ID, h.Number, h.Customer, c.Name, h.Depot, d.Name, h.CustomerRef, h.OrderDate, h.RequiredDate,
-           to_char(h.RequiredDate, 'DD/MM/YYYY'), s.Code, s.Code
+    SELECT s.Code, h.ID, h.Number, h.Customer, c.Name, h.Depot, d.Name, h.CustomerRef, h.OrderDate, h.RequiredDate,
+           to_char(h.RequiredDate, 'DD/MM/YYYY'), s.Code
     FROM tblSALES_ORDER_HEADER h
     JOIN tblCUSTOMER c ON c.ID = h.Customer
     JOIN tblSTATUS s ON s.ID = h.Status

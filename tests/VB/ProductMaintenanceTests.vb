@@ -581,14 +581,15 @@ Friend Class ProductDialogs
         Dim UiThread As New System.Threading.Thread(
             Sub()
                 Try
-                    Dim Target As T = createForm()
-                    Dim Driven As New HashSet(Of Form) From {Target}
+                    Dim Target As T = Nothing
+                    Dim Driven As New HashSet(Of Form)
                     Dim Started As DateTime = DateTime.Now
                     Dim Answerer As New System.Windows.Forms.Timer With {.Interval = 100}
                     AddHandler Answerer.Tick,
                         Sub()
                             For Each OpenForm As Form In Application.OpenForms.Cast(Of Form).ToList()
-                                If Not OpenForm.Visible Then Continue For
+                                ' Only this run's windows: a window of another thread is never touched from here.
+                                If Not OpenForm.Visible OrElse OpenForm.InvokeRequired Then Continue For
                                 If (DateTime.Now - Started).TotalSeconds > 60 Then
                                     Dialogs.Add("time limit: " & OpenForm.Name)
                                     OpenForm.Close()
@@ -607,8 +608,23 @@ Friend Class ProductDialogs
                                 End If
                             Next
                         End Sub
-                    AddHandler Target.Shown, Sub() If Target.IsHandleCreated Then Target.BeginInvoke(New MethodInvoker(Sub() drive(Target)))
+                    ' The answering starts before the form is made: a window its constructor opens is answered too.
                     Answerer.Start()
+                    Target = createForm()
+                    Driven.Add(Target)
+                    AddHandler Target.Shown,
+                        Sub()
+                            If Target.IsHandleCreated Then Target.BeginInvoke(New MethodInvoker(
+                                Sub()
+                                    Try
+                                        drive(Target)
+                                    Catch ex As Exception
+                                        ' A driver that fails ends the run at once rather than at the time limit.
+                                        Failure = ex
+                                        If Not Target.IsDisposed Then Target.Close()
+                                    End Try
+                                End Sub))
+                        End Sub
                     show(Target)
                     Answerer.Stop()
                 Catch ex As Exception
@@ -616,8 +632,9 @@ Friend Class ProductDialogs
                 End Try
             End Sub)
         UiThread.SetApartmentState(System.Threading.ApartmentState.STA)
+        UiThread.IsBackground = True
         UiThread.Start()
-        UiThread.Join()
+        If Not UiThread.Join(TimeSpan.FromMinutes(3)) Then Throw New TimeoutException("the screen did not end; dialogs: " & String.Join(" ## ", Dialogs))
         If Failure IsNot Nothing Then Throw New Exception(Failure.Message, Failure)
     End Sub
 

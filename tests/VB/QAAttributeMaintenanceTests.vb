@@ -50,10 +50,11 @@ Public Class QAAttributeMaintenanceTests
     End Function
 
     ''' <summary>An attribute saved through the data layer.</summary>
-    Private Shared Function SavedAttribute(Product As DalviTra.Product, Name As String, Optional Despatchable As Boolean = False) As DalviTra.QA_Product_Attribute
-        Dim Attribute As New DalviTra.QA_Product_Attribute With {.Product = Product.ID, .Name = Name, .DataType = "Numeric",
+    Private Shared Function SavedAttribute(Product As DalviTra.Product, Name As String, Optional Despatchable As Boolean = False,
+                                           Optional DataType As String = "Numeric", Optional FailsOn As String = "") As DalviTra.QA_Product_Attribute
+        Dim Attribute As New DalviTra.QA_Product_Attribute With {.Product = Product.ID, .Name = Name, .DataType = DataType,
             .LastModifiedBy = Admin().ID, .Enabled = True, .DecimalPlaces = 1, .Status_GreenMinValue = 2, .Status_GreenMaxValue = 4,
-            .Status_AmberMinValue = 1, .Status_AmberMaxValue = 5, .MinNumber = 0, .MaxNumber = 10, .BooleanFailsRAGOn = "",
+            .Status_AmberMinValue = 1, .Status_AmberMaxValue = 5, .MinNumber = 0, .MaxNumber = 10, .BooleanFailsRAGOn = FailsOn,
             .DespatchableTypeCheck = Despatchable, .SortOrder = 1, .LevelOfCheck = "None"}
         Attribute.Save()
         Return Attribute
@@ -77,7 +78,7 @@ Public Class QAAttributeMaintenanceTests
         SavedAttribute(Product, "Brix")
         SavedAttribute(Product, "Firmness")
         Dim Listed, Found, After As New List(Of String)
-        Dim Driver As New QADialogs()
+        Dim Driver As New QAAttributeDialogs()
         Driver.Answers.Enqueue("Yes")
         Driver.Run(Admin(), Product, Sub(List)
                                          Listed.AddRange(Shown(List))
@@ -101,7 +102,7 @@ Public Class QAAttributeMaintenanceTests
     Public Sub NewAttributeIsSavedWithItsLimitsAndEditChangesIt()
         Dim Product As DalviTra.Product = AddProduct(AddGroup())
         Dim Listed As New List(Of String)
-        Dim Driver As New QADialogs()
+        Dim Driver As New QAAttributeDialogs()
         Driver.Answer(Sub(Details As Form)
                                    ModalDialogs.Type(Details, "txtName", "Colour")
                                    DirectCast(Details.Controls.Find("cboDataType", True).Single(), ComboBox).SelectedItem = "Boolean"
@@ -131,7 +132,7 @@ Public Class QAAttributeMaintenanceTests
     Public Sub DuplicateNameIsRefusedAndEmptyNameIsNotSaved()
         Dim Product As DalviTra.Product = AddProduct(AddGroup())
         SavedAttribute(Product, "Brix")
-        Dim Driver As New QADialogs()
+        Dim Driver As New QAAttributeDialogs()
         Driver.Answer(Sub(Details As Form)
                                    ModalDialogs.Press(Details, "cmdSave")
                                    ModalDialogs.Type(Details, "txtName", "Brix")
@@ -155,7 +156,7 @@ Public Class QAAttributeMaintenanceTests
         Dim Other As DalviTra.Product = AddProduct(Group)
         Dim Outside As DalviTra.Product = AddProduct(AddGroup())
         SavedAttribute(Product, "Brix")
-        Dim Driver As New QADialogs()
+        Dim Driver As New QAAttributeDialogs()
         Driver.Answer(Sub(Details As Form)
                           ModalDialogs.Press(Details, "cmdCopy")
                           If Not Details.IsDisposed Then Details.Close()
@@ -182,20 +183,17 @@ Public Class QAAttributeMaintenanceTests
         SavedAttribute(Product, "Brix", True)
         SavedAttribute(Product, "Firmness", True)
         SavedAttribute(Product, "Raw Only", False)
-        Dim Driver As New QADialogs()
+        Dim Driver As New QAAttributeDialogs()
         Driver.Answer(Sub(Bulk As Form)
-                          ' The form may still be laying out its lists when it first shows.
-                          For Wait As Integer = 1 To 5
-                              Application.DoEvents()
-                              System.Threading.Thread.Sleep(100)
-                          Next
                           DirectCast(Bulk.Controls.Find("optFin", True).Single(), RadioButton).Checked = True
-                                   For Each Row As DataRowView In DirectCast(Grid(Bulk, "dgProducts").DataSource, DataView)
-                                       If Row("ID").ToString = Other.ID.ToString Then Row("Copy") = True
-                                   Next
-                                   ModalDialogs.Press(Bulk, "cmdSave")
-                                   If Not Bulk.IsDisposed Then Bulk.Close()
-                               End Sub)
+                          ' The tick goes to the row itself: a tick through the DataRowView stays a pending edit
+                          ' until the grid ends it, and SAVE reads the table's rows.
+                          For Each Row As DataRowView In DirectCast(Grid(Bulk, "dgProducts").DataSource, DataView)
+                              If Row("ID").ToString = Other.ID.ToString Then Row.Row("Copy") = True
+                          Next
+                          ModalDialogs.Press(Bulk, "cmdSave")
+                          If Not Bulk.IsDisposed Then Bulk.Close()
+                      End Sub)
         Driver.Answers.Enqueue("Yes")
         Driver.Run(Admin(), Product, Sub(List)
                                          ModalDialogs.Press(List, "cmdQAAttributes_Bulk_Copy")
@@ -206,13 +204,40 @@ Public Class QAAttributeMaintenanceTests
     End Sub
 
     <Fact>
+    Public Sub SpecificationIsMadeFromTheAttributesOnceItHasAReference()
+        Dim Product As DalviTra.Product = AddProduct(AddGroup())
+        SavedAttribute(Product, "Brix")
+        SavedAttribute(Product, "Colour", DataType:="Boolean", FailsOn:="False")
+        SavedAttribute(Product, "Photo", DataType:="Image")
+        Dim Driver As New QAAttributeDialogs()
+        Driver.Answer(Sub(Specification As Form)
+                          DirectCast(Specification.Controls.Find("optAmberValues", True).Single(), RadioButton).Checked = True
+                          ModalDialogs.Press(Specification, "cmdSave")
+                          ModalDialogs.Type(Specification, "txtReference", "Spec " & Product.ProductCode)
+                          ModalDialogs.Press(Specification, "cmdSave")
+                      End Sub)
+        Driver.Run(Admin(), Product, Sub(List)
+                                         ModalDialogs.Press(List, "cmdCreateSpecification")
+                                         List.Close()
+                                     End Sub)
+
+        Assert.Equal(2, Driver.Dialogs.Count)
+        Assert.Equal("Specification Reference Blank | Please enter a specification reference.", Driver.Dialogs(1))
+        Dim Header As DataRow = Query("SELECT ID, Reference FROM tblPRODUCT_SPECIFICATION_HEADER WHERE ProductGroup = @p0", Product.ProductGroup).Rows.Cast(Of DataRow).Single()
+        Assert.Equal("Spec " & Product.ProductCode, Header("Reference"))
+        Dim Lines = Query("SELECT Name, MinValue, MaxValue, RangedType FROM tblPRODUCT_SPECIFICATION_DETAIL WHERE Header = @p0 ORDER BY Name", Header("ID")).Rows.Cast(Of DataRow).
+            Select(Function(r) String.Join("/", r.ItemArray)).ToList()
+        Assert.Equal({"Brix/1.0000/5.0000/True", "Colour/True//False"}, Lines)
+    End Sub
+
+    <Fact>
     Public Sub UserWithoutQARoleIsRefusedAndNoUserIsAnInvalidStart()
         Dim Product As DalviTra.Product = AddProduct(AddGroup())
         Dim ID As Guid = Guid.NewGuid
         Query("INSERT INTO tblUSERS (ID, Username, Name) VALUES (@p0, @p1, @p1)", ID, "Packer." & NewCode())
-        Dim Refused As New QADialogs()
+        Dim Refused As New QAAttributeDialogs()
         Refused.Run(New DalviTra.User(ID), Product, Sub(List) List.Close())
-        Dim NoUser As New QADialogs()
+        Dim NoUser As New QAAttributeDialogs()
         NoUser.Run(Nothing, Product, Sub(List) List.Close())
 
         Assert.Equal({"Access Denied | " & DalviTra.Template.TemplateValue("Application_Access_Denied")}, Refused.Dialogs)
@@ -225,7 +250,7 @@ End Class
 ''' Every other window is recorded; it is answered in turn from Answers: a String presses the
 ''' button with that text (a MessageBox), an Action drives a nested dialog; with no answer left it is closed.
 ''' </summary>
-Friend Class QADialogs
+Friend Class QAAttributeDialogs
     Public ReadOnly Dialogs As New List(Of String)
     Public ReadOnly Answers As New Queue(Of Object)
 
@@ -239,17 +264,18 @@ Friend Class QADialogs
         Dim UiThread As New System.Threading.Thread(
             Sub()
                 Try
-                    Dim Target As New frmQA_Attributes()
+                    Dim Target As frmQA_Attributes = Nothing
                     Dim Seen As New HashSet(Of Form)
                     Dim Started As DateTime = DateTime.Now
                     Dim Answerer As New System.Windows.Forms.Timer With {.Interval = 100}
                     AddHandler Answerer.Tick,
                         Sub()
-                            For Each OpenForm As Form In Application.OpenForms.Cast(Of Form).ToList()
+                            ' Only this run's windows: a window of another thread is never touched from here.
+                            For Each OpenForm As Form In Application.OpenForms.Cast(Of Form).Where(Function(f) Not f.InvokeRequired).ToList()
                                 If OpenForm Is Target Then
                                     If (DateTime.Now - Started).TotalSeconds > 40 Then
                                         Dialogs.Add("time limit")
-                                        For Each Other As Form In Application.OpenForms.Cast(Of Form).Reverse().ToList()
+                                        For Each Other As Form In Application.OpenForms.Cast(Of Form).Where(Function(f) Not f.InvokeRequired).Reverse().ToList()
                                             Other.Close()
                                         Next
                                     End If
@@ -275,8 +301,19 @@ Friend Class QADialogs
                                 End If
                             Next
                         End Sub
-                    AddHandler Target.Shown, Sub() Drive(Target)
+                    ' The answering starts before the form is made: a window its constructor opens is answered too.
                     Answerer.Start()
+                    Target = New frmQA_Attributes()
+                    AddHandler Target.Shown,
+                        Sub()
+                            Try
+                                Drive(Target)
+                            Catch ex As Exception
+                                ' A driver that fails ends the run at once: no window is left open.
+                                Failure = ex
+                                If Not Target.IsDisposed Then Target.Close()
+                            End Try
+                        End Sub
                     Target.Show(User, Product)
                     If Not Target.IsDisposed Then Application.Run(New ApplicationContext(Target))
                     Answerer.Stop()
@@ -285,8 +322,9 @@ Friend Class QADialogs
                 End Try
             End Sub)
         UiThread.SetApartmentState(System.Threading.ApartmentState.STA)
+        UiThread.IsBackground = True
         UiThread.Start()
-        UiThread.Join()
+        If Not UiThread.Join(TimeSpan.FromMinutes(3)) Then Throw New TimeoutException("the screen did not end; dialogs: " & String.Join(" ## ", Dialogs))
         If Failure IsNot Nothing Then Throw New Exception(Failure.Message & " | dialogs: " & String.Join(" ## ", Dialogs), Failure)
     End Sub
 

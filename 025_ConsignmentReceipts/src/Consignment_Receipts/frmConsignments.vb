@@ -14,18 +14,18 @@ Public Class frmConsignments
     Protected booFormLoaded As Boolean = False            '   Data Loading Control used to improve speed of Startup and Recordset population of Controls
 
     ' Current User
-    Private _CurrentUser As User
-    Protected Property CurrentUser As User
+    Private _CurrentUser As DalviTra.User
+    Protected Property CurrentUser As DalviTra.User
         Get
             Return _CurrentUser
         End Get
-        Set(value As User)
+        Set(value As DalviTra.User)
             _CurrentUser = value
         End Set
     End Property
 
     ' Header Record
-    Protected Condignment_Header As Consignment
+    Protected Condignment_Header As DalviTra.Consignment
 #End Region
 
 #Region " Form Events "
@@ -33,14 +33,14 @@ Public Class frmConsignments
     ''' The user must be set before the base call because Load runs inside ShowDialog and checks
     ''' CurrentUser there.
     ''' </summary>
-    Overloads Function ShowDialog(User As User) As DialogResult
+    Overloads Function ShowDialog(User As DalviTra.User) As DialogResult
         CurrentUser = User
         Return MyBase.ShowDialog()
     End Function
     ''' <summary>
     ''' Sets the user before showing so that Load sees it, as ShowDialog does.
     ''' </summary>
-    Overloads Sub Show(User As User)
+    Overloads Sub Show(User As DalviTra.User)
         CurrentUser = User
         MyBase.Show()
     End Sub
@@ -60,23 +60,26 @@ Public Class frmConsignments
             ' Check Security
             If Debugger.IsAttached And CurrentUser Is Nothing Then
                 ' Only Permited To bypass security check if in Debug Mode
-                CurrentUser = New User(User.UserIDFromUsername("Admin.Strator"))
+                CurrentUser = New DalviTra.User(DalviTra.User.UserIDFromUsername("Admin.Strator"))
             ElseIf CurrentUser Is Nothing Then
                 MessageBox.Show(My.Resources.Strings.Security_Startup_Body, My.Resources.Strings.Security_Startup_Caption, MessageBoxButtons.OK, MessageBoxIcon.Warning)
                 Me.Close()
+                Exit Sub
             ElseIf Not (CurrentUser.IsInRole("Admin") Or CurrentUser.IsInRole("Stock")) Then
                 MessageBox.Show(My.Resources.Strings.Security_Check_Body, My.Resources.Strings.Security_Check_Caption, MessageBoxButtons.OK, MessageBoxIcon.Warning)
                 Me.Close()
+                Exit Sub
             End If
 
             ' Check License
-            If Not Licensed_Modules.Core Then
+            If Not PritaRia.Licensed_Modules.Core Then
                 MessageBox.Show(My.Resources.Strings.License_Body, My.Resources.Strings.License_Caption, MessageBoxButtons.OK, MessageBoxIcon.Error)
                 Me.Close()
+                Exit Sub
             End If
 
             ' Use Status List for Consignments
-            Dim tblStatus As DataTable = Status.List("Consignment")
+            Dim tblStatus As DataTable = DalviTra.Status.List("Consignment")
 
             ' Populate Controls
             chkStatus.DataSource = tblStatus
@@ -139,7 +142,7 @@ Public Class frmConsignments
 
                 ' A reload replaces the grid's view, so any search filter on the old view is
                 ' dropped.
-                Dim dvHeader As DataView = New DataView(Consignment.List(sbWhereIN.ToString, dtpDateFrom.Value, dtpDateTo.Value))
+                Dim dvHeader As DataView = New DataView(DalviTra.Consignment.List(sbWhereIN.ToString, dtpDateFrom.Value, dtpDateTo.Value))
                 ' This empty column is set to Fill below, so it takes up the spare width instead
                 ' of the data columns.
                 dvHeader.Table.Columns.Add("Spacer")
@@ -290,7 +293,7 @@ Public Class frmConsignments
                     ID = New Guid(dgConsignmentsHeader.Rows(0).Cells("ID").Value.ToString)
                 End If
 
-                Dim Consignment As New Consignment(ID)
+                Dim Consignment As New DalviTra.Consignment(ID)
                 ' Show Form ShowDialog due to bug of non closing form
                 If frmConsignment_Lines.ShowDialog(CurrentUser, Consignment) = DialogResult.OK Then
                     LoadData(Me, e)
@@ -318,7 +321,7 @@ Public Class frmConsignments
                 ' Trace Receipt
                 If ID <> Nothing And ID <> Guid.Empty Then
                     ' Load Consignment then show dialog of Traceability
-                    Dim booReceiptsInStock As New Consignment(ID)
+                    Dim booReceiptsInStock As New DalviTra.Consignment(ID)
                     ' A new trace form is created on every click.
                     Dim frmTrace As New Traceability.frmTraceability
                     frmTrace.ShowDialog(CurrentUser, booReceiptsInStock)

@@ -178,7 +178,7 @@ Public Class frmDynamicWeighbridge
                 Dim returndata As Save_Return_Struct = pallet.Save(CurrentUser.ID, False, False)
                 ' A failed save is reported, but the loop still goes on to print the label and
                 ' create the remaining bins.
-                If returndata.Status = Save_Return_Status.Failure Then
+                If returndata.Status = Save_Return_Status.Failed Then
                     MessageBox.Show(returndata.Message, My.Resources.Strings.Save_Failed, MessageBoxButtons.OK, MessageBoxIcon.Information)
                 End If
 
@@ -216,8 +216,8 @@ Public Class frmDynamicWeighbridge
             'Add a new dataview object, passing in the datatable returned by the database.
             dvPallets = New DataView(Consignment_Detail.ListBulkPallets(ConsignmentDetails.ID))
 
-            dgPallets.DataSource = dvPallets
             dvPallets.Table.Columns.Add("Spacer")
+            dgPallets.DataSource = dvPallets
 
             AddFormatColumns()
         Catch ex As Exception
@@ -355,6 +355,8 @@ Public Class frmDynamicWeighbridge
 
             ListPallets()
 
+            ' OK tells the lines screen to list the line's received quantity again.
+            Me.DialogResult = DialogResult.OK
             Me.Close()
 
         Catch ex As Exception
@@ -422,7 +424,7 @@ Public Class frmDynamicWeighbridge
     Private Sub dgPallets_CellClick(sender As Object, e As DataGridViewCellEventArgs) Handles dgPallets.CellClick
         Try
             ' ListPallets and LabelCount run after every cell click, not only after a delete.
-            If dgPallets.RowCount > 0 Then
+            If dgPallets.RowCount > 0 AndAlso e.ColumnIndex >= 0 Then
                 Dim xRowIndex As Integer = e.ColumnIndex
                 Dim xColName As String = dgPallets.Columns(e.ColumnIndex).Name
 

@@ -38,9 +38,11 @@ Public Class frmPallet_Details_Change
 			ElseIf CurrentUser Is Nothing Then
 				MessageBox.Show(My.Resources.Strings.Security_Startup_Body, My.Resources.Strings.Security_Startup_Caption, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
 				Me.Close()
+				Exit Sub
 			ElseIf Not (CurrentUser.IsInRole("Admin") Or CurrentUser.IsInRole("Stock")) Then
 				MessageBox.Show(My.Resources.Strings.Security_Check_Body, My.Resources.Strings.Security_Check_Caption, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
 				Me.Close()
+				Exit Sub
 			End If
 			cboConsignment.DataSource = DalviTra.Consignment.List(Nothing, dtpDateFrom.Value.Date, dtpDateTo.Value.Date, Nothing, Nothing)
 			cboConsignment.ValueMember = "ID"
@@ -153,7 +155,7 @@ Public Class frmPallet_Details_Change
 						PLT.Region = CType(cboRegion.SelectedValue, Guid)
 						Dim SaveOutcome As DalviTra.WELTERA_Functions.Save_Return_Struct = PLT.Save(CurrentUser.ID, False, False)
 						' A failed save is only reported and the loop goes on to the next pallet.
-						If SaveOutcome.Status = DalviTra.WELTERA_Functions.Save_Return_Status.Failure Then
+						If SaveOutcome.Status = DalviTra.WELTERA_Functions.Save_Return_Status.Failed Then
 							MessageBox.Show(SaveOutcome.Message, My.Resources.Strings.Save_Failed, MessageBoxButtons.OK, MessageBoxIcon.Asterisk)
 						End If
 					Next

@@ -183,6 +183,15 @@ Namespace My.Resources
         End Property
 
         '''<summary>
+        '''  Looks up a localized string similar to Error.
+        '''</summary>
+        Friend Shared ReadOnly Property ErrorTitle() As String
+            Get
+                Return ResourceManager.GetString("ErrorTitle", resourceCulture)
+            End Get
+        End Property
+
+        '''<summary>
         '''  Looks up a localized string similar to Expired Date.
         '''</summary>
         Friend Shared ReadOnly Property ExpiredDate_Title() As String

@@ -89,6 +89,15 @@ Namespace My.Resources
         '''<summary>
         '''  Looks up a localized string.
         '''</summary>
+        Friend Shared ReadOnly Property ErrorTitle() As String
+            Get
+                Return ResourceManager.GetString("ErrorTitle", resourceCulture)
+            End Get
+        End Property
+        
+        '''<summary>
+        '''  Looks up a localized string.
+        '''</summary>
         Friend Shared ReadOnly Property FieldAndProductBarcodeNotFound() As String
             Get
                 Return ResourceManager.GetString("FieldAndProductBarcodeNotFound", resourceCulture)

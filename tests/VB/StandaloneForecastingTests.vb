@@ -1,0 +1,379 @@
+Imports System.Data.SqlClient
+Imports System.Globalization
+Imports Standalone_Forecasting
+
+''' <summary>
+''' Jobs of 050_StandaloneForecasting, driven through frmMain as the start opens it
+''' (New frmMain().ShowDialog(Owner, User)), and the order import through the part's Orders class.
+''' The screen has no user, role or licence check. It reads the settings
+''' StaplesForecasting_NumberOfHarvestDays and StaplesForecasting_DefaultNumberOfBags as it is made
+''' and names its day columns by the short date, as on a UK machine (dd/MM/yyyy), so the tests run
+''' in that culture.
+''' </summary>
+Public Class StandaloneForecastingTests
+
+    Public Sub New()
+        TestDatabase.Connect()
+        Sql("INSERT INTO tblSETTINGS (Setting, Value) VALUES ('StaplesForecasting_NumberOfHarvestDays', '3') ON CONFLICT DO NOTHING")
+        Sql("INSERT INTO tblSETTINGS (Setting, Value) VALUES ('StaplesForecasting_DefaultNumberOfBags', '0') ON CONFLICT DO NOTHING")
+    End Sub
+
+    Private Shared Function Admin() As DalviTra.User
+        Return New DalviTra.User(TestDatabase.AdminUsername)
+    End Function
+
+    Private Shared Function Unique() As String
+        Return Guid.NewGuid.ToString("N").Substring(0, 8).ToUpper
+    End Function
+
+    ''' <summary>Runs SQL against the test database; values are passed as @p0, @p1, ...</summary>
+    Private Shared Function Sql(Statement As String, ParamArray Values() As Object) As Object
+        Using Connection As New SqlConnection(DalviTra.Database_Connection.ConnectionString)
+            Using Command As New SqlCommand(Statement, Connection)
+                For i As Integer = 0 To Values.Length - 1
+                    Command.Parameters.AddWithValue("@p" & i, If(Values(i), DBNull.Value))
+                Next
+                Connection.Open()
+                Return Command.ExecuteScalar()
+            End Using
+        End Using
+    End Function
+
+    Private Shared Function NewID(Statement As String, ParamArray Values() As Object) As Guid
+        Return CType(Sql(Statement & " RETURNING ID", Values), Guid)
+    End Function
+
+    ''' <summary>A customer (2 rolling days) taking a product of a group of its own.</summary>
+    Private Class Setup
+        Public ReadOnly Code As String = Unique()
+        Public ReadOnly Group As Guid = NewID("INSERT INTO tblPRODUCT_GROUP (GroupCode, Name) VALUES (@p0, @p1)", Code, "Staples " & Code)
+        Public ReadOnly Product As Guid = NewID("INSERT INTO tblPRODUCT (ProductCode, Name, ProductGroup, Units, Finished, LastModifiedBy) VALUES (@p0, @p1, @p2, 2, true, @p3)",
+                                                "P" & Code, "Potatoes " & Code, Group, Admin().ID)
+        Public ReadOnly Customer As Guid = NewID("INSERT INTO tblCUSTOMER (AccountCode, Name, RollingDays) VALUES (@p0, @p1, 2)", "C" & Code, "Grocer " & Code)
+
+        Public Sub New()
+            NewID("INSERT INTO tblCUSTOMER_PRODUCT (Customer, Product, LastModifiedBy) VALUES (@p0, @p1, @p2)", Customer, Product, Admin().ID)
+        End Sub
+
+        ''' <summary>A stored forecast of the customer's product for a day.</summary>
+        Public Function Stored(Day As Date) As Forecasts
+            Return New Forecasts(Product, Customer, Day)
+        End Function
+    End Class
+
+    Private Shared Function Control(Of T As Control)(Window As Form, Name As String) As T
+        Return DirectCast(Window.Controls.Find(Name, True).Single(), T)
+    End Function
+
+    Private Shared Function Grid(Window As Form) As DataGridView
+        Return Control(Of DataGridView)(Window, "dgvForecasting")
+    End Function
+
+    ''' <summary>The day's order quantity column (named by the short date).</summary>
+    Private Shared Function Day(Offset As Integer, Optional Field As String = Nothing) As String
+        Dim Name As String = Date.Today.AddDays(Offset).ToShortDateString()
+        Return If(Field Is Nothing, Name, Name & "|" & Field)
+    End Function
+
+    Private Shared Function Row(Window As Form, Data As Setup) As DataGridViewRow
+        Return Grid(Window).Rows.Cast(Of DataGridViewRow).Single(Function(r) Equals(r.Cells("Product").Value, Data.Product) AndAlso Equals(r.Cells("Customer").Value, Data.Customer))
+    End Function
+
+    ''' <summary>
+    ''' Puts a value into a cell. Mono's grid, told of the reset that the screen's own AcceptChanges
+    ''' raises while a typed edit is still being committed, commits it again without end, so the
+    ''' value is set on the cell, not typed.
+    ''' </summary>
+    Private Shared Sub SetCell(Window As Form, Data As Setup, Column As String, Value As Object)
+        Dim View = Grid(Window)
+        View.CurrentCell = Row(Window, Data).Cells(Column)
+        View.CurrentCell.Value = Value
+    End Sub
+
+    ''' <summary>Types into a cell as a user does (False when the grid refuses the edit).</summary>
+    Private Shared Function Edit(Window As Form, Data As Setup, Column As String, Typed As String) As Boolean
+        Dim View = Grid(Window)
+        View.CurrentCell = Row(Window, Data).Cells(Column)
+        If Not View.BeginEdit(True) Then Return False
+        View.EditingControl.Text = Typed
+        View.EndEdit()
+        Return True
+    End Function
+
+    ''' <summary>Waits, answering the screen's own messages, until the forecast has been built and bound.</summary>
+    Private Shared Sub WaitForForecast(Window As Form)
+        Dim Started = DateTime.Now
+        Do While (Forecasts.dtValue Is Nothing OrElse Grid(Window).Rows.Count = 0 OrElse Not Control(Of Panel)(Window, "pnlHeader").Enabled) AndAlso (DateTime.Now - Started).TotalSeconds < 40
+            Application.DoEvents()
+            Threading.Thread.Sleep(50)
+        Loop
+    End Sub
+
+    ''' <summary>
+    ''' Opens frmMain as the start does in the culture its column names need, waits for the
+    ''' forecast and drives it; anything the drive throws is recorded with the dialogs.
+    ''' </summary>
+    Private Shared Function RunMain(Drive As Action(Of Form), Optional Answers() As String = Nothing) As ScreenDialogs
+        Dim Dialogs As New ScreenDialogs()
+        If Answers IsNot Nothing Then Array.ForEach(Answers, Sub(a) Dialogs.Answers.Enqueue(a))
+        Dim Previous = CultureInfo.DefaultThreadCurrentCulture
+        CultureInfo.DefaultThreadCurrentCulture = New CultureInfo("en-GB")
+        Try
+            Forecasts.dtValue = Nothing
+            Dialogs.Run(Function() New frmMain(),
+                        Sub(Window)
+                            Try
+                                WaitForForecast(Window)
+                                Drive(Window)
+                            Catch ex As Exception
+                                Dialogs.Dialogs.Add("Test failed: " & ex.ToString())
+                            End Try
+                            ' Cancel leaves without the question about unsaved changes.
+                            If Window.Visible Then ModalDialogs.Press(Window, "cmdCancel")
+                        End Sub,
+                        Sub(Window) Window.ShowDialog(Nothing, Admin()))
+        Finally
+            CultureInfo.DefaultThreadCurrentCulture = Previous
+        End Try
+        Return Dialogs
+    End Function
+
+    Private Shared Sub NoDialogs(Dialogs As ScreenDialogs)
+        Assert.True(Dialogs.Dialogs.Count = 0, String.Join(Environment.NewLine, Dialogs.Dialogs))
+    End Sub
+
+    Private Shared Sub Store(Data As Setup, Offset As Integer, Quantity As Decimal)
+        Dim Line As New Forecasts With {.Customer = Data.Customer, .Product = Data.Product, .ProductGroup = Data.Group,
+                                        .DateOf = Date.Today.AddDays(Offset), .OrderQuantity = Quantity}
+        Line.Save(Admin())
+    End Sub
+
+    <Fact>
+    Public Sub ForecastShowsEachCustomerProductForFourteenDaysWithStoredOrdersAndFilters()
+        Dim Data As New Setup()
+        Dim Other As New Setup()
+        Store(Data, 1, 12)
+        Dim Quantity As Object, Stored As Object, Days As Integer, ByCustomer As Integer, ByGroup As Integer, Found As Integer
+        Dim Dialogs = RunMain(
+            Sub(Window)
+                Quantity = Row(Window, Data).Cells(Day(1)).Value
+                Stored = Row(Window, Data).Cells(Day(1, "Forecast")).Value
+                Days = Grid(Window).Columns.Cast(Of DataGridViewColumn).Count(Function(c) c.Name.EndsWith("|ID"))
+                Control(Of ComboBox)(Window, "cboCustomer").SelectedValue = Data.Customer
+                ByCustomer = Grid(Window).Rows.Cast(Of DataGridViewRow).Count(Function(r) Equals(r.Cells("Customer").Value, Data.Customer))
+                Dim Shown = Grid(Window).Rows.Cast(Of DataGridViewRow).Count(Function(r) Not IsDBNull(r.Cells("Customer").Value))
+                Assert.Equal(ByCustomer, Shown)
+                Control(Of ComboBox)(Window, "cboCustomer").SelectedValue = Guid.Empty
+                Control(Of ComboBox)(Window, "cboProductGroup").SelectedValue = Other.Group
+                ByGroup = Grid(Window).Rows.Cast(Of DataGridViewRow).Count(Function(r) Not IsDBNull(r.Cells("Customer").Value))
+                Control(Of ComboBox)(Window, "cboProductGroup").SelectedValue = Guid.Empty
+                ModalDialogs.Type(Window, "txtSearch", "Grocer " & Data.Code)
+                ModalDialogs.Press(Window, "cmdSearch")
+                Found = Grid(Window).Rows.Cast(Of DataGridViewRow).Count(Function(r) Not IsDBNull(r.Cells("Customer").Value))
+            End Sub)
+
+        NoDialogs(Dialogs)
+        Assert.Equal(14, Days)
+        Assert.Equal(12, Quantity)
+        Assert.Equal(False, Stored)
+        Assert.Equal(1, ByCustomer)
+        Assert.Equal(1, ByGroup)
+        Assert.Equal(1, Found)
+    End Sub
+
+    <Fact>
+    Public Sub OrderQuantityTypedInIsSavedAsAManualForecast()
+        Dim Data As New Setup()
+        Dim Marked As Object, Open As Boolean = True
+        Dim Dialogs = RunMain(
+            Sub(Window)
+                SetCell(Window, Data, Day(2), 30)
+                Marked = Row(Window, Data).Cells(Day(2, "Forecast")).Value
+                ModalDialogs.Press(Window, "cmdSave")
+                Open = Window.Visible
+            End Sub)
+
+        NoDialogs(Dialogs)
+        Assert.Equal(True, Marked)
+        Assert.False(Open)
+        Dim Saved = Data.Stored(Date.Today.AddDays(2))
+        Assert.Equal(30D, Saved.OrderQuantity)
+        Assert.True(Saved.ManualEntry)
+        Assert.Equal(Data.Group, Saved.ProductGroup)
+        ' Every day of the edited row is stored.
+        Assert.NotEqual(Guid.Empty, Data.Stored(Date.Today.AddDays(13)).ID)
+    End Sub
+
+    <Fact>
+    Public Sub ProductStockTypedInBecomesAManualEntry()
+        Dim Data As New Setup()
+        Dim Source As Object
+        Dim Dialogs = RunMain(
+            Sub(Window)
+                SetCell(Window, Data, Day(0, "Product Stock"), 44D)
+                Source = Row(Window, Data).Cells(Day(0, "Product Stock Source")).Value
+                ModalDialogs.Press(Window, "cmdSave")
+            End Sub)
+
+        NoDialogs(Dialogs)
+        Assert.Equal("MANUALENTRY", Source)
+        Dim Saved = Data.Stored(Date.Today)
+        Assert.Equal(44D, Saved.ProductStock)
+        Assert.Equal("MANUALENTRY", Saved.ProductStockSource)
+    End Sub
+
+    <Fact>
+    Public Sub ClosingWithUnsavedEditsAsksAndSavesOnYes()
+        Dim Data As New Setup()
+        Dim Dialogs As New ScreenDialogs()
+        Dialogs.Answers.Enqueue("Yes")
+        Dim Previous = CultureInfo.DefaultThreadCurrentCulture
+        CultureInfo.DefaultThreadCurrentCulture = New CultureInfo("en-GB")
+        Try
+            Forecasts.dtValue = Nothing
+            Dialogs.Run(Function() New frmMain(),
+                        Sub(Window)
+                            WaitForForecast(Window)
+                            SetCell(Window, Data, Day(3), 8)
+                            Window.Close()
+                        End Sub,
+                        Sub(Window) Window.ShowDialog(Nothing, Admin()))
+        Finally
+            CultureInfo.DefaultThreadCurrentCulture = Previous
+        End Try
+
+        Assert.Equal({"Unsaved Changes | There are unsaved changes. Do you want to save them?"}, Dialogs.Dialogs)
+        Assert.Equal(8D, Data.Stored(Date.Today.AddDays(3)).OrderQuantity)
+    End Sub
+
+    <Fact>
+    Public Sub CancelLeavesWithoutSaving()
+        Dim Data As New Setup()
+        Dim Dialogs = RunMain(
+            Sub(Window)
+                SetCell(Window, Data, Day(4), 6)
+                ModalDialogs.Press(Window, "cmdCancel")
+            End Sub)
+
+        NoDialogs(Dialogs)
+        Assert.Equal(Guid.Empty, Data.Stored(Date.Today.AddDays(4)).ID)
+    End Sub
+
+    <Fact>
+    Public Sub AFigureThatIsNotANumberIsRefused()
+        Dim Data As New Setup()
+        Dim Dialogs = RunMain(
+            Sub(Window)
+                Edit(Window, Data, Day(5), "many")
+                Grid(Window).CancelEdit()
+            End Sub)
+
+        Assert.Contains("Invalid Value | The value entered is not valid." & Environment.NewLine & "Please enter a whole number.", Dialogs.Dialogs)
+        Assert.Equal(Guid.Empty, Data.Stored(Date.Today.AddDays(5)).ID)
+    End Sub
+
+    <Fact>
+    Public Sub ImportPreviousWeeksFillsEmptyDaysFromAWeekBefore()
+        Dim Data As New Setup()
+        Store(Data, -7, 11)
+        Store(Data, 1, 5)
+        Dim Before As Object, After As Object, Kept As Object
+        Dim Dialogs = RunMain(
+            Sub(Window)
+                Before = Row(Window, Data).Cells(Day(0)).Value
+                ModalDialogs.Press(Window, "cmdImportPreviousData")
+                After = Row(Window, Data).Cells(Day(0)).Value
+                Kept = Row(Window, Data).Cells(Day(1)).Value
+            End Sub)
+
+        NoDialogs(Dialogs)
+        Assert.Equal(0, Before)
+        Assert.Equal(11, After)
+        Assert.Equal(5, Kept)
+    End Sub
+
+    <Fact>
+    Public Sub MassStockImportNamesTheSitesNotCountedToday()
+        Dim Code = Unique()
+        NewID("INSERT INTO tblSITE (Code, Name, MassStockLastComplete) VALUES (@p0, @p1, @p2)", Code, "Farm " & Code, Date.Today.AddDays(-2))
+        Dim Dialogs = RunMain(Sub(Window) ModalDialogs.Press(Window, "cmdMassStock"))
+
+        Dim Message = Dialogs.Dialogs.Single(Function(d) d.StartsWith("Mass Stock Not Complete | "))
+        Assert.Contains("    - Farm " & Code, Message)
+    End Sub
+
+    <Fact>
+    Public Sub HarvestsEnteredForTodayAreSavedWithTheForecast()
+        Dim Data As New Setup()
+        Dim Dialogs As New ScreenDialogs()
+        Dim Today As Date = Date.Today
+        Dialogs.Drivers("frmHarvests") =
+            Sub(Harvest)
+                Dim View = Control(Of DataGridView)(Harvest, "dgvHarvests")
+                View.Rows(0).Cells(Today.ToString("dd/MM/yyyy dddd", New CultureInfo("en-GB"))).Value = 25D
+                ModalDialogs.Press(Harvest, "cmdSave")
+            End Sub
+        Dim Previous = CultureInfo.DefaultThreadCurrentCulture
+        CultureInfo.DefaultThreadCurrentCulture = New CultureInfo("en-GB")
+        Try
+            Forecasts.dtValue = Nothing
+            Dialogs.Run(Function() New frmMain(),
+                        Sub(Window)
+                            WaitForForecast(Window)
+                            Dim View = Grid(Window)
+                            Dim Click = GetType(DataGridView).GetMethod("OnCellClick", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic)
+                            Click.Invoke(View, {New DataGridViewCellEventArgs(View.Columns(Day(0, "Harvests")).Index, Row(Window, Data).Index)})
+                            ModalDialogs.Press(Window, "cmdSave")
+                        End Sub,
+                        Sub(Window) Window.ShowDialog(Nothing, Admin()))
+        Finally
+            CultureInfo.DefaultThreadCurrentCulture = Previous
+        End Try
+
+        NoDialogs(Dialogs)
+        Dim Saved = Harvests.List(Data.Product, Data.Customer, Today, Nothing, Today)
+        Console.WriteLine("DEBUG " & CStr(Sql("SELECT count(*)::text FROM tblEXTERNAL_HARVESTS")) & " " & Data.Customer.ToString & " " & Data.Product.ToString & " " & Saved.Rows.Count & " " & Harvests.List(Guid.Empty, Guid.Empty, Today.AddDays(-1), Today.AddDays(1), Nothing, False).Rows.Count)
+        Assert.Equal(1, Saved.Rows.Count)
+        Assert.Equal(25D, CDec(Saved.Rows(0)("Quantity")))
+    End Sub
+
+    ''' <summary>The customer the order files are for (the setting names it).</summary>
+    Private Shared Sub OrdersFor(Setting As String, Data As Setup, Code As String)
+        Sql("INSERT INTO tblSETTINGS (Setting, Value) VALUES (@p0, @p1) ON CONFLICT (Setting) DO UPDATE SET Value = EXCLUDED.Value", Setting, Data.Customer.ToString())
+        NewID("INSERT INTO tblPRODUCTS_EDI (Customer, EDICode, Product, LastModifiedBy) VALUES (@p0, @p1, @p2, @p3)", Data.Customer, Code, Data.Product, Admin().ID)
+    End Sub
+
+    <Fact>
+    Public Sub CsvOrdersAddUpPerProductForTodayAndReportUnknownCodes()
+        Dim Data As New Setup()
+        OrdersFor("StaplesForecasting_CSVCustomer", Data, "E" & Data.Code)
+        Dim File As String = String.Join(Environment.NewLine,
+            {$"1,PO1,E{Data.Code},Potatoes,4", $"2,PO1,X{Data.Code},Carrots,3", $"3,PO1,E{Data.Code},Potatoes,6"})
+        Dim Errors = Orders.ImportCSVOrders(New IO.MemoryStream(Text.Encoding.UTF8.GetBytes(File)), Admin())
+
+        Assert.Equal(10D, Data.Stored(Date.Today).OrderQuantity)
+        Assert.Equal(1, Errors.Rows.Count)
+        Assert.Equal($"Product code X{Data.Code} is not set up for customer Grocer {Data.Code}.", Errors.Rows(0)("Reason"))
+    End Sub
+
+    <Fact>
+    Public Sub XlsxOrdersAddUpTheDaysOfEachLineAndReportUnknownCodes()
+        Dim Data As New Setup()
+        Dim Code As Integer = New Random().Next(100000, 999999)
+        OrdersFor("StaplesForecasting_XLSXCustomer", Data, Code.ToString())
+        Dim Errors As DataTable
+        Using Book As New ClosedXML.Excel.XLWorkbook()
+            Dim Sheet = Book.AddWorksheet("Orders")
+            ' Line number, product code, two blank columns, the days' quantities and a last column.
+            Sheet.Cell(4, 2).Value = 1 : Sheet.Cell(4, 3).Value = Code : Sheet.Cell(4, 6).Value = 5 : Sheet.Cell(4, 7).Value = 3 : Sheet.Cell(4, 8).Value = 8
+            Sheet.Cell(5, 2).Value = 2 : Sheet.Cell(5, 3).Value = Code + 1 : Sheet.Cell(5, 6).Value = 1
+            Errors = Orders.ImportXLSXOrders(Sheet, Admin())
+        End Using
+
+        Assert.Equal(8D, Data.Stored(Date.Today).OrderQuantity)
+        Assert.Equal(1, Errors.Rows.Count)
+        Assert.Equal(2, Errors.Rows(0)("Row Number"))
+        Assert.Equal($"Product code {Code + 1} is not set up for customer Grocer {Data.Code}.", Errors.Rows(0)("Reason"))
+    End Sub
+
+End Class
