@@ -409,3 +409,29 @@ INSERT INTO tblTEMPLATES (Template, Value, DisplayText) VALUES
 INSERT INTO tblSUPPLIER (ID, Code, Name, Produce, HomeGrown) VALUES
     ('00000000-0000-0000-0000-0000000000f1', 'OWN', 'Own Farm', true, true);
 INSERT INTO tblSETTINGS (Setting, Value) VALUES ('OwnSupplier', '00000000-0000-0000-0000-0000000000f1');
+
+-- Facility checks (010): the failure e-mail's subject and body ({CheckNumber}, {Facility}).
+INSERT INTO tblTEMPLATES (Template, Value, DisplayText) VALUES
+    ('QA_Email_FacilityCheck_Fail_Subject', 'Facility check {CheckNumber} failed: {Facility}', 'Facility check failure e-mail subject'),
+    ('QA_Email_FacilityCheck_Fail_Body', '<p>Facility check {CheckNumber} of {Facility} has failed and was signed off by a supervisor. The check report is attached.</p>', 'Facility check failure e-mail body');
+
+-- Production pallet labels (043, 072): copies and layout.
+INSERT INTO tblSETTINGS (Setting, Value) VALUES ('Production_Pallet_Label_Copies', '1');
+INSERT INTO tblTEMPLATES (Template, Value, DisplayText) VALUES
+    ('Pallet_Label_Production', 'PALLET {Pallet_No}' || chr(10) || '{Product_Name}', 'Production pallet label');
+
+-- Standalone forecasting (050): how many days of harvests it shows and the default bags.
+INSERT INTO tblSETTINGS (Setting, Value) VALUES
+    ('StaplesForecasting_NumberOfHarvestDays', '3'), ('StaplesForecasting_DefaultNumberOfBags', '0');
+
+-- Despatch (051, 028): the despatch statuses the screens name, and the despatch and intake
+-- settings they read as true/false.
+INSERT INTO tblSTATUS (Code, Type, Display, SortOrder) VALUES
+    ('NEW', 'Despatch', 'New', 1), ('HOLD', 'Despatch', 'On Hold', 2), ('PROGRESS', 'Despatch', 'In Progress', 3),
+    ('READY', 'Despatch', 'Ready', 4), ('COMPLETE', 'Despatch', 'Complete', 5), ('CANCELLED', 'Despatch', 'Cancelled', 6);
+INSERT INTO tblSETTINGS (Setting, Value) VALUES
+    ('AskManifestQuestionsBeforeLoading', 'False'), ('AskManifestQuestionsOnCreation', 'False'),
+    ('AskManifestQuestionsSecondSet', 'False'), ('Despatch_Trailer_Audit', 'False'),
+    ('EnableVehicleInspectionCheck', 'False'), ('UseDespatchPositiveRelease', 'False'),
+    ('DeductTrayPalletDuringProduction', 'False'), ('Despatch_Qty_IsDecimal', 'False'),
+    ('QA_Check_At_Intake', 'False');

@@ -373,7 +373,7 @@ namespace DalviTra
                     Pallet Pallet_ = new Pallet(pallet);
                     // Only the lines on this despatch whose product matches the pallet's product
                     // are worked out again.
-                    foreach (DataRow Line in Despatch_Detail.List(Details.ID).Select(string.Format("[Product] = '{0}'", Pallet_.Product)))
+                    foreach (DataRow Line in Despatch_Detail.List(Details.ID).Select(string.Format("[Product] = '{0}'", new Product(Pallet_.Product).Name.Replace("'", "''"))))
                     {
                         //Update the Sales Order Detail Line now.
                         Detail = new Sales_Order_Detail(new Despatch_Detail(new Guid(Line["ID"].ToString())).SalesLine);

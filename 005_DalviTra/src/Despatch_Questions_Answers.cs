@@ -8,7 +8,7 @@ namespace DalviTra
     /// <summary>
     /// The answers given to the despatch questions of a haulier manifest.
     /// </summary>
-    public class Despatch_Questions_Answers : DalviTra_Portable.Despatch_Questions_Answers
+    public partial class Despatch_Questions_Answers : DalviTra_Portable.Despatch_Questions_Answers
     {
         /// <summary>
         /// The answers recorded for the manifest, one row each (ID, Question, Manifest, User,

@@ -19,8 +19,8 @@ namespace DalviTra
         }
         protected void LoadDetails()
         {
-            // Uses the field labour connection string, not Database_Connection, so the connection
-            // mode decides which server is read.
+            // Uses the field labour connection string, not Database_Connection, so the setting
+            // FieldLabourConnection decides which database is read.
             SqlConnection objConnection = new SqlConnection(Field_Labour_Header.Connection_String());
 
             try

@@ -19,7 +19,7 @@ namespace DalviTra
         }
         protected void LoadDetails()
         {
-            // Entries live in the field labour database chosen by connection mode.
+            // Entries live in the field labour database the setting FieldLabourConnection names.
             SqlConnection objConnection = new SqlConnection(Field_Labour_Header.Connection_String());
 
             try

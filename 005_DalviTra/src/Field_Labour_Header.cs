@@ -13,19 +13,12 @@ namespace DalviTra
     public class Field_Labour_Header : DalviTra_Portable.Field_Labour_Header
     {
         /// <summary>
-        /// Live mode picks the live server and any other mode picks the development one; the
-        /// choice is made on every call.
+        /// The field labour database, as the setting FieldLabourConnection names it; read on every
+        /// call.
         /// </summary>
         public static string Connection_String()
         {
-            if (Connections.ConnectionMode == Connections.ConnectionModes.Live)
-            {
-                return @"Server=field-labour.example;Database=Field-Labour;User Id=YOUR_USER;Password=YOUR_PASSWORD;";
-            }
-            else
-            {
-                return @"Server=field-labour-dev.example;Database=Eldadex_Field_Labour;User Id=YOUR_USER;Password=YOUR_PASSWORD;";
-            }
+            return Settings.Setting("FieldLabourConnection");
         }
         public static string Partner_Code()
         {

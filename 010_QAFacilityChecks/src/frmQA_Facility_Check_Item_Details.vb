@@ -86,8 +86,6 @@ GetNew:
                         dvFacilityitemChecks.Table.Columns.Add("Comments")
                         dvFacilityitemChecks.Table.Columns.Add("CheckDetailID", GetType(Guid))
 
-                        dgFacilityCheckItemChecks.DataSource = dvFacilityitemChecks
-
                     Else
                         'Load the details from the answer detail records. This option is used to 
                         'Open a previously entered Header for review
@@ -96,7 +94,6 @@ GetNew:
                         If dvFacilityitemChecks.Count = 0 Then
                             GoTo GetNew
                         End If
-                        dgFacilityCheckItemChecks.DataSource = dvFacilityitemChecks
                     End If
                 End If
             Else
@@ -116,7 +113,6 @@ GetNew:
 
                 Else
                     dvFacilityitemChecks = New DataView(DalviTra.QA_Facility_Answer_Detail.List(QA_Facility_Answer_Header.ID, QA_Check_Item.ID))
-                    dgFacilityCheckItemChecks.DataSource = dvFacilityitemChecks
                     cmdSave.Enabled = False
                     dgFacilityCheckItemChecks.ReadOnly = True
                 End If
@@ -138,13 +134,15 @@ GetNew:
         End Try
     End Sub
     ''' <summary>
-    ''' Requires the grid to be bound to dvFacilityitemChecks and to have the Passed, Value to
-    ''' Value6 and Comments columns. If one is missing, the lookup throws and the remaining
-    ''' formatting is skipped.
+    ''' Binds the grid to dvFacilityitemChecks, which must have the Passed, Value to Value6 and
+    ''' Comments columns. If one is missing, the lookup throws and the remaining formatting is
+    ''' skipped.
     ''' </summary>
     Sub AddFormatColumns()
         Try
             dvFacilityitemChecks.Table.Columns.Add("imgComment", GetType(System.Drawing.Bitmap))
+            ' The grid is bound once the Spacer and imgComment columns are in the table, so it shows them.
+            dgFacilityCheckItemChecks.DataSource = dvFacilityitemChecks
             dgFacilityCheckItemChecks.Columns("imgComment").HeaderText = "Instructions"
             For Each R As DataRow In dvFacilityitemChecks.Table.Rows
                 Dim I As Image = My.Resources.Question

@@ -49,6 +49,10 @@ Public Class frmQA_Facility_Check_Items
             'Get all Tables
             dvFacilityitems = New DataView(DalviTra.QA_Check_Item.List(True, QA_Check_Item_Detail.ID))
 
+            ' The column is added to the table before binding so the grid shows it. It must exist
+            ' before AddFormatColumns, which looks it up by the name "Spacer".
+            dvFacilityitems.Table.Columns.Add("Spacer")
+
             'Set Data sources for Data grids
             dgFacilityCheckItems.DataSource = dvFacilityitems
 
@@ -80,10 +84,6 @@ Public Class frmQA_Facility_Check_Items
 
             'add button to the grid
             dgFacilityCheckItems.Columns.Add(CheckButtonColumn)
-
-            ' The column is added to the bound table so the grid shows it. It must exist before
-            ' AddFormatColumns, which looks it up by the name "Spacer".
-            dvFacilityitems.Table.Columns.Add("Spacer")
 
             AddFormatColumns()
 
@@ -219,9 +219,9 @@ Public Class frmQA_Facility_Check_Items
             Dim SetupProductID As Guid
             ' The run time is recorded only for the check item set in QA_FactoryStartCheck. A
             ' missing or non-Guid setting skips it.
-            If Guid.TryParse(Settings.Setting("QA_FactoryStartCheck", False), SetupProductID) Then
+            If Guid.TryParse(DalviTra.Settings.Setting("QA_FactoryStartCheck", False), SetupProductID) Then
                 If Me.QA_Check_Item_Detail.ID = SetupProductID Then
-                    Settings.Setting("QA_FactoryStartCheck_LastRun", CurrentDateTime.ToString, False) 'Last Run Time Equals Now
+                    DalviTra.Settings.Setting("QA_FactoryStartCheck_LastRun", CurrentDateTime.ToString, False) 'Last Run Time Equals Now
                 End If
             End If
 
@@ -574,7 +574,7 @@ Public Class frmQA_Facility_Check_Items
                 Email.HTML = True
 
                 'Assign Recipients
-                Dim Recipients() As String = Settings.Setting("QA_Email_Faility_Check_Recipients", True).ToString.Split(";"c)
+                Dim Recipients() As String = DalviTra.Settings.Setting("QA_Email_Faility_Check_Recipients", True).ToString.Split(";"c)
                 For Each Recipient As String In Recipients
                     If Recipient.Contains("@") Then
                         Email.Recipients.Add(Recipient)

@@ -64,10 +64,10 @@ Public Class frmQA_Facility_Checks
     Protected Sub LoadData()
         Try
             dvFacilityChecks = New System.Data.DataView(DalviTra.QA_Check_Type.List(True, True))
-            dgFacilityChecks.DataSource = dvFacilityChecks
-            ' The Spacer column is added after binding, and the grid picks it up as a column.
+            ' The Spacer column is added before binding, so the grid picks it up as a column.
             ' AddFormatColumns looks it up by name, so this must run first.
             Me.dvFacilityChecks.Table.Columns.Add("Spacer")
+            dgFacilityChecks.DataSource = dvFacilityChecks
 
             AddFormatColumns()
         Catch ex As Exception

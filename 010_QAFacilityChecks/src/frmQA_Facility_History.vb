@@ -19,11 +19,11 @@ Public Class frmQA_Facility_History
     Private Sub frmQA_Facility_History_Load(sender As Object, e As EventArgs) Handles MyBase.Load
         Try
             dvAnswerHeader = New DataView(DalviTra.QA_Facility_Answer_Header.List(QA_Check_Item_Detail.ID))
-            dgFacilityAnswerHeaderHistory.DataSource = dvAnswerHeader
 
-            ' The column is added to the table behind the bound view, so the grid gains an extra
-            ' empty column. AddFormatColumns stretches it to take up the remaining width.
+            ' The column is added to the table behind the view before binding, so the grid gains an
+            ' extra empty column. AddFormatColumns stretches it to take up the remaining width.
             dvAnswerHeader.Table.Columns.Add("Spacer")
+            dgFacilityAnswerHeaderHistory.DataSource = dvAnswerHeader
             Dim QA_Check_Type As New DalviTra.QA_Check_Type(QA_Check_Item_Detail.ID)
             lblFacilityChecks.Text = QA_Check_Type.Name
 

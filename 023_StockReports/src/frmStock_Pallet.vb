@@ -18,6 +18,25 @@ Public Class frmStock_Pallet : Inherits System.Windows.Forms.Form
         Return MyBase.ShowDialog()
     End Function
 
+    ''' <summary>
+    ''' Shows the pallet's number and product. A pallet that is not found leaves the header empty,
+    ''' so the print button refuses it.
+    ''' </summary>
+    Private Sub frmStock_Pallet_Load(ByVal sender As Object, ByVal e As System.EventArgs)
+        Try
+            If objPallet IsNot Nothing AndAlso objPallet.Number <> 0 Then
+                lblPallet.Text = String.Format("{0}{1}{2}{3}", "Pallet: ", objPallet.Number, " - ", New DalviTra.Product(objPallet.Product).Name)
+                lblPalletLabel.Text = objPallet.Number.ToString()
+            Else
+                lblPallet.Text = String.Empty
+                lblPalletLabel.Text = String.Empty
+            End If
+        Catch ex As Exception
+            MessageBox.Show(String.Format("{0}{1}({2})", ex.Message, vbNewLine, "Stock_Reports.frmStock_Pallet.frmStock_Pallet_Load"))
+            DalviTra.Log.Exception(frmStock_Report.CurrentUser, ex)
+        End Try
+    End Sub
+
     Private Sub cmdPrint_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles cmdPrint.Click
         Try
             If lblPallet.Text.Length > 0 Then

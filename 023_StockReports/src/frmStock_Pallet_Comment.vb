@@ -21,6 +21,19 @@ Public Class frmStock_Pallet_Comment : Inherits System.Windows.Forms.Form
         Me.Dispose()
     End Sub
 
+    ''' <summary>
+    ''' Shows the pallet's number and product over its current comment, ready to be edited.
+    ''' </summary>
+    Private Sub frmStock_Pallet_Comment_Load(ByVal sender As Object, ByVal e As System.EventArgs)
+        Try
+            lblPallet.Text = String.Format("{0}{1}{2}{3}", "Pallet: ", objPallet.Number, " - ", New DalviTra.Product(objPallet.Product).Name)
+            txtComment.Text = objPallet.Comments
+        Catch ex As Exception
+            MessageBox.Show(String.Format("{0}{1}({2})", ex.Message, vbNewLine, "Stock_Reports.frmStock_Pallet_Comment.frmStock_Pallet_Comment_Load"))
+            DalviTra.Log.Exception(frmStock_Report.CurrentUser, ex)
+        End Try
+    End Sub
+
     Private Sub cmdSave_Click(sender As System.Object, e As System.EventArgs) Handles cmdSave.Click
         Try
             ' Typed text is capped at 250 characters by the box's MaxLength.

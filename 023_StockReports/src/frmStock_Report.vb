@@ -76,7 +76,7 @@ Public Class frmStock_Report
             End If
 
             ' When the setting is off, the Valid To column is hidden in the packaging batch view.
-            If Not Settings.Setting("PackagingValidToDateInUse", False) Then
+            If Not CBool(Settings.Setting("PackagingValidToDateInUse", False)) Then
                 PackagingValidToDateUsed = False
             End If
 
@@ -538,7 +538,8 @@ Public Class frmStock_Report
             ' The scroll position is kept across the rebind and restored below. A value of 0 means
             ' "top" and is not restored.
             Dim firstdisplayedrow As Integer = 0
-            If dgStock.Rows.Count() > 0 Then
+            ' Mono leaves FirstDisplayedCell unset until the grid has been drawn.
+            If dgStock.Rows.Count() > 0 AndAlso dgStock.FirstDisplayedCell IsNot Nothing Then
                 firstdisplayedrow = dgStock.FirstDisplayedCell.RowIndex
             End If
 
@@ -707,7 +708,7 @@ Public Class frmStock_Report
                     If optPallet.Checked Then
                         ' Show Temperature Icons
 
-                        dvStock.Table.Columns.Add("imgTemp", GetType(Bitmap))
+                        AddTableColumn("imgTemp", GetType(Bitmap))
                         ' Adding the column to the bound table makes the grid generate a matching
                         ' column at once, so it can be addressed by name. It takes the place of
                         ' IsTooHot.
@@ -744,7 +745,7 @@ Public Class frmStock_Report
 
                 If optProduce.Checked Then
                     If optPallet.Checked OrElse (optConsignment.Checked AndAlso optConsignmentDateRange.Checked) Then
-                        dvStock.Table.Columns.Add("imgQAStatus", GetType(Bitmap))
+                        AddTableColumn("imgQAStatus", GetType(Bitmap))
                         dgStock.Columns("imgQAStatus").DisplayIndex = dgStock.Columns("QA Status").DisplayIndex
                         dgStock.Columns("imgQAStatus").HeaderText = String.Empty
                         dgStock.Columns("QA Code").Visible = False
@@ -803,7 +804,7 @@ Public Class frmStock_Report
 
 
                             ' Add Column of QA Edit For each row
-                            dvStock.Table.Columns.Add("imgComment", GetType(Bitmap))
+                            AddTableColumn("imgComment", GetType(Bitmap))
                             dgStock.Columns("imgComment").HeaderText = "Add Comment"
                             For Each _Row As DataRow In dvStock.Table.Rows
 
@@ -828,7 +829,7 @@ Public Class frmStock_Report
 
                 ' A fill-mode column with an empty header takes up the spare width to the right of
                 ' the data columns.
-                dvStock.Table.Columns.Add("Spacer", GetType(Guid))
+                AddTableColumn("Spacer", GetType(Guid))
                 dgStock.Columns("Spacer").AutoSizeMode = DataGridViewAutoSizeColumnMode.Fill
                 dgStock.Columns("Spacer").HeaderText = String.Empty
 
@@ -864,6 +865,44 @@ Public Class frmStock_Report
             dgStock.AutoSizeColumnsMode = agsc
             Cursor = Cursors.Arrow
         End Try
+
+    End Sub
+
+    ''' <summary>
+    ''' Adds a column to the bound table. Mono's grid makes no column for one added after binding,
+    ''' so the grid's column is then added here, bound to the table's column by name.
+    ''' </summary>
+    Private Sub AddTableColumn(ByVal Name As String, ByVal ColumnType As Type)
+
+        dvStock.Table.Columns.Add(Name, ColumnType)
+
+        If Not dgStock.Columns.Contains(Name) Then
+            Dim Column As DataGridViewColumn
+            If ColumnType Is GetType(Bitmap) Then
+                Column = New DataGridViewImageColumn()
+                RemoveHandler dgStock.CellFormatting, AddressOf BlankImageCell
+                AddHandler dgStock.CellFormatting, AddressOf BlankImageCell
+            Else
+                Column = New DataGridViewTextBoxColumn()
+            End If
+            Column.Name = Name
+            Column.DataPropertyName = Name
+            Column.HeaderText = Name
+            Column.ValueType = ColumnType
+            dgStock.Columns.Add(Column)
+        End If
+
+    End Sub
+
+    ''' <summary>
+    ''' A row without an icon shows none (Mono's image cell cannot show an empty value itself).
+    ''' </summary>
+    Private Sub BlankImageCell(ByVal sender As Object, ByVal e As DataGridViewCellFormattingEventArgs)
+
+        If e.ColumnIndex >= 0 AndAlso TypeOf dgStock.Columns(e.ColumnIndex) Is DataGridViewImageColumn AndAlso TypeOf e.Value Is DBNull Then
+            e.Value = Nothing
+            e.FormattingApplied = True
+        End If
 
     End Sub
 
@@ -994,7 +1033,7 @@ Public Class frmStock_Report
 
         Try
             If optPallet.Checked OrElse (optConsignment.Checked AndAlso optConsignmentDateRange.Checked) Then
-                dvStock.Table.Columns.Add("imgStockOldDays", GetType(Bitmap))
+                AddTableColumn("imgStockOldDays", GetType(Bitmap))
                 dgStock.Columns("imgStockOldDays").DisplayIndex = dgStock.Columns("Old Stock Days").DisplayIndex
                 dgStock.Columns("imgStockOldDays").HeaderText = "Age"
                 For Each _Row As DataRow In dvStock.Table.Rows
@@ -1111,13 +1150,13 @@ Public Class frmStock_Report
                 ' The connection call returns the report, so the result must be assigned back.
                 _Report = Reports.Connections.CrystalConnectionString(_Report)
 
-                Settings.AddToReport(_Report, "ALL", "Company Logo", "strLogo")
+                Settings_Reports.AddToReport(_Report, "ALL", "Company Logo", "strLogo")
 
                 'Add Cs parameters from control panel
                 _Report.SetParameterValue("CompanyName", Settings.Setting("LicensedTo", False))
                 _Report.SetParameterValue("CompanyAddress", Settings.Setting("Company Address", False))
-                Settings.AddToReport(_Report, "ALL", "Header Information", "HeaderInformation")
-                Settings.AddToReport(_Report, "ALL", "Footer Information", "FooterInformation")
+                Settings_Reports.AddToReport(_Report, "ALL", "Header Information", "HeaderInformation")
+                Settings_Reports.AddToReport(_Report, "ALL", "Footer Information", "FooterInformation")
 
                 Dim bit_FirstClassOnly As Boolean?
 
@@ -1131,9 +1170,9 @@ Public Class frmStock_Report
 
                 If optProduce.Checked Then
                     If optPallet.Checked Then
-                        Settings.AddToReport(_Report, "Stock (Pallet)", "Top Image 1", "imgTopImage1")
-                        Settings.AddToReport(_Report, "Stock (Pallet)", "Top Image 2", "imgTopImage2")
-                        Settings.AddToReport(_Report, "Stock (Pallet)", "Top Image 3", "imgTopImage3")
+                        Settings_Reports.AddToReport(_Report, "Stock (Pallet)", "Top Image 1", "imgTopImage1")
+                        Settings_Reports.AddToReport(_Report, "Stock (Pallet)", "Top Image 2", "imgTopImage2")
+                        Settings_Reports.AddToReport(_Report, "Stock (Pallet)", "Top Image 3", "imgTopImage3")
                     End If
 
                     If optConsignment.Checked = False Then
@@ -1292,7 +1331,7 @@ Public Class frmStock_Report
                     End If
 
                     _Report.SetParameterValue("ProductGroupName", cboPackagingProductGroup.Text)
-                    Settings.AddToReport(_Report, "Packaging", "Packaging_Reports_QAHeader", "PackagingQAHeader")
+                    Settings_Reports.AddToReport(_Report, "Packaging", "Packaging_Reports_QAHeader", "PackagingQAHeader")
                 End If
 
                 ' Consignment Date Report
@@ -1428,6 +1467,31 @@ Public Class frmStock_Report
                     MessageBox.Show("Option only available in detail report mode", "Not Available", MessageBoxButtons.OK, MessageBoxIcon.Error)
                 End If
             End If
+
+        Catch ex As Exception
+            MessageBox.Show(String.Format("{0}{1}({2})", ex.Message, vbNewLine, "Stock_Reports.frmStock_Report.dgStock_CellDoubleClick"))
+            Log.Exception(CurrentUser, ex)
+        End Try
+
+    End Sub
+
+    ''' <summary>
+    ''' A double click on a row's "Add Comment" icon opens the comment dialog for that pallet. The
+    ''' grid is reloaded afterwards so the saved comment shows.
+    ''' </summary>
+    Private Sub dgStock_CellDoubleClick(ByVal sender As Object, ByVal e As DataGridViewCellEventArgs)
+
+        Try
+
+            If e.RowIndex < 0 OrElse e.ColumnIndex < 0 Then Exit Sub
+            If dgStock.Columns(e.ColumnIndex).Name <> "imgComment" Then Exit Sub
+
+            Dim Pallet_ID As New Guid(dgStock.Rows(e.RowIndex).Cells("Pallet ID").Value.ToString)
+
+            Dim frmComment As New frmStock_Pallet_Comment()
+            frmComment.ShowDialog(CurrentUser, New Pallet(Pallet_ID))
+
+            LoadData(sender, e)
 
         Catch ex As Exception
             MessageBox.Show(String.Format("{0}{1}({2})", ex.Message, vbNewLine, "Stock_Reports.frmStock_Report.dgStock_CellDoubleClick"))
@@ -1836,6 +1900,9 @@ Public Class frmStock_Report
     Private Sub cboProductGroup_SelectedValueChanged(sender As Object, e As EventArgs) Handles cboProductGroup.SelectedValueChanged
 
         Try
+            ' Setting ValueMember before the list is bound raises this with no value yet.
+            If cboProductGroup.SelectedValue Is Nothing Then Exit Sub
+
             Dim cboProducts_Data As DataTable = Product.List(True,
                                               DirectCast(cboProductGroup.SelectedValue, Guid),
                                               optRaw.Checked, optFinished.Checked, True, Nothing, False, Nothing)

@@ -268,10 +268,10 @@ Public Class frmStock_Useage_Allocation
             ' Each load builds a new view with no RowFilter, so combo and search filters apply
             ' again only on the next search.
             dvStock = New DataView(Stock.List(Me.dtpRawMaterialDateFrom.Value.Date, Me.dtpRawMaterialDateTo.Value, Me.optPallets.Checked))
-            dgStock.DataSource = dvStock
-            ' Spacer is added after binding and becomes the fill column in AddFormatColumns,
-            ' keeping the data columns at their own width.
+            ' Spacer is added before binding (Mono's grid ignores a column added after) and becomes
+            ' the fill column in AddFormatColumns, keeping the data columns at their own width.
             dvStock.Table.Columns.Add("Spacer")
+            dgStock.DataSource = dvStock
             AddFormatColumns()
 
         Catch ex As Exception
@@ -454,10 +454,10 @@ Public Class frmStock_Useage_Allocation
 
         Catch ex As DataSourceException
             MessageBox.Show(String.Format("{0}{1}({2})", ex.Message, vbNewLine, "Stock_Reports.frmStock_Useage_Allocation.cmdPrint_Click"))
-            Log.Exception(CurrentUser, ex)
+            Log.Exception(frmStock_Report.CurrentUser, ex)
         Catch ex As Exception
             MessageBox.Show(String.Format("{0}{1}({2})", ex.Message, vbNewLine, "Stock_Reports.frmStock_Useage_Allocation.cmdPrint_Click"))
-            Log.Exception(CurrentUser, ex)
+            Log.Exception(frmStock_Report.CurrentUser, ex)
         Finally
             Cursor.Current = Cursors.Default
         End Try

@@ -91,6 +91,51 @@ Public Class frmPallet_BookIn
     End Sub
 
     ''' <summary>
+    ''' Find the pallet by its number and show what was expected of it; the statuses are read
+    ''' here so Save can set ONSTOCK.
+    ''' </summary>
+    Private Sub cmdSearch_Click(Sender As Object, e As EventArgs)
+        Try
+            Reset()
+            If txtPallet.Text.Length > 0 AndAlso IsNumeric(txtPallet.Text) Then
+                objPallet = New Pallet(CInt(txtPallet.Text))
+                If objPallet.ID = Guid.Empty Then
+                    MessageBox.Show("This pallet does not exist.", "Pallet Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
+                    objPallet = Nothing
+                    Exit Sub
+                End If
+
+                objStatuses = Status.List("PALLET")
+
+                Dim objProduct As New Product(objPallet.Product)
+                lblPallet.Text = String.Format("Pallet {0}", objPallet.Number)
+                If objPallet.ConsignmentHeader <> Guid.Empty Then
+                    lblConsignment.Text = New Consignment(objPallet.ConsignmentHeader).ConsNo.ToString
+                Else
+                    lblConsignment.Text = String.Empty
+                End If
+                lblProductCode.Text = objProduct.ProductCode
+                lblProductName.Text = objProduct.Name
+                lblEstimatedQty.Text = objPallet.OriginalQuanity.ToString
+                lblCreateddate.Text = objPallet.CreatedDate.ToString
+                numActualQuantity.Value = Math.Min(Math.Max(objPallet.OriginalQuanity, numActualQuantity.Minimum), numActualQuantity.Maximum)
+                chkSecondClass.Checked = objPallet.SecondClass
+
+                lblConsignment.Visible = True
+                lblCreateddate.Visible = True
+                lblEstimatedQty.Visible = True
+                lblProductCode.Visible = True
+                lblProductName.Visible = True
+                numActualQuantity.Visible = True
+                cmdSave.Enabled = True
+            End If
+        Catch ex As Exception
+            MessageBox.Show(ex.Message, "Pallet_Movements.frmPallet_BookIn.cmdSearch_Click", MessageBoxButtons.OK, MessageBoxIcon.Error)
+            Log.Exception(CurrentUser, ex)
+        End Try
+    End Sub
+
+    ''' <summary>
     ''' Save the new details of the pallet
     ''' Sets the quantity AND status field
     ''' </summary>
@@ -116,9 +161,9 @@ Public Class frmPallet_BookIn
             ' it.
             objPallet.Status = New Guid(objStatuses.Select("[Code]='ONSTOCK'")(0).Item(0).ToString)
             ' The pallet is saved first, so a failed update leaves no log entry or pallet source
-            ' behind. Only Status_Update_Failed stops here; any other status carries on.
+            ' behind.
             Dim save = objPallet.Save(CurrentUser.ID, False, False) ' update the pallet
-            If save.Status = WELTERA_Functions.Save_Return_Status.Status_Update_Failed Then
+            If save.Status = WELTERA_Functions.Save_Return_Status.Failed Then
                 MessageBox.Show(save.Message, My.Resources.Strings.Save_Failed, MessageBoxButtons.OK, MessageBoxIcon.Information)
                 Exit Sub
             End If

@@ -75,7 +75,7 @@ Public Class frmPallet_Despatch_Header
             End If
 
             LoadData()
-            If Setting("Despatch_Auto_Create", False) Then
+            If DalviTra.Settings.Setting("Despatch_Auto_Create", False) Then
                 lblDespatch.Text = "SALES ORDERS"
             End If
             ' Must be set before AddFormatColumns, which does nothing while this flag is False.
@@ -91,6 +91,31 @@ Public Class frmPallet_Despatch_Header
 
 #End Region
 
+#Region "Data"
+    ''' <summary>
+    ''' The despatches still to load (NEW or in PROGRESS); with Despatch_Auto_Create on, the open
+    ''' sales orders instead, whose despatch is made as their pallets are loaded.
+    ''' </summary>
+    Protected Sub LoadData()
+        Try
+            If CBool(DalviTra.Settings.Setting("Despatch_Auto_Create", False)) Then
+                dtDespatches = Sales_Order.List(Nothing, Nothing, String.Format("{0},{1}", New Status("NEW", "SalesOrder").ID, New Status("PROGRESS", "SalesOrder").ID))
+                ' The order list gives the status code as StatusID; the grid hides it as StatusCode.
+                dtDespatches.Columns("StatusID").ColumnName = "StatusCode"
+            Else
+                dtDespatches = DalviTra.Despatch.List(Nothing, Nothing, String.Format("{0},{1}", New Status("NEW", "Despatch").ID, New Status("PROGRESS", "Despatch").ID))
+            End If
+
+            dvDespatches = New DataView(dtDespatches)
+            dgDespatches.DataSource = dvDespatches
+            AddFormatColumns()
+        Catch ex As Exception
+            MessageBox.Show(String.Format("{0}{1}({2})", ex.Message, vbNewLine, "Pallet_Movements.frmPallet_Despatch_Header.LoadData"))
+            Log.Exception(Me.CurrentUser, ex)
+        End Try
+    End Sub
+#End Region
+
 #Region "Form Events"
     Private Sub cmdSearch_Click(sender As Object, e As EventArgs) Handles cmdSearch.Click
         Dim MyCriteria As New StringBuilder
@@ -101,7 +126,7 @@ Public Class frmPallet_Despatch_Header
                 Dim dvSource As DataView = CType(dgDespatches.DataSource, DataView)
                 ' The filter is applied to the view bound to the grid, so the underlying rows are
                 ' kept and a new search replaces the previous filter.
-                dvSource.RowFilter = Search(dvSource, txtSearch.Text)
+                dvSource.RowFilter = WELTERA_Functions.Search(dvSource, txtSearch.Text)
             End If
 
             ' Focus returns to the box, and because cmdSearch is the AcceptButton, pressing Enter
@@ -135,7 +160,7 @@ Public Class frmPallet_Despatch_Header
                 dgDespatches.Columns("StatusCode").Visible = False
                 ' In sales-order mode the Number column is hidden, matching the heading set on
                 ' load.
-                If Setting("Despatch_Auto_Create", False) Then
+                If DalviTra.Settings.Setting("Despatch_Auto_Create", False) Then
                     dgDespatches.Columns("Number").Visible = False
                 End If
             End If
@@ -162,7 +187,7 @@ Public Class frmPallet_Despatch_Header
 
                 ' The audit and default-manifest checks run only when this setting is on;
                 ' otherwise the lines open straight away.
-                If Setting("AskManifestQuestionsBeforeLoading", False) Then                    ' Only check this if we are in pallet loading for despatches, otherwise don't bother.
+                If DalviTra.Settings.Setting("AskManifestQuestionsBeforeLoading", False) Then                    ' Only check this if we are in pallet loading for despatches, otherwise don't bother.
                     If MyDespatchHeaderToEditID <> Guid.Empty Then
 
                         Dim MyDespatch As New DalviTra.Despatch(MyDespatchHeaderToEditID)                                ' Create a despatch object 
@@ -181,14 +206,14 @@ Public Class frmPallet_Despatch_Header
 
                         ' An order with no manifest, or on the default manifest, is refused here,
                         ' so pallets are never loaded onto the default one.
-                        If MyCurrentHaulier_Manifest.ID <> Guid.Empty And MyCurrentHaulier_Manifest.ID <> MyDefaultHaulier_Manifest.ID Then        ' Check if the current manifest is not the loading manifest
+                        If MyCurrentHaulier_Manifest.ID <> Guid.Empty AndAlso (MyDefaultHaulier_Manifest Is Nothing OrElse MyCurrentHaulier_Manifest.ID <> MyDefaultHaulier_Manifest.ID) Then        ' Check if the current manifest is not the loading manifest
                             Dim MyHaulier_Manifest_Questions_Answers As DataTable                       ' Create a new data table to retrieve audit questions on it
                             MyHaulier_Manifest_Questions_Answers = Despatch_Questions_Answers.List(MyCurrentHaulier_Manifest.ID)        ' Retrieve all questions answers and if there are any
                             ' The questionnaire is shown only while the manifest has no recorded
                             ' answers, so once any answer is saved it is not asked again.
                             If (MyHaulier_Manifest_Questions_Answers.Rows Is Nothing) OrElse (MyHaulier_Manifest_Questions_Answers.Rows.Count < 1) Then            ' Manifest hasn't been audited yet
                                 Dim frmMyManifestAudit As New frmDespatch_Audit_Custom
-                                If CBool(Setting("AskManifestQuestionsSecondSet", False)) Then
+                                If CBool(DalviTra.Settings.Setting("AskManifestQuestionsSecondSet", False)) Then
                                     'This is for customers who want to audit both ends of the despatch process
                                     If frmMyManifestAudit.ShowDialog(CurrentUser, MyCurrentHaulier_Manifest, False, False) <> DialogResult.OK Then
                                         ' Closing the audit without OK stops here, so the loading

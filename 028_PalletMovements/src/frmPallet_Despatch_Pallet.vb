@@ -106,6 +106,95 @@ Public Class frmPallet_Despatch_Pallet
     End Sub
 
     ''' <summary>
+    ''' Find the scanned pallet and check it may go on this line: it exists, is on stock, is not on
+    ''' a production line or another despatch, is the line's product, and (asked) its depot date
+    ''' has not passed.
+    ''' </summary>
+    Private Sub cmdSearch_Click(sender As System.Object, e As System.EventArgs)
+        Try
+            If txtPallet.Text.Length = 0 OrElse Not IsNumeric(txtPallet.Text) Then Exit Sub
+
+            Dim Number As String = txtPallet.Text
+            Reset()
+            txtPallet.Text = Number
+
+            objPallet = New DalviTra.Pallet(CInt(Number))
+            If objPallet.ID = Guid.Empty Then
+                MessageBox.Show("This pallet does not exist.", "Pallet Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
+                objPallet = Nothing
+                Exit Sub
+            End If
+            If objPallet.Status <> New DalviTra.Status("ONSTOCK", "PALLET").ID Then
+                MessageBox.Show("This pallet is not on stock.", "Off Stock", MessageBoxButtons.OK, MessageBoxIcon.Error)
+                objPallet = Nothing
+                Exit Sub
+            End If
+            If objPallet.ProductionLine <> Guid.Empty Then
+                MessageBox.Show(My.Resources.Strings.PalletOnLine, My.Resources.Strings.PalletOnLine_Title, MessageBoxButtons.OK, MessageBoxIcon.Error)
+                objPallet = Nothing
+                Exit Sub
+            End If
+            If DalviTra.Despatch_Pallet.List(Nothing, objPallet.ID).Rows.Count > 0 Then
+                MessageBox.Show("This pallet is already on a despatch.", "Pallet Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
+                objPallet = Nothing
+                Exit Sub
+            End If
+            If objPallet.Product <> objDespatchLine.Product Then
+                MessageBox.Show("This pallet is not the product of the despatch line.", "Pallet Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
+                objPallet = Nothing
+                Exit Sub
+            End If
+            If objPallet.DepotDate.HasValue AndAlso objPallet.DepotDate.Value.Date < Today Then
+                If MessageBox.Show(My.Resources.Strings.Pallet_DepotDate_Expired_Question, My.Resources.Strings.Depot_Date_Header, MessageBoxButtons.YesNo, MessageBoxIcon.Question) = DialogResult.No Then
+                    objPallet = Nothing
+                    Exit Sub
+                End If
+            End If
+
+            Dim objProduct As New DalviTra.Product(objPallet.Product)
+            lblCurrentQty.Text = objPallet.CurrentQuantity.ToString
+            lblProduct.Text = objProduct.Name
+            If objPallet.ColdStore <> Guid.Empty Then lblLocation.Text = New DalviTra.Coldstore(objPallet.ColdStore).Name
+            If objPallet.ConsignmentHeader <> Guid.Empty Then lblSource.Text = New DalviTra.Consignment(objPallet.ConsignmentHeader).ConsNo.ToString
+
+            txtPallet.Enabled = False
+            numLocation.Enabled = True
+            cmdSave.Enabled = True
+            Me.AcceptButton = Me.cmdSave
+        Catch ex As Exception
+            MessageBox.Show(ex.Message, "Pallet_Movements.frmPallet_Despatch_Pallet.cmdSearch_Click", MessageBoxButtons.OK, MessageBoxIcon.Error)
+            DalviTra.Log.Exception(CurrentUser, ex)
+        End Try
+    End Sub
+
+    ''' <summary>
+    ''' Put the found pallet on the despatch line at its vehicle position; the line's despatched
+    ''' quantity follows. Once the line is fully loaded the dialog closes.
+    ''' </summary>
+    Private Sub cmdSave_Click(sender As System.Object, e As System.EventArgs)
+        Try
+            If objPallet Is Nothing Then Exit Sub
+
+            Dim LoadedPallet As New DalviTra.Despatch_Pallet()
+            LoadedPallet.LineID = objDespatchLine.ID
+            LoadedPallet.Pallet = objPallet.ID
+            LoadedPallet.Position = CInt(numLocation.Value)
+            LoadedPallet.Save(CurrentUser)
+            objPallet.Log(CurrentUser, String.Format("Pallet loaded onto despatch {0}", objDespatch.Number), "Pallet Despatched", "")
+
+            objDespatchLine = New DalviTra.Despatch_Detail(objDespatchLine.ID)
+            lblRequiredQty.Text = objDespatchLine.QuantityRequired - objDespatchLine.DespatchedQuantity
+            objPallet = Nothing
+            Reset()
+
+            If objDespatchLine.DespatchedQuantity >= objDespatchLine.QuantityRequired Then Me.Close()
+        Catch ex As Exception
+            MessageBox.Show(ex.Message, "Pallet_Movements.frmPallet_Despatch_Pallet.cmdSave_Click", MessageBoxButtons.OK, MessageBoxIcon.Error)
+            DalviTra.Log.Exception(CurrentUser, ex)
+        End Try
+    End Sub
+
+    ''' <summary>
     ''' Returns False when failing pallets are reported and the user declines or the supervisor
     ''' refuses the override.
     ''' </summary>

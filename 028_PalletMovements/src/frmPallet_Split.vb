@@ -131,6 +131,50 @@ Partial Public Class frmPallet_Split
 
 
     End Sub
+    ''' <summary>
+    ''' Find the pallet by its number and offer its quantity for splitting.
+    ''' </summary>
+    Private Sub cmdSearch_Click(sender As Object, e As EventArgs)
+        Try
+            Reset(sender)
+            If txtPallet.Text.Length > 0 AndAlso IsNumeric(txtPallet.Text) Then
+                objPallet = New DalviTra.Pallet(CInt(txtPallet.Text))
+                If objPallet.ID = Guid.Empty Then
+                    MessageBox.Show("This pallet does not exist.", "Pallet Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
+                    objPallet = Nothing
+                    Exit Sub
+                End If
+
+                Dim objProduct As New DalviTra.Product(objPallet.Product)
+                lblPallet.Text = String.Format("Pallet {0}", objPallet.Number)
+                lblProductCode.Text = objProduct.ProductCode
+                lblProductName.Text = objProduct.Name
+                lblCurrentQuantity.Text = objPallet.CurrentQuantity.ToString
+                lblCurrentQuantity.Visible = True
+                If objPallet.ConsignmentHeader <> Guid.Empty Then
+                    lblSource.Text = New DalviTra.Consignment(objPallet.ConsignmentHeader).ConsNo.ToString
+                End If
+                If objPallet.ProductionLine <> Guid.Empty Then
+                    lblLocation.Text = String.Format("Line {0}", New DalviTra.Production_Line(objPallet.ProductionLine).Name)
+                ElseIf objPallet.ColdStore <> Guid.Empty Then
+                    lblLocation.Text = String.Format("Cold Store {0}", New DalviTra.Coldstore(objPallet.ColdStore).Name)
+                End If
+
+                ' A pallet of one unit (or none) has nothing to split off.
+                If objPallet.CurrentQuantity <= 1 Then
+                    MessageBox.Show(My.Resources.Strings.Pallet_To_Big_Split, "Pallet Split", MessageBoxButtons.OK, MessageBoxIcon.Warning)
+                    Exit Sub
+                End If
+                numSplitOffQuantity.Value = numSplitOffQuantity.Minimum
+                numSplitOffQuantity.Visible = True
+                cmdSave.Enabled = True
+            End If
+        Catch ex As System.Exception
+            MessageBox.Show(ex.Message, "Pallet_Movements.frmPallet_Spilt.cmdSearch_Click", MessageBoxButtons.OK, MessageBoxIcon.Error)
+            DalviTra.Log.Exception(CurrentUser, ex)
+        End Try
+    End Sub
+
     Private Sub cmdSave_Click(sender As Object, e As EventArgs) Handles cmdSave.Click
         Try
 

@@ -255,6 +255,145 @@ Partial Public Class frmDetails
         Me.Close()
     End Sub
 
+    ''' <summary>
+    ''' Fills the fields from the stored order. The customer goes first, as its handlers rebuild
+    ''' the sales order, line and product lists the later values are picked from; the product
+    ''' group is set before the product, so Load setting it again after this changes nothing.
+    ''' </summary>
+    Private Sub LoadData()
+        Try
+            cboCustomer.SelectedValue = Order.Customer
+
+            If Order.SalesOrderDetail <> Guid.Empty Then
+                ' With a sales order, cboProduct lists that order's lines, so the line is chosen.
+                Dim objDetail As New DalviTra.Sales_Order_Detail(Order.SalesOrderDetail)
+                cboSalesOrder.SelectedValue = objDetail.Header
+                cboProduct.SelectedValue = Order.SalesOrderDetail
+            Else
+                cboProductGroup.SelectedValue = New DalviTra.Product(Order.Product).ProductGroup
+                cboProduct.SelectedValue = Order.Product
+            End If
+
+            If Order.ProductionLine <> Guid.Empty AndAlso cboProductionLine.DataSource IsNot Nothing Then cboProductionLine.SelectedValue = Order.ProductionLine
+            cboStatus.SelectedValue = Order.Status
+
+            ' The product handlers set the product's own tray and pallet types; the order's stored
+            ' ones are put back over them.
+            If Order.Variety <> Guid.Empty Then cboVariety.SelectedValue = Order.Variety
+            If Order.TrayType <> Guid.Empty Then cboTrayType.SelectedValue = Order.TrayType
+            If Order.PalletType <> Guid.Empty Then cboPalletType.SelectedValue = Order.PalletType
+
+            numRequiredQty.Value = Math.Min(Order.RequiredQty, numRequiredQty.Maximum)
+            dtpRequiredDate.Value = Order.RequiredDate
+
+            lblStartedDate.Text = If(Order.Started = Date.MinValue, "Not Started", Order.Started.ToString)
+            lblFinishedDate.Text = If(Order.Finished = Date.MinValue, "Not Finished", Order.Finished.ToString)
+
+            If Order.DepotDate.HasValue Then
+                dtpDepotDate.Value = Order.DepotDate.Value
+                chkDepotDate.Checked = True
+            End If
+        Catch ex As Exception
+            Throw New Exception(String.Format("{1}{0}({2})", vbCr, ex.Message, "Production_Order.frmDetails.LoadData"))
+        End Try
+    End Sub
+
+    ''' <summary>
+    ''' Saves the order from the fields and closes with OK. A product (or, with a sales order, a
+    ''' sales order line) must be chosen, an order that has produced stock cannot be cancelled,
+    ''' and an order waiting for its batch process keeps its line.
+    ''' </summary>
+    Private Sub cmdSave_Click(ByVal sender As Object, ByVal e As System.EventArgs)
+        Try
+            Me.Cursor = Cursors.WaitCursor
+
+            Dim selectedProduct As Guid
+            If cboProduct.SelectedValue Is Nothing OrElse Not Guid.TryParse(cboProduct.SelectedValue.ToString, selectedProduct) OrElse selectedProduct = Guid.Empty Then
+                MessageBox.Show(My.Resources.Strings.InvalidProductBody, My.Resources.Strings.InvalidProductCaption, MessageBoxButtons.OK, MessageBoxIcon.Warning)
+                Exit Sub
+            End If
+
+            Dim selectedStatus As New DalviTra.Status(CType(cboStatus.SelectedValue, Guid))
+            If Order.ProducedQty > 0 AndAlso selectedStatus.Code.ToUpper = "CANCELLED" Then
+                MessageBox.Show(My.Resources.Strings.ProductionOrderCannotCancelProducedQuantity, My.Resources.Strings.ProductionOrderCannotCancelProducedQuantity_Caption, MessageBoxButtons.OK, MessageBoxIcon.Error)
+                Exit Sub
+            End If
+
+            Dim selectedLine As Guid = Guid.Empty
+            If cboProductionLine.SelectedValue IsNot Nothing Then Guid.TryParse(cboProductionLine.SelectedValue.ToString, selectedLine)
+
+            If Order.ID <> Guid.Empty AndAlso Order.BatchPending AndAlso selectedLine <> Order.ProductionLine Then
+                MessageBox.Show(My.Resources.Strings.Batch_Pending_Body, My.Resources.Strings.Batch_Pending_Caption, MessageBoxButtons.OK, MessageBoxIcon.Warning)
+                Exit Sub
+            End If
+
+            Dim selectedSalesOrder As Guid = Guid.Empty
+            If cboSalesOrder.SelectedValue IsNot Nothing Then Guid.TryParse(cboSalesOrder.SelectedValue.ToString, selectedSalesOrder)
+            If selectedSalesOrder <> Guid.Empty Then
+                Order.SalesOrderDetail = selectedProduct
+                Order.Product = New DalviTra.Sales_Order_Detail(selectedProduct).Product
+            Else
+                Order.SalesOrderDetail = Guid.Empty
+                Order.Product = selectedProduct
+            End If
+
+            Order.Customer = CType(cboCustomer.SelectedValue, Guid)
+            Order.ProductionLine = selectedLine
+            Order.Status = selectedStatus.ID
+            Order.Variety = If(cboVariety.SelectedValue Is Nothing, Guid.Empty, CType(cboVariety.SelectedValue, Guid))
+            Order.TrayType = If(cboTrayType.SelectedValue Is Nothing, Guid.Empty, CType(cboTrayType.SelectedValue, Guid))
+            Order.PalletType = If(cboPalletType.SelectedValue Is Nothing, Guid.Empty, CType(cboPalletType.SelectedValue, Guid))
+            Order.RequiredQty = numRequiredQty.Value
+            Order.RequiredDate = dtpRequiredDate.Value.Date
+
+            ' The depot date and its limits are kept only while the box is ticked.
+            If chkDepotDate.Checked Then
+                Dim minimumDate, maximumDate As Date
+                Order.DepotDate = dtpDepotDate.Value.Date
+                Order.MinimumDepotDate = If(Date.TryParse(lblPalletMinimumDate.Text, minimumDate), minimumDate, CType(Nothing, Date?))
+                Order.MaximumDepotDate = If(Date.TryParse(lblPalletMaximumDate.Text, maximumDate), maximumDate, CType(Nothing, Date?))
+            Else
+                Order.DepotDate = Nothing
+                Order.MinimumDepotDate = Nothing
+                Order.MaximumDepotDate = Nothing
+            End If
+
+            Dim isNew As Boolean = Order.ID = Guid.Empty
+            Order.Save(frmOrders.CurrentUser.ID)
+
+            ' A new order gets its number from the database; it is shown once saved.
+            If isNew Then
+                MessageBox.Show(String.Format(My.Resources.Strings.Order_Number_Body, New DalviTra.Production_Order(Order.ID).Number), My.Resources.Strings.Order_Number_Caption, MessageBoxButtons.OK, MessageBoxIcon.Information)
+            End If
+
+            Me.DialogResult = System.Windows.Forms.DialogResult.OK
+        Catch ex As Exception
+            MessageBox.Show(ex.Message, "Production_Order.frmDetails.cmdSave_Click", MessageBoxButtons.OK, MessageBoxIcon.Error)
+            DalviTra.Log.Exception(frmOrders.CurrentUser, ex)
+        Finally
+            Me.Cursor = Cursors.Arrow
+        End Try
+    End Sub
+
+    ''' <summary>
+    ''' The depot date can be picked only while the box is ticked (and the box is free to change);
+    ''' ticking it works out the pallet date limits, clearing it drops them.
+    ''' </summary>
+    Private Sub chkDepotDate_CheckedChanged(ByVal sender As Object, ByVal e As System.EventArgs)
+        Try
+            dtpDepotDate.Enabled = chkDepotDate.Checked AndAlso chkDepotDate.Enabled
+            If chkDepotDate.Checked Then
+                CheckMinMaxDatesWithoutSalesOrders()
+            Else
+                lblPalletMaximumDate.Text = String.Empty
+                lblPalletMinimumDate.Text = String.Empty
+            End If
+        Catch ex As Exception
+            MessageBox.Show(ex.Message, "Production_Order.frmDetails.chkDepotDate_CheckedChanged", MessageBoxButtons.OK, MessageBoxIcon.Error)
+            DalviTra.Log.Exception(frmOrders.CurrentUser, ex)
+        End Try
+    End Sub
+
     Private Sub cboCustomer_SelectedIndexChanged(sender As Object, e As EventArgs) Handles cboCustomer.SelectedIndexChanged
         Try
             Dim dt As DataTable

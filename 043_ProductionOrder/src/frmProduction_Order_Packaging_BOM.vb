@@ -17,6 +17,33 @@ Public Class frmProduction_Order_Packaging_BOM
         Me.Production_Order = Production_Order_
         Return MyBase.ShowDialog()
     End Function
+
+    ''' <summary>
+    ''' Shows the order and its product, adds the Edit and Delete buttons dgPackaging_CellClick
+    ''' looks for (before the first binding, so every reload keeps them) and lists the lines.
+    ''' </summary>
+    Private Sub frmProduction_Order_Packaging_BOM_Load(sender As Object, e As EventArgs)
+        Try
+            lblProductionOrder.Text = Me.Production_Order.Number.ToString
+            lblProduct.Text = New DalviTra.Product(Me.Production_Order.Product).Name
+
+            For Each strName As String In {"Edit", "Delete"}
+                Dim objColumn As New DataGridViewButtonColumn
+                objColumn.Name = strName
+                objColumn.HeaderText = strName
+                objColumn.UseColumnTextForButtonValue = True
+                objColumn.Text = strName
+                objColumn.DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleCenter
+                objColumn.ReadOnly = True
+                dgPackaging.Columns.Add(objColumn)
+            Next
+
+            LoadData()
+        Catch ex As Exception
+            Interfaces.ErrorMessageBox.Show(ex, "frmProduction_Order_Packaging_BOM", My.Resources.Strings.ErrorTitle)
+            DalviTra.Log.Exception(CurrentUser, ex)
+        End Try
+    End Sub
     Protected Sub LoadData()
         Try
             dvPackaging = New DataView(DalviTra.Production_Order_Packaging_BOM.List(Me.Production_Order.ID))

@@ -34,6 +34,24 @@ Public Class frmProduction_Pallets
     End Function
 
     ''' <summary>
+    ''' Shows the order, its product, the quantity it requires and the product's trays per pallet;
+    ''' the pallets are then generated or listed for editing.
+    ''' </summary>
+    Private Sub frmProduction_Pallets_Load(sender As Object, e As EventArgs)
+        Try
+            Dim objProduct As New Product(Production_Order.Product)
+
+            lblProductionOrder.Text = Production_Order.Number.ToString
+            lblProduct.Text = objProduct.Name
+            lblProductioOrder_Quantity.Text = Production_Order.RequiredQty.ToString("0.##")
+            lblDefaultTray_Per_Pallet.Text = objProduct.DefaultTraysPerPallet.ToString
+        Catch ex As Exception
+            Interfaces.ErrorMessageBox.Show(ex, "frmProduction_Pallets.frmProduction_Pallets_Load", My.Resources.Strings.ErrorTitle)
+            DalviTra.Log.Exception(CurrentUser, ex)
+        End Try
+    End Sub
+
+    ''' <summary>
     ''' The form disposes itself on close, so each instance can be shown only once.
     ''' </summary>
     Private Sub frmProduction_Pallets_Closed(sender As Object, e As EventArgs) Handles Me.Closed
@@ -230,9 +248,9 @@ Public Class frmProduction_Pallets
     Private Sub ListPallets()
         Try
             dtPallets = Pallet.List(Production_Order.ID)
-            dgPallets.DataSource = dtPallets
-            ' The column is added after binding and is filled by AddFormatColumns.
+            ' The column is added before binding and is filled by AddFormatColumns.
             dtPallets.Columns.Add("Spacer")
+            dgPallets.DataSource = dtPallets
             AddFormatColumns()
         Catch ex As Exception
             Interfaces.ErrorMessageBox.Show(ex, "frmProduction_Pallets.ListPallets", My.Resources.Strings.ErrorTitle)

@@ -1078,7 +1078,7 @@ CalcQuantity:
             Dim Customer As New Guid(_Customer.ToString)
 
             For Each Row As DataRow In dtValue.Rows
-                Dim custGuid As New Guid(Row("Customer").ToString)
+                Dim custGuid As Guid : Guid.TryParse(Row("Customer").ToString, custGuid)
                 If custGuid = Customer Then
                     For c As Integer = 0 To intForecastDays - 1
                         Dim CurDate As Date = Today.AddDays(c)

@@ -171,13 +171,13 @@ Public Class Harvests
             End If
 
             dbComm.SelectCommand.Parameters.AddWithValue("@HarvestedFrom", HarvestedFrom)
-            If HarvestedTo IsNot Nothing AndAlso HarvestedTo <> Nothing Then
+            If HarvestedTo IsNot Nothing AndAlso HarvestedTo.Value <> Nothing Then
                 dbComm.SelectCommand.Parameters.AddWithValue("@HarvestedTo", HarvestedTo)
             Else
                 dbComm.SelectCommand.Parameters.AddWithValue("@HarvestedTo", DBNull.Value)
             End If
 
-            If HarvestedFor IsNot Nothing AndAlso HarvestedFor <> Nothing Then
+            If HarvestedFor IsNot Nothing AndAlso HarvestedFor.Value <> Nothing Then
                 dbComm.SelectCommand.Parameters.AddWithValue("@HarvestedFor", HarvestedFor)
             Else
                 dbComm.SelectCommand.Parameters.AddWithValue("@HarvestedFor", DBNull.Value)

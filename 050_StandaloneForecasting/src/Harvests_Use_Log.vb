@@ -106,18 +106,18 @@ Public Class Harvests_Use_Log
             End If
 
             dbComm.SelectCommand.Parameters.AddWithValue("@HarvestDateFrom", HarvestedDateFrom)
-            If HarvestedDateTo IsNot Nothing AndAlso HarvestedDateTo <> Nothing Then
+            If HarvestedDateTo IsNot Nothing AndAlso HarvestedDateTo.Value <> Nothing Then
                 dbComm.SelectCommand.Parameters.AddWithValue("@HarvestDateTo", HarvestedDateTo)
             Else
                 dbComm.SelectCommand.Parameters.AddWithValue("@HarvestDateTo", DBNull.Value)
             End If
 
-            If HarvestedForFrom IsNot Nothing AndAlso HarvestedForFrom <> Nothing Then
+            If HarvestedForFrom IsNot Nothing AndAlso HarvestedForFrom.Value <> Nothing Then
                 dbComm.SelectCommand.Parameters.AddWithValue("@HarvestedForFrom", HarvestedForFrom)
             Else
                 dbComm.SelectCommand.Parameters.AddWithValue("@HarvestedForFrom", DBNull.Value)
             End If
-            If HarvestedForTo IsNot Nothing AndAlso HarvestedForTo <> Nothing Then
+            If HarvestedForTo IsNot Nothing AndAlso HarvestedForTo.Value <> Nothing Then
                 dbComm.SelectCommand.Parameters.AddWithValue("@HarvestedForTo", HarvestedForTo)
             Else
                 dbComm.SelectCommand.Parameters.AddWithValue("@HarvestedForTo", DBNull.Value)

@@ -279,7 +279,7 @@ Public Class Orders
                         Dim dteTemp As DateTime
                         ' An unreadable date defaults to today. A parsed date before today rejects
                         ' the row, and a date of today passes.
-                        If DateTime.TryParse(dtWorkbook(r).Item(iDateRequiredCol).ToString(), dteTemp) Then
+                        If DateTime.TryParse(dtWorkbook.Rows(r).Item(iDateRequiredCol).ToString(), dteTemp) Then
                             If dteTemp >= Today Then
                                 Forecast.DateOf = dteTemp
                             Else

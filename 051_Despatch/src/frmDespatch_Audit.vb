@@ -120,6 +120,35 @@ Public Class frmDespatch_Audit
         End Try
     End Sub
 
+    ''' <summary>
+    ''' Shows the manifest number and the checks already recorded on the manifest. A manifest
+    ''' that is already despatched is shown read-only, with only Print and Cancel left.
+    ''' </summary>
+    Private Sub frmDespatch_Audit_Load(sender As Object, e As EventArgs)
+        Try
+            lblManifest_Number.Text = Haulier_manifest.ManifestNumber.ToString
+            chkKeysOnHook.Checked = Haulier_manifest.KeysOnHook
+            chkUnitPresent.Checked = Haulier_manifest.UnitPresent
+            chkTrailerClean.Checked = Haulier_manifest.TrailerClean
+            If Haulier_manifest.TimeLoaded > dtpTimeLoaded.MinDate Then dtpTimeLoaded.Value = Haulier_manifest.TimeLoaded Else dtpTimeLoaded.Value = Now
+            lblDespatchDate.Text = dtpTimeLoaded.Value.ToShortDateString
+            chkTrailerTemperatureSet.Checked = Haulier_manifest.TrailerTemperatureSet
+            numTrailerTemperature.Value = Math.Min(Math.Max(Haulier_manifest.TrailerTemperatureSetTo, numTrailerTemperature.Minimum), numTrailerTemperature.Maximum)
+            numProduceTemperature.Value = Math.Min(Math.Max(Haulier_manifest.ProduceTemperature, numProduceTemperature.Minimum), numProduceTemperature.Maximum)
+
+            If Haulier_manifest.Despatched Then
+                grpChecks.Enabled = False
+                grpTime.Enabled = False
+                grpTemperature.Enabled = False
+                cmdFinalConfirm.Enabled = False
+                lblNoMoreChanges.Visible = True
+            End If
+        Catch ex As Exception
+            MessageBox.Show(String.Format("{0}{1}({2})", ex.Message, vbCrLf, "Despatch.frmDespatch_Audit.frmDespatch_Audit_Load"))
+            DalviTra.Log.Exception(CurrentUser, ex)
+        End Try
+    End Sub
+
     Private Sub frmDespatch_Audit_FormClosed(sender As Object, e As FormClosedEventArgs) Handles Me.FormClosed
         Me.Dispose()
     End Sub

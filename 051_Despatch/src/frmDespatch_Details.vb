@@ -72,6 +72,162 @@ Public Class frmDespatch_Details
     End Function
 
     ''' <summary>
+    ''' Opened from a sales order, the order's despatch is made (or brought up to date) on the
+    ''' default manifest first. Then the header, the manifests, the statuses and the lines are shown;
+    ''' Confirm shows only when confirming, Reprint and Export only when resending, and view-only
+    ''' mode locks the lines and Save. Run again after the order editor closes.
+    ''' </summary>
+    Private Sub frmDespatch_Details_Load(sender As Object, e As EventArgs)
+        Try
+            booIsFormLoaded = False
+            booManifestComboLoaded = False
+
+            If Despatch Is Nothing Then
+                Dim DefaultManifest As New DalviTra.Haulier_Manifest(New Guid(Settings.Setting("Haulier_Manifest_Default", False)))
+                Sales_Order.Generate_Despatch(CurrentUser, DefaultManifest, DefaultManifest.VehicleReg, DefaultManifest.Trailer)
+            End If
+            If Sales_Order IsNot Nothing Then
+                Sales_Order = New DalviTra.Sales_Order(Sales_Order.ID, False)
+                Despatch = New DalviTra.Despatch(Sales_Order)
+            Else
+                Despatch = New DalviTra.Despatch(Despatch.ID)
+            End If
+
+            Customer = New DalviTra.Customer(Despatch.Customer)
+            Depot = New DalviTra.Customer_Depot(Despatch.Depot)
+            lblCustomer.Text = Customer.Name
+            lblDepot.Text = Depot.Name
+            lblRequiredDate.Text = Despatch.RequiredDate.ToShortDateString
+            lblDespatchNumber.Text = Despatch.Number.ToString
+            Text = String.Format(My.Resources.Strings.Despatch_Title_With_Number, Despatch.Number)
+            numCost.Value = Math.Min(Math.Max(Despatch.HaulageCharge, numCost.Minimum), numCost.Maximum)
+            txtComments.Text = Despatch.Comments
+
+            cboStatus.DataSource = Status.List("Despatch")
+            cboStatus.ValueMember = "ID"
+            cboStatus.DisplayColumns = "Display"
+            cboStatus.SelectedValue = Despatch.Status
+            lblStatusFlag.Text = New Status(Despatch.Status).Display
+
+            Dim Manifests As DataTable = DalviTra.Haulier_Manifest.List(False, Despatch.Manifest, Nothing, Nothing, Nothing, Nothing, Nothing)
+            Manifests.Columns.Add("DespatchDateString", GetType(String))
+            For Each Row As DataRow In Manifests.Rows
+                Row("DespatchDateString") = Convert.ToDateTime(Row("Despatch Date")).ToShortDateString
+            Next
+            cboHaulierManifest.DisplayColumns = String.Empty
+            cboHaulierManifest.DataSource = Manifests
+            cboHaulierManifest.ValueMember = "ID"
+            cboHaulierManifest.DisplaySeperator = "|"
+            cboHaulierManifest.DisplayColumns = "Manifest Number;Haulier;Vehicle Reg;Trailer;DespatchDateString"
+            booManifestComboLoaded = True
+            cboHaulierManifest.SelectedValue = Despatch.Manifest
+            ' Loads the manifest, its haulier labels and the Confirm state for the default manifest.
+            cboHaulierManifest_SelectedIndexChanged(cboHaulierManifest, e)
+
+            Dim Lines As DataTable = DalviTra.Despatch_Detail.List(Despatch.ID)
+            Lines.Columns.Add("Spacer", GetType(String))
+            dvDespatchLines = New DataView(Lines)
+            dgDespatchLines.Columns.Clear()
+            dgDespatchLines.DataSource = dvDespatchLines
+
+            Dim PalletButton As New DataGridViewButtonColumn()
+            PalletButton.Name = "colPalletButton"
+            PalletButton.HeaderText = My.Resources.Strings.Pallets
+            PalletButton.Text = My.Resources.Strings.Pallets
+            PalletButton.UseColumnTextForButtonValue = True
+            dgDespatchLines.Columns.Add(PalletButton)
+
+            AddFormatColumns()
+            Allignments()
+
+            cmdConfirmDespatch.Visible = booConfirmDespatch
+            cmdReprint.Visible = booResendXML
+            cmdExport.Visible = booResendXML
+            lblStatus.Visible = Not booConfirmDespatch
+            cboStatus.Visible = Not booConfirmDespatch
+
+            If booViewModeOnly Then
+                dgDespatchLines.ReadOnly = True
+                cmdSave.Enabled = False
+                cmdConfirmDespatch.Enabled = False
+                cboStatus.Enabled = False
+                cboHaulierManifest.Enabled = False
+                numCost.Enabled = False
+                txtComments.ReadOnly = True
+                cmdNewSales.Enabled = False
+            End If
+
+            booIsFormLoaded = True
+        Catch ex As Exception
+            MessageBox.Show(ex.Message & vbNewLine & "(" & "Despatch.frmDespatch_Details.frmDespatch_Details_Load" & ")")
+            DalviTra.Log.Exception(CurrentUser, ex)
+        End Try
+    End Sub
+
+    ''' <summary>
+    ''' Saves the lines' required quantities, pallet and tray types, then the header's manifest,
+    ''' haulier, cost, comments and status. Save itself closes the form; Confirm calls it first and
+    ''' carries on.
+    ''' </summary>
+    Private Sub cmdSave_Click(sender As Object, e As EventArgs)
+        Try
+            Cursor = Cursors.WaitCursor
+            dgDespatchLines.EndEdit()
+
+            For Each Line As DataRowView In dvDespatchLines
+                Dim Detail As New DalviTra.Despatch_Detail(CType(Line("ID"), Guid))
+                Detail.QuantityRequired = CDec(Line("Quantity Required"))
+                Detail.PalletType = If(IsDBNull(Line("OrigPalletType")), Guid.Empty, CType(Line("OrigPalletType"), Guid))
+                Detail.TrayType = If(IsDBNull(Line("OrigTrayType")), Guid.Empty, CType(Line("OrigTrayType"), Guid))
+                Detail.Save(CurrentUser)
+            Next
+
+            Despatch = New DalviTra.Despatch(Despatch.ID)
+            If Haulier_Manifest IsNot Nothing Then
+                Despatch.Manifest = Haulier_Manifest.ID
+                Despatch.Haulier = Haulier_Manifest.Supplier
+                Despatch.VehicleReg = Haulier_Manifest.VehicleReg
+                Despatch.Trailer = Haulier_Manifest.Trailer
+            End If
+            Despatch.HaulageCharge = numCost.Value
+            Despatch.Comments = txtComments.Text
+            If cboStatus.Visible AndAlso cboStatus.SelectedValue IsNot Nothing Then
+                Dim Chosen As Guid = CType(cboStatus.SelectedValue, Guid)
+                If New Status(Chosen).Code <> "COMPLETE" Then Despatch.Status = Chosen
+            End If
+            Despatch.LastModifiedBy = CurrentUser.ID
+            Despatch.Save(CurrentUser.ID, False)
+
+            If sender Is cmdSave Then
+                DialogResult = DialogResult.OK
+                Close()
+            End If
+        Catch ex As Exception
+            MessageBox.Show(ex.Message & vbNewLine & "(" & "Despatch.frmDespatch_Details.cmdSave_Click" & ")")
+            DalviTra.Log.Exception(CurrentUser, ex)
+        Finally
+            Cursor = Cursors.Arrow
+        End Try
+    End Sub
+
+    ''' <summary>
+    ''' Prints the delivery note and the delivery manifest, or saves them as PDFs when Send Reports
+    ''' to Printer is cleared.
+    ''' </summary>
+    Private Sub cmdReprint_Click(sender As Object, e As EventArgs)
+        Try
+            Cursor = Cursors.WaitCursor
+            Despatch_Documents.PrintDeliveryNote(Me, Despatch, chkReportToPrinter.Checked)
+            Despatch_Documents.PrintDeliveryManifest(Me, Despatch, chkReportToPrinter.Checked)
+        Catch ex As Exception
+            MessageBox.Show(ex.Message & vbNewLine & "(" & "Despatch.frmDespatch_Details.cmdReprint_Click" & ")")
+            DalviTra.Log.Exception(CurrentUser, ex)
+        Finally
+            Cursor = Cursors.Arrow
+        End Try
+    End Sub
+
+    ''' <summary>
     ''' Every close reports OK to the caller, whatever ended the dialog. Disposing here means the
     ''' same instance cannot be shown again.
     ''' </summary>
@@ -294,7 +450,7 @@ Public Class frmDespatch_Details
             comboTrayTypeColumn.MinimumWidth = 100
             comboTrayTypeColumn.DataPropertyName = "OrigTrayType"
 
-            If dvSalesOrders IsNot Nothing Then
+            If Sales_Order IsNot Nothing Then
                 dgDespatchLines.Columns.Insert(14, comboTrayTypeColumn)
             Else
                 dgDespatchLines.Columns.Insert(10, comboTrayTypeColumn)
@@ -673,9 +829,9 @@ Public Class frmDespatch_Details
                         End If
                     Next
 
-                    ' Global is needed because Despatch here would resolve to this namespace or to
-                    ' the form field of that name.
-                    Dim despatchToExport As New Global.Despatch.Despatch(Despatch)
+                    ' The XML file is written by the accounts export's Despatch class (008); the
+                    ' full name is needed because Despatch here is this namespace or the form field.
+                    Dim despatchToExport As New Global.Export_Accounts.Despatch(Despatch)
                     despatchToExport.Save(Despatch)
 
                     MessageBox.Show("XML File Created", "File Exported", MessageBoxButtons.OK, MessageBoxIcon.Information)

@@ -31,6 +31,35 @@ Public Class frmDespatch_POD_Details
 
     End Sub
 
+    ''' <summary>
+    ''' Shows the line's customer, product and despatched quantity, offers the rejection reasons
+    ''' (first entry "None") and starts from the whole despatched quantity at the line's price.
+    ''' </summary>
+    Private Sub frmDespatch_POD_Details_Load(sender As Object, e As EventArgs)
+        Try
+            Dim Header As New DalviTra.Despatch(Despatch_Line.HeaderID)
+            lblCustomer.Text = New DalviTra.Customer(Header.Customer).Name
+            lblProduct.Text = New DalviTra.Product(Despatch_Line.Product).Name
+            lblDespatchQty.Text = Despatch_Line.DespatchedQuantity.ToString
+
+            Dim Reasons As DataTable = DalviTra.Despatch_POD_Rejection_Reason.List
+            Dim NoReason As DataRow = Reasons.NewRow
+            NoReason("ID") = Guid.Empty
+            NoReason("Description") = "None"
+            Reasons.Rows.InsertAt(NoReason, 0)
+            cboReasons.DataSource = Reasons
+            cboReasons.ValueMember = "ID"
+            cboReasons.DisplayMember = "Description"
+
+            numAccepted.Maximum = Math.Max(Despatch_Line.DespatchedQuantity, 0)
+            numAccepted.Value = numAccepted.Maximum
+            numUnitPrice.Value = Math.Min(Math.Max(Despatch_Line.SalesUnitPrice, numUnitPrice.Minimum), numUnitPrice.Maximum)
+        Catch ex As Exception
+            Interfaces.ErrorMessageBox.Show(ex, "Despatch.frmDespatch_POD_Details.frmDespatch_POD_Details_Load", My.Resources.Strings.ErrorTitle)
+            DalviTra.Log.Exception(CurrentUser, ex)
+        End Try
+    End Sub
+
     Private Sub cmdCancel_Click(sender As Object, e As EventArgs) Handles cmdCancel.Click
         Dispose()
     End Sub

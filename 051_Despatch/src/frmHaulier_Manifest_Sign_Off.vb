@@ -9,7 +9,7 @@ Imports Common_Tasks
 
 Public Class frmHaulier_Manifest_Sign_Off
 
-    Protected CurrentUser As User
+    Protected CurrentUser As DalviTra.User
     Protected Manifest As DalviTra.Haulier_Manifest
     Protected dtPallets As DataTable
     Protected SignatureComplete As Boolean = False
@@ -18,7 +18,7 @@ Public Class frmHaulier_Manifest_Sign_Off
     ''' <summary>
     ''' Fields are set first because the base call blocks until the dialog closes.
     ''' </summary>
-    Public Overloads Function ShowDialog(_Owner As Form, _CurrentUser As User, _Manifest As DalviTra.Haulier_Manifest) As DialogResult
+    Public Overloads Function ShowDialog(_Owner As Form, _CurrentUser As DalviTra.User, _Manifest As DalviTra.Haulier_Manifest) As DialogResult
         Owner = _Owner
         CurrentUser = _CurrentUser
         Manifest = _Manifest
@@ -26,7 +26,7 @@ Public Class frmHaulier_Manifest_Sign_Off
         Return MyBase.ShowDialog()
     End Function
 
-    Public Overloads Sub Show(_Owner As Form, _CurrentUser As User, ByVal _Manifest As DalviTra.Haulier_Manifest)
+    Public Overloads Sub Show(_Owner As Form, _CurrentUser As DalviTra.User, ByVal _Manifest As DalviTra.Haulier_Manifest)
         Owner = _Owner
         CurrentUser = _CurrentUser
         Manifest = _Manifest
@@ -36,6 +36,68 @@ Public Class frmHaulier_Manifest_Sign_Off
 #End Region
 
 #Region "Events"
+
+    ''' <summary>
+    ''' Titles the screen with the manifest number and builds the signature box (a white image the
+    ''' driver draws on) with its clear button; a manifest already signed shows its signature, locked.
+    ''' </summary>
+    Private Sub frmHaulier_Manifest_Sign_Off_Load(sender As Object, e As EventArgs) Handles Me.Load
+        Try
+            lblTitle.Text = String.Format(lblTitle.Text, Manifest.ManifestNumber)
+
+            Dim SignatureBox As New PictureBox()
+            SignatureBox.Name = "imgSignatureBox"
+            SignatureBox.BorderStyle = BorderStyle.FixedSingle
+            SignatureBox.BackColor = Color.White
+            SignatureBox.Location = New Point(10, 10)
+            SignatureBox.Size = New Size(pnlContent.ClientSize.Width - 130, pnlContent.ClientSize.Height - 30)
+            SignatureBox.Anchor = AnchorStyles.Top Or AnchorStyles.Left Or AnchorStyles.Right Or AnchorStyles.Bottom
+            Dim Blank As New Bitmap(SignatureBox.Width, SignatureBox.Height)
+            Using g As Graphics = Graphics.FromImage(Blank)
+                g.Clear(Color.White)
+            End Using
+            SignatureBox.Image = Blank
+            pnlContent.Controls.Add(SignatureBox)
+            AddHandler SignatureBox.MouseMove, AddressOf imgSignatureBox_MouseMove
+
+            Dim ClearButton As New Button()
+            ClearButton.Name = "cmdSignature"
+            ClearButton.Text = "CLEAR"
+            ClearButton.Size = New Size(90, 50)
+            ClearButton.Location = New Point(SignatureBox.Right + 15, 10)
+            ClearButton.Anchor = AnchorStyles.Top Or AnchorStyles.Right
+            pnlContent.Controls.Add(ClearButton)
+            AddHandler ClearButton.Click, AddressOf cmdSignature_Click
+
+            If Manifest.Signature IsNot Nothing AndAlso Manifest.Signature.Length > 0 Then
+                SignatureBox.Image = New Bitmap(New MemoryStream(Manifest.Signature))
+                SignatureComplete = True
+                MakeReadOnly()
+            End If
+
+            chkPrintToPrinter.Checked = My.Settings.HaulierManifestSignOffPrintToPrinter
+            AddHandler chkPrintToPrinter.CheckedChanged, AddressOf chkPrintToPrinter_CheckedChanged
+        Catch ex As Exception
+            ErrorMessageBox.Show(ex, "Haulier Manifest Sign Off | " & NameOf(frmHaulier_Manifest_Sign_Off_Load), "")
+            Log.Exception(CurrentUser, ex)
+        End Try
+    End Sub
+
+    ''' <summary>
+    ''' Prints the signed manifest (or saves it as a PDF when Print To Printer is cleared).
+    ''' </summary>
+    Private Sub cmdPrint_Click(sender As Object, e As EventArgs) Handles cmdPrint.Click
+        Try
+            If Manifest.Signature Is Nothing OrElse Manifest.Signature.Length = 0 Then
+                MessageBox.Show(My.Resources.Strings.SignOffRequired, My.Resources.Strings.SignOffRequired_Caption, MessageBoxButtons.OK, MessageBoxIcon.Error)
+                Return
+            End If
+            Haulier_Manifest_Report.Print(Me, Manifest, chkPrintToPrinter.Checked)
+        Catch ex As Exception
+            ErrorMessageBox.Show(ex, "Haulier Manifest Sign Off | " & NameOf(cmdPrint_Click), "")
+            Log.Exception(CurrentUser, ex)
+        End Try
+    End Sub
 
 #Region "Signature"
 

@@ -67,7 +67,7 @@ Public Class frmHaulier_Manifests
             End If
 
             'Show or hide vehicle check button
-            Dim bEnableVehicleInspectionCheck As Boolean = IIf(Settings.Setting("EnableVehicleInspectionCheck", False).ToString.ToUpper = "TRUE", True, False)
+            Dim bEnableVehicleInspectionCheck As Boolean = IIf(DalviTra.Settings.Setting("EnableVehicleInspectionCheck", False).ToString.ToUpper = "TRUE", True, False)
             ' The setting is compared as upper-case text, so only "TRUE" in any case shows the
             ' button. Any other value, or no value, hides it.
             cmdViewInspectionCheck.Visible = bEnableVehicleInspectionCheck
@@ -217,7 +217,7 @@ Public Class frmHaulier_Manifests
                 bcButtonColumn.UseColumnTextForButtonValue = True
                 ' This places the button ahead of the last two existing columns. For example, with
                 ' 8 columns already present, DisplayIndex becomes 6.
-                bcButtonColumn.DisplayIndex = dgManifests.Columns.GetColumnCount(DataGridViewElementStates.None) - 2
+                bcButtonColumn.DisplayIndex = dgManifests.Columns.Count - 2
                 dgManifests.Columns.Add(bcButtonColumn)
             End If
 
@@ -259,6 +259,133 @@ Public Class frmHaulier_Manifests
     ''' <param name="sender"></param>
     ''' <param name="e"></param>
     ''' <remarks></remarks>
+    ''' <summary>
+    ''' The manifest of the current row, else of the first row; Nothing when the grid is empty.
+    ''' </summary>
+    Private Function SelectedManifest() As Haulier_Manifest
+        If dgManifests.Rows.Count = 0 Then Return Nothing
+        If IsNothing(dgManifests.CurrentRow) = False Then
+            Return New Haulier_Manifest(New Guid(dgManifests.CurrentRow.Cells("ID").Value.ToString))
+        End If
+        Return New Haulier_Manifest(New Guid(dgManifests.Rows(0).Cells("ID").Value.ToString))
+    End Function
+
+    ''' <summary>
+    ''' Opens the chosen manifest's details, as New does for a new one.
+    ''' </summary>
+    Private Sub cmdEdit_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdEdit.Click
+
+        Try
+
+            Dim dmHaulierManifest As Haulier_Manifest = SelectedManifest()
+            If dmHaulierManifest Is Nothing Then Exit Sub
+            If New frmHaulier_Manifest_Details().ShowDialog(CurrentUser, dmHaulierManifest) = Windows.Forms.DialogResult.OK Then LoadData()
+
+        Catch ex As Exception
+
+            ErrorMessageBox.Show(ex, "Despatch.frmHaulier_Manifests.cmdEdit_Click", "")
+            Log.Exception(CurrentUser, ex)
+
+        End Try
+
+    End Sub
+
+    ''' <summary>
+    ''' LOAD MANIFEST: once every despatch on the manifest is complete, the trailer checks are
+    ''' recorded and the unit despatched through the audit screen.
+    ''' </summary>
+    Private Sub cmdLoad_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdLoad.Click
+
+        Try
+
+            Dim hmManifest As Haulier_Manifest = SelectedManifest()
+            If hmManifest Is Nothing Then Exit Sub
+
+            If hmManifest.Despatched Then
+                MessageBox.Show(My.Resources.Strings.ManifestAlreadyDespatched, My.Resources.Strings.ManifestAlreadyDespatched_Caption, MessageBoxButtons.OK, MessageBoxIcon.Error)
+                Exit Sub
+            End If
+
+            Dim CompleteStatus As New Status("COMPLETE", "Despatch")
+            For Each drDespatch As DataRow In DalviTra.Despatch.List(Nothing, Nothing, Nothing, Nothing, hmManifest.ID, Nothing, Nothing).Rows
+                If New DalviTra.Despatch(New Guid(drDespatch.Item("ID").ToString)).Status <> CompleteStatus.ID Then
+                    MessageBox.Show(My.Resources.Strings.DespatchesNotComplete, My.Resources.Strings.DespatchesNotComplete_Title, MessageBoxButtons.OK, MessageBoxIcon.Error)
+                    Exit Sub
+                End If
+            Next
+
+            If New frmDespatch_Audit().ShowDialog(CurrentUser, hmManifest) = Windows.Forms.DialogResult.OK Then LoadData()
+
+        Catch ex As Exception
+
+            ErrorMessageBox.Show(ex, "Despatch.frmHaulier_Manifests.cmdLoad_Click", "")
+            Log.Exception(CurrentUser, ex)
+
+        End Try
+
+    End Sub
+
+    ''' <summary>
+    ''' REPORT: a despatched and signed-off manifest is printed, or saved as a PDF when Print To
+    ''' Printer is cleared.
+    ''' </summary>
+    Private Sub cmdReport_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdReport.Click
+
+        Try
+
+            Dim hmManifest As Haulier_Manifest = SelectedManifest()
+            If hmManifest Is Nothing Then Exit Sub
+
+            If Not hmManifest.Despatched Then
+                MessageBox.Show(My.Resources.Strings.ManifestPrintRequiresCompletion, My.Resources.Strings.ManifestPrintRequiresCompletion_Caption, MessageBoxButtons.OK, MessageBoxIcon.Error)
+                Exit Sub
+            End If
+
+            If hmManifest.Signature Is Nothing OrElse hmManifest.Signature.Length = 0 Then
+                MessageBox.Show(My.Resources.Strings.SignOffRequired, My.Resources.Strings.SignOffRequired_Caption, MessageBoxButtons.OK, MessageBoxIcon.Error)
+                Exit Sub
+            End If
+
+            Cursor = Cursors.WaitCursor
+            Haulier_Manifest_Report.Print(Me, hmManifest, chkPrintToPrinter.Checked)
+
+        Catch ex As Exception
+
+            ErrorMessageBox.Show(ex, "Despatch.frmHaulier_Manifests.cmdReport_Click", "")
+            Log.Exception(CurrentUser, ex)
+
+        Finally
+            Cursor = Cursors.Arrow
+        End Try
+
+    End Sub
+
+    ''' <summary>
+    ''' SIGN OFF: the driver signs a despatched manifest.
+    ''' </summary>
+    Private Sub cmdSignOff_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdSignOff.Click
+
+        Try
+
+            Dim hmManifest As Haulier_Manifest = SelectedManifest()
+            If hmManifest Is Nothing Then Exit Sub
+
+            If Not hmManifest.Despatched Then
+                MessageBox.Show(My.Resources.Strings.ManifestPrintRequiresCompletion, My.Resources.Strings.ManifestPrintRequiresCompletion_Caption, MessageBoxButtons.OK, MessageBoxIcon.Error)
+                Exit Sub
+            End If
+
+            If New frmHaulier_Manifest_Sign_Off().ShowDialog(Me, CurrentUser, hmManifest) = Windows.Forms.DialogResult.OK Then LoadData()
+
+        Catch ex As Exception
+
+            ErrorMessageBox.Show(ex, "Despatch.frmHaulier_Manifests.cmdSignOff_Click", "")
+            Log.Exception(CurrentUser, ex)
+
+        End Try
+
+    End Sub
+
     Private Sub cmdSearch_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdSearch.Click
 
         Dim sb As New System.Text.StringBuilder
@@ -307,7 +434,7 @@ Public Class frmHaulier_Manifests
                 End If
 
                 'Verify manifest ID is not contained within settings as default pallet
-                If guManifestID.ToString.ToUpper = Settings.Setting("Haulier_Manifest_Default", False).ToUpper Then
+                If guManifestID.ToString.ToUpper = DalviTra.Settings.Setting("Haulier_Manifest_Default", False).ToUpper Then
                     ' Guid.ToString gives lower-case hex, so both sides are upper-cased above. A
                     ' setting stored in either case therefore blocks the delete.
                     MessageBox.Show("You are not allowed to delete the default manifest", "System Record", MessageBoxButtons.OK, MessageBoxIcon.Error)
@@ -647,7 +774,7 @@ Public Class frmHaulier_Manifests
                 ' The audit opens if AskManifestQuestionsSecondSet is on. It also opens if
                 ' Despatch_Trailer_Audit is on and the questions are asked neither before loading
                 ' nor on creation. Any other combination shows the not required message.
-                If Settings.Setting("AskManifestQuestionsSecondSet", False) = True OrElse (Settings.Setting("Despatch_Trailer_Audit", False) = True AndAlso Settings.Setting("AskManifestQuestionsBeforeLoading", False) = False AndAlso Settings.Setting("AskManifestQuestionsOnCreation", False) = False) Then
+                If DalviTra.Settings.Setting("AskManifestQuestionsSecondSet", False) = True OrElse (DalviTra.Settings.Setting("Despatch_Trailer_Audit", False) = True AndAlso DalviTra.Settings.Setting("AskManifestQuestionsBeforeLoading", False) = False AndAlso DalviTra.Settings.Setting("AskManifestQuestionsOnCreation", False) = False) Then
                     Dim dspAudit As New frmDespatch_Audit_Custom
                     ' The despatched state is passed on as it was read before the checks above.
                     dspAudit.ShowDialog(CurrentUser, hmManifest, hmManifest.Despatched, True)

@@ -31,6 +31,16 @@ Public Class frmHaulier_Manifests_Despatches
         Return MyBase.ShowDialog()
     End Function
 
+    Private Sub frmHaulier_Manifests_Despatches_Load(sender As Object, e As EventArgs)
+        Try
+            lblManifest.Text = String.Format("MANIFEST {0} DESPATCHES", Manifest.ManifestNumber)
+            LoadData()
+        Catch _ex As Exception
+            MessageBox.Show(_ex.Message, "Despatch.frmHaulier_Manifests_Despatches.frmHaulier_Manifests_Despatches_Load", MessageBoxButtons.OK, MessageBoxIcon.Error)
+            DalviTra.Log.Exception(CurrentUser, _ex)
+        End Try
+    End Sub
+
     Private Sub LoadData()
         Try
             dgDespatches.DataSource = DalviTra.Despatch.List(Nothing, Nothing, Nothing, Nothing, Manifest.ID, Nothing, Nothing)

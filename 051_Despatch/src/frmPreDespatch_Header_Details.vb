@@ -44,6 +44,23 @@ Public Class frmPreDespatch_Header_Details
 #End Region
 #Region "Methods"
 
+    ''' <summary>
+    ''' Fills the customers; an existing header shows its customer and despatch.
+    ''' </summary>
+    Private Sub frmPreDespatch_Header_Details_Load(sender As Object, e As EventArgs)
+        Try
+            PopulateCboCustomer()
+            If PreDespatchHeader IsNot Nothing Then
+                lblTitle.Text = String.Format("PRE-DESPATCH {0}", PreDespatchHeader.Number)
+                cboCustomer.SelectedValue = PreDespatchHeader.Customer
+                rppcboDespatch.SelectedValue = PreDespatchHeader.Despatch
+            End If
+        Catch ex As Exception
+            MessageBox.Show(String.Format("{0}{1}({2})", ex.Message, Environment.NewLine, "Despatch.frmPreDespatch_Header_Details.frmPreDespatch_Header_Details_Load"))
+            Log.Exception(Me.CurrentUser, ex)
+        End Try
+    End Sub
+
     Private Sub PopulateCboCustomer()
         Try
             cboCustomer.DataSource = Customer.List(True, Nothing)

@@ -254,6 +254,59 @@ Partial Public Class frmPreDespatch_Lines
         End Try
     End Sub
 
+    ''' <summary>
+    ''' LOAD PALLETS: every pallet picked for the pre-despatch is put on its despatch line and
+    ''' logged on the pallet, once the despatch is on a manifest other than the default one.
+    ''' </summary>
+    Private Sub cmdReleasePallets_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles cmdReleasePallets.Click
+        Try
+            Dim Despatch As New DalviTra.Despatch(PreDespatch.Despatch)
+            If Not VerifyHaulierManifest(sender, Despatch) Then Exit Sub
+
+            Cursor = Cursors.WaitCursor
+            For Each _Row As DataGridViewRow In dgPreDespatchLines.Rows
+                Dim Line As New PreDespatch_Line(New Guid(_Row.Cells("ID").Value.ToString))
+                For Each PalletRow As DataRow In PreDespatch_Pallet.List(Line.ID).Rows
+                    Dim PickedPallet As New PreDespatch_Pallet(New Guid(PalletRow("ID").ToString))
+                    ' A pallet already on a despatch is not loaded twice.
+                    If Despatch_Pallet.List(Nothing, PickedPallet.Pallet).Rows.Count = 0 Then
+                        Dim LoadedPallet As New Despatch_Pallet()
+                        LoadedPallet.LineID = Line.DespatchLine
+                        LoadedPallet.Pallet = PickedPallet.Pallet
+                        LoadedPallet.Save(CurrentUser)
+                        Call New Pallet(PickedPallet.Pallet).Log(CurrentUser, String.Format("{0} {1}", My.Resources.Strings.Pallet_Predespatch_Log_Entry, Despatch.Number), My.Resources.Strings.Pallet_Predespatch_Log_Task)
+                    End If
+                Next
+            Next
+
+            LoadData()
+        Catch ex As Exception
+            MessageBox.Show(String.Format("{0}{1}({2})", ex.Message, Environment.NewLine, "Despatch.frmPreDespatch_Lines.cmdReleasePallets_Click"))
+            Log.Exception(CurrentUser, ex)
+        Finally
+            Cursor = Cursors.Arrow
+        End Try
+    End Sub
+
+    ''' <summary>
+    ''' Prints the despatch's delivery note once the despatch is on a manifest other than the
+    ''' default one.
+    ''' </summary>
+    Private Sub btnPrintDeliveryNote_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnPrintDeliveryNote.Click
+        Try
+            Dim Despatch As New DalviTra.Despatch(PreDespatch.Despatch)
+            If Not VerifyHaulierManifest(sender, Despatch) Then Exit Sub
+
+            Cursor = Cursors.WaitCursor
+            Despatch_Documents.PrintDeliveryNote(Me, Despatch, True)
+        Catch ex As Exception
+            MessageBox.Show(String.Format("{0}{1}({2})", ex.Message, Environment.NewLine, "Despatch.frmPreDespatch_Lines.btnPrintDeliveryNote_Click"))
+            Log.Exception(CurrentUser, ex)
+        Finally
+            Cursor = Cursors.Arrow
+        End Try
+    End Sub
+
     Protected Function VerifyHaulierManifest(sender As Object, Despatch As DalviTra.Despatch) As Boolean
         Dim ReturnResult As Boolean = False
         Try

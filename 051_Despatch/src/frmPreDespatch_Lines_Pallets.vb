@@ -32,11 +32,21 @@ Public Class frmPreDespatch_Lines_Pallets
     End Sub
 
     ''' <summary>
-    ''' Closes with OK. Nothing is written here.
+    ''' Puts the pallet that passed Select's checks on the pre-despatch line (all of its current
+    ''' quantity, as the stock search does), then closes with OK.
     ''' </summary>
     Private Sub cmdSave_Click(sender As Object, e As EventArgs) Handles cmdSave.Click
-        DialogResult = Windows.Forms.DialogResult.OK
-        Close()
+        Try
+            If grpDetails.Visible AndAlso Pallet IsNot Nothing Then
+                Dim Picked As New DalviTra.PreDespatch_Pallet With {.LineID = PreDespatchLine.ID, .Pallet = Pallet.ID, .Quantity = Pallet.CurrentQuantity}
+                Picked.Save()
+            End If
+            DialogResult = Windows.Forms.DialogResult.OK
+            Close()
+        Catch ex As Exception
+            MessageBox.Show(String.Format("{0}{1}({2})", ex.Message, Environment.NewLine, "Despatch.frmPreDespatch_Lines_Pallets.cmdSave_Click"))
+            DalviTra.Log.Exception(CurrentUser, ex)
+        End Try
     End Sub
 
     Private Sub cmdSelect_Click(sender As Object, e As EventArgs) Handles cmdSelect.Click
@@ -101,7 +111,7 @@ Public Class frmPreDespatch_Lines_Pallets
                             grpDetails.Visible = False
                             Exit Sub
                         ElseIf Pallet.QAStatus = RagAmber.ID AndAlso Pallet.QAStatusOverride = False Then
-                            If System.Windows.Forms.MessageBox.Show(String.Format(My.Resources.Strings.AmberRAGPalletBody, RagRed.Display), My.Resources.Strings.AmberRAGPallet, MessageBoxButtons.YesNo, MessageBoxIcon.Warning) = Windows.Forms.DialogResult.No Then
+                            If System.Windows.Forms.MessageBox.Show(String.Format(My.Resources.Strings.AmberRAGPalletBody, RagAmber.Display), My.Resources.Strings.AmberRAGPallet, MessageBoxButtons.YesNo, MessageBoxIcon.Warning) = Windows.Forms.DialogResult.No Then
                                 grpDetails.Visible = False
                                 Exit Sub
                             Else

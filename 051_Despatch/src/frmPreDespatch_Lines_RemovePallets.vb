@@ -67,6 +67,28 @@ Public Class frmPreDespatch_Lines_RemovePallets
 
     End Sub
 
+    ' // Remove the selected pallet from the pre-despatch line
+    Private Sub cmdRemovePallet_Click(sender As Object, e As EventArgs)
+
+        Try
+
+            If dgPallets.CurrentRow Is Nothing Then Exit Sub
+
+            Dim PreDespatchPallet As New DalviTra.PreDespatch_Pallet(New Guid(dgPallets.CurrentRow.Cells("ID").Value.ToString))
+            PreDespatchPallet.Delete()
+
+            ' Reload so the pallet is gone from the list
+            LoadData()
+
+        Catch ex As Exception
+
+            MessageBox.Show(ex.Message & Environment.NewLine & "(Despatch.frmPreDespatch_Lines_RemovePallets.cmdRemovePallet_Click)")
+            DalviTra.Log.Exception(CurrentUser, ex)
+
+        End Try
+
+    End Sub
+
     ' // Load the form data
     Private Sub LoadData()
 

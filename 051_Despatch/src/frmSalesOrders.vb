@@ -12,7 +12,7 @@ Public Class frmSalesOrders
     Protected Customer As Customer
     Protected Depot As Customer_Depot
     Protected CustomerProduct As Customer_Product
-    Protected Settings As Settings
+    Protected Settings As DalviTra.Settings
     Protected Despatch_Header As DalviTra.Despatch
     Protected Status As Status
 

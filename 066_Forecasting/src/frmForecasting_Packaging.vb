@@ -202,6 +202,9 @@ Public Class frmForecasting_Packaging
             ' Setting a new table resets the bound grid, so the read-only and colour settings must
             ' be applied again by LockdownGrid after each load.
             dvForecasting.Table = table
+            ' Bound anew, so the grid takes the new table's columns (Mono's grid keeps the old ones).
+            dgvForecast.DataSource = Nothing
+            dgvForecast.DataSource = dvForecasting
         Catch ex As Exception
             Throw New Exception($"{ex.Message} | BuildBaseDataStructure", ex)
         End Try

@@ -245,6 +245,9 @@ Public Class frmForecasting_Product
             dt = AddProductCustomertoDataStructure(dt)
 
             dvForecasting.Table = dt
+            ' Bound anew, so the grid takes the new table's columns (Mono's grid keeps the old ones).
+            dgvForecast.DataSource = Nothing
+            dgvForecast.DataSource = dvForecasting
         Catch ex As Exception
             Throw New Exception(String.Format("{0} | {1}", ex.Message, "BuildBaseDataStructure"), ex)
         End Try

@@ -1,4 +1,4 @@
-Imports PritaRia.Localistaion
+Imports Strings = Production_Touchscreen.My.Resources.Strings
 Imports PritaRia.Code_Library
 Imports Interfaces
 Imports DalviTra.Functions
@@ -457,6 +457,75 @@ Public Class frmGrading_Detail
 
         Catch ex As Exception
             Throw New Exception(String.Format(Strings.Error_Message, ex.Message, "btnViewRawPallets_Click"), ex)
+        End Try
+    End Sub
+
+    ''' <summary>
+    ''' Puts a raw pallet into the grading run: its current quantity joins the run's starting
+    ''' quantity and the pallet goes off stock (used in grading).
+    ''' </summary>
+    Protected Sub AddRawPallet(ByVal Pallet As DalviTra.Pallet)
+        Dim Raw As New DalviTra.Production_Graded_Raw
+        Raw.Header = Grading.ID
+        Raw.AddPallet(Pallet, CurrentUser)
+
+        Grading.StartingQuantity += Pallet.CurrentQuantity
+        Grading.Save(CurrentUser)
+
+        Pallet.Status = New DalviTra.Status("OFFSTOCK", "PALLET").ID
+        Dim Saved As DalviTra.WELTERA_Functions.Save_Return_Struct = Pallet.Save(CurrentUser.ID, False, False)
+        If Saved.Status = DalviTra.WELTERA_Functions.Save_Return_Status.Failed Then Throw New Exception(Saved.Message)
+    End Sub
+
+    ''' <summary>
+    ''' Packs a pallet of a graded product: a new pallet of the product and quantity on the order's
+    ''' line, its quantity drawn from the run's raw pallets that still hold ungraded quantity (one
+    ''' produced record per raw pallet drawn on), the run's graded quantity raised, and its label
+    ''' printed on the line's printer.
+    ''' </summary>
+    Protected Sub ProducePallet(ByVal Product As DalviTra.Product, ByVal Quantity As Integer)
+        Dim Order As New DalviTra.Production_Order(Grading.Production_Order)
+        Dim NewPallet As New DalviTra.Pallet
+        NewPallet.Product = Product.ID
+        NewPallet.CurrentQuantity = Quantity
+        NewPallet.OriginalQuanity = Quantity
+        NewPallet.Production = Order.ID
+        NewPallet.ProductionLine = Order.ProductionLine
+        NewPallet.Status = New DalviTra.Status("ONSTOCK", "PALLET").ID
+        NewPallet.ColdStore = Product.DefaultColdStore
+        Dim Saved As DalviTra.WELTERA_Functions.Save_Return_Struct = NewPallet.Save(CurrentUser.ID, False, False)
+        If Saved.Status = DalviTra.WELTERA_Functions.Save_Return_Status.Failed Then Throw New Exception(Saved.Message)
+
+        Dim Left As Decimal = Quantity
+        For Each RawRow As DataRow In Grading.RawPallets().Rows
+            If Left <= 0 Then Exit For
+            Dim Raw As New DalviTra.Production_Graded_Raw(New Guid(RawRow("ID").ToString))
+            Dim Taken As Decimal = Math.Min(Raw.Starting_Quantity - Raw.Graded_Quantity, Left)
+            If Taken <= 0 Then Continue For
+            Raw.Graded_Quantity += Taken
+            Raw.Save(CurrentUser)
+
+            Dim Produced As New DalviTra.Production_Graded_Produced
+            Produced.Header = Grading.ID
+            Produced.Raw_Pallet = Raw.Pallet
+            Produced.Produced_Pallet = NewPallet.ID
+            Produced.Raw_Quantity = Taken
+            Produced.Produced_Quantity = Taken
+            Produced.Save()
+            Left -= Taken
+        Next
+
+        Grading.GradedQuantity += Quantity
+        Grading.Save(CurrentUser)
+        frmOrders.LastPallet = NewPallet
+
+        Try
+            Dim Line As New DalviTra.Production_Line(Order.ProductionLine)
+            Dim Address As String = If(Line.LabelPrinterAddress <> String.Empty, Line.LabelPrinterAddress, DalviTra.Settings.Setting("Production_Touchscreen_Printer_Address", False))
+            Call New DalviTra.Label_Printer(Address, 9100).Print(NewPallet, False)
+        Catch ex As Exception
+            ' A print failure is shown but does not undo the pallet (it can be reprinted).
+            MessageBoxScreen.ShowDialog(Me, ex.Message, My.Resources.Strings.ErrorCaption, MessageBoxButtons.OK, MessageBoxIcon.Error, False)
         End Try
     End Sub
 End Class

@@ -1,4 +1,4 @@
-Imports PritaRia.Localistaion
+Imports Strings = Production_Touchscreen.My.Resources.Strings
 Imports DalviTra
 
 Public Class frmGrading_Detail_Pallets
@@ -59,7 +59,7 @@ Public Class frmGrading_Detail_Pallets
             If lstPalletsPanel_Controls IsNot Nothing Then
                 If lstPalletsPanel_Controls.Count > 0 Then
                     For Each PalletsPanel As KeyValuePair(Of Guid, FlowLayoutPanel) In lstPalletsPanel_Controls
-                        Dim BtnClick As Control() = PalletsPanel.Value.Controls.Find(String.Format("btnPallet_{0}", PalletsPanel.Key), True)
+                        Dim BtnClick As Control() = PalletsPanel.Value.Controls.Find(String.Format("btnReturn_{0}", PalletsPanel.Value.Tag), True)
                         If BtnClick IsNot Nothing Then
                             If BtnClick.Count = 1 Then
                                 RemoveHandler BtnClick(0).Click, AddressOf btnReturn_Click
@@ -208,4 +208,34 @@ Public Class frmGrading_Detail_Pallets
         End Try
     End Sub
 
+    ''' <summary>
+    ''' A pallet row's Return: the raw pallet leaves the grading run, the quantity not yet graded
+    ''' back on stock on the pallet (taken off the run's starting quantity); the list is reloaded.
+    ''' </summary>
+    Private Sub btnReturn_Click(sender As Object, e As EventArgs) Handles btnReturn.Click
+        Try
+            If CType(sender, Control).Tag Is Nothing Then Exit Sub
+            Dim Raw As New DalviTra.Production_Graded_Raw(New Guid(CType(sender, Control).Tag.ToString))
+            Dim Returned As Decimal = Raw.Starting_Quantity - Raw.Graded_Quantity
+            If Raw.ID = Guid.Empty OrElse Returned <= 0 Then Exit Sub
+
+            Dim Pallet As New DalviTra.Pallet(Raw.Pallet)
+            Dim OnStock As Guid = New DalviTra.Status("ONSTOCK", "PALLET").ID
+            ' A pallet already returned is on stock again.
+            If Pallet.Status = OnStock Then Exit Sub
+            Pallet.CurrentQuantity = Returned
+            Pallet.Status = OnStock
+            Dim Saved As DalviTra.WELTERA_Functions.Save_Return_Struct = Pallet.Save(CurrentUser.ID, False, False)
+            If Saved.Status = DalviTra.WELTERA_Functions.Save_Return_Status.Failed Then Throw New Exception(Saved.Message)
+
+            Dim Grading As New DalviTra.Production_Graded(Raw.Header)
+            Grading.StartingQuantity -= Returned
+            Grading.Save(CurrentUser)
+
+            LoadData()
+        Catch ex As Exception
+            MessageBoxScreen.Show(Me, String.Format(Strings.Error_Message, ex.Message, "frmGrading_Detail_Pallets.btnReturn_Click"), Strings.Error_Title, MessageBoxButtons.OK, MessageBoxIcon.Error, False)
+            DalviTra.Log.Exception(CurrentUser, ex)
+        End Try
+    End Sub
 End Class

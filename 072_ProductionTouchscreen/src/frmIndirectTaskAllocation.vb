@@ -9,7 +9,7 @@ Public Class frmIndirectTaskAllocation
     ''' <summary>
     ''' This is a System.Timers.Timer, so its events do not run on the UI thread.
     ''' </summary>
-    Private Property timClearUITimer As Timers.Timer
+    Private Property timClearUITimer As New Timers.Timer
 
 #End Region
 

@@ -50,7 +50,7 @@ Public Class frmIndirectTaskAllocationManual
     Private Sub LoadData()
         Try
             ' Case-insensitive match. A missing setting counts as False, so all people are listed.
-            Dim ShowOnlyClockedIn As Boolean = Setting("Labour_ShowOnlyClockedInONTouchscreen", False).ToUpper = "TRUE"
+            Dim ShowOnlyClockedIn As Boolean = DalviTra.Settings.Setting("Labour_ShowOnlyClockedInONTouchscreen", False).ToUpper = "TRUE"
             dvPeople = Person.List(True, Nothing, Nothing, ShowOnlyClockedIn).DefaultView
             dgvPeople.DataSource = dvPeople
 

@@ -404,8 +404,8 @@ Public Class frmOrders
             ' License checks done in BG thread to avoid blocking up the UI thread during long calls (eg slow connections)
             Licensed_Modules.CheckLicense()
 
-            ' Invalid Licensed
-            If Not Licensed_Modules.ActiveLicense.Active Then
+            ' Invalid or missing licence (with none installed, CheckLicense leaves no ActiveLicense)
+            If Licensed_Modules.ActiveLicense Is Nothing OrElse Not Licensed_Modules.ActiveLicense.Active Then
 
                 MessageBoxScreen.Show(Me, PritaRia.Licensed_Modules.Invalid_Licensed_Message, My.Resources.Strings.License_Invalid, MessageBoxButtons.OK, MessageBoxIcon.Information, False)
                 cmdLogOff_Click(Me, e)
@@ -443,6 +443,7 @@ Public Class frmOrders
     Private Sub welteraLogo_Click(sender As Object, e As MouseEventArgs) Handles welteraLogo.MouseClick
         Try
             If e.Button = Windows.Forms.MouseButtons.Right Then
+                Dim kbdNumberPad As New Interfaces.kbdNumberPad
                 Dim Exit_Result As DialogResult = kbdNumberPad.Show(My.Resources.Strings.Exit_Passcode, 0)
                 If Exit_Result = Windows.Forms.DialogResult.OK AndAlso kbdNumberPad.Value = CInt(Format(Now, "yyyyMMdd")) Then
                     Application.Exit()
@@ -602,6 +603,7 @@ Public Class frmOrders
                             End With
                             Grading_Detail.ShowDialog(CurrentUser, ProdOrder)
                         Else
+                            Dim kbdNumberPad As New Interfaces.kbdNumberPad
                             If kbdNumberPad.ShowDialog(My.Resources.Strings.Quantity_To_Produce, 0) = DialogResult.OK Then
                                 Dim qty As Decimal = CDec(kbdNumberPad.Value)
                                 ' Remaining is read back from the displayed label text. Example:
@@ -714,7 +716,7 @@ Public Class frmOrders
 
             Dim ProdLine As Production_Line
             If Process = "PRODUCE" Then
-                ProdLine = My.Forms.frmLines.ShowDialog(Me, CurrentUser, frmLines.Mode.ProductionLines, False)
+                ProdLine = My.Forms.frmLines.ShowDialog(Me, CurrentUser, frmLines.Mode.GeneralSelection, False)
                 If ProdLine IsNot Nothing Then
                     ' In order mode an order must be chosen. Otherwise ProdOrder stays Nothing for
                     ' the preallocation form.
@@ -879,7 +881,7 @@ Public Class frmOrders
                 ' TRUE.
                 If m.EverythingOK AndAlso IIf(Settings.Setting("ClearPackagingOnLineFollowingBatchProcess").ToUpper.Trim = "TRUE", True, False) Then
                     ' Delete all packaging on completed line
-                    Dim tbl As DataTable = Production_Line_Packaging.List(Me.LastBatchProcess_ProductLine.ID)
+                    Dim tbl As DataTable = Production_Line_Packaging.List(Me.LastBatchProcess_ProductLine.ID, Nothing)
                     For Each r As DataRow In tbl.Rows
                         Dim lp As New Production_Line_Packaging(New Guid(r("ID").ToString))
                         lp.Delete()
@@ -1534,6 +1536,106 @@ Public Class frmOrders
             Log.Exception(CurrentUser, ex)
 
         End Try
+    End Sub
+#End Region
+
+#Region "Start / Stop"
+    ''' <summary>
+    ''' The order's Start/Stop/Continue/Close button. Its Tag holds the state word (set in
+    ''' lblStartStop_TextChanged); the order is the current repeater item's.
+    ''' </summary>
+    Private Sub lblStartStop_Click(sender As Object, e As EventArgs)
+        Try
+            timRefresh.Stop()
+            Dim Item As Panel = DirectCast(drOrders.CurrentItem, Panel)
+            Dim StartStop As Label = DirectCast(Item.Controls.Item("lblStartStop"), Label)
+            If StartStop.Tag Is Nothing Then Exit Sub
+
+            Dim ProdOrder As New Production_Order(New Guid(DirectCast(Item.Controls.Item("lblOrderNo"), Label).Tag.ToString))
+            If StartStopOrder(ProdOrder, StartStop.Tag.ToString) Then LoadData(sender)
+        Catch ex As Exception
+            MessageBoxScreen.Show(Me, ex.Message, "Production_Touchscreen.frmOrders.lblStartStop_Click", MessageBoxButtons.OK, MessageBoxIcon.Error, False)
+            Log.Exception(CurrentUser, ex)
+        Finally
+            ' Close mode keeps the refresh off until it is left (cmdClose_Click).
+            If cmdClose.Tag.ToString.ToUpper = "CLOSE" Then timRefresh.Start()
+        End Try
+    End Sub
+    ''' <summary>
+    ''' START and CONTINUE run the order on its line (the line must be started); STOP stops it,
+    ''' asking first when it has run less than one or ten minutes, and tells the line's
+    ''' check-weigher; CLOSE completes it and, in a batch mode, offers to process the batch.
+    ''' Returns whether the order was changed.
+    ''' </summary>
+    Protected Function StartStopOrder(ProdOrder As Production_Order, State As String) As Boolean
+        Dim ProdLine As New Production_Line(ProdOrder.ProductionLine)
+        Select Case State.ToUpper
+            Case "START", "CONTINUE"
+                If Not ProdLine.Started Then
+                    MessageBoxScreen.ShowDialog(Me, My.Resources.Strings.Production_Line_Not_Started, My.Resources.Strings.Production_Line_Not_Started_Title, MessageBoxButtons.OK, MessageBoxIcon.Information, False)
+                    Return False
+                End If
+                ProdOrder.Run_Start(CurrentUser.ID)
+
+            Case "STOP"
+                Dim RunMinutes As Double = (Now - ProdOrder.Started).TotalMinutes
+                If RunMinutes < 1 Then
+                    If MessageBoxScreen.ShowDialog(Me, My.Resources.Strings.OrderRunLessThanOneMinutes, My.Resources.Strings.OrderRunLessThanOneMinutes_Caption, MessageBoxButtons.YesNo, MessageBoxIcon.Question, False) <> DialogResult.Yes Then Return False
+                ElseIf RunMinutes < 10 Then
+                    If MessageBoxScreen.ShowDialog(Me, My.Resources.Strings.OrderRunLessThanTenMinutes, My.Resources.Strings.OrderRunLessThanTenMinutes_Caption, MessageBoxButtons.YesNo, MessageBoxIcon.Question, False) <> DialogResult.Yes Then Return False
+                End If
+                ProdOrder.Run_Stop(CurrentUser.ID)
+
+                If ProdLine.WeighingMachine_Finished IsNot Nothing AndAlso ProdLine.WeighingMachine_Finished.Trim.Length > 0 Then
+                    Try
+                        Call New External_Plugins.Belbevik(ProdLine.WeighingMachine_Finished).OrderStop(ProdOrder)
+                    Catch ex As Exception
+                        MessageBoxScreen.ShowDialog(Me, String.Format(My.Resources.Strings.CheckWeigherPalletSendFailed, ex.Message), My.Resources.Strings.ErrorCaption, MessageBoxButtons.OK, MessageBoxIcon.Error, False)
+                    End Try
+                End If
+
+            Case "CLOSE"
+                ProdOrder.Status = New Status("COMPLETE", "ProductionOrder").ID
+                If ProdOrder.Finished = DateTime.MinValue Then ProdOrder.Finished = Now
+                ProdOrder.Save(CurrentUser.ID)
+
+                Dim Mode As String = Settings.Setting("Production_Raw_Materual_Usage_Mode")
+                If Mode.ToUpper.Contains("BATCH") AndAlso MessageBoxScreen.ShowDialog(Me, My.Resources.Strings.Orders_Closed_Batch_Now, My.Resources.Strings.BatchProcessing_Title, MessageBoxButtons.YesNo, MessageBoxIcon.Question, False) = DialogResult.Yes Then
+                    StartBatchProcess(Mode, ProdLine, ProdOrder)
+                End If
+
+            Case Else
+                Return False
+        End Select
+        Return True
+    End Function
+    ''' <summary>
+    ''' "Start/Stop Lines": the chosen line is started, or stopped (the people on it logged off
+    ''' first when the user agrees).
+    ''' </summary>
+    Private Sub cmdStartStopLine_Click(sender As Object, e As EventArgs)
+        Try
+            timRefresh.Stop()
+            Dim ProdLine As Production_Line = My.Forms.frmLines.ShowDialog(Me, CurrentUser, frmLines.Mode.OrderSelection)
+            If ProdLine IsNot Nothing Then
+                StartStopLine(ProdLine)
+                LoadData(sender)
+            End If
+        Catch ex As Exception
+            MessageBoxScreen.Show(Me, ex.Message, "Production_Touchscreen.frmOrders.cmdStartStopLine_Click", MessageBoxButtons.OK, MessageBoxIcon.Error, False)
+            Log.Exception(CurrentUser, ex)
+        Finally
+            timRefresh.Start()
+        End Try
+    End Sub
+    Protected Sub StartStopLine(ProdLine As Production_Line)
+        If ProdLine.Started AndAlso PritaRia.Licensed_Modules.HumanResources AndAlso
+           MessageBoxScreen.ShowDialog(Me, My.Resources.Strings.Labour_LogEveryoneOff_Question_Body, My.Resources.Strings.Labour_LogEveryoneOff_Question_Title, MessageBoxButtons.YesNo, MessageBoxIcon.Question, False) = DialogResult.Yes Then
+            Production_Line_Person_Allocations.LogEveryoneOff(CurrentUser, ProdLine)
+        End If
+        ProdLine.Started = Not ProdLine.Started
+        ProdLine.Save()
+        ProdLine.StartStopLog(CurrentUser, ProdLine.Started)
     End Sub
 #End Region
 

@@ -2,8 +2,29 @@ Public Class frmProductionLineInfo
 
     Protected ProductionLine As DalviTra.Production_Line
     Protected CurrentUser As DalviTra.User
-    Private Sub frmProductionLineInfo_Load(sender As System.Object, e As System.EventArgs) Handles MyBase.Load
+    ''' <summary>
+    ''' Shows the line's name and its target (CounterTarget) for the operator to raise or lower.
+    ''' </summary>
+    Public Overloads Function ShowDialog(Owner As Form, User As DalviTra.User, Line As DalviTra.Production_Line) As DialogResult
+        CurrentUser = User
+        ProductionLine = Line
+        Return MyBase.ShowDialog(Owner)
+    End Function
 
+    Private Sub frmProductionLineInfo_Load(sender As System.Object, e As System.EventArgs) Handles MyBase.Load
+        If ProductionLine Is Nothing Then Return
+        lblProductionLineName.Text = ProductionLine.Name
+        lblPPMTarget.Text = ProductionLine.CounterTarget.ToString
+    End Sub
+
+    Private Sub btnPPMUp_Click(sender As Object, e As EventArgs) Handles btnPPMUp.Click
+        ProductionLine.CounterTarget += 1
+        lblPPMTarget.Text = ProductionLine.CounterTarget.ToString
+    End Sub
+
+    Private Sub btnPPMDown_Click(sender As Object, e As EventArgs) Handles btnPPMDown.Click
+        If ProductionLine.CounterTarget > 0 Then ProductionLine.CounterTarget -= 1
+        lblPPMTarget.Text = ProductionLine.CounterTarget.ToString
     End Sub
 
     Private Sub btnCancel_Click(sender As System.Object, e As System.EventArgs) Handles btnCancel.Click

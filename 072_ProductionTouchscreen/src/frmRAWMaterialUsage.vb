@@ -153,11 +153,11 @@ Public Class frmRAWMaterialUsage
             End If
 
             'Find out what we are doing with Packaging.
-            Dim PackagingUsed As Dictionary(Of Packaging_Stock, Decimal) = ProcessPackaging()
+            Dim PackagingUsed As Dictionary(Of DalviTra.Packaging_Stock, Decimal) = ProcessPackaging()
             ' Nothing from ProcessPackaging stops the confirm before anything is saved.
             If PackagingUsed Is Nothing Then Return Nothing
 
-            For Each itm As KeyValuePair(Of Packaging_Stock, Decimal) In PackagingUsed
+            For Each itm As KeyValuePair(Of DalviTra.Packaging_Stock, Decimal) In PackagingUsed
                 ' Packaging stock is saved before the pallet, so a failed pallet save below leaves
                 ' these saves in place.
                 itm.Key.Save(tmpUser)
@@ -166,7 +166,7 @@ Public Class frmRAWMaterialUsage
             Dim tmpReturn As WELTERA_Functions.Save_Return_Struct
             Me.NewPallet.Variety = Order.Variety
             tmpReturn = Me.NewPallet.Save(tmpUser.ID, False, False)
-            If tmpReturn.Status = WELTERA_Functions.Save_Return_Status.Save_Failed Then
+            If tmpReturn.Status = WELTERA_Functions.Save_Return_Status.Failed Then
                 MessageBoxScreen.Show(Me, tmpReturn.Message, My.Resources.Strings.Save_Failed, MessageBoxButtons.OK, MessageBoxIcon.Information, False)
                 Return Nothing
             End If
@@ -191,7 +191,7 @@ Public Class frmRAWMaterialUsage
                 frmOrders.lstProdOrderLastQACheck.Add(Me.Order.ID, qaPair)
             End If
 
-            For Each itm As KeyValuePair(Of Packaging_Stock, Decimal) In PackagingUsed
+            For Each itm As KeyValuePair(Of DalviTra.Packaging_Stock, Decimal) In PackagingUsed
                 Dim newLog As New Logs_PackagingStock
                 newLog.BatchID = itm.Key.ID
                 newLog.EnteredBy = tmpUser.ID
@@ -350,7 +350,7 @@ Public Class frmRAWMaterialUsage
                     If useDefault = False Then
                         NewPallet.QAStatus = (New Status("GREEN", "QA_RAG")).ID
                         tmpReturn = NewPallet.Save(tmpUser.ID, False, False)
-                        If tmpReturn.Status = WELTERA_Functions.Save_Return_Status.Save_Failed Then
+                        If tmpReturn.Status = WELTERA_Functions.Save_Return_Status.Failed Then
                             MessageBoxScreen.Show(Me, tmpReturn.Message, My.Resources.Strings.Save_Failed, MessageBoxButtons.OK, MessageBoxIcon.Information, False)
                             Return Nothing
                         End If
@@ -373,7 +373,7 @@ Public Class frmRAWMaterialUsage
                         ' writes the ByRef result back to the property.
                         Guid.TryParse(l_QA_Product_Check("StatusID").ToString, NewPallet.QAStatus)
                         tmpReturn = NewPallet.Save(tmpUser.ID, False, False)
-                        If tmpReturn.Status = WELTERA_Functions.Save_Return_Status.Save_Failed Then
+                        If tmpReturn.Status = WELTERA_Functions.Save_Return_Status.Failed Then
                             MessageBoxScreen.Show(Me, tmpReturn.Message, My.Resources.Strings.Save_Failed, MessageBoxButtons.OK, MessageBoxIcon.Information, False)
                             Return Nothing
                         End If
@@ -485,7 +485,7 @@ Public Class frmRAWMaterialUsage
                 SourcePallet.Status = OffStatus.ID
                 SourcePallet.ExtendedDestination = PrevPallet.ID
                 ReturnValue = SourcePallet.Save(CurrentUser.ID, False, False)
-                If ReturnValue.Status = WELTERA_Functions.Save_Return_Status.Save_Failed Then
+                If ReturnValue.Status = WELTERA_Functions.Save_Return_Status.Failed Then
                     MessageBoxScreen.Show(Me, ReturnValue.Message, My.Resources.Strings.Save_Failed, MessageBoxButtons.OK, MessageBoxIcon.Information, False)
                     Exit Sub
                 End If
@@ -493,7 +493,7 @@ Public Class frmRAWMaterialUsage
                 ' The destination takes the QA status the new pallet got during confirm.
                 PrevPallet.QAStatus = SourcePallet.QAStatus
                 ReturnValue = PrevPallet.Save(CurrentUser, False)
-                If ReturnValue.Status = WELTERA_Functions.Save_Return_Status.Save_Failed Then
+                If ReturnValue.Status = WELTERA_Functions.Save_Return_Status.Failed Then
                     MessageBoxScreen.Show(Me, ReturnValue.Message, My.Resources.Strings.Save_Failed, MessageBoxButtons.OK, MessageBoxIcon.Information, False)
                     Exit Sub
                 End If
@@ -580,5 +580,93 @@ Public Class frmRAWMaterialUsage
             DalviTra.Log.Exception(Me.CurrentUser, ex)
         End Try
     End Sub
+
+    ''' <summary>
+    ''' Fills the screen for the pallet about to be produced: the order's product, quantity, order
+    ''' number, sales order and customer, depot dates, the product's specification (header, lines
+    ''' and picture) and the labels of the product (for the order's customer).
+    ''' </summary>
+    Protected Sub LoadDetails()
+        AddHandler lblQty.TextChanged, AddressOf QtyDecimalCheck
+
+        Dim Prod As New Product(Order.Product)
+        lblProduct.Text = Prod.Name
+        lblQty.Text = NewPallet.CurrentQuantity.ToString
+        lblProductionOrder.Text = Order.Number.ToString
+        If Order.SalesOrderDetail <> Guid.Empty Then
+            lblSalesOrder.Text = New Sales_Order(New Sales_Order_Detail(Order.SalesOrderDetail).Header).Number.ToString
+        Else
+            lblSalesOrder.Text = My.Resources.Strings.No_Sales_Order
+        End If
+        lblCustomer.Text = If(Order.Customer <> Guid.Empty, New Customer(Order.Customer).Name, My.Resources.Strings.No_Customer)
+        lblDepotDate.Text = If(Order.DepotDate.HasValue, Order.DepotDate.Value.ToShortDateString, My.Resources.Strings.No_Depot_Date)
+        lblMin_Depot_Date.Text = If(Order.MinimumDepotDate.HasValue, Order.MinimumDepotDate.Value.ToShortDateString, My.Resources.Strings.No_Min_Depot_Date)
+        lblMax_Depot_Date.Text = If(Order.MaximumDepotDate.HasValue, Order.MaximumDepotDate.Value.ToShortDateString, My.Resources.Strings.No_Max_Depot_Date)
+
+        ' The specification: its header, its picture and its lines (Min/Max prefixed by the
+        ' repeater's DataSourceChanged handler).
+        lblProductSpec_Number.Text = String.Empty
+        lblProductSpec_Reference.Text = String.Empty
+        lblProductSpec_ValidTo.Text = String.Empty
+        If Prod.Specification <> Guid.Empty Then
+            Dim Spec As New Product_Specification_Header(Prod.Specification, False)
+            lblProductSpec_Number.Text = Spec.Number.ToString
+            lblProductSpec_Reference.Text = Spec.Reference
+            lblProductSpec_ValidTo.Text = Spec.ValidTo.ToShortDateString
+            If Spec.Image IsNot Nothing AndAlso Spec.Image.Length > 0 Then imgProductSpec_Image.Image = Image.FromStream(New MemoryStream(Spec.Image))
+            lblSpecification_Detail_Name.DataBindings.Add("Text", String.Empty, "Name")
+            lblSpecification_Detail_MinValue.DataBindings.Add("Text", String.Empty, "Min Value")
+            lblSpecification_Detail_MaxValue.DataBindings.Add("Text", String.Empty, "Max Value")
+            drProductSpec_Detail.DataSource = Product_Specification_Detail.List(Spec.ID)
+        End If
+        cmdSpecificationFile.Enabled = Prod.Specification <> Guid.Empty
+
+        ' The labels: the drawing of each item loads its picture from the name label's Tag.
+        Dim Labels As DataTable = Product_Label.List(True, Prod.ID, If(Order.Customer = Guid.Empty, CType(Nothing, Guid?), Order.Customer))
+        lblLabelSpec_Name.DataBindings.Add("Text", String.Empty, "Label")
+        lblLabelSpec_Name.DataBindings.Add("Tag", String.Empty, "ID")
+        lblLabelSpec_Barcode.DataBindings.Add("Text", String.Empty, "Bar Code")
+        lblLabelSpec_ValidFrom.DataBindings.Add("Text", String.Empty, "Use From")
+        lblLabelSpec_ValidTo.DataBindings.Add("Text", String.Empty, "Use To")
+        lblLabelSpec_PPlusStandard.DataBindings.Add("Text", String.Empty, "Standard P+")
+        lblLabelSpec_TempPPlus.DataBindings.Add("Text", String.Empty, "Temp P+")
+        lblLabelSpec_TempPPlusFrom.DataBindings.Add("Text", String.Empty, "Temp P+ From")
+        lblLabelSpec_TempPPlusTo.DataBindings.Add("Text", String.Empty, "Temp P+ To")
+        lblLabelSpec_Type.Text = String.Empty
+        drLabelSpecs.DataSource = Labels
+        lblLabelType.Text = If(Labels.Rows.Count = 0, My.Resources.Strings.No_Label_Type, Labels.Rows(0)("Label").ToString)
+    End Sub
+
+    ''' <summary>
+    ''' The packaging this pallet uses, when packaging is allocated to lines (setting
+    ''' ProductionAllowPackagingAllocation): each packaging of the order's packaging bill of
+    ''' materials, its quantity per unit times the pallet's quantity, is taken from the batches of
+    ''' that packaging on the order's line, oldest first. The stock's quantities are lowered here
+    ''' and saved by the confirm. Returns the batches with the amount taken from each, or Nothing
+    ''' (after saying so) when the line holds too little.
+    ''' </summary>
+    Protected Function ProcessPackaging() As Dictionary(Of DalviTra.Packaging_Stock, Decimal)
+        Dim Used As New Dictionary(Of DalviTra.Packaging_Stock, Decimal)
+        If DalviTra.Settings.Setting("ProductionAllowPackagingAllocation", False).ToUpper <> "TRUE" Then Return Used
+
+        For Each BOMRow As DataRow In Production_Order_Packaging_BOM.List(Order.ID).Rows
+            Dim BOM As New Production_Order_Packaging_BOM(New Guid(BOMRow("ID").ToString))
+            Dim Required As Decimal = BOM.Quantity * NewPallet.CurrentQuantity
+            For Each LineRow As DataRow In Production_Line_Packaging.List(Order.ProductionLine, BOM.Packaging).Rows
+                If Required <= 0 Then Exit For
+                Dim Batch As New DalviTra.Packaging_Stock(New Guid(LineRow("PackagingBatch").ToString))
+                Dim Taken As Decimal = Math.Min(Batch.Quantity, Required)
+                If Taken <= 0 Then Continue For
+                Batch.Quantity -= Taken
+                Required -= Taken
+                Used.Add(Batch, Taken)
+            Next
+            If Required > 0 Then
+                MessageBoxScreen.ShowDialog(Me, My.Resources.Strings.Insufficient_Packaging, My.Resources.Strings.Insufficient_Packaging_Title, MessageBoxButtons.OK, MessageBoxIcon.Information, False)
+                Return Nothing
+            End If
+        Next
+        Return Used
+    End Function
 
 End Class

@@ -526,7 +526,7 @@ Public Class frmRawMaterialPreallocation
                         Dim ProducedOrderProduct As New Product(CType(Order, Production_Order).Product)
                         Dim ProducedPalletProduct As New Product(Usedpallet.Product)
 
-                        Dim AcceptableMaterial = Eldadex.Bill_Of_Material.List(ProducedOrderProduct.ID).Select("GroupID='" & ProducedPalletProduct.ProductGroup & "'")
+                        Dim AcceptableMaterial = Eldadex.Bill_Of_Material.List(ProducedOrderProduct.ID).Select("GroupID='" & ProducedPalletProduct.ProductGroup.ToString & "'")
 
                         If AcceptableMaterial.Count = 0 Then
                             MessageBoxScreen.Show(Me, My.Resources.Strings.Allocate_WrongMaterial, My.Resources.Strings.Allocate_Title, MessageBoxButtons.OK, MessageBoxIcon.Information, False)

@@ -73,6 +73,7 @@ Public Class frmSQLConnection
             If txt.ReadOnly = False Then
                 ' Only txtPassword has PasswordChar "*", so only it opens the keyboard in masked
                 ' mode.
+                Dim kbdAlphaNumeric As New Interfaces.kbdAlphaNumeric
                 If kbdAlphaNumeric.ShowDialog(txt.Text, txt.PasswordChar.ToString = "*") = Windows.Forms.DialogResult.OK Then txt.Text = kbdAlphaNumeric.Value
             End If
         Catch ex As Exception

@@ -109,6 +109,28 @@ Public Class frmConsignment_Waste
     End Sub
 
 #Region "Data Functions"
+    ''' <summary>
+    ''' Lists the consignments of the chosen supplier, dates and ticked statuses, and the use details
+    ''' (waste) of the consignment last clicked.
+    ''' </summary>
+    Private Sub LoadData()
+        Try
+            Dim sStatus As New StringBuilder
+            For Each Item As DataRowView In chkStatus.CheckedItems
+                sStatus.Append(Item.Item("ID"))
+                sStatus.Append(",")
+            Next
+            Dim SupplierID As New Guid(cboSupplier.SelectedValue.ToString)
+            dgvConsignmentHeader.DataSource = Consignment.List(sStatus.ToString, dtpConsignmentDateFrom.Value.Date, dtpConsignmentDateTo.Value.Date.AddDays(1).AddSeconds(-1), Nothing, SupplierID).DefaultView
+            AddFormatToColumns()
+            If Consignment IsNot Nothing Then
+                dgvConsignmentUseDetails.DataSource = Consignment.Consignment_Waste_Report(Consignment.ID.ToString).DefaultView
+                AddFormatToColumns_DetailGrid()
+            End If
+        Catch ex As Exception
+            Throw ex
+        End Try
+    End Sub
     Private Sub AddFormatToColumns()
         Try
             If dgvConsignmentHeader.ColumnCount > 0 Then
@@ -257,6 +279,38 @@ Public Class frmConsignment_Waste
             End If
         Catch ex As Exception
             MessageBox.Show(ex.Message, "Reporting.frmConsignment_Waste.cmdPrint_Range_Click", MessageBoxButtons.OK, MessageBoxIcon.Error)
+            Log.Exception(CurrentUser, ex)
+        End Try
+    End Sub
+    Private Sub cmdPrint_Click(sender As Object, e As EventArgs) Handles cmdPrint.Click
+        Try
+            ' Prints the consignment last clicked in the grid; with none chosen nothing is printed.
+            If Consignment IsNot Nothing Then
+                Dim sReportFile As String = My.Application.Info.DirectoryPath & "\Reports\Consignment_Waste.rpt"
+                If IO.File.Exists(sReportFile) Then
+                    Dim CMR As New CrystalDecisions.CrystalReports.Engine.ReportDocument
+                    CMR.Load(sReportFile)
+                    CMR = Reports.Connections.CrystalConnectionString(CMR)
+                    CMR.SetParameterValue("@ConsignmentHeader", Consignment.ID.ToString)
+                    CMR.SetParameterValue("CurrentDate", Date.Today.Date.ToLongDateString)
+                    Settings_Reports.AddToReport(CMR, "ALL", "Footer Information", "FooterInformation")
+                    Settings_Reports.AddToReport(CMR, "ALL", "Company Logo", "imgLogo")
+                    If chkPrintToPrinter.Checked Then
+                        CMR.PrintToPrinter(1, True, 0, 0)
+                    Else
+                        Dim oSave As New SaveFileDialog
+                        oSave.FileName = "Consignment Waste Report"
+                        oSave.Filter = "*.pdf|*.pdf"
+                        If oSave.ShowDialog = Windows.Forms.DialogResult.OK Then
+                            CMR.ExportToDisk(CrystalDecisions.Shared.ExportFormatType.PortableDocFormat, oSave.FileName)
+                        End If
+                    End If
+                Else
+                    MessageBox.Show(String.Format("The report template cannot be found: {0}{1}", Environment.NewLine, sReportFile), "404 File not found", MessageBoxButtons.OK, MessageBoxIcon.Error)
+                End If
+            End If
+        Catch ex As Exception
+            MessageBox.Show(ex.Message, "Reporting.frmConsignment_Waste.cmdPrint_Click", MessageBoxButtons.OK, MessageBoxIcon.Error)
             Log.Exception(CurrentUser, ex)
         End Try
     End Sub

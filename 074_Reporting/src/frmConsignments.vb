@@ -397,8 +397,8 @@ Public Class frmConsignments
 
                 'Shared Parameters
                 Settings_Reports.AddToReport(_Report, "ALL", "Footer Information", "FooterInformation") 'This comes first...
-                _Report.SetParameterValue("CompanyName", Settings.Setting("LicensedTo", False))
-                _Report.SetParameterValue("CompanyAddress", Settings.Setting("Company Address", False))
+                _Report.SetParameterValue("CompanyName", DalviTra.Settings.Setting("LicensedTo", False))
+                _Report.SetParameterValue("CompanyAddress", DalviTra.Settings.Setting("Company Address", False))
                 Settings_Reports.AddToReport(_Report, "ALL", "Header Information", "HeaderInformation")
 
 
@@ -559,7 +559,7 @@ Public Class frmConsignments
             'Thus the output value is wrong. This is corrected by the reentrant char, when cboProductGroup is changed again, then the top error value is corrected.
             If CType(Me.cboProductGroup.SelectedValue, Guid) <> Guid.Empty Then
 
-                Dim pg As New DalviTra.Product_Group(Me.cboProductGroup.SelectedValue)
+                Dim pg As New DalviTra.Product_Group(CType(Me.cboProductGroup.SelectedValue, Guid))
 
                 Dim CommonDenominator As Double = CType(pg.CommonDenominator, Double)
 

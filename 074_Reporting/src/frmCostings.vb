@@ -2,7 +2,6 @@ Imports System.IO
 Imports System.Text
 Imports Common_Tasks
 Imports DalviTra
-Imports PritaRia
 Imports CrystalDecisions.CrystalReports.Engine
 Imports CrystalDecisions.Shared
 Imports Reporting.My.Resources
@@ -179,7 +178,7 @@ Public Class frmCostings
       'Plots Combo Load
       If Me.booIsFormLoaded Then
 
-        Me.cboPlots.DataSource = DalviTra.Plot.List(Nothing)
+        Me.cboPlots.DataSource = DalviTra.Plot.List()
 
         ' For plots the Guid.Empty row reads "NONE SELECTED" rather than ALL.
         Dim dr2 As DataRow = DirectCast(cboPlots.DataSource, DataTable).NewRow

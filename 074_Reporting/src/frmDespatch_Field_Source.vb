@@ -75,7 +75,7 @@ Public Class frmDespatch_Field_Source
         Try
             Dim DataTable As DataTable
 
-            DataTable = Plot.List(Nothing)
+            DataTable = Plot.List()
             Dim NewRow As DataRow = DataTable.NewRow
             ' The "ALL" row carries Guid.Empty and sits at index 0, so it is the default
             ' selection. Printing sends it as DBNull for @Plot.

@@ -134,6 +134,12 @@ Public Class frmDespatch_Source
 
 #Region "dtpDateFrom_ValueChanged"
     Private Sub dtpDateFrom_ValueChanged(sender As Object, e As System.EventArgs) Handles dtpDateFrom.ValueChanged, dtpDateTo.ValueChanged, cboProductGroup.SelectedValueChanged
+        Try
+            LoadData()
+        Catch ex As Exception
+            MessageBox.Show(ex.Message & vbNewLine & "(" & "Reporting.frmDespatch_Source.dtpDateFrom_ValueChanged" & ")")
+            DalviTra.Log.Exception(frmPurchases.CurrentUser, ex)
+        End Try
     End Sub
 #End Region
 

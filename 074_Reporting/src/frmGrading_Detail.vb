@@ -98,6 +98,42 @@ Public Class frmGrading_Detail
             Cursor = Cursors.Arrow
         End Try
     End Sub
+
+    Private Sub cmdPrint_Click(sender As Object, e As EventArgs) Handles cmdPrint.Click
+        'PURPOSE: Prints (or saves as PDF) the grading detail of this consignment on the grading date.
+        Try
+            Cursor = Cursors.WaitCursor
+            Dim strFilename As String = My.Application.Info.DirectoryPath & "\Reports\Grading_Detail.rpt"
+            If System.IO.File.Exists(strFilename) Then
+                Dim RPTDoc As New CrystalDecisions.CrystalReports.Engine.ReportDocument
+                RPTDoc.Load(strFilename)
+                RPTDoc = Reports.Connections.CrystalConnectionString(RPTDoc)
+                RPTDoc.SetParameterValue("@Consignment", String.Format("{0}{1}{2}", "{", Consignment.ID.ToString, "}"))
+                RPTDoc.SetParameterValue("@GradingDate", GradingDate.Date)
+                RPTDoc.SetParameterValue("ConsignmentNumber", Consignment.ConsNo.ToString)
+                DalviTra.Settings_Reports.AddToReport(RPTDoc, "ALL", "Footer Information", "FooterInformation")
+                DalviTra.Settings_Reports.AddToReport(RPTDoc, "ALL", "Header Information", "HeaderInformation")
+                DalviTra.Settings_Reports.AddToReport(RPTDoc, "ALL", "Company Logo", "imgLogo")
+                If chkAutoPrint.Checked Then
+                    RPTDoc.PrintToPrinter(1, True, 0, 0)
+                Else
+                    Dim sfd As New SaveFileDialog
+                    sfd.Filter = "*.pdf|*.pdf"
+                    sfd.FileName = String.Format("{0} {1}.pdf", "Grading Report", Strings.Format(Now, "yyyy-MM-dd HH-mm-ss"))
+                    If sfd.ShowDialog = DialogResult.OK Then
+                        RPTDoc.ExportToDisk(CrystalDecisions.Shared.ExportFormatType.PortableDocFormat, sfd.FileName)
+                    End If
+                End If
+            Else
+                MessageBox.Show(String.Format("The report template cannot be found: {0}{1}", Environment.NewLine, strFilename), "404 File not found", MessageBoxButtons.OK, MessageBoxIcon.Error)
+            End If
+        Catch ex As Exception
+            MessageBox.Show(String.Format("{0}{1}({2})", ex.Message, vbNewLine, "Reporting.frmGrading_Detail.cmdPrint_Click"))
+            DalviTra.Log.Exception(CurrentUser, ex)
+        Finally
+            Cursor = Cursors.Arrow
+        End Try
+    End Sub
 #End Region
 #Region "Tasks"
     Private Sub CalcTotals()

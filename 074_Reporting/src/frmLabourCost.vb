@@ -214,7 +214,7 @@ Public Class frmLabourCost
 
                 ' The To date is stretched to the last second of that day so the whole day is
                 ' included: a To date of the 5th at any time becomes 23:59:59 on the 5th.
-                dvData = New DataView(Labour.PeopleLabourCost(dtpDateFrom.Value.Date, dtpDateTo.Value.Date.AddDays(1).AddSeconds(-1), cboPeople.SelectedValue, chkActiveEmployees.Checked))
+                dvData = New DataView(DalviTra.Labour.PeopleLabourCost(dtpDateFrom.Value.Date, dtpDateTo.Value.Date.AddDays(1).AddSeconds(-1), cboPeople.SelectedValue, chkActiveEmployees.Checked))
 
                 ' Every mode adds a blank "Spacer" column, which AddFormatColumns finds by name
                 ' and sets to Fill, so it takes up the spare grid width.
@@ -236,33 +236,33 @@ Public Class frmLabourCost
             End If
 
             If optGang.Checked Then
-                dvData = New DataView(Labour.GangLabourCost(dtpDateFrom.Value.Date, dtpDateTo.Value.Date.AddDays(1).AddSeconds(-1), booAllGangs, guiGang))
+                dvData = New DataView(DalviTra.Labour.GangLabourCost(dtpDateFrom.Value.Date, dtpDateTo.Value.Date.AddDays(1).AddSeconds(-1), booAllGangs, guiGang))
 
                 dvData.Table.Columns.Add("Spacer")
             End If
 
 
             If optGang_ByDay.Checked Then
-                dvData = New DataView(Labour.GangLabourCostByDay(dtpDateFrom.Value.Date, dtpDateTo.Value.Date.AddDays(1).AddSeconds(-1), booAllGangs, guiGang))
+                dvData = New DataView(DalviTra.Labour.GangLabourCostByDay(dtpDateFrom.Value.Date, dtpDateTo.Value.Date.AddDays(1).AddSeconds(-1), booAllGangs, guiGang))
 
                 dvData.Table.Columns.Add("Spacer")
             End If
 
 
             If optPersonPayAudit.Checked Then
-                dvData = New DataView(Labour.PeopleLabourCostAudit(dtpDateFrom.Value.Date, dtpDateTo.Value.Date.AddDays(1).AddSeconds(-1), cboPeople.SelectedValue, chkActiveEmployees.Checked))
+                dvData = New DataView(DalviTra.Labour.PeopleLabourCostAudit(dtpDateFrom.Value.Date, dtpDateTo.Value.Date.AddDays(1).AddSeconds(-1), cboPeople.SelectedValue, chkActiveEmployees.Checked))
 
                 dvData.Table.Columns.Add("Spacer")
             End If
             If optIndirectReport.Checked Then
-                dvData = New DataView(Labour.PeopleOnIndirectTask(dtpDateFrom.Value.Date, dtpDateTo.Value.Date.AddDays(1).AddSeconds(-1), cboPeople.SelectedValue, chkActiveEmployees.Checked))
+                dvData = New DataView(DalviTra.Labour.PeopleOnIndirectTask(dtpDateFrom.Value.Date, dtpDateTo.Value.Date.AddDays(1).AddSeconds(-1), cboPeople.SelectedValue, chkActiveEmployees.Checked))
 
                 dvData.Table.Columns.Add("Spacer")
             End If
 
             If optExcelGrossPay.Checked Then
                 grpGang.Visible = True
-                dvData = New DataView(Labour.Gross_Pay_Reporting(dtpDateFrom.Value.Date, dtpDateTo.Value.Date.AddDays(1).AddSeconds(-1), booAllGangs, guiGang))
+                dvData = New DataView(DalviTra.Labour.Gross_Pay_Reporting(dtpDateFrom.Value.Date, dtpDateTo.Value.Date.AddDays(1).AddSeconds(-1), booAllGangs, guiGang))
 
                 dvData.Table.Columns.Add("Spacer")
             End If

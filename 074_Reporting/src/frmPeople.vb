@@ -1,5 +1,4 @@
 Imports DalviTra
-Imports PritaRia
 Imports Reports
 
 Public Class frmPeople
@@ -408,7 +407,7 @@ Public Class frmPeople
                 ' Start and end page 0 print every page of the report.
                 If chkAutoPrint.Checked Then
                     'Print Report
-                    _Report.PrintToPrinter(copies:=1, collated:=True, startPageNumber:=0, endPageNumber:=0)
+                    _Report.PrintToPrinter(nCopies:=1, collated:=True, startPageN:=0, endPageN:=0)
                 Else
                     Dim FD As New SaveFileDialog
                     If optOnSite.Checked Then

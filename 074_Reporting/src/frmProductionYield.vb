@@ -283,7 +283,7 @@ Public Class frmProductionYield
                     Dim sfd As New SaveFileDialog
                     ' The time uses dashes because a colon is not allowed in a Windows file name,
                     ' giving "Yield Report yyyy-MM-dd HH-mm-ss.pdf".
-                    sfd.FileName = String.Format("{0} {1}.pdf", "Yield Report", Format(Now(), "yyyy-MM-dd HH-mm-ss"))
+                    sfd.FileName = String.Format("{0} {1}.pdf", "Yield Report", Strings.Format(Now(), "yyyy-MM-dd HH-mm-ss"))
                     sfd.Filter = "*.pdf|*.pdf"
                     ' If the dialog is cancelled, nothing is exported.
                     If sfd.ShowDialog = DialogResult.OK Then

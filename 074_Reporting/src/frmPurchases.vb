@@ -301,9 +301,9 @@ Public Class frmPurchases
                 Else
                     Dim Dialog As New SaveFileDialog
                     If Me.optPurchaseReport.Checked = True Then
-                        Dialog.FileName = String.Format("{0} {1}.pdf", "Purchases Report", Format(Now, "yyyy-MM-dd HH-mm-ss"))
+                        Dialog.FileName = String.Format("{0} {1}.pdf", "Purchases Report", Strings.Format(Now, "yyyy-MM-dd HH-mm-ss"))
                     Else
-                        Dialog.FileName = String.Format("{0} {1}.pdf", "Utilisation Report", Format(Now, "yyyy-MM-dd HH-mm-ss"))
+                        Dialog.FileName = String.Format("{0} {1}.pdf", "Utilisation Report", Strings.Format(Now, "yyyy-MM-dd HH-mm-ss"))
                     End If
                     Dialog.Filter = "*.pdf|*.pdf"
                     If Dialog.ShowDialog() = Windows.Forms.DialogResult.OK Then

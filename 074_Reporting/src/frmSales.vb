@@ -114,10 +114,10 @@ Public Class frmSales
                 ' SelectedValue must convert to Guid text, or New Guid throws. The "ALL" rows
                 ' supply Guid.Empty.
                 dvSales = New DataView(DalviTra.Reporting.Sales(dtpDateFrom.Value, dtpDateTo.Value, New Guid(cboProductGroup.SelectedValue.ToString), New Guid(cboCustomer.SelectedValue.ToString)))
-                dgSales.DataSource = dvSales
                 ' The extra column is added to the table behind the view. AddFormatColumns sets it
                 ' to Fill, so it takes the leftover grid width.
                 dvSales.Table.Columns.Add("Spacer")
+                dgSales.DataSource = dvSales
                 dgSales.Visible = True
 
                 AddFormatColumns()

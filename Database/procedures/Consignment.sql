@@ -78,3 +78,22 @@ LANGUAGE sql AS $$
     WHERE c.PurchaseOrder = $1 AND c.OrderDate::date = $2::date
     ORDER BY c.ConsNo
 $$;
+
+-- The consignment waste report (074_Reporting): each pallet received on the consignments listed
+-- (a comma list of IDs, a trailing comma allowed), what of it went into production, what was
+-- wasted there and what is left.
+CREATE FUNCTION rppsp_REPORTING_Consignment_Waste_List(ConsignmentHeader text)
+RETURNS TABLE ("Consignment" uuid, "Cons No" integer, "Pallet" integer, "Product Code" text, "Product" text,
+               "Received" numeric, "Used" numeric, "Waste" numeric, "Remaining" numeric)
+LANGUAGE sql AS $$
+    SELECT c.ID, c.ConsNo, p.Number, pr.ProductCode, pr.Name, p.OriginalQuanity,
+           coalesce((SELECT sum(u.Amount) FROM tblPRODUCTION_RAW_MATERIAL_USAGE u WHERE u.RawPallet = p.ID), 0),
+           coalesce((SELECT sum(u.Wasteage) FROM tblPRODUCTION_RAW_MATERIAL_USAGE u WHERE u.RawPallet = p.ID), 0),
+           p.CurrentQuantity
+    FROM tblCONSIGNMENT_HEADER c
+    JOIN tblCONSIGNMENT_DETAIL d ON d.HeaderID = c.ID
+    JOIN tblPALLET p ON p.ConsignmentLine = d.ID
+    JOIN tblPRODUCT pr ON pr.ID = p.Product
+    WHERE c.ID::text = ANY (string_to_array(lower($1), ','))
+    ORDER BY c.ConsNo, p.Number
+$$;

@@ -147,3 +147,70 @@ RETURNS void LANGUAGE sql AS $$
         LastUpdatedBy = EXCLUDED.LastUpdatedBy, LastUpdated = now(), PalletStart = EXCLUDED.PalletStart,
         ProductionOrder = EXCLUDED.ProductionOrder, ProductionLine = EXCLUDED.ProductionLine
 $$;
+
+-- The production costing reports (074_Reporting): the costed pallets whose production started
+-- between two times, one line a pallet (detailed) or a product (summary). A filter left out (NULL)
+-- takes all: the product's group, the pallet's line and variety, the order's customer. The
+-- consignment forms keep only the pallets made from the raw pallets of a consignment, or of a plot.
+CREATE FUNCTION rppsp_REPORTING_COSTINGS_Production_Detailed(DateFrom timestamp, DateTo timestamp,
+    ProductGroup uuid DEFAULT NULL, ProductionLine uuid DEFAULT NULL, Variety uuid DEFAULT NULL, Customer uuid DEFAULT NULL)
+RETURNS TABLE ("Pallet" integer, "Started" timestamp, "Production Line" text, "Product" text, "Customer" text,
+               "Quantity" numeric, "Raw Material" numeric, "Packaging" numeric, "Direct Labour" numeric,
+               "Indirect Labour" numeric, "Overhead" numeric, "Transport" numeric, "Tray Hire" numeric,
+               "Total Costs" numeric, "Sales" numeric, "Profit" numeric)
+LANGUAGE sql AS $$
+    SELECT p.Number, c.PalletStart, l.Name, pr.Name, cu.Name, c.PalletQuantity, c.RawMaterial, c.Packaging, c.DirectLabour,
+           c.IndirectLabour, c.Overhead, c.Transport, c.TrayHire, c.Total_Costs, c.Sales, c.Profit
+    FROM tblCOSTINGS_DETAIL c
+    JOIN tblPALLET p ON p.ID = c.Pallet
+    JOIN tblPRODUCT pr ON pr.ID = p.Product
+    LEFT JOIN tblPRODUCTION_LINE l ON l.ID = c.ProductionLine
+    LEFT JOIN tblPRODUCTION_ORDER o ON o.ID = c.ProductionOrder
+    LEFT JOIN tblCUSTOMER cu ON cu.ID = o.Customer
+    WHERE c.PalletStart BETWEEN $1 AND $2 AND ($3 IS NULL OR pr.ProductGroup = $3) AND ($4 IS NULL OR c.ProductionLine = $4)
+      AND ($5 IS NULL OR p.Variety = $5) AND ($6 IS NULL OR o.Customer = $6)
+    ORDER BY c.PalletStart, p.Number
+$$;
+
+CREATE FUNCTION rppsp_REPORTING_COSTINGS_Production_Summary(DateFrom timestamp, DateTo timestamp,
+    ProductGroup uuid DEFAULT NULL, ProductionLine uuid DEFAULT NULL, Variety uuid DEFAULT NULL, Customer uuid DEFAULT NULL)
+RETURNS TABLE ("Product" text, "Pallets" integer, "Quantity" numeric, "Raw Material" numeric, "Packaging" numeric,
+               "Direct Labour" numeric, "Indirect Labour" numeric, "Overhead" numeric, "Transport" numeric,
+               "Tray Hire" numeric, "Total Costs" numeric, "Sales" numeric, "Profit" numeric)
+LANGUAGE sql AS $$
+    SELECT d."Product", count(*)::integer, sum(d."Quantity"), sum(d."Raw Material"), sum(d."Packaging"),
+           sum(d."Direct Labour"), sum(d."Indirect Labour"), sum(d."Overhead"), sum(d."Transport"), sum(d."Tray Hire"),
+           sum(d."Total Costs"), sum(d."Sales"), sum(d."Profit")
+    FROM rppsp_REPORTING_COSTINGS_Production_Detailed($1, $2, $3, $4, $5, $6) d
+    GROUP BY d."Product" ORDER BY d."Product"
+$$;
+
+CREATE FUNCTION rppsp_REPORTING_COSTINGS_Consignment_Detailed(DateFrom timestamp, DateTo timestamp,
+    ProductGroup uuid DEFAULT NULL, ProductionLine uuid DEFAULT NULL, Variety uuid DEFAULT NULL, Customer uuid DEFAULT NULL,
+    Consignment uuid DEFAULT NULL, Plot uuid DEFAULT NULL)
+RETURNS TABLE ("Pallet" integer, "Started" timestamp, "Production Line" text, "Product" text, "Customer" text,
+               "Quantity" numeric, "Raw Material" numeric, "Packaging" numeric, "Direct Labour" numeric,
+               "Indirect Labour" numeric, "Overhead" numeric, "Transport" numeric, "Tray Hire" numeric,
+               "Total Costs" numeric, "Sales" numeric, "Profit" numeric)
+LANGUAGE sql AS $$
+    SELECT d.* FROM rppsp_REPORTING_COSTINGS_Production_Detailed($1, $2, $3, $4, $5, $6) d
+    WHERE EXISTS (SELECT 1 FROM tblPALLET p
+                  JOIN tblPRODUCTION_RAW_MATERIAL_USAGE u ON u.ProducedPallet = p.ID
+                  JOIN tblPALLET r ON r.ID = u.RawPallet
+                  LEFT JOIN tblCONSIGNMENT_DETAIL cd ON cd.ID = r.ConsignmentLine
+                  WHERE p.Number = d."Pallet" AND ($7 IS NULL OR r.ConsignmentHeader = $7) AND ($8 IS NULL OR cd.Plot = $8))
+$$;
+
+CREATE FUNCTION rppsp_REPORTING_COSTINGS_Consignemnt_Summary(DateFrom timestamp, DateTo timestamp,
+    ProductGroup uuid DEFAULT NULL, ProductionLine uuid DEFAULT NULL, Variety uuid DEFAULT NULL, Customer uuid DEFAULT NULL,
+    Consignment uuid DEFAULT NULL, Plot uuid DEFAULT NULL)
+RETURNS TABLE ("Product" text, "Pallets" integer, "Quantity" numeric, "Raw Material" numeric, "Packaging" numeric,
+               "Direct Labour" numeric, "Indirect Labour" numeric, "Overhead" numeric, "Transport" numeric,
+               "Tray Hire" numeric, "Total Costs" numeric, "Sales" numeric, "Profit" numeric)
+LANGUAGE sql AS $$
+    SELECT d."Product", count(*)::integer, sum(d."Quantity"), sum(d."Raw Material"), sum(d."Packaging"),
+           sum(d."Direct Labour"), sum(d."Indirect Labour"), sum(d."Overhead"), sum(d."Transport"), sum(d."Tray Hire"),
+           sum(d."Total Costs"), sum(d."Sales"), sum(d."Profit")
+    FROM rppsp_REPORTING_COSTINGS_Consignment_Detailed($1, $2, $3, $4, $5, $6, $7, $8) d
+    GROUP BY d."Product" ORDER BY d."Product"
+$$;

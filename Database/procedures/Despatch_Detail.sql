@@ -16,7 +16,7 @@ $$;
 CREATE FUNCTION rppsp_DESPATCH_DETAIL_List_Select(HeaderID uuid DEFAULT NULL, SalesOrderDetail uuid DEFAULT NULL)
 RETURNS TABLE ("ID" uuid, "SalesLineID" uuid, "Product" text, "Order Qty" numeric, "Quantity Required" numeric,
                "Despatched Quantity" numeric, "Already Despatched" numeric, "Qty On Other Despatch" numeric,
-               "Order Status" text, "Price Ex VAT" numeric, "OrigPalletType" uuid, "OrigTrayType" uuid)
+               "Order Status" text, "PriceExVat" numeric, "OrigPalletType" uuid, "OrigTrayType" uuid)
 LANGUAGE sql AS $$
     SELECT d.ID, d.SalesLine, pr.Name, s.Qty, d.QuantityRequired, d.DespatchedQuantity, d.DespatchedQuantity,
            coalesce((SELECT sum(o.QuantityRequired) FROM tblDESPATCH_DETAIL o WHERE o.SalesLine = d.SalesLine AND o.ID <> d.ID), 0),
@@ -45,4 +45,12 @@ RETURNS uuid LANGUAGE sql AS $$
         PalletType = coalesce($6, d.PalletType), TrayType = coalesce($7, d.TrayType)
     WHERE d.ID = $1
     RETURNING d.ID
+$$;
+
+-- Every despatch line of one sales order line, with what each has despatched (028: taking a
+-- pallet off its despatch works the sales line's status out again from them).
+CREATE FUNCTION rppsp_DESPATCH_DETAIL_SALES_LINE_List_Select(SalesLine uuid)
+RETURNS TABLE ("ID" uuid, "HeaderID" uuid, "QuantityRequired" numeric, "DespatchedQuantity" numeric)
+LANGUAGE sql AS $$
+    SELECT d.ID, d.HeaderID, d.QuantityRequired, d.DespatchedQuantity FROM tblDESPATCH_DETAIL d WHERE d.SalesLine = $1
 $$;

@@ -44,3 +44,62 @@ RETURNS uuid LANGUAGE sql AS $$
     VALUES ($1, $2, coalesce($3, ''), coalesce($4, ''), $5, $6, $7, $8, $9, $10)
     RETURNING ID
 $$;
+
+-- The packaging waste reports (074_Reporting): packaging used on production orders (the USE
+-- entries of the stock log, whose transaction value is the amount used, as a negative) against
+-- what the orders' packaging bill of materials expects for what they produced (the bill's quantity
+-- a unit produced); the waste is the difference. Each packaging batch's quantity is kept as
+-- "Batch Quantity". By packaging product or production line the uses are those entered between
+-- two times; by production order all of that order's.
+CREATE FUNCTION rppsp_REPORTS_Packaging_Waste_Product(Product uuid, DateFrom timestamp, DateTo timestamp)
+RETURNS TABLE ("Order No" integer, "Production Line" text, "Finished Product" text, "Produced" numeric,
+               "Expected" numeric, "Used" numeric, "Waste" numeric, "Batch Quantity" numeric)
+LANGUAGE sql AS $$
+    SELECT o.Number, pl.Name, fp.Name, o.ProducedQty, coalesce(b.Quantity, 0) * o.ProducedQty, -sum(l.TransactionValue),
+           -sum(l.TransactionValue) - coalesce(b.Quantity, 0) * o.ProducedQty, sum(s.Quantity)
+    FROM tblLOGS_PACKAGINGSTOCK l
+    JOIN tblCONTROL_DATA t ON t.ID = l.EventType AND t.Application = 'Packaging_Stock_Log_Event_Type' AND t.Value = 'USE'
+    JOIN tblPACKAGING_STOCK s ON s.ID = l.BatchID
+    JOIN tblPRODUCTION_ORDER o ON o.ID = l.ProductionOrder
+    JOIN tblPRODUCT fp ON fp.ID = o.Product
+    LEFT JOIN tblPRODUCTION_LINE pl ON pl.ID = o.ProductionLine
+    LEFT JOIN tblPRODUCTION_ORDER_PACKAGING_BOM b ON b.ProductionOrder = o.ID AND b.Packaging = s.Product
+    WHERE s.Product = $1 AND l.EnteredDate BETWEEN $2 AND $3
+    GROUP BY o.Number, pl.Name, fp.Name, o.ProducedQty, b.Quantity
+    ORDER BY o.Number
+$$;
+
+CREATE FUNCTION rppsp_REPORTS_Packaging_Waste_Production_Line(ProductionLine uuid, DateFrom timestamp, DateTo timestamp)
+RETURNS TABLE ("Order No" integer, "Finished Product" text, "Packaging" text, "Produced" numeric,
+               "Expected" numeric, "Used" numeric, "Waste" numeric, "Batch Quantity" numeric)
+LANGUAGE sql AS $$
+    SELECT o.Number, fp.Name, pp.Name, o.ProducedQty, coalesce(b.Quantity, 0) * o.ProducedQty, -sum(l.TransactionValue),
+           -sum(l.TransactionValue) - coalesce(b.Quantity, 0) * o.ProducedQty, sum(s.Quantity)
+    FROM tblLOGS_PACKAGINGSTOCK l
+    JOIN tblCONTROL_DATA t ON t.ID = l.EventType AND t.Application = 'Packaging_Stock_Log_Event_Type' AND t.Value = 'USE'
+    JOIN tblPACKAGING_STOCK s ON s.ID = l.BatchID
+    JOIN tblPRODUCT pp ON pp.ID = s.Product
+    JOIN tblPRODUCTION_ORDER o ON o.ID = l.ProductionOrder
+    JOIN tblPRODUCT fp ON fp.ID = o.Product
+    LEFT JOIN tblPRODUCTION_ORDER_PACKAGING_BOM b ON b.ProductionOrder = o.ID AND b.Packaging = s.Product
+    WHERE o.ProductionLine = $1 AND l.EnteredDate BETWEEN $2 AND $3
+    GROUP BY o.Number, fp.Name, pp.Name, o.ProducedQty, b.Quantity
+    ORDER BY o.Number, pp.Name
+$$;
+
+CREATE FUNCTION rppsp_REPORTS_Packaging_Waste_Production_Order(ProductionOrder uuid)
+RETURNS TABLE ("Packaging" text, "Produced" numeric, "Expected" numeric, "Used" numeric, "Waste" numeric,
+               "Batch Quantity" numeric)
+LANGUAGE sql AS $$
+    SELECT pp.Name, o.ProducedQty, coalesce(b.Quantity, 0) * o.ProducedQty, -sum(l.TransactionValue),
+           -sum(l.TransactionValue) - coalesce(b.Quantity, 0) * o.ProducedQty, sum(s.Quantity)
+    FROM tblLOGS_PACKAGINGSTOCK l
+    JOIN tblCONTROL_DATA t ON t.ID = l.EventType AND t.Application = 'Packaging_Stock_Log_Event_Type' AND t.Value = 'USE'
+    JOIN tblPACKAGING_STOCK s ON s.ID = l.BatchID
+    JOIN tblPRODUCT pp ON pp.ID = s.Product
+    JOIN tblPRODUCTION_ORDER o ON o.ID = l.ProductionOrder
+    LEFT JOIN tblPRODUCTION_ORDER_PACKAGING_BOM b ON b.ProductionOrder = o.ID AND b.Packaging = s.Product
+    WHERE o.ID = $1
+    GROUP BY pp.Name, o.ProducedQty, b.Quantity
+    ORDER BY pp.Name
+$$;

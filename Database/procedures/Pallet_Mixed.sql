@@ -42,3 +42,14 @@ LANGUAGE sql AS $$
     WHERE m.PrimaryPallet = $1
     ORDER BY s.Number
 $$;
+
+-- The pallets mixed (a secondary put onto a primary) between two times (074_Reporting's despatch
+-- source report refuses to run over such a range).
+CREATE FUNCTION rppsp_PALLET_MIXED_List_Select_2(DateFrom timestamp, DateTo timestamp)
+RETURNS TABLE ("ID" uuid, "Primary Pallet" integer, "Secondary Pallet" integer, "Added Date" timestamp)
+LANGUAGE sql AS $$
+    SELECT m.ID, p.Number, s.Number, m.AddedDate
+    FROM tblPALLET_MIXED m JOIN tblPALLET p ON p.ID = m.PrimaryPallet JOIN tblPALLET s ON s.ID = m.SecondaryPallet
+    WHERE m.AddedDate BETWEEN $1 AND $2
+    ORDER BY m.AddedDate
+$$;

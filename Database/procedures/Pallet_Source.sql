@@ -16,3 +16,13 @@ LANGUAGE sql AS $$
     SELECT s.ID, s.Pallet, s.RawPallet, s.Supplier, s.Percentage, s.ProductionBatch
     FROM tblPALLET_SOURCE_DATA s WHERE s.ID = $2 OR ($2 IS NULL AND s.Pallet = $1)
 $$;
+
+-- A new source link of a pallet (028: a booked-in pallet is its own raw pallet, 100%, from its
+-- consignment's supplier); returns its ID.
+CREATE FUNCTION rppsp_PALLET_SOURCE_DATA_Insert(Pallet uuid, RawPallet uuid, Supplier uuid, Percentage numeric,
+    ProductionBatch uuid DEFAULT NULL)
+RETURNS TABLE ("ID" uuid)
+LANGUAGE sql AS $$
+    INSERT INTO tblPALLET_SOURCE_DATA (Pallet, RawPallet, Supplier, Percentage, ProductionBatch)
+    VALUES ($1, $2, $3, $4, $5) RETURNING ID
+$$;

@@ -116,3 +116,48 @@ CREATE FUNCTION rppsp_PEOPLE_Face_GetPerson_Select(FaceID text)
 RETURNS TABLE ("ID" uuid) LANGUAGE sql AS $$
     SELECT ID FROM tblPEOPLE WHERE tblPEOPLE.FacialRecognition_PersonID = $1
 $$;
+
+-- The people reports (074_Reporting). Live (OnSite) means clocked in now and not out; otherwise
+-- the clockings in between two times. A site left out (NULL) takes all. The key is taken, not used.
+CREATE FUNCTION rppsp_REPORTING_People_On_Site(DateFrom timestamp, DateTo timestamp, OnSite boolean DEFAULT false,
+    PeopleEncryptionKey text DEFAULT NULL, Site uuid DEFAULT NULL)
+RETURNS TABLE ("ID" uuid, "Number" integer, "First Name" text, "Surname" text, "Site" text, "Clocked In" timestamp,
+               "Clocked Out" timestamp, "Lunch Minutes" integer, "Minutes On Site" integer)
+LANGUAGE sql AS $$
+    SELECT p.ID, p.Number, p.FirstName, p.Surname, s.Name, a.Clocked_In, a.Clocked_Out, a.Lunch_Minutes,
+           (extract(epoch FROM coalesce(a.Clocked_Out, localtimestamp) - a.Clocked_In) / 60)::integer
+    FROM tblPERSON_TIME_OF_ATTENDANCE_SITE a
+    JOIN tblPEOPLE p ON p.ID = a.Person
+    JOIN tblSITE s ON s.ID = a.Site
+    WHERE (CASE WHEN $3 THEN a.Clocked_Out IS NULL ELSE a.Clocked_In BETWEEN $1 AND $2 END) AND ($5 IS NULL OR a.Site = $5)
+    ORDER BY p.Surname, p.FirstName, a.Clocked_In
+$$;
+
+-- The enabled people with no such clocking.
+CREATE FUNCTION rppsp_REPORTING_People_Not_On_Site(DateFrom timestamp, DateTo timestamp, OnSite boolean DEFAULT false,
+    PeopleEncryptionKey text DEFAULT NULL, Site uuid DEFAULT NULL)
+RETURNS TABLE ("ID" uuid, "Number" integer, "First Name" text, "Surname" text)
+LANGUAGE sql AS $$
+    SELECT p.ID, p.Number, p.FirstName, p.Surname FROM tblPEOPLE p
+    WHERE p.Enabled AND NOT EXISTS (SELECT 1 FROM rppsp_REPORTING_People_On_Site($1, $2, $3, $4, $5) o WHERE o."ID" = p.ID)
+    ORDER BY p.Surname, p.FirstName
+$$;
+
+-- A person a day on site: minutes on site, on production lines and on indirect tasks, and lunch.
+CREATE FUNCTION rppsp_REPORTING_INDIRECT_EXCEPTION(DateFrom timestamp, DateTo timestamp, OnSite boolean DEFAULT false,
+    PeopleEncryptionKey text DEFAULT NULL)
+RETURNS TABLE ("ID" uuid, "Number" integer, "First Name" text, "Surname" text, "Date" date, "Minutes On Site" integer,
+               "Minutes On Line" integer, "Minutes On Indirect" integer, "Lunch Minutes" integer)
+LANGUAGE sql AS $$
+    SELECT d."ID", d."Number", d."First Name", d."Surname", d.Day, d.OnSite,
+           (SELECT sum(extract(epoch FROM coalesce(l.EndDate, localtimestamp) - l.StartDate) / 60)::integer
+            FROM tblPRODUCTION_LINE_PERSON_ALLOCATIONS l WHERE l.Person = d."ID" AND l.StartDate::date = d.Day),
+           (SELECT sum(t.TotalMinutes)::integer FROM tblPERSON_TIME_OF_ATTENDANCE_INDIRECT_TASKS t
+            WHERE t.Person = d."ID" AND t.ClockedIn::date = d.Day),
+           d.Lunch
+    FROM (SELECT o."ID", o."Number", o."First Name", o."Surname", o."Clocked In"::date AS Day,
+                 sum(o."Minutes On Site")::integer AS OnSite, sum(o."Lunch Minutes")::integer AS Lunch
+          FROM rppsp_REPORTING_People_On_Site($1, $2, $3, $4, NULL) o
+          GROUP BY o."ID", o."Number", o."First Name", o."Surname", o."Clocked In"::date) d
+    ORDER BY d."Surname", d."First Name", d.Day
+$$;

@@ -62,3 +62,20 @@ CREATE FUNCTION rppsp_PRODUCTION_LINE_Delete(ID uuid)
 RETURNS void LANGUAGE sql AS $$
     DELETE FROM tblPRODUCTION_LINE WHERE tblPRODUCTION_LINE.ID = $1
 $$;
+
+-- The raw material pallets on stock that are set aside for a line (043: a production pallet's label
+-- takes its produce's source from the first), narrowed to a product group and a product or raw
+-- material when given. The grouped and allocated modes are taken, not used.
+CREATE FUNCTION rppsp_PRODUCTION_LINE_Material_Pallet_Select(Line uuid, PreAllocated boolean DEFAULT false,
+    ProductGroup uuid DEFAULT NULL, Product uuid DEFAULT NULL, RawMaterial uuid DEFAULT NULL,
+    PreAllocatedMode boolean DEFAULT false)
+RETURNS TABLE ("ID" uuid, "Number" integer, "Product" text, "Quantity" numeric)
+LANGUAGE sql AS $$
+    SELECT p.ID, p.Number, pr.Name, p.CurrentQuantity
+    FROM tblPRODUCTION_RAW_MATERIAL_PREALLOCATION a
+    JOIN tblPALLET p ON p.ID = a.Pallet
+    JOIN tblPRODUCT pr ON pr.ID = p.Product
+    WHERE a.ProductionLine = $1 AND p.CurrentQuantity > 0
+      AND ($3 IS NULL OR pr.ProductGroup = $3) AND (coalesce($4, $5) IS NULL OR p.Product = coalesce($4, $5))
+    ORDER BY a.AddedDate
+$$;

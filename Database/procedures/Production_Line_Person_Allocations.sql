@@ -68,3 +68,19 @@ CREATE FUNCTION rppsp_Production_Line_Person_Allocations_Delete(ID uuid)
 RETURNS void LANGUAGE sql AS $$
     DELETE FROM tblPRODUCTION_LINE_PERSON_ALLOCATIONS WHERE tblPRODUCTION_LINE_PERSON_ALLOCATIONS.ID = $1
 $$;
+
+-- The people report (074_Reporting): people allocated to production lines, now (OnLine: not yet
+-- ended) or starting between two times. The key is taken, not used.
+CREATE FUNCTION rppsp_REPORTING_People_On_Production_Line(DateFrom timestamp, DateTo timestamp, OnLine boolean DEFAULT false,
+    PeopleEncryptionKey text DEFAULT NULL)
+RETURNS TABLE ("ID" uuid, "Number" integer, "First Name" text, "Surname" text, "Production Line" text, "Start" timestamp,
+               "End" timestamp, "Lunch Minutes" integer, "Minutes On Line" integer)
+LANGUAGE sql AS $$
+    SELECT p.ID, p.Number, p.FirstName, p.Surname, pl.Name, a.StartDate, a.EndDate, a.Lunch_Minutes,
+           (extract(epoch FROM coalesce(a.EndDate, localtimestamp) - a.StartDate) / 60)::integer
+    FROM tblPRODUCTION_LINE_PERSON_ALLOCATIONS a
+    JOIN tblPEOPLE p ON p.ID = a.Person
+    JOIN tblPRODUCTION_LINE pl ON pl.ID = a.ProductionLine
+    WHERE CASE WHEN $3 THEN a.EndDate IS NULL ELSE a.StartDate BETWEEN $1 AND $2 END
+    ORDER BY pl.Name, p.Surname, p.FirstName
+$$;

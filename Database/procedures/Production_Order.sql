@@ -24,10 +24,11 @@ CREATE FUNCTION rppsp_PRODUCTION_ORDER_List_Select(CustomerEncryptionKey text, D
     Status text DEFAULT NULL, ProductionLine text DEFAULT NULL, SalesOrderDetail uuid DEFAULT NULL)
 RETURNS TABLE ("ID" uuid, "Number" integer, "Product" text, "Customer" text, "Production Line" text,
                "Required" numeric, "Produced" numeric, "Remaining" numeric, "Required Date" timestamp,
-               "Status" text, "Status Code" text)
+               "Status" text, "Status Code" text, "ProductionLineID" uuid, "Started" timestamp, "Finished" timestamp)
 LANGUAGE sql AS $$
     SELECT o.ID, o.Number, pr.Name, c.Name, l.Name, o.RequiredQty, o.ProducedQty,
-           greatest(o.RequiredQty - o.ProducedQty, 0), o.RequiredDate, s.Display, s.Code
+           greatest(o.RequiredQty - o.ProducedQty, 0), o.RequiredDate, s.Display, s.Code, o.ProductionLine, o.Started,
+           o.Finished
     FROM tblPRODUCTION_ORDER o
     JOIN tblPRODUCT pr ON pr.ID = o.Product
     JOIN tblSTATUS s ON s.ID = o.Status
@@ -89,4 +90,39 @@ RETURNS void
 LANGUAGE sql AS $$
     INSERT INTO tblPRODUCTION_ORDER_PACKAGING_BOM (ProductionOrder, Packaging, Quantity, LastModifiedBy)
     SELECT $1, b.Packaging, b.Quantity, $3 FROM tblBILL_OF_MATERIAL_PACKAGING b WHERE b.Product = $2 AND b.Active
+$$;
+
+-- The touchscreen (072) runs an order: a start (or a continue after a stop) marks it in progress,
+-- started at the first start and no longer finished; a stop marks it finished; each pallet made
+-- adds its quantity to what was produced.
+CREATE FUNCTION rppsp_PRODUCTION_ORDER_Start_Update(ID uuid, "user" uuid)
+RETURNS void
+LANGUAGE sql AS $$
+    UPDATE tblPRODUCTION_ORDER o SET Started = coalesce(o.Started, now()), Finished = NULL, ModifiedBy = $2,
+        ModifiedDate = now(),
+        Status = (SELECT s.ID FROM tblSTATUS s WHERE upper(s.Code) = 'PROGRESS' AND upper(s.Type) = 'PRODUCTIONORDER')
+    WHERE o.ID = $1
+$$;
+
+CREATE FUNCTION rppsp_PRODUCTION_ORDER_Stop_Update(ID uuid, "user" uuid)
+RETURNS void
+LANGUAGE sql AS $$
+    UPDATE tblPRODUCTION_ORDER o SET Finished = now(), ModifiedBy = $2, ModifiedDate = now() WHERE o.ID = $1
+$$;
+
+CREATE FUNCTION rppsp_PRODUCTION_ORDER_ProduceQty_Update(ID uuid, Qty numeric, "user" uuid)
+RETURNS void
+LANGUAGE sql AS $$
+    UPDATE tblPRODUCTION_ORDER o SET ProducedQty = o.ProducedQty + $2, ModifiedBy = $3, ModifiedDate = now()
+    WHERE o.ID = $1
+$$;
+
+-- The order's pallets that the check-weigher of their line has not reported (009's received pallets).
+CREATE FUNCTION rppsp_PRODUCTION_ORDER_Checkweigher_Pallets_Missing_Select("order" uuid)
+RETURNS TABLE ("ID" uuid, "Number" integer)
+LANGUAGE sql AS $$
+    SELECT p.ID, p.Number FROM tblPALLET p
+    WHERE p.Production = $1
+      AND NOT EXISTS (SELECT 1 FROM tblRECIEVED_PALLETS_BELBEVIK r WHERE r.Pallet = p.ID)
+    ORDER BY p.Number
 $$;

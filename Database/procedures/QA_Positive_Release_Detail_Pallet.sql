@@ -26,3 +26,11 @@ LANGUAGE sql AS $$
         MeetsSpecification, MS_RFID, CorrectiveAction, StockPallet)
     VALUES ($1, $2, $3, $4, $5, $6, $7, coalesce($8, ''), $9) RETURNING ID
 $$;
+
+-- Every release row of a stock pallet, directly or through its despatch pallets (028: a pallet
+-- taken off its despatch loses its positive release).
+CREATE FUNCTION rppsp_QA_POSITIVE_RELEASE_DETAIL_PALLET_Delete(Pallet uuid)
+RETURNS void LANGUAGE sql AS $$
+    DELETE FROM tblQA_POSITIVE_RELEASE_DETAIL_PALLET d
+    WHERE d.StockPallet = $1 OR d.Pallet IN (SELECT dp.ID FROM tblDESPATCH_PALLET dp WHERE dp.Pallet = $1)
+$$;

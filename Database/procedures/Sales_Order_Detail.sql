@@ -14,15 +14,18 @@ LANGUAGE sql AS $$
     FROM tblSALES_ORDER_DETAIL d WHERE d.ID = $1
 $$;
 
+-- Code and Name repeat the product's code and name for the production order's product list (043),
+-- which still shows those columns when it takes an order's lines.
 CREATE FUNCTION rppsp_SALES_ORDER_Details_List_Select(Header uuid)
 RETURNS TABLE ("ID" uuid, "Header" uuid, "ProductID" uuid, "Product Code" text, "Product" text,
                "Quantity" numeric, "Qty" numeric, "Price Ex VAT" numeric, "VAT Rate" numeric, "Tray Type" text,
                "Pallet Type" text, "OrigTrayType" uuid, "OrigPalletType" uuid, "Sort Order" integer,
-               "Status" uuid, "Order Status" text, "Quantity Loaded To Despatch" numeric)
+               "Status" uuid, "Order Status" text, "Quantity Loaded To Despatch" numeric, "Code" text, "Name" text)
 LANGUAGE sql AS $$
     SELECT d.ID, d.Header, d.Product, p.ProductCode, p.Name, d.Qty, d.Qty, d.PriceExVAT, d.VAT, t.Code, pt.Name,
            d.TrayType, d.PalletType, d.SortOrder, d.Status, s.Display,
-           coalesce((SELECT sum(dd.DespatchedQuantity) FROM tblDESPATCH_DETAIL dd WHERE dd.SalesLine = d.ID), 0)
+           coalesce((SELECT sum(dd.DespatchedQuantity) FROM tblDESPATCH_DETAIL dd WHERE dd.SalesLine = d.ID), 0),
+           p.ProductCode, p.Name
     FROM tblSALES_ORDER_DETAIL d
     JOIN tblPRODUCT p ON p.ID = d.Product
     JOIN tblSTATUS s ON s.ID = d.Status

@@ -80,8 +80,8 @@ LANGUAGE sql AS $$
     ORDER BY f.LastModified DESC
 $$;
 
--- The grid's lines: every enabled customer's products (its list in tblCUSTOMER_PRODUCT), with the
--- customer's rolling days and the product's unit of measure and count.
+-- The grid's lines: every enabled customer's enabled produce products (its list in
+-- tblCUSTOMER_PRODUCT), with the customer's rolling days and the product's unit of measure and count.
 CREATE FUNCTION rppsp_EXTERNAL_Forecasts_Products_List(Customer uuid DEFAULT NULL, ProductGroup uuid DEFAULT NULL)
 RETURNS TABLE ("Customer" uuid, "Customer Name" text, "Rolling Days" integer, "ProductGroup" uuid,
                "Product Group" text, "Product" uuid, "Product Name" text, "Bin Product" boolean,
@@ -92,7 +92,7 @@ LANGUAGE sql AS $$
     JOIN tblCUSTOMER c ON c.ID = cp.Customer
     JOIN tblPRODUCT p ON p.ID = cp.Product
     JOIN tblPRODUCT_GROUP g ON g.ID = p.ProductGroup
-    WHERE c.Enabled AND p.Enabled AND ($1 IS NULL OR c.ID = $1) AND ($2 IS NULL OR g.ID = $2)
+    WHERE c.Enabled AND p.Enabled AND p.Produce AND ($1 IS NULL OR c.ID = $1) AND ($2 IS NULL OR g.ID = $2)
     ORDER BY c.Name, g.Name, p.Name
 $$;
 
@@ -124,7 +124,7 @@ RETURNS uuid LANGUAGE sql AS $$
     WHERE tblEXTERNAL_HARVESTS.ID = $1 RETURNING ID
 $$;
 
--- Harvests from a harvest day (to another when given) of a product and customer when given; with
+-- Harvests from a harvest day on (up to another when given) of a product and customer when given; with
 -- MatchHarvestedFor those for the HarvestedFor day exactly (for no day when none is given), else
 -- those for it or for no day (all when none is given).
 CREATE FUNCTION rppsp_External_Harvests_List(HarvestedFrom timestamp, HarvestedTo timestamp DEFAULT NULL,
@@ -135,7 +135,7 @@ RETURNS TABLE ("ID" uuid, "Customer" uuid, "Product" uuid, "Harvested" timestamp
 LANGUAGE sql AS $$
     SELECT h.ID, h.Customer, h.Product, h.Harvested, h.HarvestedFor, h.Quantity, h.QuantityUsed
     FROM tblEXTERNAL_HARVESTS h
-    WHERE h.Harvested::date >= $1::date AND (($2 IS NULL AND h.Harvested::date = $1::date) OR h.Harvested::date <= $2::date)
+    WHERE h.Harvested::date >= $1::date AND ($2 IS NULL OR h.Harvested::date <= $2::date)
       AND (CASE WHEN coalesce($4, true) THEN h.HarvestedFor::date IS NOT DISTINCT FROM $3::date
                 ELSE $3 IS NULL OR h.HarvestedFor IS NULL OR h.HarvestedFor::date = $3::date END)
       AND ($5 IS NULL OR h.Customer = $5) AND ($6 IS NULL OR h.Product = $6)
@@ -150,8 +150,8 @@ LANGUAGE sql AS $$
     FROM tblEXTERNAL_HARVESTS_USE_LOG l WHERE l.ID = $1
 $$;
 
--- Use logs from a harvest day (to another when given); with HarvestedFor days, those for them
--- (and those for no day with IncludeNoDate); with an order day, those used on it.
+-- Use logs from a harvest day on (up to another when given); with HarvestedFor days (from and/or
+-- to), those within them (and those for no day with IncludeNoDate); with an order day, those used on it.
 CREATE FUNCTION rppsp_External_Harvests_Use_Log_List(HarvestDateFrom timestamp, HarvestDateTo timestamp DEFAULT NULL,
     HarvestedForFrom timestamp DEFAULT NULL, HarvestedForTo timestamp DEFAULT NULL, IncludeNoDate boolean DEFAULT true,
     OrderDateUsedOn timestamp DEFAULT NULL, HarvestCustomer uuid DEFAULT NULL, HarvestProduct uuid DEFAULT NULL)
@@ -160,9 +160,9 @@ RETURNS TABLE ("ID" uuid, "HarvestCustomer" uuid, "HarvestProduct" uuid, "Harves
 LANGUAGE sql AS $$
     SELECT l.ID, l.HarvestCustomer, l.HarvestProduct, l.HarvestDate, l.HarvestedFor, l.QuantityUsed, l.OrderDateUsedOn
     FROM tblEXTERNAL_HARVESTS_USE_LOG l
-    WHERE l.HarvestDate::date >= $1::date AND (($2 IS NULL AND l.HarvestDate::date = $1::date) OR l.HarvestDate::date <= $2::date)
+    WHERE l.HarvestDate::date >= $1::date AND ($2 IS NULL OR l.HarvestDate::date <= $2::date)
       AND (($3 IS NULL AND $4 IS NULL)
-           OR (l.HarvestedFor::date BETWEEN coalesce($3, $4)::date AND coalesce($4, $3)::date)
+           OR (l.HarvestedFor::date >= coalesce($3::date, '-infinity') AND l.HarvestedFor::date <= coalesce($4::date, 'infinity'))
            OR (coalesce($5, true) AND l.HarvestedFor IS NULL))
       AND ($6 IS NULL OR l.OrderDateUsedOn::date = $6::date)
       AND ($7 IS NULL OR l.HarvestCustomer = $7) AND ($8 IS NULL OR l.HarvestProduct = $8)

@@ -26,6 +26,7 @@ CREATE TABLE tblDESPATCH_HEADER (
     DespatchedDate timestamp,
     DespatchedBy uuid,
     Comments text,
+    PODPosted boolean NOT NULL DEFAULT false,
     -- Whether the accounts export (008) has written the despatch's XML file (Despatch.Export).
     XMLExported boolean NOT NULL DEFAULT false,
     -- When the despatch's XML was written for its sales order's marketing organisation (065's

@@ -53,6 +53,7 @@ Public Class DespatchTests
                                     "DeductTrayPalletDuringProduction", "Despatch_Qty_IsDecimal", "Export_To_External_Accounting"}
             If DalviTra.Settings.Setting(Name, False) = Name Then DalviTra.Settings.Setting(Name, "False", False)
         Next
+        If DalviTra.Settings.Setting("Mixed_Product_Code", False) = "Mixed_Product_Code" Then DalviTra.Settings.Setting("Mixed_Product_Code", Guid.Empty.ToString, False)
         If DalviTra.Settings.Setting("Haulier_Manifest_Default", False) = "Haulier_Manifest_Default" Then
             Dim Haulier As Guid = NewHaulier()
             Dim Loading As New DalviTra.Haulier_Manifest With {.Supplier = Haulier, .DespatchDate = New Date(1900, 1, 1), .VehicleReg = "", .Trailer = "",
@@ -129,7 +130,7 @@ Public Class DespatchTests
             D.Manifest = Manifest.ID
             D.Haulier = Manifest.Supplier
             D.Save(Admin().ID, False)
-            Return Manifest
+            Return New DalviTra.Haulier_Manifest(Manifest.ID)
         End Function
     End Class
 
@@ -314,6 +315,91 @@ Public Class DespatchTests
         Assert.Equal(DespatchStatus("HOLD"), S.Despatch().Status)
     End Sub
 
+    ' ---- Job 6: positive release per despatch line ----
+
+    <Fact>
+    Public Sub PositiveReleaseOpensTheDespatchLines()
+        Dim S As New Order(7)
+        Dim Shown As List(Of String)
+        Dim Dialogs As New ScreenDialogs()
+        DalviTra.Settings.Setting("UseDespatchPositiveRelease", "True", False)
+        Try
+            Dialogs.Drivers("frmDespatch_Details_Positive_Lines") = Sub(Lines)
+                                                                        Shown = Column(Lines, "dgDespatcheLines", "Quantity Required")
+                                                                        Lines.Close()
+                                                                    End Sub
+            OpenDespatches(Dialogs, Sub(Window)
+                                        SelectRow(Window, "dgDespatches", "Number", S.Despatch().Number.ToString)
+                                        ModalDialogs.Press(Window, "cmdPostiveRelease")
+                                        Window.Close()
+                                    End Sub)
+        Finally
+            DalviTra.Settings.Setting("UseDespatchPositiveRelease", "False", False)
+        End Try
+
+        Assert.Empty(Dialogs.Dialogs)
+        Assert.Equal({7D}, Shown.Select(Function(Q) CDec(Q)))
+    End Sub
+
+    ' ---- Job 4: pallet builds (pallet manifest) ----
+
+    ''' <summary>Opens the despatch's pallet manifest from its details (EDIT on the list), and a new pallet build there.</summary>
+    Private Shared Sub BuildPallet(Dialogs As ScreenDialogs, S As Order, Build As Action(Of Form))
+        Dialogs.Drivers("frmDespatch_Details") = Sub(Details)
+                                                     ModalDialogs.Press(Details, "btnPalletManifest")
+                                                     Details.Close()
+                                                 End Sub
+        Dialogs.Drivers("frmPalletManifest") = Sub(Manifest)
+                                                   ModalDialogs.Press(Manifest, "btnAddPallet")
+                                                   Manifest.Close()
+                                               End Sub
+        Dialogs.Drivers("frmPalletManifest_Detail") = Build
+        OpenDespatches(Dialogs, Sub(Window)
+                                    SelectRow(Window, "dgDespatches", "Number", S.Despatch().Number.ToString)
+                                    ModalDialogs.Press(Window, "cmdEdit")
+                                    Window.Close()
+                                End Sub)
+    End Sub
+
+    Private Shared Function Builds(S As Order) As DataTable
+        Return DalviTra.Despatch_Pallet_Build.List(S.Despatch())
+    End Function
+
+    <Fact>
+    Public Sub APalletBuildIsSavedWithItsProductAndQuantity()
+        Dim S As New Order(10)
+        Dim Dialogs As New ScreenDialogs()
+        BuildPallet(Dialogs, S, Sub(Build)
+                                    Find(Of NumericUpDown)(Build, "numPalletQuantity").Value = 6
+                                    Find(Of CheckBox)(Build, "chkAllergenPresent").Checked = True
+                                    ModalDialogs.Press(Build, "btnAddProduct")
+                                    ModalDialogs.Press(Build, "btnSave")
+                                End Sub)
+
+        Assert.Empty(Dialogs.Dialogs)
+        Dim Saved As DataRow = Builds(S).Rows.Cast(Of DataRow).Single()
+        Assert.Equal(6, CInt(Saved("Quantity")))
+        Assert.Equal(1, CInt(Saved("Number of Products")))
+        Assert.True(CBool(Saved("Allergen Present")))
+        Assert.Equal("Product " & S.Code, CStr(Saved("Primary Product")))
+    End Sub
+
+    <Fact>
+    Public Sub AProductCanBeAddedToAPalletBuildOnlyOnce()
+        Dim S As New Order(10)
+        Dim Dialogs As New ScreenDialogs()
+        BuildPallet(Dialogs, S, Sub(Build)
+                                    Find(Of NumericUpDown)(Build, "numPalletQuantity").Value = 3
+                                    ModalDialogs.Press(Build, "btnAddProduct")
+                                    Find(Of NumericUpDown)(Build, "numPalletQuantity").Value = 2
+                                    ModalDialogs.Press(Build, "btnAddProduct")
+                                    ModalDialogs.Press(Build, "btnSave")
+                                End Sub)
+
+        Assert.Equal({Text("AlreadyAddedTitle") & " | " & Text("ProductAlreadyAdded")}, Dialogs.Dialogs)
+        Assert.Equal(3, CInt(Builds(S).Rows.Cast(Of DataRow).Single()("Quantity")))
+    End Sub
+
     ' ---- Job 5: undespatching a completed despatch ----
 
     ''' <summary>A despatch of one loaded pallet, confirmed as the despatch screen confirms it.</summary>
@@ -383,6 +469,7 @@ Public Class DespatchTests
     End Sub
 
     Private Shared Sub PickManifest(Window As Form, Manifest As DalviTra.Haulier_Manifest)
+        Find(Of CheckBox)(Window, "chkDespatched").Checked = Manifest.Despatched
         Find(Of DateTimePicker)(Window, "dtpDateFrom").Value = Manifest.DespatchDate.Date.AddDays(-1)
         SelectRow(Window, "dgManifests", "Manifest Number", Manifest.ManifestNumber.ToString)
     End Sub
@@ -501,7 +588,7 @@ Public Class DespatchTests
         Dim Manifest As DalviTra.Haulier_Manifest = New Order(1).OnManifest()
         Manifest.Despatched = True
         Manifest.Save()
-        Return Manifest
+        Return New DalviTra.Haulier_Manifest(Manifest.ID)
     End Function
 
     <Fact>
@@ -558,6 +645,383 @@ Public Class DespatchTests
 
         Assert.Equal({Text("ManifestPrintRequiresCompletion_Caption") & " | " & Text("ManifestPrintRequiresCompletion"),
                       Text("SignOffRequired_Caption") & " | " & Text("SignOffRequired")}, Dialogs.Dialogs)
+    End Sub
+
+    ' ---- Job 10: pre-despatch picking ----
+
+    Private Shared Sub OpenPreDespatches(Dialogs As ScreenDialogs, Drive As Action(Of Form))
+        Dialogs.Run(Function() New frmPreDespatch_Header(), Sub(Window) Drive(Window), Sub(Window) Window.ShowDialog(New Form(), Admin()))
+    End Sub
+
+    Private Shared Function PreDespatches(D As DalviTra.Despatch) As DataTable
+        Return DalviTra.PreDespatch_Header.List(Nothing, D.ID)
+    End Function
+
+    ''' <summary>A despatch on its own manifest with a pre-despatch and one pallet of the order picked for it.</summary>
+    Private Shared Function Picked(S As Order) As Guid
+        S.OnManifest()
+        Dim Header As DalviTra.PreDespatch_Header = DalviTra.PreDespatch_Header.Create(Admin(), S.Despatch())
+        Dim Line As DataRow = DalviTra.PreDespatch_Line.List(Nothing, Header.ID, Nothing).Rows(0)
+        Dim Pallet As Guid = S.Pallet(10)
+        Dim Pick As New DalviTra.PreDespatch_Pallet With {.LineID = CType(Line("ID"), Guid), .Pallet = Pallet, .Quantity = 10}
+        Pick.Save()
+        Return Pallet
+    End Function
+
+    Private Shared Sub OpenPicking(Dialogs As ScreenDialogs, S As Order)
+        OpenPreDespatches(Dialogs, Sub(Window)
+                                       SelectRow(Window, "dgPreDespatchHeaders", "Despatch", S.Despatch().Number.ToString)
+                                       ModalDialogs.Press(Window, "cmdItems")
+                                       Window.Close()
+                                   End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub NewPreDespatchIsMadeForACustomersNewDespatchWithItsLines()
+        Dim S As New Order(8)
+        Dim LinesShown As Integer = -1
+        Dim Dialogs As New ScreenDialogs()
+        Dialogs.Drivers("frmPreDespatch_Header_Details") = Sub(Details)
+                                                               Find(Of ComboBox)(Details, "cboCustomer").SelectedValue = S.Customer
+                                                               ModalDialogs.Press(Details, "cmdSave")
+                                                           End Sub
+        Dialogs.Drivers("frmPreDespatch_Lines") = Sub(Lines)
+                                                      LinesShown = Find(Of DataGridView)(Lines, "dgPreDespatchLines").Rows.Count
+                                                      Lines.Close()
+                                                  End Sub
+        OpenPreDespatches(Dialogs, Sub(Window)
+                                       ModalDialogs.Press(Window, "cmdNew")
+                                       Window.Close()
+                                   End Sub)
+
+        Assert.Empty(Dialogs.Dialogs)
+        Dim Made As DataTable = PreDespatches(S.Despatch())
+        Assert.Equal(1, Made.Rows.Count)
+        Dim Made_Lines As DataTable = DalviTra.PreDespatch_Line.List(Nothing, CType(Made.Rows(0)("ID"), Guid), Nothing)
+        Assert.Equal(1, LinesShown)
+        Assert.Equal(8D, CDec(Made_Lines.Rows.Cast(Of DataRow).Single()("Quantity Required")))
+    End Sub
+
+    <Fact>
+    Public Sub ADespatchCanHaveOnlyOnePreDespatch()
+        Dim S As New Order(8)
+        DalviTra.PreDespatch_Header.Create(Admin(), S.Despatch())
+        Dim Dialogs As New ScreenDialogs()
+        Dialogs.Drivers("frmPreDespatch_Header_Details") = Sub(Details)
+                                                               Find(Of ComboBox)(Details, "cboCustomer").SelectedValue = S.Customer
+                                                               ModalDialogs.Press(Details, "cmdSave")
+                                                               Details.Close()
+                                                           End Sub
+        OpenPreDespatches(Dialogs, Sub(Window)
+                                       ModalDialogs.Press(Window, "cmdNew")
+                                       Window.Close()
+                                   End Sub)
+
+        Assert.Single(Dialogs.Dialogs)
+        Assert.StartsWith(Text("Pre_Despatch_Already_Exists_Caption") & " | ", Dialogs.Dialogs(0))
+        Assert.Equal(1, PreDespatches(S.Despatch()).Rows.Count)
+    End Sub
+
+    <Fact>
+    Public Sub LoadPalletsPutsThePickedPalletsOnTheDespatch()
+        Dim S As New Order(10)
+        Dim Pallet As Guid = Picked(S)
+        Dim Dialogs As New ScreenDialogs()
+        Dialogs.Drivers("frmPreDespatch_Lines") = Sub(Lines)
+                                                      ModalDialogs.Press(Lines, "cmdReleasePallets")
+                                                      Lines.Close()
+                                                  End Sub
+        OpenPicking(Dialogs, S)
+
+        Assert.Empty(Dialogs.Dialogs)
+        Dim Loaded As DataTable = DalviTra.Despatch_Pallet.List(S.Line().ID)
+        Assert.Equal({Pallet}, Loaded.Rows.Cast(Of DataRow).Select(Function(R) CType(R("Pallet"), Guid)))
+        Assert.Equal(10D, S.Line().DespatchedQuantity)
+    End Sub
+
+    <Fact>
+    Public Sub LoadPalletsIsRefusedOnTheDefaultManifestWhenQuestionsComeBeforeLoading()
+        Dim S As New Order(10)
+        Picked(S)
+        Dim D As DalviTra.Despatch = S.Despatch()
+        D.Manifest = DefaultManifest()
+        D.Save(Admin().ID, False)
+        DalviTra.Settings.Setting("AskManifestQuestionsBeforeLoading", "True", False)
+        Dim Dialogs As New ScreenDialogs()
+        Try
+            Dialogs.Drivers("frmPreDespatch_Lines") = Sub(Lines)
+                                                          ModalDialogs.Press(Lines, "cmdReleasePallets")
+                                                          Lines.Close()
+                                                      End Sub
+            OpenPicking(Dialogs, S)
+        Finally
+            DalviTra.Settings.Setting("AskManifestQuestionsBeforeLoading", "False", False)
+        End Try
+
+        Assert.Equal(Text("Default_Manifest_Not_Allowed_Caption") & " | " & Text("Default_Manifest_Not_Allowed"), Dialogs.Dialogs(0))
+        Assert.Equal(0, DalviTra.Despatch_Pallet.List(S.Line().ID).Rows.Count)
+    End Sub
+
+    <Fact>
+    Public Sub RemovingAPickedPalletTakesItOffTheLine()
+        Dim S As New Order(10)
+        Picked(S)
+        Dim Dialogs As New ScreenDialogs()
+        Dialogs.Drivers("frmPreDespatch_Lines") = Sub(Lines)
+                                                      ModalDialogs.Press(Lines, "cmdViewPallets")
+                                                      Lines.Close()
+                                                  End Sub
+        Dialogs.Drivers("frmPreDespatch_Lines_RemovePallets") = Sub(Remove)
+                                                                    ModalDialogs.Press(Remove, "cmdRemovePallet")
+                                                                    Remove.Close()
+                                                                End Sub
+        OpenPicking(Dialogs, S)
+
+        Assert.Empty(Dialogs.Dialogs)
+        Dim Line As DataRow = DalviTra.PreDespatch_Line.List(Nothing, CType(PreDespatches(S.Despatch()).Rows(0)("ID"), Guid), Nothing).Rows(0)
+        Assert.Equal(0, DalviTra.PreDespatch_Pallet.List(CType(Line("ID"), Guid)).Rows.Count)
+    End Sub
+
+    ''' <summary>Scans a pallet number on the picking screen of the despatch's pre-despatch line, then saves.</summary>
+    Private Shared Sub PickByNumber(Dialogs As ScreenDialogs, S As Order, PalletNumber As Integer)
+        Dialogs.Drivers("frmPreDespatch_Lines") = Sub(Lines)
+                                                      ModalDialogs.Press(Lines, "cmdPickPallets")
+                                                      Lines.Close()
+                                                  End Sub
+        Dialogs.Drivers("frmPreDespatch_Lines_Pallets") = Sub(Pick)
+                                                              ModalDialogs.Type(Pick, "txtPallet", PalletNumber.ToString)
+                                                              ModalDialogs.Press(Pick, "cmdSelect")
+                                                              If Find(Of GroupBox)(Pick, "grpDetails").Visible Then ModalDialogs.Press(Pick, "cmdSave") Else Pick.Close()
+                                                          End Sub
+        OpenPicking(Dialogs, S)
+    End Sub
+
+    Private Shared Function PickedOnLine(S As Order) As List(Of Guid)
+        Dim Header As Guid = CType(PreDespatches(S.Despatch()).Rows(0)("ID"), Guid)
+        Dim Line As Guid = CType(DalviTra.PreDespatch_Line.List(Nothing, Header, Nothing).Rows(0)("ID"), Guid)
+        Return DalviTra.PreDespatch_Pallet.List(Line).Rows.Cast(Of DataRow).Select(Function(R) CType(R("Pallet"), Guid)).ToList()
+    End Function
+
+    <Fact>
+    Public Sub PickingAPalletByNumberPutsItOnThePreDespatchLine()
+        Dim S As New Order(20)
+        S.OnManifest()
+        DalviTra.PreDespatch_Header.Create(Admin(), S.Despatch())
+        Dim Pallet As Guid = S.Pallet(12)
+        Dim Dialogs As New ScreenDialogs()
+        PickByNumber(Dialogs, S, New DalviTra.Pallet(Pallet).Number)
+
+        Assert.Empty(Dialogs.Dialogs)
+        Assert.Equal({Pallet}, PickedOnLine(S))
+    End Sub
+
+    <Fact>
+    Public Sub PickingARedQAPalletIsRefused()
+        Dim S As New Order(20)
+        S.OnManifest()
+        DalviTra.PreDespatch_Header.Create(Admin(), S.Despatch())
+        Dim Pallet As Guid = S.Pallet(12, "RED")
+        Dim Dialogs As New ScreenDialogs()
+        PickByNumber(Dialogs, S, New DalviTra.Pallet(Pallet).Number)
+
+        Assert.Equal({Text("RedRAGPallet") & " | " & String.Format(Text("RedRAGPalletBody"), New DalviTra.Status("RED", "QA_RAG").Display)}, Dialogs.Dialogs)
+        Assert.Empty(PickedOnLine(S))
+    End Sub
+
+    ' ---- Job 12: POD rejection reason codes ----
+
+    Private Shared Sub OpenReasons(Dialogs As ScreenDialogs, Drive As Action(Of Form))
+        Dialogs.Run(Function() New frmDespatch_POD_Rejection_Reasons(), Sub(Window) Drive(Window), Sub(Window) Window.ShowDialog(Admin()))
+    End Sub
+
+    Private Shared Function EnterReason(Code As String) As Action(Of Form)
+        Return Sub(Details)
+                   ModalDialogs.Type(Details, "txtReasonCode", Code)
+                   ModalDialogs.Type(Details, "txtDescription", "Damaged " & Code)
+                   ModalDialogs.Press(Details, "cmdSave")
+                   If Details.Visible Then Details.Close()
+               End Sub
+    End Function
+
+    Private Shared Function Reasons(Code As String) As DataRow()
+        Return DalviTra.Despatch_POD_Rejection_Reason.List().Select("[Rejection Code] = '" & Code & "'")
+    End Function
+
+    <Fact>
+    Public Sub NewRejectionReasonIsSavedAndItsCodeCannotBeUsedTwice()
+        Dim Code As String = "R" & Unique()
+        Dim Listed As List(Of String)
+        Dim Dialogs As New ScreenDialogs()
+        Dialogs.Drivers("frmDespatch_POD_Rejection_Reason_Details") = EnterReason(Code)
+        OpenReasons(Dialogs, Sub(Window)
+                                 ModalDialogs.Press(Window, "cmdNew")
+                                 Listed = Column(Window, "dgReasonCodes", "Rejection Code")
+                                 Window.Close()
+                             End Sub)
+        Assert.Empty(Dialogs.Dialogs)
+        Assert.Contains(Code, Listed)
+        Assert.Equal("Damaged " & Code, CStr(Reasons(Code).Single()("Description")))
+
+        Dim Again As New ScreenDialogs()
+        Again.Drivers("frmDespatch_POD_Rejection_Reason_Details") = EnterReason(Code)
+        OpenReasons(Again, Sub(Window)
+                               ModalDialogs.Press(Window, "cmdNew")
+                               Window.Close()
+                           End Sub)
+        Assert.NotEmpty(Again.Dialogs)
+        Assert.Single(Reasons(Code))
+    End Sub
+
+    <Fact>
+    Public Sub DeletingARejectionReasonIsConfirmedFirst()
+        Dim Code As String = "R" & Unique()
+        Dim Reason As New DalviTra.Despatch_POD_Rejection_Reason With {.RejectionCode = Code, .Description = "Short", .LastModifiedBy = Admin().ID}
+        Reason.Save()
+        Dim Dialogs As New ScreenDialogs()
+        Dialogs.Answers.Enqueue("Yes")
+        OpenReasons(Dialogs, Sub(Window)
+                                 SelectRow(Window, "dgReasonCodes", "Rejection Code", Code)
+                                 ModalDialogs.Press(Window, "cmdDelete")
+                                 Window.Close()
+                             End Sub)
+
+        Assert.Equal({Text("POD_Reason_Code_Delete_Caption") & " | " & Text("POD_Reason_Code_Delete_Body"),
+                      Text("POD_Reason_Code_Deleted_Caption") & " | " & Text("POD_Reason_Code_Deleted_Body")}, Dialogs.Dialogs)
+        Assert.Empty(Reasons(Code))
+    End Sub
+
+    ' ---- Job 13: despatch questions, and the manifest audit that asks them ----
+
+    <Fact>
+    Public Sub NewDespatchQuestionIsSavedAndListed()
+        Dim Name As String = "Q" & Unique()
+        Dim Listed As List(Of String)
+        Dim Dialogs As New ScreenDialogs()
+        Dialogs.Drivers("frmDespatch_Questions_Details") = Sub(Details)
+                                                               ModalDialogs.Type(Details, "txtDisplayText", Name)
+                                                               ModalDialogs.Type(Details, "txtQuestionText", "Seal number?")
+                                                               Find(Of ComboBox)(Details, "cboDataType").Text = "String"
+                                                               Find(Of CheckBox)(Details, "chkBeforePalletLoad").Checked = True
+                                                               ModalDialogs.Press(Details, "cmdSave")
+                                                           End Sub
+        Dialogs.Run(Function() New frmDespatch_Questions(),
+                    Sub(Window)
+                        ModalDialogs.Press(Window, "cmdNewItem")
+                        Listed = Column(Window, "dgvDespatchQuestions", "DisplayName")
+                        Window.Close()
+                    End Sub,
+                    Sub(Window) Window.ShowDialog(Admin()))
+
+        Assert.Empty(Dialogs.Dialogs)
+        Assert.Contains(Name, Listed)
+        Dim Saved As DataRow = DalviTra.Despatch_Questions.List(False, True).Select("DisplayName = '" & Name & "'").Single()
+        Dim Question As New DalviTra.Despatch_Questions(CType(Saved("ID"), Guid))
+        Assert.Equal("STRING", Question.DataType)
+        Assert.Equal("Seal number?", Question.QuestionText)
+        Assert.True(Question.BeforePalletLoad)
+    End Sub
+
+    <Fact>
+    Public Sub TheManifestAuditRecordsTheAnswersOnceOnly()
+        Dim Question As New DalviTra.Despatch_Questions With {.DisplayName = "A" & Unique(), .QuestionText = "Doors sealed?", .DataType = "BOOLEAN",
+                                                              .Enabled = True, .BeforePalletLoad = False}
+        Question.Save()
+        Dim S As Order = Completed()
+        Dim Manifest As New DalviTra.Haulier_Manifest(S.Despatch().Manifest)
+        DalviTra.Settings.Setting("Despatch_Trailer_Audit", "True", False)
+        Dim Dialogs As New ScreenDialogs(), Again As New ScreenDialogs()
+        Try
+            Dialogs.Drivers("frmDespatch_Audit_Custom") = Sub(Audit)
+                                                              For Each Box As CheckBox In Audit.Controls.Find("Answer_" & Question.ID.ToString("N"), True).OfType(Of CheckBox)
+                                                                  Box.Checked = True
+                                                              Next
+                                                              For Each Box As TextBox In Audit.Controls.Find("pnlQuestions", True)(0).Controls.OfType(Of TextBox)
+                                                                  Box.Text = "OK"
+                                                              Next
+                                                              ModalDialogs.Press(Audit, "cmdSave")
+                                                          End Sub
+            OpenManifests(Dialogs, Sub(Window)
+                                       PickManifest(Window, Manifest)
+                                       ModalDialogs.Press(Window, "cmdAudit")
+                                       Window.Close()
+                                   End Sub)
+            OpenManifests(Again, Sub(Window)
+                                     PickManifest(Window, Manifest)
+                                     ModalDialogs.Press(Window, "cmdAudit")
+                                     Window.Close()
+                                 End Sub)
+        Finally
+            DalviTra.Settings.Setting("Despatch_Trailer_Audit", "False", False)
+        End Try
+
+        Assert.Empty(Dialogs.Dialogs)
+        Dim Answer As DataRow = DalviTra.Despatch_Questions_Answers.List(Manifest.ID).Select("Question = '" & Question.ID.ToString & "'").Single()
+        Assert.Equal("True", CStr(Answer("Answer")))
+        Assert.Equal({Text("ManifestQuestionsAlreadyAnswered_Caption") & " | " & Text("ManifestQuestionsAlreadyAnswered")}, Again.Dialogs)
+    End Sub
+
+    ' ---- The screens' role check ----
+
+    <Fact>
+    Public Sub TheDespatchListRefusesAUserWithoutTheDespatchRole()
+        Dim Name As String = "Sales." & Unique()
+        Dim ID As Guid = CType(Sql("INSERT INTO tblUSERS (Username, Name) VALUES (@p0, 'Sales Clerk') RETURNING ID", Name), Guid)
+        Sql("INSERT INTO tblUSER_ROLES (""user"", Role) SELECT @p0, ID FROM tblROLES WHERE Role = 'Sales'", ID)
+        Dim Dialogs As New ScreenDialogs()
+        Dialogs.Run(Function() New frmDespatches(), Sub(Window) If Not Window.IsDisposed AndAlso Window.Visible Then Window.Close(),
+                    Sub(Window)
+                        Window.Show(New Form(), New DalviTra.User(Name))
+                        If Not Window.IsDisposed Then Application.Run(New ApplicationContext(Window))
+                    End Sub)
+        Assert.Equal("Access Denied | " & DalviTra.Template.TemplateValue("Application_Access_Denied"), Dialogs.Dialogs.First())
+    End Sub
+
+    ' ---- Job 11: proof of delivery ----
+
+    ''' <summary>Clicks a cell of a grid as the mouse does (the screen acts on the click).</summary>
+    Private Shared Sub ClickCell(Grid As DataGridView, ColumnName As String, Row As Integer)
+        Grid.CurrentCell = Grid.Rows(Row).Cells(If(Grid.Columns(ColumnName).Visible, ColumnName, "Product"))
+        Dim Click = GetType(DataGridView).GetMethod("OnCellClick", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic)
+        Click.Invoke(Grid, {New DataGridViewCellEventArgs(Grid.Columns(ColumnName).Index, Row)})
+    End Sub
+
+    Private Shared Sub OpenPOD(Dialogs As ScreenDialogs, S As Order, Drive As Action(Of Form))
+        Dialogs.Run(Function() New frmDespatch_POD(),
+                    Sub(Window)
+                        Find(Of EvtaVio.WELTERACombo)(Window, "cboCustomer").SelectedValue = S.Customer
+                        SelectRow(Window, "dgDespatch_Headers", "Number", S.Despatch().Number.ToString)
+                        Drive(Window)
+                        Window.Close()
+                    End Sub,
+                    Sub(Window) Window.ShowDialog(Admin()))
+    End Sub
+
+    Private Shared Function Posted(D As DalviTra.Despatch) As Boolean
+        Return CBool(Sql("SELECT PODPosted FROM tblDESPATCH_HEADER WHERE ID = @p0", D.ID))
+    End Function
+
+    <Fact>
+    Public Sub AcceptingADespatchLineRecordsItsProofOfDelivery()
+        Dim S As Order = Completed()
+        Dim Dialogs As New ScreenDialogs()
+        OpenPOD(Dialogs, S, Sub(Window)
+                                ClickCell(Find(Of DataGridView)(Window, "dgDespatch_Lines"), "Accept", 0)
+                                ModalDialogs.Press(Window, "cmdSave")
+                            End Sub)
+
+        Assert.Empty(Dialogs.Dialogs)
+        Assert.Equal(10D, CDec(Sql("SELECT AcceptedQuantity FROM tblDESPATCH_POD WHERE Despatch_Line = @p0", S.Line().ID)))
+        Assert.True(Posted(S.Despatch()))
+    End Sub
+
+    <Fact>
+    Public Sub ALineWithNeitherAnAcceptedQuantityNorAReasonKeepsThePODOpen()
+        Dim S As Order = Completed()
+        Dim Dialogs As New ScreenDialogs()
+        OpenPOD(Dialogs, S, Sub(Window) ModalDialogs.Press(Window, "cmdSave"))
+
+        Assert.Equal({Text("Despatch_POD_Zero_Quantity_Caption") & " | " & Text("Despatch_POD_Zero_Quantity_Body")}, Dialogs.Dialogs)
+        Assert.False(Posted(S.Despatch()))
     End Sub
 
 End Class

@@ -265,6 +265,93 @@ Public Class ProductionOrderTests
         Assert.Equal("NEW", StatusCode(Order.ID))
     End Sub
 
+    ''' <summary>A customer's open sales order, required in three days, with one line for the product.</summary>
+    Private Class Sale
+        Public ReadOnly Customer As Guid
+        Public ReadOnly Header As Guid
+        Public ReadOnly Line As Guid
+
+        Public Sub New(S As Stock)
+            Dim Open As Guid = New DalviTra.Status("NEW", "SalesOrder").ID
+            Customer = NewID("INSERT INTO tblCUSTOMER (AccountCode, Name) VALUES (@p0, @p1)", "C" & S.Code, "Grocer " & S.Code)
+            Header = NewID("INSERT INTO tblSALES_ORDER_HEADER (Customer, Depot, RequiredDate, Status, EnteredBy, ModifiedBy) VALUES (@p0, @p1, @p2, @p3, @p4, @p4)",
+                           Customer, Guid.NewGuid(), Today.AddDays(3), Open, Admin().ID)
+            Line = NewID("INSERT INTO tblSALES_ORDER_DETAIL (Header, Product, Qty, Status, EnteredBy, ModifiedBy) VALUES (@p0, @p1, 60, @p2, @p3, @p3)",
+                         Header, S.Product, Open, Admin().ID)
+        End Sub
+    End Class
+
+    <Fact>
+    Public Sub NewOrderForASalesOrderLineTakesItsProductQuantityAndDepotDate()
+        Dim S As New Stock()
+        Dim Sold As New Sale(S)
+        Dim Dialogs As New ScreenDialogs()
+        Dim Result As DialogResult = OpenDetails(Dialogs, Nothing,
+            Sub(Window)
+                Find(Of ComboBox)(Window, "cboCustomer").SelectedValue = Sold.Customer
+                Find(Of ComboBox)(Window, "cboSalesOrder").SelectedValue = Sold.Header
+                Find(Of ComboBox)(Window, "cboProduct").SelectedValue = Sold.Line
+                ModalDialogs.Press(Window, "cmdSave")
+            End Sub)
+
+        Dim Saved As New DalviTra.Production_Order(New DalviTra.Sales_Order_Detail(Sold.Line))
+        Assert.Equal({Text("Order_Number_Caption") & " | " & String.Format(Text("Order_Number_Body"), Saved.Number)}, WithoutLineLimit(Dialogs.Dialogs))
+        Assert.Equal(DialogResult.OK, Result)
+        Assert.Equal(1, Saved._RecordCount)
+        Assert.Equal(S.Product, Saved.Product)
+        Assert.Equal(Sold.Customer, Saved.Customer)
+        Assert.Equal(60D, Saved.RequiredQty)
+        Assert.Equal(Today.AddDays(3), Saved.DepotDate.Value)
+    End Sub
+
+    <Fact>
+    Public Sub CancellingAnOrderThatMadeNothingCancelsItsSalesLineOnRequest()
+        Dim S As New Stock()
+        Dim Sold As New Sale(S)
+        Dim Order As New DalviTra.Production_Order With {.Product = S.Product, .Customer = Sold.Customer, .SalesOrderDetail = Sold.Line, .RequiredQty = 60, .RequiredDate = Today}
+        Order.Save(Admin().ID)
+        Dim Dialogs As New ScreenDialogs()
+        Dialogs.Answers.Enqueue("Yes")
+        Dim Result As DialogResult = OpenDetails(Dialogs, Order.ID,
+            Sub(Window)
+                Find(Of ComboBox)(Window, "cboStatus").SelectedValue = StatusID("CANCELLED")
+                ModalDialogs.Press(Window, "cmdSave")
+            End Sub)
+
+        Assert.Equal({Message("Production_Order_Status_Cancelled_Sales_Line")}, WithoutLineLimit(Dialogs.Dialogs))
+        Assert.Equal(DialogResult.OK, Result)
+        Assert.Equal("CANCELLED", StatusCode(Order.ID))
+        Assert.Equal("CANCELLED", CStr(Sql("SELECT s.Code FROM tblSALES_ORDER_DETAIL d JOIN tblSTATUS s ON s.ID = d.Status WHERE d.ID = @p0", Sold.Line)))
+    End Sub
+
+    <Fact>
+    Public Sub TickedDepotDateIsSavedWithItsPalletDateLimits()
+        Dim S As New Stock()
+        Dim Sold As New Sale(S)
+        Dim PickerOpen As New List(Of Boolean)
+        Dim Dialogs As New ScreenDialogs()
+        Dim Result As DialogResult = OpenDetails(Dialogs, Nothing,
+            Sub(Window)
+                Find(Of ComboBox)(Window, "cboCustomer").SelectedValue = Sold.Customer
+                Find(Of ComboBox)(Window, "cboProductGroup").SelectedValue = S.Group
+                Find(Of ComboBox)(Window, "cboProduct").SelectedValue = S.Product
+                Find(Of NumericUpDown)(Window, "numRequiredQty").Value = 10
+                Find(Of CheckBox)(Window, "chkDepotDate").Checked = True
+                PickerOpen.Add(Find(Of DateTimePicker)(Window, "dtpDepotDate").Enabled)
+                Find(Of DateTimePicker)(Window, "dtpDepotDate").Value = Today.AddDays(4)
+                ModalDialogs.Press(Window, "cmdSave")
+            End Sub)
+
+        Dim ID As Guid = CType(Sql("SELECT ID FROM tblPRODUCTION_ORDER WHERE Product = @p0", S.Product), Guid)
+        Dim Saved As New DalviTra.Production_Order(ID)
+        Assert.Equal(DialogResult.OK, Result)
+        Assert.Equal({True}, PickerOpen)
+        Assert.Equal(Sold.Customer, Saved.Customer)
+        Assert.Equal(Guid.Empty, Saved.SalesOrderDetail)
+        Assert.Equal(Today.AddDays(4), Saved.DepotDate.Value)
+        Assert.True(Saved.MinimumDepotDate.HasValue AndAlso Saved.MaximumDepotDate.HasValue)
+    End Sub
+
 #End Region
 
 #Region "Order packaging"
@@ -352,22 +439,24 @@ Public Class ProductionOrderTests
     Public Sub NewPackagingLineWithoutPackagingIsRefused()
         Dim S As New Stock()
         Dim Order As DalviTra.Production_Order = S.Order()
-        Dim After As Dictionary(Of String, Decimal)
+        Dim Result As DialogResult = DialogResult.None
         Dim Dialogs As New ScreenDialogs()
-        Dialogs.Drivers("frmProduction_Order_Packaging_BOM_Detail") =
-            Sub(Details)
-                Find(Of ComboBox)(Details, "cboPackaing_Groups").SelectedValue = S.PackagingGroup
-                Find(Of ComboBox)(Details, "cboPackaging").SelectedIndex = -1
-                ModalDialogs.Press(Details, "cmdSave")
-            End Sub
-        OpenPackaging(Dialogs, Order,
-            Sub(Window)
-                ModalDialogs.Press(Window, "cmdNew")
-                After = Lines(Window)
-            End Sub)
+        Dialogs.Run(Function() New frmProduction_Order_Packaging_BOM_Detail(),
+                    Sub(Details)
+                        Find(Of ComboBox)(Details, "cboPackaing_Groups").SelectedValue = S.PackagingGroup
+                        Find(Of ComboBox)(Details, "cboPackaging").SelectedIndex = -1
+                        ' SAVE also carries the designer's Cancel result, which closes the dialog on a
+                        ' refusal; under Mono a message box shown after that result leaves the dialog's
+                        ' modal loop waiting for ever, so the button's Click handler is run on its own.
+                        Details.GetType().GetMethod("cmdSave_Click", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).
+                            Invoke(Details, {Find(Of Button)(Details, "cmdSave"), EventArgs.Empty})
+                        Details.Close()
+                    End Sub,
+                    Sub(Details) Result = Details.ShowDialog(New DalviTra.Production_Order_Packaging_BOM(), Admin(), Order))
 
         Assert.Equal({Message("BOM_Packaging_Selection_Missing")}, Dialogs.Dialogs)
-        Assert.Equal(New Dictionary(Of String, Decimal) From {{"Punnet " & S.Code, 12D}}, After)
+        Assert.NotEqual(DialogResult.OK, Result)
+        Assert.Equal({"Punnet " & S.Code}, DalviTra.Production_Order_Packaging_BOM.List(Order.ID).Rows.Cast(Of DataRow).Select(Function(R) CStr(R("Packaging"))))
     End Sub
 
 #End Region
@@ -453,7 +542,7 @@ Public Class ProductionOrderTests
         Assert.Equal({30D, 40D}, Pallets(Order))
         Assert.Equal("PROGRESS", StatusCode(Order.ID))
         Assert.Equal(70D, Saved.ProducedQty)
-        Assert.All(Numbers, Sub(Number) Assert.Single(IO.Directory.GetFiles(Folder), Function(File) IO.File.ReadAllText(File).Contains($"^FDPALLET {Number}^FS")))
+        Assert.All(Numbers, Sub(Number) Assert.Single(IO.Directory.GetFiles(Folder), Function(File) IO.File.ReadAllText(File).Contains($"PALLET {Number}{vbLf}Cherries {S.Code}")))
     End Sub
 
     <Fact>

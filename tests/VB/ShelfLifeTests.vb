@@ -141,7 +141,7 @@ Public Class ShelfLifeTests
         Dim Number As Integer = CInt(Query("SELECT Number FROM tblPRODUCTION_ORDER WHERE ID = @p0", Order).Rows(0)(0))
         Dim Shown As String = Nothing
         Dim Dialogs As New ShelfLifeDialogs()
-        Dim Result As DialogResult = OnCheck(Dialogs, Function(Window, Owner) Window.ShowDialog(Owner, Admin(), New Production_Order(Number)),
+        Dim Result As DialogResult = OnCheck(Dialogs, Function(Window, Owner) Window.ShowDialog(Owner, Admin(), New DalviTra.Production_Order(Number)),
             Sub(Window)
                 Shown = Find(Of GroupBox)(Window, "grpPalletOrProductionOrder").Text & " " & Find(Of Label)(Window, "lblPalletNumber").Text
                 Score(Window, 1, 1)

@@ -182,7 +182,7 @@ Public Class StandaloneForecastingTests
     End Sub
 
     <Fact>
-    Public Sub OrderQuantityTypedInIsSavedAsAManualForecast()
+    Public Sub OrderQuantityEnteredIsSavedAsAManualForecast()
         Dim Data As New Setup()
         Dim Marked As Object, Open As Boolean = True
         Dim Dialogs = RunMain(
@@ -205,7 +205,7 @@ Public Class StandaloneForecastingTests
     End Sub
 
     <Fact>
-    Public Sub ProductStockTypedInBecomesAManualEntry()
+    Public Sub ProductStockEnteredBecomesAManualEntry()
         Dim Data As New Setup()
         Dim Source As Object
         Dim Dialogs = RunMain(
@@ -273,29 +273,9 @@ Public Class StandaloneForecastingTests
     End Sub
 
     <Fact>
-    Public Sub ImportPreviousWeeksFillsEmptyDaysFromAWeekBefore()
-        Dim Data As New Setup()
-        Store(Data, -7, 11)
-        Store(Data, 1, 5)
-        Dim Before As Object, After As Object, Kept As Object
-        Dim Dialogs = RunMain(
-            Sub(Window)
-                Before = Row(Window, Data).Cells(Day(0)).Value
-                ModalDialogs.Press(Window, "cmdImportPreviousData")
-                After = Row(Window, Data).Cells(Day(0)).Value
-                Kept = Row(Window, Data).Cells(Day(1)).Value
-            End Sub)
-
-        NoDialogs(Dialogs)
-        Assert.Equal(0, Before)
-        Assert.Equal(11, After)
-        Assert.Equal(5, Kept)
-    End Sub
-
-    <Fact>
     Public Sub MassStockImportNamesTheSitesNotCountedToday()
         Dim Code = Unique()
-        NewID("INSERT INTO tblSITE (Code, Name, MassStockLastComplete) VALUES (@p0, @p1, @p2)", Code, "Farm " & Code, Date.Today.AddDays(-2))
+        NewID("INSERT INTO tblSITE (Code, Name, MassStockLastComplete, LastModifiedBy) VALUES (@p0, @p1, @p2, @p3)", Code, "Farm " & Code, Date.Today.AddDays(-2), Admin().ID)
         Dim Dialogs = RunMain(Sub(Window) ModalDialogs.Press(Window, "cmdMassStock"))
 
         Dim Message = Dialogs.Dialogs.Single(Function(d) d.StartsWith("Mass Stock Not Complete | "))
@@ -332,7 +312,6 @@ Public Class StandaloneForecastingTests
 
         NoDialogs(Dialogs)
         Dim Saved = Harvests.List(Data.Product, Data.Customer, Today, Nothing, Today)
-        Console.WriteLine("DEBUG " & CStr(Sql("SELECT count(*)::text FROM tblEXTERNAL_HARVESTS")) & " " & Data.Customer.ToString & " " & Data.Product.ToString & " " & Saved.Rows.Count & " " & Harvests.List(Guid.Empty, Guid.Empty, Today.AddDays(-1), Today.AddDays(1), Nothing, False).Rows.Count)
         Assert.Equal(1, Saved.Rows.Count)
         Assert.Equal(25D, CDec(Saved.Rows(0)("Quantity")))
     End Sub
@@ -374,6 +353,82 @@ Public Class StandaloneForecastingTests
         Assert.Equal(1, Errors.Rows.Count)
         Assert.Equal(2, Errors.Rows(0)("Row Number"))
         Assert.Equal($"Product code {Code + 1} is not set up for customer Grocer {Data.Code}.", Errors.Rows(0)("Reason"))
+    End Sub
+
+    <Fact>
+    Public Sub ExportWritesTheVisibleGridToAWorkbook()
+        Dim Data As New Setup()
+        Store(Data, 0, 7)
+        Dim Path As String = IO.Path.Combine(IO.Path.GetTempPath(), $"forecast-{Data.Code}.xlsx")
+        Dim Shown As List(Of String)
+        Dim Dialogs As New ScreenDialogs()
+        ' Mono's save dialog is an unnamed window captioned "Save As": the file name is typed and Save pressed.
+        Dialogs.Drivers(String.Empty) =
+            Sub(Chooser)
+                If Chooser.Text <> "Save As" Then
+                    Dialogs.Dialogs.Add(Chooser.Text)
+                    Chooser.Close()
+                    Return
+                End If
+                Chooser.Controls.OfType(Of ComboBox).Single(Function(c) c.Text = String.Empty).Text = Path
+                Chooser.Controls.OfType(Of Button).Single(Function(b) b.Text = "Save").PerformClick()
+            End Sub
+        Dim Previous = CultureInfo.DefaultThreadCurrentCulture
+        CultureInfo.DefaultThreadCurrentCulture = New CultureInfo("en-GB")
+        Try
+            Forecasts.dtValue = Nothing
+            Dialogs.Run(Function() New frmMain(),
+                        Sub(Window)
+                            WaitForForecast(Window)
+                            Shown = Grid(Window).Columns.Cast(Of DataGridViewColumn).Where(Function(c) c.Visible AndAlso c.CellType IsNot GetType(DataGridViewButtonCell)).Select(Function(c) c.Name).ToList()
+                            ModalDialogs.Press(Window, "cmdPrint")
+                            ModalDialogs.Press(Window, "cmdCancel")
+                        End Sub,
+                        Sub(Window) Window.ShowDialog(Nothing, Admin()))
+        Finally
+            CultureInfo.DefaultThreadCurrentCulture = Previous
+        End Try
+
+        NoDialogs(Dialogs)
+        Using Book As New ClosedXML.Excel.XLWorkbook(Path)
+            Dim Sheet = Book.Worksheet("Report")
+            Dim Headers = Sheet.Row(5).CellsUsed().Select(Function(c) c.GetString()).ToList()
+            Assert.Contains("Customer Name", Headers)
+            Assert.Contains("Product Name", Headers)
+            Dim Line = Sheet.RowsUsed().Single(Function(r) r.Cells().Any(Function(c) c.GetString() = "Potatoes " & Data.Code))
+            ' The columns are written in the grid's order of its visible, non-button columns.
+            Dim QuantityColumn As Integer = Shown.IndexOf(Date.Today.ToString("dd/MM/yyyy")) + 1
+            Assert.Equal("Product Name", Sheet.Cell(5, Shown.IndexOf("Product Name") + 1).GetString())
+            Assert.Equal(7, Line.Cell(QuantityColumn).GetValue(Of Integer)())
+        End Using
+        IO.File.Delete(Path)
+    End Sub
+
+    <Fact>
+    Public Sub PreviousWeeksImportFillsEmptyDaysFromAWeekBefore()
+        ' The screen's button for it is hidden (Visible False in the designer), so the import is run
+        ' for the customer as the button's threads run it, on the forecast the screen has built.
+        Dim Data As New Setup()
+        Store(Data, -7, 11)
+        Store(Data, 1, 5)
+        ' A day that has stored lines is not carried forward from a week before as the forecast is built.
+        Store(New Setup(), 0, 1)
+        Dim Before As Object, After As Object, Kept As Object
+        Dim Dialogs = RunMain(
+            Sub(Window)
+                Dim Line = Forecasts.dtValue.Select($"Product = '{Data.Product}' AND Customer = '{Data.Customer}'").Single()
+                Before = Line(Day(0))
+                Dim Import As New Threading.Thread(AddressOf Forecasts.LoadPreviousWeeksData)
+                Import.Start(Data.Customer)
+                Import.Join()
+                After = Line(Day(0))
+                Kept = Line(Day(1))
+            End Sub)
+
+        NoDialogs(Dialogs)
+        Assert.Equal(0, CInt(Before))
+        Assert.Equal(11, CInt(After))
+        Assert.Equal(5, CInt(Kept))
     End Sub
 
 End Class

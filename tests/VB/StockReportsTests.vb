@@ -87,7 +87,6 @@ Public Class StockReportsTests
                         Show(Window)
                         If Not Window.IsDisposed AndAlso Window.Visible Then Application.Run(New ApplicationContext(Window))
                     End Sub)
-        IO.File.AppendAllText("/tmp/sr_dialogs.txt", String.Join(vbLf, Dialogs.Dialogs) & vbLf & "----" & vbLf) 'DEBUG
         If Failure IsNot Nothing Then Throw New Exception(Failure.Message, Failure)
     End Sub
 
@@ -106,12 +105,16 @@ Public Class StockReportsTests
                                       Dialog.Close()
                                       Return
                                   End If
-                                  Dim Name As ComboBox = Dialog.Controls.Find("", True).OfType(Of ComboBox).First(Function(c) c.DropDownStyle = ComboBoxStyle.DropDown)
+                                  Dim Name As ComboBox = All(Dialog).OfType(Of ComboBox).First(Function(c) c.DropDownStyle = ComboBoxStyle.DropDown)
                                   Offered.Add(Name.Text)
                                   Name.Text = Path
-                                  Dialog.Controls.Find("", True).OfType(Of Button).Single(Function(b) b.Text.Replace("&", "") = "Save").PerformClick()
+                                  All(Dialog).OfType(Of Button).Single(Function(b) b.Text.Replace("&", "") = "Save").PerformClick()
                               End Sub
     End Sub
+
+    Private Shared Function All(Parent As Control) As IEnumerable(Of Control)
+        Return Parent.Controls.Cast(Of Control).SelectMany(Function(c) {c}.Concat(All(c)))
+    End Function
 
     ''' <summary>
     ''' A product group of its own (common denominator: 4 of its unit of measure) with two finished
@@ -121,6 +124,7 @@ Public Class StockReportsTests
         Public ReadOnly Code As String = Unique()
         Public ReadOnly Group, Leeks, Onions, Unit As Guid
         Public ReadOnly OnStock As Guid = New Status("ONSTOCK", "PALLET").ID
+        Public ReadOnly Green As Guid = New Status("GREEN", "QA_RAG").ID
 
         Public Sub New(Optional Raw As Boolean = False)
             Dim By As Guid = Admin().ID
@@ -133,12 +137,12 @@ Public Class StockReportsTests
                            "VALUES (@p0, @p1, @p2, 4, @p3, @p4, @p5)", "O" & Code, "Onions " & Code, Group, Not Raw, Raw, By)
         End Sub
 
-        ''' <summary>A pallet of the product (on stock unless a status is given); its number.</summary>
+        ''' <summary>A pallet of the product (on stock unless a status is given, QA green); its number.</summary>
         Public Function Pallet(Product As Guid, Quantity As Decimal, Optional SecondClass As Boolean = False,
                                Optional Status As Guid = Nothing, Optional BookedIn As Date? = Nothing) As Integer
-            Return CInt(Query("INSERT INTO tblPALLET (Product, OriginalQuanity, CurrentQuantity, CurrentNetWeight, Status, SecondClass, BookedInDate, LastModifiedBy) " &
-                              "VALUES (@p0, @p1, @p1, @p2, @p3, @p4, @p5, @p6) RETURNING Number",
-                              Product, Quantity, Quantity * 2, If(Status = Guid.Empty, OnStock, Status), SecondClass,
+            Return CInt(Query("INSERT INTO tblPALLET (Product, OriginalQuanity, CurrentQuantity, CurrentNetWeight, Status, QAStatus, SecondClass, BookedInDate, LastModifiedBy) " &
+                              "VALUES (@p0, @p1, @p1, @p2, @p3, @p4, @p5, @p6, @p7) RETURNING Number",
+                              Product, Quantity, Quantity * 2, If(Status = Guid.Empty, OnStock, Status), Green, SecondClass,
                               If(BookedIn.HasValue, CObj(BookedIn.Value), DBNull.Value), Admin().ID).Rows(0)(0))
         End Function
     End Class

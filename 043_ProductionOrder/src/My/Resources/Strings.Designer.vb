@@ -129,6 +129,12 @@ Namespace My.Resources
             End Get
         End Property
         
+        Friend Shared ReadOnly Property ErrorTitle() As String
+            Get
+                Return ResourceManager.GetString("ErrorTitle", resourceCulture)
+            End Get
+        End Property
+        
         Friend Shared ReadOnly Property InvalidProductBody() As String
             Get
                 Return ResourceManager.GetString("InvalidProductBody", resourceCulture)

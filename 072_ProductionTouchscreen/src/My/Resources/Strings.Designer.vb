@@ -1048,5 +1048,59 @@ Namespace My.Resources
                 Return ResourceManager.GetString("TrayPallet_Stock_Used_Pallet_Creation_Additional", resourceCulture)
             End Get
         End Property
+        
+        Friend Shared ReadOnly Property Error_Message() As String
+            Get
+                Return ResourceManager.GetString("Error_Message", resourceCulture)
+            End Get
+        End Property
+        
+        Friend Shared ReadOnly Property Error_Title() As String
+            Get
+                Return ResourceManager.GetString("Error_Title", resourceCulture)
+            End Get
+        End Property
+        
+        Friend Shared ReadOnly Property Invalid_Header() As String
+            Get
+                Return ResourceManager.GetString("Invalid_Header", resourceCulture)
+            End Get
+        End Property
+        
+        Friend Shared ReadOnly Property Pallet_EnterNumber() As String
+            Get
+                Return ResourceManager.GetString("Pallet_EnterNumber", resourceCulture)
+            End Get
+        End Property
+        
+        Friend Shared ReadOnly Property Pallet_Grading_Incorrect_Consignmnet() As String
+            Get
+                Return ResourceManager.GetString("Pallet_Grading_Incorrect_Consignmnet", resourceCulture)
+            End Get
+        End Property
+        
+        Friend Shared ReadOnly Property Pallet_Invalid() As String
+            Get
+                Return ResourceManager.GetString("Pallet_Invalid", resourceCulture)
+            End Get
+        End Property
+        
+        Friend Shared ReadOnly Property Pallet_Not_A_Consignmnet_Pallet() As String
+            Get
+                Return ResourceManager.GetString("Pallet_Not_A_Consignmnet_Pallet", resourceCulture)
+            End Get
+        End Property
+        
+        Friend Shared ReadOnly Property Pallet_Not_of_Product() As String
+            Get
+                Return ResourceManager.GetString("Pallet_Not_of_Product", resourceCulture)
+            End Get
+        End Property
+        
+        Friend Shared ReadOnly Property Pallet_Off_Stock() As String
+            Get
+                Return ResourceManager.GetString("Pallet_Off_Stock", resourceCulture)
+            End Get
+        End Property
     End Class
 End Namespace

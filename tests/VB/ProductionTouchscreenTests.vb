@@ -1,0 +1,382 @@
+Imports System.Data.SqlClient
+Imports System.Reflection
+Imports Production_Touchscreen
+
+''' <summary>
+''' Jobs of 072_ProductionTouchscreen. Its own start logs in on frmLogIn and opens the order board
+''' (frmOrders), which refuses, as no licence is installed; the jobs behind the board are driven as
+''' the board opens them: starting, stopping and closing orders and lines (the board's own
+''' StartStopOrder / StartStopLine, as its Start/Stop buttons call them), producing a pallet
+''' (frmRAWMaterialUsage.ShowDialog(Owner, User, Order, Quantity)), grading (frmGrading_Detail and
+''' frmGrading_Detail_Pallets), the line's target (frmProductionLineInfo) and the check-weigher
+''' (stubs/Checkweigher) the batch run tells.
+''' </summary>
+Public Class ProductionTouchscreenTests
+
+    Public Sub New()
+        TestDatabase.Connect()
+    End Sub
+
+    ''' <summary>A text of the part's Strings.</summary>
+    Private Shared Function Text(Name As String) As String
+        Return New Resources.ResourceManager("Production_Touchscreen.Strings", GetType(frmOrders).Assembly).GetString(Name)
+    End Function
+
+    Private Shared Function Admin() As DalviTra.User
+        Return New DalviTra.User(TestDatabase.AdminUsername)
+    End Function
+
+    Private Shared Function Unique() As String
+        Return Guid.NewGuid.ToString("N").Substring(0, 8).ToUpper
+    End Function
+
+    ''' <summary>Runs SQL against the test database; values are passed as @p0, @p1, ...</summary>
+    Private Shared Function Sql(Statement As String, ParamArray Values() As Object) As Object
+        Using Connection As New SqlConnection(DalviTra.Database_Connection.ConnectionString)
+            Using Command As New SqlCommand(Statement, Connection)
+                For i As Integer = 0 To Values.Length - 1
+                    Command.Parameters.AddWithValue("@p" & i, If(Values(i), DBNull.Value))
+                Next
+                Connection.Open()
+                Return Command.ExecuteScalar()
+            End Using
+        End Using
+    End Function
+
+    Private Shared Function NewID(Statement As String, ParamArray Values() As Object) As Guid
+        Return CType(Sql(Statement & " RETURNING ID", Values), Guid)
+    End Function
+
+    Private Shared Function Find(Of T As Control)(Window As Control, Name As String) As T
+        Return DirectCast(Window.Controls.Find(Name, True).Single(), T)
+    End Function
+
+    ''' <summary>Calls one of a screen's own (protected) methods, as its button does.</summary>
+    Private Shared Function CallOn(Window As Object, Method As String, ParamArray Arguments() As Object) As Object
+        Try
+            Return Window.GetType().GetMethod(Method, BindingFlags.Instance Or BindingFlags.NonPublic Or BindingFlags.Public).Invoke(Window, Arguments)
+        Catch ex As TargetInvocationException
+            Throw ex.InnerException
+        End Try
+    End Function
+
+    ''' <summary>Answers the touch number pads the screen opens, one value each, as the user types it.</summary>
+    Private Shared Sub TypeOnNumberPads(Dialogs As ScreenDialogs, ParamArray Values() As Integer)
+        Dim Pending As New Queue(Of Integer)(Values)
+        Dialogs.Drivers("kbdNumberPad") =
+            Sub(Pad)
+                If Pending.Count = 0 Then Pad.Close() : Return
+                For Each Digit As Char In Pending.Dequeue().ToString()
+                    Find(Of Button)(Pad, "cmdNum" & Digit).PerformClick()
+                Next
+                Find(Of Button)(Pad, "cmdEnter").PerformClick()
+            End Sub
+    End Sub
+
+    ''' <summary>
+    ''' A product group and its product, a production line (started or not) printing to the label
+    ''' printer stand-in on this machine, and orders for the product on the line.
+    ''' </summary>
+    Private Class Setup
+        Public ReadOnly Code As String = Unique()
+        Public ReadOnly Group As Guid = NewID("INSERT INTO tblPRODUCT_GROUP (GroupCode, Name) VALUES (@p0, @p1)", Code, "Group " & Code)
+        Public ReadOnly Product As Guid = NewID("INSERT INTO tblPRODUCT (ProductCode, Name, ProductGroup, Finished, DefaultTraysPerPallet, LastModifiedBy) VALUES (@p0, @p1, @p2, true, 40, @p3)",
+                                                "P" & Code, "Cherries " & Code, Group, Admin().ID)
+        Public ReadOnly Line As Guid
+
+        Public Sub New(Optional Started As Boolean = True)
+            Line = NewID("INSERT INTO tblPRODUCTION_LINE (Number, Name, Started, LabelPrinterAddress) VALUES (@p0, @p1, @p2, '127.0.0.1')",
+                         New Random().Next(100000, 999999999), "Line " & Code, Started)
+        End Sub
+
+        Public Function Order(Optional Quantity As Decimal = 100, Optional OrderProduct As Guid = Nothing) As DalviTra.Production_Order
+            Dim Saved As New DalviTra.Production_Order With {.Product = If(OrderProduct = Guid.Empty, Product, OrderProduct), .RequiredQty = Quantity,
+                                                             .RequiredDate = Today, .ProductionLine = Line}
+            Saved.Save(Admin().ID)
+            Return New DalviTra.Production_Order(Saved.ID)
+        End Function
+    End Class
+
+    Private Shared Function StatusCode(Order As Guid) As String
+        Return CStr(Sql("SELECT s.Code FROM tblPRODUCTION_ORDER o JOIN tblSTATUS s ON s.ID = o.Status WHERE o.ID = @p0", Order))
+    End Function
+
+#Region "Own start and log-in"
+
+    <Fact>
+    Public Sub LogInRefusesAWrongPasswordThenTheBoardRefusesWithoutALicenceAndLogsOff()
+        Dim Dialogs As New ScreenDialogs()
+        Dim BackAtLogIn, BoardOpen As Boolean
+        ' The board and the log-in it goes back to are the program's own windows: left to the program.
+        Dialogs.Drivers("frmOrders") = Sub(Board) Return
+        Dialogs.Drivers("frmLogIn") = Sub(LogIn) Return
+        Dialogs.Run(Function() New frmLogIn(),
+                    Sub(Window)
+                        ModalDialogs.Type(Window, "txtUsername", TestDatabase.AdminUsername)
+                        ModalDialogs.Type(Window, "txtPassword", "wrong")
+                        ModalDialogs.Press(Window, "cmdLogIn")
+                        ModalDialogs.Type(Window, "txtPassword", TestDatabase.AdminPassword)
+                        ModalDialogs.Press(Window, "cmdLogIn")
+                        BackAtLogIn = Application.OpenForms.OfType(Of frmLogIn).Any(Function(Other) Other IsNot Window AndAlso Other.Visible)
+                        BoardOpen = Application.OpenForms.OfType(Of frmOrders).Any(Function(Board) Not Board.IsDisposed)
+                        For Each Other In Application.OpenForms.OfType(Of frmLogIn).Where(Function(F) F IsNot Window).ToList()
+                            Other.Close()
+                        Next
+                        If Not Window.IsDisposed Then Window.Close()
+                    End Sub,
+                    Sub(Window) Application.Run(Window))
+
+        Assert.Equal({Text("ErrorMessage_Login_Title"), Text("License_Invalid")}, Dialogs.Dialogs)
+        Assert.True(BackAtLogIn)
+        Assert.False(BoardOpen)
+    End Sub
+
+#End Region
+
+#Region "Producing a pallet"
+
+    ''' <summary>The label printer stand-in on the port the screens print to (started when none is there), and its folder.</summary>
+    Private Shared Function LabelFolder() As String
+        Dim Open As Boolean
+        Try
+            Using Client As New Net.Sockets.TcpClient("127.0.0.1", 9100)
+                Open = True
+            End Using
+        Catch ex As Net.Sockets.SocketException
+            Open = False
+        End Try
+        If Not Open Then
+            Process.Start(New ProcessStartInfo("bash", $"{IO.Path.Combine(Root(), "stubs/LabelPrinter/start")} 9100 /tmp/labels") With {.UseShellExecute = False}).WaitForExit()
+        End If
+        Dim Line As String = IO.File.ReadLines("/tmp/labelprinter.9100.log").First()
+        Return Line.Substring(Line.IndexOf(" to ") + 4).Trim()
+    End Function
+
+    ''' <summary>The project's root: above the folder the tests run in or the tests' own folder.</summary>
+    Private Shared Function Root() As String
+        For Each Start As String In {Environment.CurrentDirectory, Environment.GetEnvironmentVariable("PWD"), IO.Path.GetDirectoryName(GetType(ProductionTouchscreenTests).Assembly.Location)}
+            Dim Folder As IO.DirectoryInfo = If(String.IsNullOrEmpty(Start), Nothing, New IO.DirectoryInfo(Start))
+            While Folder IsNot Nothing AndAlso Not IO.File.Exists(IO.Path.Combine(Folder.FullName, "stubs/LabelPrinter/start"))
+                Folder = Folder.Parent
+            End While
+            If Folder IsNot Nothing Then Return Folder.FullName
+        Next
+        Return "/work/main"
+    End Function
+
+    Private Shared Function LabelsOf(Folder As String, Pallet As Integer, Product As String) As Integer
+        Threading.Thread.Sleep(300)
+        Return IO.Directory.GetFiles(Folder).Select(Function(File) IO.File.ReadAllText(File)).Count(Function(Label) Label.Contains("PALLET " & Pallet & "^FS") AndAlso Label.Contains(Product))
+    End Function
+
+    Private Shared Sub ProductionLabels()
+        Sql("INSERT INTO tblSETTINGS (Setting, Value) VALUES ('Production_Pallet_Label_Copies', '1') ON CONFLICT (Setting) DO UPDATE SET Value = '1'")
+        Sql("INSERT INTO tblTEMPLATES (Template, Value) VALUES ('Pallet_Label_Production', '^XA^FDPALLET {Pallet_No}^FS^FD{Product_Name}^FS^XZ') ON CONFLICT (Template) DO UPDATE SET Value = '^XA^FDPALLET {Pallet_No}^FS^FD{Product_Name}^FS^XZ'")
+    End Sub
+
+    <Fact>
+    Public Sub ConfirmingAQuantitySavesThePalletCountsItOnTheOrderAndPrintsItsLabel()
+        Dim Folder As String = LabelFolder()
+        ProductionLabels()
+        Dim S As New Setup()
+        Dim Order As DalviTra.Production_Order = S.Order(100)
+        Dim Shown As String = Nothing
+        Dim Dialogs As New ScreenDialogs()
+        Dialogs.Run(Function() New frmRAWMaterialUsage(),
+                    Sub(Window)
+                        Shown = Find(Of Label)(Window, "lblProduct").Text & " " & Find(Of Label)(Window, "lblQty").Text & " " & Find(Of Label)(Window, "lblProductionOrder").Text
+                        ModalDialogs.Press(Window, "cmdConfirm")
+                    End Sub,
+                    Sub(Window) Window.ShowDialog(New Form(), Admin(), Order, 12D))
+
+        Assert.Empty(Dialogs.Dialogs)
+        Assert.Equal($"Cherries {S.Code} 12 {Order.Number}", Shown)
+        Assert.Equal(12D, New DalviTra.Production_Order(Order.ID).ProducedQty)
+        Dim Number As Integer = CInt(Sql("SELECT Number FROM tblPALLET WHERE Production = @p0 AND CurrentQuantity = 12", Order.ID))
+        Assert.Equal(1, LabelsOf(Folder, Number, "Cherries " & S.Code))
+    End Sub
+
+#End Region
+
+#Region "Line target"
+
+    <Fact>
+    Public Sub LineTargetIsRaisedAndLoweredOnItsButtonsAndSavedOnConfirm()
+        Dim S As New Setup()
+        Sql("UPDATE tblPRODUCTION_LINE SET CounterTarget = 40 WHERE ID = @p0", S.Line)
+        Dim Shown As String = Nothing
+        Dim Dialogs As New ScreenDialogs()
+        Dialogs.Run(Function() New frmProductionLineInfo(),
+                    Sub(Window)
+                        Shown = Find(Of Label)(Window, "lblProductionLineName").Text & " " & Find(Of Label)(Window, "lblPPMTarget").Text
+                        ModalDialogs.Press(Window, "btnPPMUp")
+                        ModalDialogs.Press(Window, "btnPPMUp")
+                        ModalDialogs.Press(Window, "btnPPMDown")
+                        ModalDialogs.Press(Window, "btnConfirm")
+                    End Sub,
+                    Sub(Window) Window.ShowDialog(New Form(), Admin(), New DalviTra.Production_Line(S.Line)))
+
+        Assert.Empty(Dialogs.Dialogs)
+        Assert.Equal($"Line {S.Code} 40", Shown)
+        Assert.Equal(41, New DalviTra.Production_Line(S.Line).CounterTarget)
+    End Sub
+
+#End Region
+
+#Region "Grading"
+
+    ''' <summary>
+    ''' A consignment of a raw product (a pallet of 50 received), a graded product of the same
+    ''' group, and a grading line's order for the raw product.
+    ''' </summary>
+    Private Class GradingSetup
+        Public ReadOnly S As New Setup()
+        Public ReadOnly Graded As Guid = NewID("INSERT INTO tblPRODUCT (ProductCode, Name, ProductGroup, Finished, DefaultTraysPerPallet, LastModifiedBy) VALUES (@p0, @p1, @p2, true, 40, @p3)",
+                                               "G" & S.Code, "Graded " & S.Code, S.Group, Admin().ID)
+        Public ReadOnly Supplier As Guid = NewID("INSERT INTO tblSUPPLIER (Code, Name, Produce) VALUES (@p0, @p1, true)", "S" & S.Code, "Grower " & S.Code)
+        Public ReadOnly Vehicle As Guid = NewID("INSERT INTO tblVEHICLE (Registration, LastModifiedBy) VALUES (@p0, @p1)", "V" & S.Code, Admin().ID)
+        Public ReadOnly Consignment As DalviTra.Consignment
+        Public ReadOnly Line As DalviTra.Consignment_Detail
+        Public ReadOnly RawPallet As DalviTra.Pallet
+        Public ReadOnly Order As DalviTra.Production_Order
+
+        Public Sub New()
+            Sql("UPDATE tblPRODUCTION_LINE SET Grading = true WHERE ID = @p0", S.Line)
+            Dim Header As New DalviTra.Consignment With {.OrderDate = Today, .ExpectedDate = Today, .Supplier = Supplier, .Vehicle = Vehicle,
+                                                         .CreatedBy = Admin().ID, .ModifiedBy = Admin().ID, .PurchaseOrder = "PO " & S.Code}
+            Header.Save()
+            Consignment = New DalviTra.Consignment(Header.ID)
+            Dim Detail As New DalviTra.Consignment_Detail With {.HeaderID = Consignment.ID, .ProductID = S.Product, .ProductGroupID = S.Group,
+                                                                .Quantity = 50, .TraysPerPallet = 50, .Comments = "", .PalletMinimumDate = Today, .PalletMaximumDate = Today,
+                                                                .CreatedBy = Admin().ID, .LastModifiedBy = Admin().ID}
+            Detail.Save()
+            Line = New DalviTra.Consignment_Detail(Detail.ID)
+            Dim Received As New DalviTra.Pallet With {.Product = S.Product, .CurrentQuantity = 50, .OriginalQuanity = 50, .ConsignmentHeader = Consignment.ID,
+                                                      .ConsignmentLine = Line.ID, .Status = New DalviTra.Status("ONSTOCK", "PALLET").ID}
+            Received.Save(Admin().ID, False, False)
+            RawPallet = New DalviTra.Pallet(Received.ID)
+            Order = S.Order()
+        End Sub
+    End Class
+
+    <Fact>
+    Public Sub GradingTakesARawPalletPacksGradedPalletsFromItAndReturnsTheRest()
+        Dim Folder As String = LabelFolder()
+        ProductionLabels()
+        Dim G As New GradingSetup()
+        Dim RawOffStock, Shown As String
+        Dim Dialogs As New ScreenDialogs()
+        TypeOnNumberPads(Dialogs, G.RawPallet.Number)
+        Dialogs.Drivers("frmGrading_Detail_Pallets") =
+            Sub(Pallets)
+                Dim RawRow As Guid = CType(Sql("SELECT ID FROM tblPRODUCTION_GRADED_RAW WHERE Pallet = @p0", G.RawPallet.ID), Guid)
+                Dim ReturnLabel As Control = Pallets.Controls.Find("btnReturn_" & RawRow.ToString, True).Single()
+                CallOn(Pallets, "btnReturn_Click", ReturnLabel, EventArgs.Empty)
+                Pallets.Close()
+            End Sub
+        Dialogs.Run(Function() New frmGrading_Detail(),
+                    Sub(Window)
+                        RawOffStock = New DalviTra.Status(New DalviTra.Pallet(G.RawPallet.ID).Status).Code
+                        CallOn(Window, "ProducePallet", New DalviTra.Product(G.Graded), 30)
+                        ModalDialogs.Press(Window, "cmdRefresh")
+                        Shown = CDec(Find(Of Label)(Window, "lblRawStartingQuantity").Text).ToString("0") & " " & CDec(Find(Of Label)(Window, "lblRawGradedQuantity").Text).ToString("0")
+                        CallOn(Window, "btnViewRawPallets_Click", Window, EventArgs.Empty)
+                        Window.Close()
+                    End Sub,
+                    Sub(Window) Window.ShowDialog(Admin(), G.Order))
+
+        Assert.Empty(Dialogs.Dialogs)
+        Assert.Equal("OFFSTOCK", RawOffStock)
+        Assert.Equal("50 30", Shown)
+        Dim Packed As New DalviTra.Pallet(CType(Sql("SELECT Produced_Pallet FROM tblPRODUCTION_GRADED_PRODUCED WHERE Raw_Pallet = @p0", G.RawPallet.ID), Guid))
+        Assert.Equal(G.Graded, Packed.Product)
+        Assert.Equal(30D, Packed.CurrentQuantity)
+        Assert.Equal(1, LabelsOf(Folder, Packed.Number, "Graded " & G.S.Code))
+        Dim Returned As New DalviTra.Pallet(G.RawPallet.ID)
+        Assert.Equal("ONSTOCK", New DalviTra.Status(Returned.Status).Code)
+        Assert.Equal(20D, Returned.CurrentQuantity)
+        Assert.Equal(30D, CDec(Sql("SELECT Total_Quantity FROM tblPRODUCTION_GRADED_HEADER WHERE Production_Order = @p0", G.Order.ID)))
+    End Sub
+
+#End Region
+
+#Region "Check-weigher"
+
+    ''' <summary>The check-weigher stand-in on the port the plug-in sends to (started when none is there), and the file it writes its messages to.</summary>
+    Private Shared Function CheckweigherMessages() As String
+        Dim Open As Boolean
+        Try
+            Using Client As New Net.Sockets.TcpClient("127.0.0.1", External_Plugins.Belbevik.Port)
+                Open = True
+            End Using
+        Catch ex As Net.Sockets.SocketException
+            Open = False
+        End Try
+        If Not Open Then
+            Process.Start(New ProcessStartInfo("bash", $"{IO.Path.Combine(Root(), "stubs/Checkweigher/start")} {External_Plugins.Belbevik.Port} /tmp/checkweigher") With {.UseShellExecute = False}).WaitForExit()
+        End If
+        Dim Line As String = IO.File.ReadLines($"/tmp/checkweigher.{External_Plugins.Belbevik.Port}.log").First()
+        Return Line.Substring(Line.IndexOf(" to ") + 4).Split(","c)(0).Trim()
+    End Function
+
+#End Region
+
+#Region "Order board: the list"
+
+#End Region
+
+#Region "People on a line"
+
+    <Fact>
+    Public Sub AClockedInPersonIsPutOnTheLineAndTakenOffIt()
+        Dim S As New Setup()
+        Dim Person As Guid = NewID("INSERT INTO tblPEOPLE (FirstName, Surname, PayType, HourlyPayRate, OvertimePayRate, NormalHours, HoursBeforeOvertime_Weekly, ClockedIn, LastModifiedBy) " &
+                                   "VALUES ('Ann', @p0, 'Hourly', 12, 18, 8, 40, true, @p1)", "Smith " & S.Code, Admin().ID)
+        Dim Site As Guid = NewID("INSERT INTO tblSITE (Code, Name, LastModifiedBy) VALUES (@p0, @p1, @p2)", S.Code, "Site " & S.Code, Admin().ID)
+        Sql("INSERT INTO tblPERSON_TIME_OF_ATTENDANCE_SITE (Person, Site, Clocked_In, Last_Updated_By) VALUES (@p0, @p1, @p2, @p3)", Person, Site, Now.AddHours(-1), Admin().ID)
+        Dim OnLineAfterAdd, OnLineAfterRemove As Integer
+        Dim Dialogs As New ScreenDialogs()
+        Dialogs.Run(Function() New frmPeopleAllocation(),
+                    Sub(Window)
+                        Find(Of ListBox)(Window, "lstPeople").SelectedValue = Person
+                        ModalDialogs.Press(Window, "cmdAdd")
+                        OnLineAfterAdd = Find(Of ListBox)(Window, "lstOnLine").Items.Count
+                        Find(Of ListBox)(Window, "lstOnLine").SelectedIndex = 0
+                        ModalDialogs.Press(Window, "cmdRemove")
+                        OnLineAfterRemove = Find(Of ListBox)(Window, "lstOnLine").Items.Count
+                        Window.Close()
+                    End Sub,
+                    Sub(Window) Window.ShowDialog(New Form(), Admin(), New DalviTra.Production_Line(S.Line)))
+
+        Assert.Empty(Dialogs.Dialogs)
+        Assert.Equal(1, OnLineAfterAdd)
+        Assert.Equal(0, OnLineAfterRemove)
+        Assert.Equal(1L, CLng(Sql("SELECT count(*) FROM tblPRODUCTION_LINE_PERSON_ALLOCATIONS WHERE Person = @p0 AND ProductionLine = @p1 AND EndDate IS NOT NULL", Person, S.Line)))
+    End Sub
+
+#End Region
+
+#Region "Indirect tasks and reprint"
+
+    <Fact>
+    Public Sub IndirectTaskClockingRefusesWithoutALabourLicence()
+        Dim Dialogs As New ScreenDialogs()
+        Sql("INSERT INTO tblSETTINGS (Setting, Value) VALUES ('ProductionAllocationShowPeople', 'TRUE') ON CONFLICT (Setting) DO UPDATE SET Value = 'TRUE'")
+        Dialogs.Drivers("frmIndirectTaskAllocation") = Sub(Clocking) Return
+        Dialogs.Run(Function() New frmPackagingOrProduce(),
+                    Sub(Window)
+                        Try
+                            ModalDialogs.Press(Window, "btnIndirectTasks")
+                        Catch ex As ObjectDisposedException
+                            ' The clocking window closed itself as it opened (Mono).
+                        End Try
+                        If Not Window.IsDisposed Then Window.Close()
+                    End Sub,
+                    Sub(Window) Window.ShowDialog(Admin()))
+
+        Assert.Equal({PritaRia.Licensed_Modules.LicenseMessage_Title}, Dialogs.Dialogs)
+    End Sub
+
+#End Region
+
+End Class
