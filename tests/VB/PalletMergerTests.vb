@@ -43,10 +43,10 @@ Public Class PalletMergerTests
 
     ''' <summary>The product of mixed pallets (setting Mixed_Product_Code), made once.</summary>
     Private Shared Function MixedProduct() As Guid
-        Dim Setting As DataTable = Query("SELECT Value FROM tblSETTINGS WHERE Setting = 'Mixed_Product_Code'")
+        Dim Setting As DataTable = Query("SELECT s.Value FROM tblSETTINGS s JOIN tblPRODUCT p ON p.ID::text = s.Value WHERE s.Setting = 'Mixed_Product_Code'")
         If Setting.Rows.Count = 1 Then Return New Guid(CStr(Setting.Rows(0)(0)))
         Dim Mixed As Guid = AddProduct("Mixed")
-        Query("INSERT INTO tblSETTINGS (Setting, Value) VALUES ('Mixed_Product_Code', @p0)", Mixed.ToString)
+        Query("INSERT INTO tblSETTINGS (Setting, Value) VALUES ('Mixed_Product_Code', @p0) ON CONFLICT (Setting) DO UPDATE SET Value = EXCLUDED.Value", Mixed.ToString)
         Return Mixed
     End Function
 

@@ -496,7 +496,7 @@ Public Class ProductionOrderTests
     Private Shared Sub OpenPallets(Dialogs As ScreenDialogs, Order As DalviTra.Production_Order, Steps As Action(Of Form))
         Sql("INSERT INTO tblSETTINGS (Setting, Value) VALUES ('Consignment_Pallet_Label_Printer_Address', '127.0.0.1') ON CONFLICT (Setting) DO UPDATE SET Value = '127.0.0.1'")
         Sql("INSERT INTO tblSETTINGS (Setting, Value) VALUES ('Production_Pallet_Label_Copies', '1') ON CONFLICT (Setting) DO UPDATE SET Value = '1'")
-        Sql("INSERT INTO tblTEMPLATES (Template, Value) VALUES ('Pallet_Label_Production', '^XA^FDPALLET {Pallet_No}^FS^FD{Product_Name}^FS^XZ') ON CONFLICT (Template) DO NOTHING")
+        Sql("INSERT INTO tblTEMPLATES (Template, Value) VALUES ('Pallet_Label_Production', '^XA^FDPALLET {Pallet_No}^FS^FD{Product_Name}^FS^XZ') ON CONFLICT (Template) DO UPDATE SET Value = EXCLUDED.Value")
         Dialogs.Run(Function() New frmProduction_Pallets(),
                     Sub(Window)
                         Steps(Window)
@@ -542,7 +542,7 @@ Public Class ProductionOrderTests
         Assert.Equal({30D, 40D}, Pallets(Order))
         Assert.Equal("PROGRESS", StatusCode(Order.ID))
         Assert.Equal(70D, Saved.ProducedQty)
-        Assert.All(Numbers, Sub(Number) Assert.Single(IO.Directory.GetFiles(Folder), Function(File) IO.File.ReadAllText(File).Contains($"PALLET {Number}{vbLf}Cherries {S.Code}")))
+        Assert.All(Numbers, Sub(Number) Assert.Single(IO.Directory.GetFiles(Folder), Function(File) IO.File.ReadAllText(File).Contains($"^FDPALLET {Number}^FS^FDCherries {S.Code}^FS")))
     End Sub
 
     <Fact>
