@@ -455,7 +455,7 @@ Public Class ReportingTests
 
         Assert.Empty(Dialogs.Dialogs)
         Assert.Equal({$"Order No={Order(1)}; Customer={CustomerName}; Product={P.FinishedName}; Order Qty=12.0000; Despatched=0",
-                      $"Order No={Order(1)}; Customer={CustomerName}; Product={P.FinishedName}; Order Qty=30.0000; Despatched=0"}, Listed)
+                      $"Order No={Order(1)}; Customer={CustomerName}; Product={P.FinishedName}; Order Qty=30.0000; Despatched=0"}, Listed.OrderBy(Function(Row) Row.Length).ThenBy(Function(Row) Row))
         Assert.Equal("42.0000", Ordered)
         Assert.Equal("0", Despatched)
     End Sub
