@@ -194,7 +194,6 @@ Public Class frmFieldLabour_Labour
           hdr = New DalviTra.Field_Labour_Header(New Guid(dgLabour.Rows(0).Cells("ID").Value.ToString()))
         End If
 
-        Dim frm As New frmFieldLabour_Labour_Detail
         ' Entries for today's job date cannot be edited.
         If hdr.Job_Date = Today.Date Then
           MessageBox.Show(My.Resources.Strings.Field_Labour_Today_Edit_Body, My.Resources.Strings.Field_Labour_Today_Edit_Caption, MessageBoxButtons.OK, MessageBoxIcon.Error)
@@ -205,10 +204,12 @@ Public Class frmFieldLabour_Labour
           Exit Sub
         End If
 
+        Dim frm As New frmFieldLabour_Labour_Detail
         ' The listing is reloaded only when the detail form returns OK.
         If frm.ShowDialog(CurrentUser, dtl, hdr) = Windows.Forms.DialogResult.OK Then
           LoadData()
         End If
+        frm.Dispose()
       End If
     Catch ex As Exception
       MessageBox.Show(ex.Message, "External.Export_Accounts.frmFieldLabour_Labour_Detail.cmdEdit_Click", MessageBoxButtons.OK, MessageBoxIcon.Error)
