@@ -435,3 +435,20 @@ INSERT INTO tblSETTINGS (Setting, Value) VALUES
     ('EnableVehicleInspectionCheck', 'False'), ('UseDespatchPositiveRelease', 'False'),
     ('DeductTrayPalletDuringProduction', 'False'), ('Despatch_Qty_IsDecimal', 'False'),
     ('QA_Check_At_Intake', 'False');
+
+-- Label room checks (069): the check statuses the screens name, and the site options they read
+-- as true/false.
+INSERT INTO tblSTATUS (Code, Type, Display, SortOrder) VALUES
+    ('INPROG1', 'QA_LABELROOM', 'In Progress (Section 1)', 1), ('INPROG2', 'QA_LABELROOM', 'In Progress (Group 1)', 2),
+    ('INPROG3', 'QA_LABELROOM', 'In Progress (Group 2)', 3), ('INPROG4', 'QA_LABELROOM', 'In Progress (Group 3)', 4),
+    ('INPROG6', 'QA_LABELROOM', 'In Progress (Returns)', 5), ('COMPLETE', 'QA_LABELROOM', 'Complete', 6),
+    ('INVALID', 'QA_LABELROOM', 'Invalid', 7);
+INSERT INTO tblSETTINGS (Setting, Value) VALUES
+    ('QA_SkipSection3FlashLabels', 'False'), ('QA_SkipTimeOfCheck', 'False'),
+    ('QA_RemoveBarcodeFromSection3', 'False'), ('QA_RemovePackedDateFromSection3', 'False'),
+    ('QA_RemoveHarvestDateFromSection3', 'False'), ('QALabelRoomSection2TimesAllowEditing', 'False'),
+    ('QA_UnrestrictedSection2LastImageEdit', 'False'), ('QA_LabelRoomCheckAllowCompleteEditing', 'False'),
+    ('AllowEditingFirstSectionAdditionalRolls', 'False');
+
+-- Production batch run by order (072): the rounding divergence it always reads as a number.
+INSERT INTO tblSETTINGS (Setting, Value) VALUES ('Production_RoudingAllowedDivergance', '0');

@@ -119,6 +119,7 @@ Public Class frmMenu
         Add("Labour Cost || Reports | Reporting | Labour Cost", Sub(User) Call New Reporting.frmLabourCost().Show(Me, User))
         Add("People Report || Reports | Reporting | People", Sub(User) Call New Reporting.frmPeople().Show(Me, User))
         Add("Production Touchscreen || Production | Production Touchscreen | Orders", Sub(User) Call New Production_Touchscreen.frmOrders().Show(Me, User, Production_Touchscreen.frmOrders.SourceProgram.ConsusMenu))
+        Add("Label Room Checks || QA | Label Room Checks | Label Room Checks", Sub(User) Call New Label_Room_Checks.frmLabel_Room_Checks().Show(User))
     End Sub
 
     Public Overloads Function ShowDialog(User As DalviTra.User) As DialogResult

@@ -923,6 +923,9 @@ CalcQuantity:
     ''' settled first because waste reads them, and product stock runs last.
     ''' </summary>
     Protected Shared Sub CalculateValues_SelectedRows(_CurrentUser As Object, _drSelectedRows As Object())
+        ' The calculations read the shared tables without their mutexes while other customers'
+        ' threads write them, so one customer's rows are calculated at a time.
+        Mutex_dtValue.WaitOne()
         Try
             Dim CurrentUser As User = CType(_CurrentUser, User)
             Dim drSelectedRows = CType(_drSelectedRows, DataRow())
@@ -939,6 +942,8 @@ CalcQuantity:
             End If
         Catch ex As Exception
             Throw ex
+        Finally
+            Mutex_dtValue.ReleaseMutex()
         End Try
     End Sub
 

@@ -15,12 +15,12 @@ Imports DalviTra
 Public Class frmLabel_Room_Checks
 
 #Region "Properties"
-    Private _CurrentUser As User
-    Public Property CurrentUser() As User
+    Private _CurrentUser As DalviTra.User
+    Public Property CurrentUser() As DalviTra.User
         Get
             Return _CurrentUser
         End Get
-        Set(ByVal value As User)
+        Set(ByVal value As DalviTra.User)
             _CurrentUser = value
         End Set
     End Property
@@ -31,7 +31,7 @@ Public Class frmLabel_Room_Checks
     ''' CurrentUser must be set before the base ShowDialog, because the Load handler runs inside
     ''' that call and checks the user's roles.
     ''' </summary>
-    Overloads Function ShowDialog(ByVal User As User) As DialogResult
+    Overloads Function ShowDialog(ByVal User As DalviTra.User) As DialogResult
         Try
             CurrentUser = User
             Return MyBase.ShowDialog()
@@ -41,7 +41,7 @@ Public Class frmLabel_Room_Checks
             Throw New Exception(String.Format("{1}{0}({2})", vbCr, ex.Message, "Production_Order.frmOrders.ShowDialog"))
         End Try
     End Function
-    Overloads Sub Show(ByVal User As User)
+    Overloads Sub Show(ByVal User As DalviTra.User)
         Try
             CurrentUser = User
             MyBase.Show()
@@ -63,7 +63,7 @@ Public Class frmLabel_Room_Checks
             ' opens without a login.
             If Debugger.IsAttached And CurrentUser Is Nothing Then
 
-                CurrentUser = New User(User.UserIDFromUsername("Admin.Strator"))
+                CurrentUser = New DalviTra.User(DalviTra.User.UserIDFromUsername("Admin.Strator"))
             ElseIf CurrentUser Is Nothing Then
                 MessageBox.Show(My.Resources.Strings.Security_Startup_Body, My.Resources.Strings.Security_Startup_Caption, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
                 Me.Close()
@@ -72,7 +72,7 @@ Public Class frmLabel_Room_Checks
                 Me.Close()
             End If
 
-            If Not Licensed_Modules.LabelChecks Then
+            If Not PritaRia.Licensed_Modules.LabelChecks Then
                 MessageBox.Show(My.Resources.Strings.License_Body, My.Resources.Strings.License_Caption, MessageBoxButtons.OK, MessageBoxIcon.Information)
                 Me.Close()
             End If
@@ -223,7 +223,7 @@ Public Class frmLabel_Room_Checks
 
                 ' Parameter names, with or without @, must match the ones defined in the .rpt file
                 ' exactly.
-                oReport.SetParameterValue("CompanyName", Settings.Setting("LicensedTo", False))
+                oReport.SetParameterValue("CompanyName", DalviTra.Settings.Setting("LicensedTo", False))
                 ' With no rows in the grid, nothing is exported and no message is shown.
                 If dgChecks.RowCount <> 0 Then
                     Dim CheckHeader As Label_Room_Check_Header
@@ -243,21 +243,21 @@ Public Class frmLabel_Room_Checks
                     Dim strPackSize As String = String.Format("{0} {1} of {2} packs / heads", oProduct.Unit, oUOM.Name, oProduct.UnitsInTray)
                     oReport.SetParameterValue("@PackSize", strPackSize)
 
-                    Settings_Reports.AddToReport(oReport, "Label_Room", "Label_Room_Section1_Header", "strSection1Header")
-                    Settings_Reports.AddToReport(oReport, "Label_Room", "Label_Room_Section2_Header", "strSection2Header")
-                    Settings_Reports.AddToReport(oReport, "Label_Room", "Label_Room_Section3_Header", "strSection3Header")
-                    Settings_Reports.AddToReport(oReport, "Label_Room", "Label_Room_Footer", "strFooter")
-                    Settings_Reports.AddToReport(oReport, "ALL", "Company Logo", "strLogo")
+                    DalviTra.Settings_Reports.AddToReport(oReport, "Label_Room", "Label_Room_Section1_Header", "strSection1Header")
+                    DalviTra.Settings_Reports.AddToReport(oReport, "Label_Room", "Label_Room_Section2_Header", "strSection2Header")
+                    DalviTra.Settings_Reports.AddToReport(oReport, "Label_Room", "Label_Room_Section3_Header", "strSection3Header")
+                    DalviTra.Settings_Reports.AddToReport(oReport, "Label_Room", "Label_Room_Footer", "strFooter")
+                    DalviTra.Settings_Reports.AddToReport(oReport, "ALL", "Company Logo", "strLogo")
                   
                     ' A DBNull setting is taken as False, so the field stays on the report. IIf
                     ' evaluates both arguments, so the setting is read twice.
-                    Dim blnRemoveBarCodeFromSection3 As Boolean = IIf(Not IsDBNull(Settings.Setting("QA_RemoveBarcodeFromSection3", False)), Settings.Setting("QA_RemoveBarcodeFromSection3", False), False)
+                    Dim blnRemoveBarCodeFromSection3 As Boolean = IIf(Not IsDBNull(DalviTra.Settings.Setting("QA_RemoveBarcodeFromSection3", False)), DalviTra.Settings.Setting("QA_RemoveBarcodeFromSection3", False), False)
                     oReport.SetParameterValue("RemoveBarCode", blnRemoveBarCodeFromSection3)
 
-                    Dim blnRemovePackDateFromSection3 As Boolean = IIf(Not IsDBNull(Settings.Setting("QA_RemovePackedDateFromSection3", False)), Settings.Setting("QA_RemovePackedDateFromSection3", False), False)
+                    Dim blnRemovePackDateFromSection3 As Boolean = IIf(Not IsDBNull(DalviTra.Settings.Setting("QA_RemovePackedDateFromSection3", False)), DalviTra.Settings.Setting("QA_RemovePackedDateFromSection3", False), False)
                     oReport.SetParameterValue("RemovePackedDate", blnRemovePackDateFromSection3)
 
-                    Dim blnRemoveHarvestDateFromSection3 As Boolean = IIf(Not IsDBNull(Settings.Setting("QA_RemoveHarvestDateFromSection3", False)), Settings.Setting("QA_RemoveHarvestDateFromSection3", False), False)
+                    Dim blnRemoveHarvestDateFromSection3 As Boolean = IIf(Not IsDBNull(DalviTra.Settings.Setting("QA_RemoveHarvestDateFromSection3", False)), DalviTra.Settings.Setting("QA_RemoveHarvestDateFromSection3", False), False)
                     oReport.SetParameterValue("RemoveHarvestDate", blnRemoveHarvestDateFromSection3)
 
                     Dim oSave As New SaveFileDialog

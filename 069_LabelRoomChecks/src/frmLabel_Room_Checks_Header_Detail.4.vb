@@ -16,8 +16,8 @@ Partial Public Class frmLabel_Room_Checks_Header_Detail
 
             ' Both settings count as true only when their text reads TRUE in any letter case.
             ' Anything else, including the False default, counts as false.
-            Dim SkipSection2TimesEdit As Boolean = CBool(IIf(Setting("QALabelRoomSection2TimesAllowEditing", False).ToString.ToUpper = "TRUE", True, False))
-            Dim UnrestrictedSection2LastImageEdit As Boolean = CBool(IIf(Setting("QA_UnrestrictedSection2LastImageEdit", False).ToString.ToUpper = "TRUE", True, False))
+            Dim SkipSection2TimesEdit As Boolean = CBool(IIf(Settings.Setting("QALabelRoomSection2TimesAllowEditing", False).ToString.ToUpper = "TRUE", True, False))
+            Dim UnrestrictedSection2LastImageEdit As Boolean = CBool(IIf(Settings.Setting("QA_UnrestrictedSection2LastImageEdit", False).ToString.ToUpper = "TRUE", True, False))
 
             '----------------------------------------
             'Section 3
@@ -94,7 +94,7 @@ Partial Public Class frmLabel_Room_Checks_Header_Detail
 
                 ' CBool throws on a setting value it cannot convert to Boolean. That lands in the
                 ' Catch and stops the rest of the load, leaving the form half filled.
-                If CBool(Setting("QA_SkipSection3FlashLabels", False)) And Label_Room_Check_Header.LabelType = (New Control_Data("PRODUCT_LABEL_TYPE", "Flash Label")).ID Then
+                If CBool(Settings.Setting("QA_SkipSection3FlashLabels", False)) And Label_Room_Check_Header.LabelType = (New Control_Data("PRODUCT_LABEL_TYPE", "Flash Label")).ID Then
 
                     ' For a flash label, when the site skips section 3, this marks section 3
                     ' complete and saves the header during the load itself. Every open of such a
@@ -594,7 +594,7 @@ Partial Public Class frmLabel_Room_Checks_Header_Detail
 
                 ' This is the same flash label test as the auto complete above. Section 3's tab is
                 ' removed after its controls are filled.
-                If CBool(Setting("QA_SkipSection3FlashLabels", False)) And Label_Room_Check_Header.LabelType = (New Control_Data("PRODUCT_LABEL_TYPE", "Flash Label")).ID Then
+                If CBool(Settings.Setting("QA_SkipSection3FlashLabels", False)) And Label_Room_Check_Header.LabelType = (New Control_Data("PRODUCT_LABEL_TYPE", "Flash Label")).ID Then
                     TabControl1.TabPages.Remove(tabSection3)
                 End If
 
@@ -719,7 +719,7 @@ Partial Public Class frmLabel_Room_Checks_Header_Detail
 
             ' For box end labels, when the site skips it, both first and final check times are
             ' hidden.
-            If CBool(Setting("QA_SkipTimeOfCheck", False)) AndAlso Label_Room_Check_Header.LabelType = (New Control_Data("PRODUCT_LABEL_TYPE", "Box End Label")).ID Then
+            If CBool(Settings.Setting("QA_SkipTimeOfCheck", False)) AndAlso Label_Room_Check_Header.LabelType = (New Control_Data("PRODUCT_LABEL_TYPE", "Box End Label")).ID Then
                 lblTimeOfCheck.Visible = False
                 dtpTimeOfCheckFinal.Visible = False
                 lblTimeOfCheckFirst.Visible = False
@@ -731,17 +731,17 @@ Partial Public Class frmLabel_Room_Checks_Header_Detail
             If pnlSection3.Enabled = False Then cmdViewFirstSample.Visible = False
 
             ' These site settings only hide fields; the values above are still loaded into them.
-            If CBool(Setting("QA_RemoveBarcodeFromSection3", False)) = True Then
+            If CBool(Settings.Setting("QA_RemoveBarcodeFromSection3", False)) = True Then
                 txtWriteScan1.Visible = False
                 lblPleaseScan.Visible = False
             End If
 
-            If CBool(Setting("QA_RemovePackedDateFromSection3", False)) = True Then
+            If CBool(Settings.Setting("QA_RemovePackedDateFromSection3", False)) = True Then
                 dtpPackedDate.Visible = False
                 lblPackedDate.Visible = False
             End If
 
-            If CBool(Setting("QA_RemoveHarvestDateFromSection3", False)) = True Then
+            If CBool(Settings.Setting("QA_RemoveHarvestDateFromSection3", False)) = True Then
                 dtpHarvestDate.Visible = False
                 lblHarvestDate.Visible = False
             End If
@@ -751,7 +751,7 @@ Partial Public Class frmLabel_Room_Checks_Header_Detail
             If Label_Room_Check_Header IsNot Nothing AndAlso Label_Room_Check_Header.ID <> Guid.Empty AndAlso Label_Room_Check_Header.Status = (New Status("COMPLETE", "QA_LABELROOM")).ID Then
 
                 Dim EditingEnabled As Boolean = False
-                Boolean.TryParse(Setting("QA_LabelRoomCheckAllowCompleteEditing", False).ToString, EditingEnabled)
+                Boolean.TryParse(Settings.Setting("QA_LabelRoomCheckAllowCompleteEditing", False).ToString, EditingEnabled)
 
                 If EditingEnabled Then UnlockAllControls()
 

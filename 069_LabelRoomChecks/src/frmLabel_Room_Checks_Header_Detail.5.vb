@@ -53,7 +53,7 @@ Partial Public Class frmLabel_Room_Checks_Header_Detail
             ' keeps the handler idle until every combo is filled.
             If booIsFormLOaded Then
 
-                Dim Product As New Product(If(cboFinishedProduct.SelectedValue, New Guid))
+                Dim Product As New Product(CType(If(cboFinishedProduct.SelectedValue, New Guid), Guid))
                 Dim UoM As New Unit_Of_Measure(Product.UnitOfMeasure)
                 ' For example, Unit 5, a unit of measure named kg and UnitsInTray 10 show "5 kg of
                 ' 10 packs / heads".

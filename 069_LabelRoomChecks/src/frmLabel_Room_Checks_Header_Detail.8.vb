@@ -110,7 +110,7 @@ Partial Public Class frmLabel_Room_Checks_Header_Detail
                 If (New Guid(cboLabelType.SelectedValue.ToString)) = BoxEndInterval.ID Then
 
                     'Hide labels if the skip time of check setting if true.
-                    If CBool(Settings.Setting("QA_SkipTimeOfCheck", False)) = True Then
+                    If CBool(DalviTra.Settings.Setting("QA_SkipTimeOfCheck", False)) = True Then
                         Me.lblTimeOfCheck.Visible = False
                         Me.dtpTimeOfCheckFinal.Visible = False
                         Me.lblTimeOfCheckFirst.Visible = False

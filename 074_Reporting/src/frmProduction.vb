@@ -147,7 +147,9 @@ Public Class frmProduction : Inherits System.Windows.Forms.Form
                     ' would raise SelectedValueChanged and re-enter LoadData halfway through.
                     RemoveHandler cboProductionBatch.SelectedValueChanged, AddressOf cboProductionBatch_SelectedValueChanged
                     ' Batches are listed only for the chosen dates, so a change of date can drop
-                    ' the selected batch.
+                    ' the selected batch. The display columns are cleared first, as the new list
+                    ' has no StringNumber yet for the combo to join.
+                    cboProductionBatch.DisplayColumns = String.Empty
                     cboProductionBatch.DataSource = DalviTra.Production_Batch.List(dtpDateFrom.Value, dtpDateTo.Value)
                     CType(cboProductionBatch.DataSource, DataTable).Columns.Add("StringNumber")
                     For Each row As DataRow In CType(cboProductionBatch.DataSource, DataTable).Rows

@@ -69,23 +69,23 @@ LANGUAGE sql AS $$
 $$;
 
 -- The counts, narrowed by site, cold store, rack, the dates they were entered on (both ends
--- given), whether they carry comments (Notes) and whether they are committed.
+-- given), whether they carry comments (Notes) and whether they are committed. Product, Customer
+-- and Product Group are IDs: the forecast (050) looks its counts up by them.
 CREATE FUNCTION rppsp_MASS_STOCK_Counts_List(Site uuid DEFAULT NULL, ColdStore uuid DEFAULT NULL, Rack uuid DEFAULT NULL,
                                              DateFrom timestamp DEFAULT NULL, DateTo timestamp DEFAULT NULL,
                                              Comments boolean DEFAULT NULL, Commited boolean DEFAULT NULL)
-RETURNS TABLE ("ID" uuid, "Site" text, "Cold Store" text, "Rack" text, "Product Code" text, "Product" text,
-               "Customer" text, "Depot Day" text, "Quantity" integer, "Recounted" boolean, "Comments" text,
+RETURNS TABLE ("ID" uuid, "Site" text, "Cold Store" text, "Rack" text, "Product Code" text, "Product" uuid,
+               "Customer" uuid, "Depot Day" text, "Quantity" integer, "Recounted" boolean, "Comments" text,
                "Date Entered" timestamp, "DepotDay" text, "DepotDayDate" timestamp, "DateEntered" timestamp,
-               "ForecastQuantityUsed" numeric)
+               "ForecastQuantityUsed" numeric, "Product Group" uuid)
 LANGUAGE sql AS $$
-    SELECT m.ID, s.Name, h.Name, r.RackName, p.ProductCode, p.Name, c.Name, m.DepotDay, m.Quantity, m.Recounted,
-           m.Notes, m.DateEntered, m.DepotDay, m.DepotDayDate, m.DateEntered, m.ForecastQuantityUsed
+    SELECT m.ID, s.Name, h.Name, r.RackName, p.ProductCode, m.Product, m.Customer, m.DepotDay, m.Quantity, m.Recounted,
+           m.Notes, m.DateEntered, m.DepotDay, m.DepotDayDate, m.DateEntered, m.ForecastQuantityUsed, p.ProductGroup
     FROM tblMASS_STOCK_COUNT m
     JOIN tblCOLDSTORE_HEADER h ON h.ID = m.ColdStore
     LEFT JOIN tblSITE s ON s.ID = h.Site
     LEFT JOIN tblRACK r ON r.ID = m.Rack
     JOIN tblPRODUCT p ON p.ID = m.Product
-    LEFT JOIN tblCUSTOMER c ON c.ID = m.Customer
     WHERE ($1 IS NULL OR h.Site = $1) AND ($2 IS NULL OR m.ColdStore = $2) AND ($3 IS NULL OR m.Rack = $3)
       AND ($4 IS NULL OR $5 IS NULL OR m.DateEntered::date BETWEEN $4::date AND $5::date)
       AND ($6 IS NULL OR (m.Notes <> '') = $6) AND ($7 IS NULL OR m.Commited = $7)

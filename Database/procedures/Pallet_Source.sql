@@ -26,3 +26,11 @@ LANGUAGE sql AS $$
     INSERT INTO tblPALLET_SOURCE_DATA (Pallet, RawPallet, Supplier, Percentage, ProductionBatch)
     VALUES ($1, $2, $3, $4, $5) RETURNING ID
 $$;
+
+-- A source link's share changed (072's batch run, for a pallet extended onto another); returns
+-- its ID.
+CREATE FUNCTION rppsp_PALLET_SOURCE_DATA_Update(ID uuid, Percentage numeric)
+RETURNS TABLE ("ID" uuid)
+LANGUAGE sql AS $$
+    UPDATE tblPALLET_SOURCE_DATA s SET Percentage = $2 WHERE s.ID = $1 RETURNING s.ID
+$$;

@@ -7,3 +7,12 @@ LANGUAGE sql AS $$
     WHERE ($1 IS NULL OR b.AddedDate >= $1) AND ($2 IS NULL OR b.AddedDate <= $2)
     ORDER BY b.Number
 $$;
+
+-- A new batch (072's batch run) on a line (none when the line is left empty); returns its number
+-- and ID.
+CREATE FUNCTION rppsp_PRODUCTION_BATCH_Detail_Insert(AddedBy uuid, ProductionLine uuid DEFAULT NULL)
+RETURNS TABLE ("ID" uuid, "Number" integer)
+LANGUAGE sql AS $$
+    INSERT INTO tblPRODUCTION_BATCH (AddedBy, ProductionLine)
+    VALUES ($1, nullif($2, '00000000-0000-0000-0000-000000000000')) RETURNING ID, Number
+$$;

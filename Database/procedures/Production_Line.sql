@@ -63,19 +63,45 @@ RETURNS void LANGUAGE sql AS $$
     DELETE FROM tblPRODUCTION_LINE WHERE tblPRODUCTION_LINE.ID = $1
 $$;
 
--- The raw material pallets on stock that are set aside for a line (043: a production pallet's label
--- takes its produce's source from the first), narrowed to a product group and a product or raw
--- material when given. The grouped and allocated modes are taken, not used.
+-- The raw material pallets of a line (072's raw-material pre-allocation, 043: a production pallet's
+-- label takes its produce's source from the first): PreAllocated false gives the pallets put on
+-- the line that are on stock and not yet set aside (the ones to set aside); PreAllocated true gives
+-- those set aside for the line (the batch run shares them out). Narrowed to a product group and a
+-- product or raw material when given. Available is in trays; the net weight is the pallet's, or its
+-- trays times the product's units where none was weighed; the count and average weight are what
+-- the check-weigher reported for the pallet. The PreAllocatedMode flag is taken, not used.
 CREATE FUNCTION rppsp_PRODUCTION_LINE_Material_Pallet_Select(Line uuid, PreAllocated boolean DEFAULT false,
     ProductGroup uuid DEFAULT NULL, Product uuid DEFAULT NULL, RawMaterial uuid DEFAULT NULL,
     PreAllocatedMode boolean DEFAULT false)
-RETURNS TABLE ("ID" uuid, "Number" integer, "Product" text, "Quantity" numeric)
+RETURNS TABLE ("ID" uuid, "Number" integer, "Available" numeric, "Product Code" text, "Product" text,
+               "Supplier Code" text, "Supplier Name" text, "ProductID" uuid, "Product Group" uuid, "Units" numeric,
+               "Current Net Weight" numeric, "AverageWeight" numeric, "Total Count" numeric)
 LANGUAGE sql AS $$
-    SELECT p.ID, p.Number, pr.Name, p.CurrentQuantity
-    FROM tblPRODUCTION_RAW_MATERIAL_PREALLOCATION a
-    JOIN tblPALLET p ON p.ID = a.Pallet
+    SELECT p.ID, p.Number, p.CurrentQuantity, pr.ProductCode, pr.Name, su.Code, su.Name, pr.ID, pr.ProductGroup,
+           pr.Units, coalesce(nullif(p.CurrentNetWeight, 0), p.CurrentQuantity * pr.Units),
+           coalesce((SELECT avg(r.AverageWeight) FROM tblRECIEVED_PALLETS_BELBEVIK r WHERE r.Pallet = p.ID), 0),
+           coalesce((SELECT sum(r.TotalCount) FROM tblRECIEVED_PALLETS_BELBEVIK r WHERE r.Pallet = p.ID), 0)
+    FROM tblPALLET p
     JOIN tblPRODUCT pr ON pr.ID = p.Product
-    WHERE a.ProductionLine = $1 AND p.CurrentQuantity > 0
+    LEFT JOIN tblSTATUS s ON s.ID = p.Status
+    LEFT JOIN tblCONSIGNMENT_HEADER c ON c.ID = p.ConsignmentHeader
+    LEFT JOIN tblSUPPLIER su ON su.ID = c.Supplier
+    WHERE p.CurrentQuantity > 0
       AND ($3 IS NULL OR pr.ProductGroup = $3) AND (coalesce($4, $5) IS NULL OR p.Product = coalesce($4, $5))
-    ORDER BY a.AddedDate
+      AND CASE WHEN $2 THEN EXISTS (SELECT 1 FROM tblPRODUCTION_RAW_MATERIAL_PREALLOCATION a
+                                    WHERE a.Pallet = p.ID AND a.ProductionLine = $1)
+               ELSE p.ProductionLine = $1 AND upper(s.Code) = 'ONSTOCK'
+                    AND NOT EXISTS (SELECT 1 FROM tblPRODUCTION_RAW_MATERIAL_PREALLOCATION a WHERE a.Pallet = p.ID) END
+    ORDER BY p.Number
+$$;
+
+-- The same pallets summed per product (the batch run: how much of each raw material is there).
+CREATE FUNCTION rppsp_PRODUCTION_LINE_Material_Grouped_Select(Line uuid, PreAllocated boolean DEFAULT false,
+    ProductGroup uuid DEFAULT NULL, Product uuid DEFAULT NULL, RawMaterial uuid DEFAULT NULL,
+    PreAllocatedMode boolean DEFAULT false)
+RETURNS TABLE ("Product" uuid, "Product Group" uuid, "Available" numeric, "Units" numeric, "Current Net Weight" numeric)
+LANGUAGE sql AS $$
+    SELECT m."ProductID", m."Product Group", sum(m."Available"), m."Units", sum(m."Current Net Weight")
+    FROM rppsp_PRODUCTION_LINE_Material_Pallet_Select($1, $2, $3, $4, $5, $6) m
+    GROUP BY m."ProductID", m."Product Group", m."Units"
 $$;

@@ -126,3 +126,47 @@ LANGUAGE sql AS $$
       AND NOT EXISTS (SELECT 1 FROM tblRECIEVED_PALLETS_BELBEVIK r WHERE r.Pallet = p.ID)
     ORDER BY p.Number
 $$;
+
+-- The raw material pallets of an order (072's batch run by order): PreAllocated true gives those
+-- set aside for the order, PreAllocated false the pallets on the order's line that are on stock and
+-- not yet set aside; narrowed to a product group and a product or raw material when given. As the
+-- line's own list (Production_Line.sql), with the weight the check-weigher packed out of each.
+CREATE FUNCTION rppsp_PRODUCTION_ORDER_Material_Pallet_Select("order" uuid, PreAllocated boolean DEFAULT false,
+    ProductGroup uuid DEFAULT NULL, Product uuid DEFAULT NULL, RawMaterial uuid DEFAULT NULL,
+    PreAllocatedMode boolean DEFAULT false)
+RETURNS TABLE ("ID" uuid, "Number" integer, "Available" numeric, "Product Code" text, "Product" text,
+               "Supplier Code" text, "Supplier Name" text, "ProductID" uuid, "Product Group" uuid, "Units" numeric,
+               "Current Net Weight" numeric, "AverageWeight" numeric, "Total Count" numeric, "PackedoutWeight" numeric)
+LANGUAGE sql AS $$
+    SELECT p.ID, p.Number, p.CurrentQuantity, pr.ProductCode, pr.Name, su.Code, su.Name, pr.ID, pr.ProductGroup,
+           pr.Units, coalesce(nullif(p.CurrentNetWeight, 0), p.CurrentQuantity * pr.Units),
+           coalesce((SELECT avg(r.AverageWeight) FROM tblRECIEVED_PALLETS_BELBEVIK r WHERE r.Pallet = p.ID), 0),
+           coalesce((SELECT sum(r.TotalCount) FROM tblRECIEVED_PALLETS_BELBEVIK r WHERE r.Pallet = p.ID), 0),
+           coalesce((SELECT sum(r.TotalWeight) FROM tblRECIEVED_PALLETS_BELBEVIK r WHERE r.Pallet = p.ID), 0)
+    FROM tblPALLET p
+    JOIN tblPRODUCT pr ON pr.ID = p.Product
+    LEFT JOIN tblSTATUS s ON s.ID = p.Status
+    LEFT JOIN tblCONSIGNMENT_HEADER c ON c.ID = p.ConsignmentHeader
+    LEFT JOIN tblSUPPLIER su ON su.ID = c.Supplier
+    WHERE p.CurrentQuantity > 0
+      AND ($3 IS NULL OR pr.ProductGroup = $3) AND (coalesce($4, $5) IS NULL OR p.Product = coalesce($4, $5))
+      AND CASE WHEN $2 THEN EXISTS (SELECT 1 FROM tblPRODUCTION_RAW_MATERIAL_PREALLOCATION a
+                                    WHERE a.Pallet = p.ID AND a."Order" = $1)
+               ELSE p.ProductionLine = (SELECT o.ProductionLine FROM tblPRODUCTION_ORDER o WHERE o.ID = $1)
+                    AND upper(s.Code) = 'ONSTOCK'
+                    AND NOT EXISTS (SELECT 1 FROM tblPRODUCTION_RAW_MATERIAL_PREALLOCATION a WHERE a.Pallet = p.ID) END
+    ORDER BY p.Number
+$$;
+
+-- The same pallets summed per product.
+CREATE FUNCTION rppsp_PRODUCTION_ORDER_Material_Grouped_Select("order" uuid, PreAllocated boolean DEFAULT false,
+    ProductGroup uuid DEFAULT NULL, Product uuid DEFAULT NULL, RawMaterial uuid DEFAULT NULL,
+    PreAllocatedMode boolean DEFAULT false)
+RETURNS TABLE ("Product" uuid, "Product Group" uuid, "Available" numeric, "Units" numeric, "Current Net Weight" numeric,
+               "PackedoutWeight" numeric)
+LANGUAGE sql AS $$
+    SELECT m."ProductID", m."Product Group", sum(m."Available"), m."Units", sum(m."Current Net Weight"),
+           sum(m."PackedoutWeight")
+    FROM rppsp_PRODUCTION_ORDER_Material_Pallet_Select($1, $2, $3, $4, $5, $6) m
+    GROUP BY m."ProductID", m."Product Group", m."Units"
+$$;

@@ -21,3 +21,14 @@ LANGUAGE sql AS $$
       AND ($4 IS NULL OR u.Batch = $4) AND ($5 IS NULL OR u."Order" = $5)
     ORDER BY u.AddedDate
 $$;
+
+-- A raw pallet's share in a packed pallet, written by the batch run (072); returns its ID.
+CREATE FUNCTION rppsp_PRODUCTION_Raw_Material_Usage_Insert("order" uuid, RawPallet uuid, ProducedPallet uuid,
+    BOMUnits numeric, Wasteage numeric, ProducedQty numeric, Batch uuid, Checkweigher_Units numeric,
+    Checkweigher_Wastage numeric, Amount numeric, AddedBy uuid)
+RETURNS uuid
+LANGUAGE sql AS $$
+    INSERT INTO tblPRODUCTION_RAW_MATERIAL_USAGE ("Order", RawPallet, ProducedPallet, BOMUnits, Wasteage, ProducedQty,
+        Batch, Checkweigher_Units, Checkweigher_Wastage, Amount, AddedBy)
+    VALUES ($1, $2, $3, $4, $5, $6, $7, $8, $9, $10, $11) RETURNING ID
+$$;

@@ -1,11 +1,20 @@
 -- DalviTra.Production_Raw_Material_Preallocation, in its plainest form: the pallets set aside for
--- a line's order, or (no order given) those set aside for the line generally.
+-- a line's order, or (no order given) those set aside for the line generally, with the pallet's
+-- number, trays left, product and (for a consignment's pallet) supplier, as the touchscreen (072)
+-- shows them.
 CREATE FUNCTION rppsp_PRODUCTION_Raw_Material_Preallocation_List_Select(ProductionLine uuid,
     ProductionOrder uuid DEFAULT NULL)
-RETURNS TABLE ("ID" uuid, "ProductionLine" uuid, "Order" uuid, "Pallet" uuid, "AddedDate" timestamp)
+RETURNS TABLE ("ID" uuid, "ProductionLine" uuid, "Order" uuid, "Pallet" uuid, "AddedDate" timestamp,
+               "Pallet No" integer, "Quantity" numeric, "Product Code" text, "Product" text, "Supplier Code" text,
+               "Supplier Name" text)
 LANGUAGE sql AS $$
-    SELECT a.ID, a.ProductionLine, a."Order", a.Pallet, a.AddedDate
+    SELECT a.ID, a.ProductionLine, a."Order", a.Pallet, a.AddedDate, p.Number, p.CurrentQuantity, pr.ProductCode,
+           pr.Name, su.Code, su.Name
     FROM tblPRODUCTION_RAW_MATERIAL_PREALLOCATION a
+    JOIN tblPALLET p ON p.ID = a.Pallet
+    JOIN tblPRODUCT pr ON pr.ID = p.Product
+    LEFT JOIN tblCONSIGNMENT_HEADER c ON c.ID = p.ConsignmentHeader
+    LEFT JOIN tblSUPPLIER su ON su.ID = c.Supplier
     WHERE a.ProductionLine = $1 AND (a."Order" = $2 OR ($2 IS NULL AND a."Order" IS NULL))
     ORDER BY a.AddedDate
 $$;

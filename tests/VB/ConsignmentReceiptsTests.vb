@@ -481,8 +481,8 @@ Public Class ConsignmentReceiptsTests
         Dim Header As DalviTra.Consignment = S.Consignment()
         Dim Line As DalviTra.Consignment_Detail = S.Line(Header)
         Dim Ticked As Guid = ReceivedPallet(S, Line, "ONSTOCK"), Left As Guid = ReceivedPallet(S, Line, "ONSTOCK")
-        Dim Country As Guid = CType(Sql("SELECT ID FROM tblCOUNTRY WHERE ISO2 = 'FR'"), Guid)
-        Dim Region As Guid = NewID("INSERT INTO tblREGION (Country, Region) VALUES (@p0, @p1)", Country, "Loire " & S.Code)
+        Dim Country As Guid = CType(Sql("SELECT ID FROM tblCOUNTRY WHERE ISO2 = 'IT'"), Guid)
+        Dim Region As Guid = NewID("INSERT INTO tblREGION (Country, Region) VALUES (@p0, @p1)", Country, "Piemonte " & S.Code)
         Dim Dialogs As New ScreenDialogs()
 
         OpenDetailsChange(Dialogs, Admin(),

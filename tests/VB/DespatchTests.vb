@@ -142,6 +142,12 @@ Public Class DespatchTests
         Return Find(Of DataGridView)(Window, GridName).Rows.Cast(Of DataGridViewRow).Select(Function(Row) Convert.ToString(Row.Cells(ColumnName).Value)).ToList()
     End Function
 
+    ''' <summary>Chooses a customer as the user does: Mono's combo raises no change for the row it came up on, so it is left first.</summary>
+    Private Shared Sub Choose(Combo As ComboBox, Value As Guid)
+        If Value.Equals(Combo.SelectedValue) Then Combo.SelectedIndex = -1
+        Combo.SelectedValue = Value
+    End Sub
+
     Private Shared Sub SelectRow(Window As Form, GridName As String, ColumnName As String, Value As String)
         Dim Grid = Find(Of DataGridView)(Window, GridName)
         Grid.CurrentCell = Grid.Rows.Cast(Of DataGridViewRow).First(Function(Row) Convert.ToString(Row.Cells(ColumnName).Value) = Value).Cells(ColumnName)
@@ -313,6 +319,39 @@ Public Class DespatchTests
         Assert.Empty(Dialogs.Dialogs)
         Assert.Equal(6D, S.Line().QuantityRequired)
         Assert.Equal(DespatchStatus("HOLD"), S.Despatch().Status)
+    End Sub
+
+    <Fact>
+    Public Sub ThePalletsWindowSavesTheLoadPositionsOfALinesPallets()
+        Dim S As New Order(10)
+        Dim First As Guid = S.Pallet(5), Second As Guid = S.Pallet(5)
+        S.Load(First)
+        S.Load(Second)
+        Dim Headed As String = Nothing
+        Dim Dialogs As New ScreenDialogs()
+        Dialogs.Drivers("frmDespatch_Details") = Sub(Details)
+                                                     Dim Grid = Find(Of DataGridView)(Details, "dgDespatchLines")
+                                                     Dim OnClick = GetType(DataGridView).GetMethod("OnCellContentClick", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic)
+                                                     OnClick.Invoke(Grid, {New DataGridViewCellEventArgs(Grid.Columns("colPalletButton").Index, 0)})
+                                                     Details.Close()
+                                                 End Sub
+        Dialogs.Drivers("frmDespatch_Pallets") = Sub(Pallets)
+                                                     Dim Grid = Find(Of DataGridView)(Pallets, "dgPallets")
+                                                     Headed = Grid.Columns("Pallet1").HeaderText
+                                                     For Each Row As DataRow In DirectCast(Grid.DataSource, DataTable).Rows
+                                                         Row("Position") = If(CType(Row("Pallet"), Guid) = First, 2, 1)
+                                                     Next
+                                                     ModalDialogs.Press(Pallets, "cmdSave")
+                                                 End Sub
+        OpenDespatches(Dialogs, Sub(Window)
+                                    SelectRow(Window, "dgDespatches", "Number", S.Despatch().Number.ToString)
+                                    ModalDialogs.Press(Window, "cmdEdit")
+                                    Window.Close()
+                                End Sub)
+
+        Assert.Empty(Dialogs.Dialogs)
+        Assert.Equal(Text("Pallet"), Headed)
+        Assert.Equal({2, 1}, {New DalviTra.Despatch_Pallet(New DalviTra.Pallet(First)).Position, New DalviTra.Despatch_Pallet(New DalviTra.Pallet(Second)).Position})
     End Sub
 
     ' ---- Job 6: positive release per despatch line ----
@@ -682,7 +721,7 @@ Public Class DespatchTests
         Dim LinesShown As Integer = -1
         Dim Dialogs As New ScreenDialogs()
         Dialogs.Drivers("frmPreDespatch_Header_Details") = Sub(Details)
-                                                               Find(Of ComboBox)(Details, "cboCustomer").SelectedValue = S.Customer
+                                                               Choose(Find(Of ComboBox)(Details, "cboCustomer"), S.Customer)
                                                                ModalDialogs.Press(Details, "cmdSave")
                                                            End Sub
         Dialogs.Drivers("frmPreDespatch_Lines") = Sub(Lines)
@@ -708,7 +747,7 @@ Public Class DespatchTests
         DalviTra.PreDespatch_Header.Create(Admin(), S.Despatch())
         Dim Dialogs As New ScreenDialogs()
         Dialogs.Drivers("frmPreDespatch_Header_Details") = Sub(Details)
-                                                               Find(Of ComboBox)(Details, "cboCustomer").SelectedValue = S.Customer
+                                                               Choose(Find(Of ComboBox)(Details, "cboCustomer"), S.Customer)
                                                                ModalDialogs.Press(Details, "cmdSave")
                                                                Details.Close()
                                                            End Sub

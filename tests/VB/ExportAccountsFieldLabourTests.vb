@@ -7,7 +7,8 @@ Imports Export_Accounts
 ''' a week's field labour (frmFieldLabour_Labour, its entry details frmFieldLabour_Labour_Detail)
 ''' and the labour cost list, export and report (frmFieldLabour_Export). Both read the field-labour
 ''' database that the setting FieldLabourConnection names: its stand-in "&lt;database&gt;_fieldlabour",
-''' where the jobs the field app collects are entered here directly. Each test is a partner of its
+''' where the jobs the field app collects are entered here directly; processing also asks the
+''' field-labour web service (its stand-in stubs/FieldLabourService) for the partner's workers. Each test is a partner of its
 ''' own (the setting FieldLabourPartner, blank again afterwards), so it sees only its own rows.
 ''' </summary>
 Public Class ExportAccountsFieldLabourTests
@@ -317,9 +318,71 @@ Public Class ExportAccountsFieldLabourTests
         Assert.Equal(J.Day.AddHours(16.5), CDate(Entry(E, "TimeOff")))
     End Sub
 
-    ' Processing itself (FieldLabour_Cost.Process_Costs) first asks the field-labour web service
-    ' (an outside service) for the partner's people and pay rates, so it is not run here; its refusal
-    ' comes before that call.
+    ''' <summary>
+    ''' The field-labour web service that processing asks for the partner's people and pay rates: its
+    ''' stand-in (stubs/FieldLabourService), started at the address the test's config gives 002
+    ''' (appSettings FieldLabourServiceUri), which must be this machine.
+    ''' </summary>
+    Private Shared Sub StartFieldLabourService()
+        Dim Address As New Uri(Eldadex.Field.Labour.Common.Data.API.General.Connections.uriBase())
+        Assert.Equal("127.0.0.1", Address.Host)
+        Dim Root As New IO.DirectoryInfo(IO.Path.GetDirectoryName(GetType(ExportAccountsFieldLabourTests).Assembly.Location))
+        While Root IsNot Nothing AndAlso Not IO.File.Exists(IO.Path.Combine(Root.FullName, "stubs/FieldLabourService/start"))
+            Root = Root.Parent
+        End While
+        Process.Start(New ProcessStartInfo("bash", $"{IO.Path.Combine(Root.FullName, "stubs/FieldLabourService/start")} {Address.Port}") With {.UseShellExecute = False}).WaitForExit()
+    End Sub
+
+    ''' <summary>
+    ''' Mono's WinForms resumes every Await on the UI thread that first made its context (one shared
+    ''' control), which an earlier test's window has ended; the screen's own thread takes them here.
+    ''' </summary>
+    Private Class ScreenContext
+        Inherits Threading.SynchronizationContext
+        Private ReadOnly Window As Form
+
+        Public Sub New(Window As Form)
+            Me.Window = Window
+        End Sub
+
+        Public Overrides Sub Post(d As Threading.SendOrPostCallback, state As Object)
+            Window.BeginInvoke(d, state)
+        End Sub
+    End Class
+
+    <Fact>
+    Public Async Function ProcessingAWeekCostsTheWorkersTheServiceKnowsAtTheirRates() As Task
+        StartFieldLabourService()
+        Dim J As New Job(Me, Monday.AddDays(1))
+        Dim Ann As Guid = NewPerson("Ann", "A1"), Bob As Guid = NewPerson("Bob", "B1")
+        Dim AnnsEntry As Guid = J.Entry(Ann), BobsEntry As Guid = J.Entry(Bob)
+        ' Ann is pushed to the service as the people screen (019) pushes a field worker; Bob is not.
+        Await New Eldadex.Field.Labour.Common.Data.API.Field_Person With {
+            .ID = Ann, .Partner = Partner, .ExternalNumber = "A1", .FirstName = "Ann", .Surname = "Field", .Enabled = True,
+            .HourlyPayRate = 12, .OvertimePayRate = 18, .HoursBeforeOvertime_Weekly = 8}.Save()
+        Dim Dialogs As New ScreenDialogs()
+
+        OpenReview(Dialogs, Sub(Window)
+                                Threading.SynchronizationContext.SetSynchronizationContext(New ScreenContext(Window))
+                                ModalDialogs.Press(Window, "cmdProcess")
+                                Dim Until As Date = Now.AddSeconds(30)
+                                While Dialogs.Dialogs.Count = 0 AndAlso Now < Until
+                                    Application.DoEvents()
+                                    Threading.Thread.Sleep(20)
+                                End While
+                            End Sub)
+
+        Assert.Equal({Message("Field_Labour_Process_Saved")}, Dialogs.Dialogs)
+        ' 07:00 to 16:30 less a 30 minute break: 540 minutes, of which 8 hours at 12.00 and 60 at 18.00.
+        Assert.Equal(1, J.Costs)
+        Assert.Equal("Ann Field|A1|480|60|540|12|18|114", Labour(
+            "SELECT concat_ws('|', Person_FullName, Person_External_Code, Minutes_Normal_Time, Minutes_Overtime, Minutes_Total, " &
+            "Pay_Rate_Normal::float8, Pay_Rate_Overtime::float8, Pay_Amount_Total::float8) FROM Job_Costs WHERE Task = @p0 AND Person = @p1", J.Task, Ann))
+        Assert.True(CBool(Entry(AnnsEntry, "Processed")))
+        Assert.True(CBool(Entry(BobsEntry, "Processed")))
+    End Function
+
+    ' The refusal comes before processing asks the field-labour web service for anyone.
     <Fact>
     Public Sub AWeekIsNotProcessedWhileAWorkerHasNoExternalNumber()
         Dim J As New Job(Me, Monday.AddDays(1))

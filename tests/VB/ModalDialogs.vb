@@ -16,7 +16,7 @@ Friend Class ModalDialogs
             Sub()
                 Try
                     Dim Target As T = createForm()
-                    Dim Started As DateTime = DateTime.Now
+                    Dim Started As DateTime = DateTime.Now, Seen As New HashSet(Of Form)
                     Dim Answerer As New System.Windows.Forms.Timer With {.Interval = 100}
                     AddHandler Answerer.Tick,
                         Sub()
@@ -27,6 +27,7 @@ Friend Class ModalDialogs
                                         Target.Close()
                                     End If
                                 ElseIf OpenForm.Visible Then
+                                    Seen.Add(OpenForm)
                                     Dialogs.Add(Describe(OpenForm))
                                     OpenForm.Close()
                                 End If
@@ -36,6 +37,10 @@ Friend Class ModalDialogs
                     Answerer.Start()
                     show(Target)
                     Answerer.Stop()
+                    ' A dialog the screen showed and never disposed would be finalized at shutdown, which Mono's GDI+ can't survive.
+                    For Each Left As Form In Seen
+                        If Not Left.IsDisposed AndAlso Not Left.Visible Then Left.Dispose()
+                    Next
                 Catch ex As Exception
                     Failure = ex
                 End Try

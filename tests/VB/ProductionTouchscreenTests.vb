@@ -8,8 +8,10 @@ Imports Production_Touchscreen
 ''' the board opens them: starting, stopping and closing orders and lines (the board's own
 ''' StartStopOrder / StartStopLine, as its Start/Stop buttons call them), producing a pallet
 ''' (frmRAWMaterialUsage.ShowDialog(Owner, User, Order, Quantity)), grading (frmGrading_Detail and
-''' frmGrading_Detail_Pallets), the line's target (frmProductionLineInfo) and the check-weigher
-''' (stubs/Checkweigher) the batch run tells.
+''' frmGrading_Detail_Pallets), the line's target (frmProductionLineInfo), raw-material
+''' pre-allocation (frmRawMaterialPreallocation.ShowDialog(Owner, User, Line)), the batch run (the
+''' data layer's Production_Line.ProcessAutoAllocations / Production_Order.ProcessAutoOrderAllocations,
+''' as the board's BatchProcess calls them) and the check-weigher (stubs/Checkweigher) the batch run tells.
 ''' </summary>
 Public Class ProductionTouchscreenTests
 
@@ -296,6 +298,135 @@ Public Class ProductionTouchscreenTests
         Assert.Equal("ONSTOCK", New DalviTra.Status(Returned.Status).Code)
         Assert.Equal(20D, Returned.CurrentQuantity)
         Assert.Equal(30D, CDec(Sql("SELECT Total_Quantity FROM tblPRODUCTION_GRADED_HEADER WHERE Production_Order = @p0", G.Order.ID)))
+    End Sub
+
+#End Region
+
+#Region "Raw-material pre-allocation and the batch run"
+
+    ''' <summary>
+    ''' GradingSetup's received pallet of 50 put on its line, which does not grade, with the raw
+    ''' material used by line (the batch usage mode) for the time of a test.
+    ''' </summary>
+    Private Class RawOnLine
+        Inherits GradingSetup
+        Private ReadOnly ModeBefore As Object = Sql("SELECT Value FROM tblSETTINGS WHERE Setting = 'Production_Raw_Materual_Usage_Mode'")
+
+        Public Sub New()
+            Sql("UPDATE tblPRODUCTION_LINE SET Grading = false WHERE ID = @p0", S.Line)
+            Sql("UPDATE tblPALLET SET ProductionLine = @p0 WHERE ID = @p1", S.Line, RawPallet.ID)
+            UsageMode("AUTOALLOCATIONBATCH")
+        End Sub
+
+        Public Shared Sub UsageMode(Mode As Object)
+            Sql("DELETE FROM tblSETTINGS WHERE Setting = 'Production_Raw_Materual_Usage_Mode'")
+            If Mode IsNot Nothing AndAlso Not IsDBNull(Mode) Then Sql("INSERT INTO tblSETTINGS (Setting, Value) VALUES ('Production_Raw_Materual_Usage_Mode', @p0)", Mode)
+        End Sub
+
+        Public Sub Restore()
+            UsageMode(ModeBefore)
+        End Sub
+    End Class
+
+    ''' <summary>The rows the pre-allocation screen shows: pallet number, quantity and product with supplier.</summary>
+    Private Shared Function Rows(Window As Form) As String()
+        Return Find(Of Control)(Window, "drRAWMaterial").Controls.Cast(Of Control)().OrderBy(Function(Item) Item.Top).
+            Select(Function(Item) String.Join(" ", {"lblPalletNo", "lblRawAvailableQty", "lblRawProductDesc"}.Select(Function(Name) Item.Controls.Find(Name, True).Single().Text))).ToArray()
+    End Function
+
+    ''' <summary>The action label of a pallet's row, as the operator taps it.</summary>
+    Private Shared Function RowButton(Window As Form, Pallet As Guid) As Control
+        Return Find(Of Control)(Window, "drRAWMaterial").Controls.Find("lblAllocate", True).Single(Function(Label) Label.Tag IsNot Nothing AndAlso Label.Tag.ToString() = Pallet.ToString())
+    End Function
+
+    <Fact>
+    Public Sub APalletOnTheLineIsSetAsideForItAndTakenBackOffIt()
+        Dim G As New RawOnLine()
+        Dim Shown, AfterSettingAside, SetAside, AfterTakingBack As String()
+        Dim WhileSetAside As String = Nothing
+        Dim Dialogs As New ScreenDialogs()
+        Try
+            Dialogs.Run(Function() New frmRawMaterialPreallocation(),
+                        Sub(Window)
+                            Shown = Rows(Window)
+                            CallOn(Window, "lblAllocate_Click", RowButton(Window, G.RawPallet.ID), EventArgs.Empty)
+                            AfterSettingAside = Rows(Window)
+                            WhileSetAside = New DalviTra.Status(New DalviTra.Pallet(G.RawPallet.ID).Status).Code & " " &
+                                            New DalviTra.Production_Raw_Material_Preallocation(G.RawPallet).ProductionLine.Equals(G.S.Line)
+                            ModalDialogs.Press(Window, "cmdShowAllocated")
+                            SetAside = Rows(Window)
+                            CallOn(Window, "lblAllocate_Click", RowButton(Window, G.RawPallet.ID), EventArgs.Empty)
+                            AfterTakingBack = Rows(Window)
+                            Window.Close()
+                        End Sub,
+                        Sub(Window) Window.ShowDialog(New Form(), Admin(), New DalviTra.Production_Line(G.S.Line)))
+        Finally
+            G.Restore()
+        End Try
+
+        Dim Row As String = $"{G.RawPallet.Number} 50 P{G.S.Code} | Cherries {G.S.Code}{Environment.NewLine}S{G.S.Code} | Grower {G.S.Code}"
+        Assert.Empty(Dialogs.Dialogs)
+        Assert.Equal({Row}, Shown)
+        Assert.Empty(AfterSettingAside)
+        Assert.Equal("OFFSTOCK True", WhileSetAside)
+        Assert.Equal({Row}, SetAside)
+        Assert.Empty(AfterTakingBack)
+        Assert.Equal("ONSTOCK", New DalviTra.Status(New DalviTra.Pallet(G.RawPallet.ID).Status).Code)
+        Assert.Equal(0L, CLng(Sql("SELECT count(*) FROM tblPRODUCTION_RAW_MATERIAL_PREALLOCATION WHERE Pallet = @p0", G.RawPallet.ID)))
+    End Sub
+
+    <Fact>
+    Public Sub TheBatchRunSharesTheRawMaterialSetAsideForALineOutToThePalletsMadeOnIt()
+        Dim G As New RawOnLine()
+        Try
+            ' The graded product takes one tray of the raw product to a tray; the raw pallet is set
+            ' aside for the line as the pre-allocation screen does it, and 40 trays are made on the line.
+            Sql("UPDATE tblPRODUCT SET BOMPercentage = false WHERE ID = @p0", G.Graded)
+            Sql("INSERT INTO tblBOM (Product, Material, ProductGroup, Units, LastModifiedBy) VALUES (@p0, @p1, @p2, 1, @p3)", G.Graded, G.S.Product, G.S.Group, Admin().ID)
+            Dim Aside As New DalviTra.Production_Raw_Material_Preallocation With {.Pallet = G.RawPallet.ID, .ProductionLine = G.S.Line}
+            Aside.Save(Admin())
+            Sql("UPDATE tblPALLET SET Status = (SELECT ID FROM tblSTATUS WHERE Code = 'OFFSTOCK' AND Type = 'PALLET') WHERE ID = @p0", G.RawPallet.ID)
+            Dim Made As New DalviTra.Pallet With {.Product = G.Graded, .CurrentQuantity = 40, .OriginalQuanity = 40, .Production = G.S.Order(40, G.Graded).ID,
+                                                  .ProductionLine = G.S.Line, .Status = New DalviTra.Status("ONSTOCK", "PALLET").ID}
+            Made.Save(Admin().ID, False, False)
+
+            Dim Shortages As DataTable = New DalviTra.Production_Line(G.S.Line).ProcessAutoAllocations(Admin())
+            Dim SecondRun As DataTable = New DalviTra.Production_Line(G.S.Line).ProcessAutoAllocations(Admin())
+
+            Assert.Null(Shortages)
+            Assert.Equal(0, SecondRun.Rows.Count)
+            Dim Used As DataTable = DalviTra.Production_Raw_Material_Allocation.List(Guid.Empty, G.RawPallet.ID, Guid.Empty, Guid.Empty, Guid.Empty)
+            Assert.Equal({"1 50 40"}, Used.Rows.Cast(Of DataRow).Select(Function(R) $"{If(CType(R("Produced Pallet ID"), Guid) = Made.ID, 1, 0)} {CDec(R("RAW Amount")):0} {CDec(R("Produced Qty")):0}"))
+            Dim Raw As New DalviTra.Pallet(G.RawPallet.ID)
+            Assert.Equal("OFFSTOCK 0", New DalviTra.Status(Raw.Status).Code & " " & Raw.CurrentQuantity.ToString("0"))
+            Dim Source As New DalviTra.Pallet_Source(New DalviTra.Pallet(Made.ID))
+            Assert.Equal($"{G.RawPallet.ID} {G.Supplier} 100", $"{Source.RawPallet} {Source.Supplier} {Source.Percentage:0}")
+        Finally
+            G.Restore()
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub TheBatchRunForAnOrderListsTheShortageAndSharesNothingOutWhenTooLittleIsSetAside()
+        Dim G As New RawOnLine()
+        Try
+            ' 60 trays made of the raw product, one to one by percentage, and only the 50 on the line set aside for the order.
+            Sql("INSERT INTO tblBOM (Product, Material, ProductGroup, Units, ProducePercentage, LastModifiedBy) VALUES (@p0, @p1, @p2, 1, 100, @p3)", G.Graded, G.S.Product, G.S.Group, Admin().ID)
+            Dim Order As DalviTra.Production_Order = G.S.Order(60, G.Graded)
+            Dim Aside As New DalviTra.Production_Raw_Material_Preallocation With {.Pallet = G.RawPallet.ID, .ProductionLine = G.S.Line, .ProductionOrder = Order.ID}
+            Aside.Save(Admin())
+            Dim Made As New DalviTra.Pallet With {.Product = G.Graded, .CurrentQuantity = 60, .OriginalQuanity = 60, .Production = Order.ID,
+                                                  .ProductionLine = G.S.Line, .Status = New DalviTra.Status("ONSTOCK", "PALLET").ID}
+            Made.Save(Admin().ID, False, False)
+
+            Dim Shortages As DataTable = New DalviTra.Production_Order(Order.ID).ProcessAutoOrderAllocations(Admin())
+
+            Assert.Equal({$"{G.S.Product} 60 50"}, Shortages.Rows.Cast(Of DataRow).Select(Function(R) $"{R("Product")} {CDec(R("Required")):0} {CDec(R("Available")):0}"))
+            Assert.Equal(0, DalviTra.Production_Raw_Material_Allocation.List(Guid.Empty, G.RawPallet.ID, Guid.Empty, Guid.Empty, Guid.Empty).Rows.Count)
+            Assert.Equal(50D, New DalviTra.Pallet(G.RawPallet.ID).CurrentQuantity)
+        Finally
+            G.Restore()
+        End Try
     End Sub
 
 #End Region

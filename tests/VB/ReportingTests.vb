@@ -129,6 +129,8 @@ Public Class ReportingTests
     <Fact>
     Public Sub ProductionTotalsTheRawMaterialUsedAndTheProductsMadeInTheDates()
         Dim P As New Plant(New Date(2024, 2, 5))
+        ' A batch of today's, which the screen lists when it opens and drops when the dates change.
+        NewID("INSERT INTO tblPRODUCTION_BATCH (AddedBy) VALUES (@p0)", Admin().ID)
         Dim Raw As String() = Nothing, Made As String() = Nothing, UsedTotal As String = Nothing, MadeTotal As String = Nothing
         Dim Dialogs As New ScreenDialogs()
         Dialogs.Run(Function() New frmProduction(),

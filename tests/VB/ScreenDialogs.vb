@@ -15,13 +15,14 @@ Friend Class ScreenDialogs
             Sub()
                 Try
                     Dim Target As T = createForm()
-                    Dim Driven As New HashSet(Of Form) From {Target}
+                    Dim Driven As New HashSet(Of Form) From {Target}, Seen As New HashSet(Of Form)
                     Dim Started As DateTime = DateTime.Now
                     Dim Answerer As New System.Windows.Forms.Timer With {.Interval = 100}
                     AddHandler Answerer.Tick,
                         Sub()
                             For Each OpenForm As Form In Application.OpenForms.Cast(Of Form).ToList()
                                 If Not OpenForm.Visible Then Continue For
+                                If OpenForm IsNot Target Then Seen.Add(OpenForm)
                                 If (DateTime.Now - Started).TotalSeconds > 60 Then
                                     Dialogs.Add("time limit: " & OpenForm.Name)
                                     OpenForm.Close()
@@ -44,6 +45,10 @@ Friend Class ScreenDialogs
                     Answerer.Start()
                     show(Target)
                     Answerer.Stop()
+                    ' A dialog the screen showed and never disposed would be finalized at shutdown, which Mono's GDI+ can't survive.
+                    For Each Left As Form In Seen
+                        If Not Left.IsDisposed AndAlso Not Left.Visible Then Left.Dispose()
+                    Next
                 Catch ex As Exception
                     Failure = ex
                 End Try

@@ -35,6 +35,9 @@ namespace Eldadex.Field.Labour.Common.Data.API.General
         {
             // Every address ends in "api/", because callers append paths such as "Field_User/"
             // directly.
+            // The appSettings entry FieldLabourServiceUri of the running program's config, when given, is used instead.
+            string Setting = System.Configuration.ConfigurationManager.AppSettings["FieldLabourServiceUri"];
+            if (!string.IsNullOrEmpty(Setting)) { return Setting; }
             if (ConnectionMode == ConnectionModes.LocalDebug)
             {
                 return @"https://localhost:44383/api/";
