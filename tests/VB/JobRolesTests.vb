@@ -217,67 +217,38 @@ Public Class JobRolesTests
 End Class
 
 ''' <summary>
-''' Test helper (the shape of VehicleMaintenanceTests' VehicleDialogs): opens frmJob_Roles for a
-''' user as the start does, Show over a shown owner form, on its own UI thread, and drives it
-''' once shown (Opened tells whether it stayed open). A window named in Drivers is handed to its driver once
-''' when on screen; every other window is recorded in Dialogs and closed.
+''' The shared driver (ActionDialogs), with frmJob_Roles opened for a user over an owner form as the
+''' start opens it (Opened tells whether it stayed open). A window named in Drivers is handed to its
+''' driver and, unlike the others, not recorded in Dialogs.
 ''' </summary>
 Friend Class JobRolesDialogs
-    Public ReadOnly Dialogs As New List(Of String)
+    Inherits ActionDialogs
     Public ReadOnly Drivers As New Dictionary(Of String, Action(Of Form))
     Public Opened As Boolean
 
-    Public Sub Run(User As DalviTra.User, Drive As Action(Of frmJob_Roles))
-        Dim Failure As Exception = Nothing
-        Dim UiThread As New System.Threading.Thread(
-            Sub()
-                Try
-                    Dim Owner As New Form() With {.Name = "Owner"}
-                    Owner.Show()
-                    Dim Target As New frmJob_Roles()
-                    Dim Driven As New HashSet(Of Form) From {Owner, Target}
-                    Dim Started As DateTime = DateTime.Now
-                    Dim Answerer As New System.Windows.Forms.Timer With {.Interval = 100}
-                    AddHandler Answerer.Tick,
-                        Sub()
-                            For Each OpenForm As Form In Application.OpenForms.Cast(Of Form).ToList()
-                                If Not OpenForm.Visible OrElse OpenForm Is Owner Then Continue For
-                                If (DateTime.Now - Started).TotalSeconds > 60 Then
-                                    Dialogs.Add("time limit: " & OpenForm.Name)
-                                    OpenForm.Close()
-                                ElseIf Drivers.ContainsKey(OpenForm.Name) Then
-                                    If Driven.Add(OpenForm) Then OpenForm.BeginInvoke(Drivers(OpenForm.Name), OpenForm)
-                                ElseIf Not Driven.Contains(OpenForm) Then
-                                    Dialogs.Add(Describe(OpenForm))
-                                    OpenForm.Close()
-                                End If
-                            Next
-                        End Sub
-                    AddHandler Target.Shown, Sub() If Not Target.IsDisposed AndAlso Target.IsHandleCreated Then Target.BeginInvoke(New MethodInvoker(Sub() Drive(Target)))
-                    Answerer.Start()
-                    Try
-                        Target.Show(Owner, User)
-                        Opened = Not Target.IsDisposed AndAlso Target.Visible
-                        If Opened Then Application.Run(New ApplicationContext(Target))
-                    Finally
-                        Answerer.Stop()
-                        Owner.Close()
-                    End Try
-                Catch ex As Exception
-                    Failure = ex
-                End Try
-            End Sub)
-        UiThread.SetApartmentState(System.Threading.ApartmentState.STA)
-        UiThread.Start()
-        UiThread.Join()
-        If Failure IsNot Nothing Then Throw New Exception(Failure.Message & " | dialogs: " & String.Join(" ## ", Dialogs), Failure)
+    Public Overloads Sub Run(User As DalviTra.User, Drive As Action(Of frmJob_Roles))
+        Answers.Enqueue(AddressOf Answer)
+        Run(Function() New frmJob_Roles(),
+            Sub(Window)
+                Dim Owner As New Form()
+                DirectCast(Window, frmJob_Roles).Show(Owner, User)
+                Opened = Not Window.IsDisposed AndAlso Window.Visible
+                If Opened Then
+                    AddHandler Window.Disposed, Sub() Owner.Dispose()
+                Else
+                    Owner.Dispose()
+                End If
+            End Sub, Sub(Window) Drive(DirectCast(Window, frmJob_Roles)), Modal:=False)
     End Sub
 
-    ''' <summary>Caption and text of a window (Mono's MessageBox draws its text itself).</summary>
-    Private Shared Function Describe(Window As Form) As String
-        Dim Parts As New List(Of String) From {Window.Text}
-        Dim MonoText = Window.GetType.GetField("msgbox_text", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic)
-        If MonoText IsNot Nothing Then Parts.Add(CStr(MonoText.GetValue(Window)))
-        Return String.Join(" | ", Parts)
-    End Function
+    ''' <summary>Drives a window named in Drivers, closes any other; answers the next window too.</summary>
+    Private Sub Answer(Window As Form)
+        Answers.Enqueue(AddressOf Answer)
+        If Drivers.ContainsKey(Window.Name) Then
+            Dialogs.RemoveAt(Dialogs.FindLastIndex(Function(Entry) Entry.StartsWith(Window.Text)))
+            Drivers(Window.Name)(Window)
+        Else
+            Window.Close()
+        End If
+    End Sub
 End Class

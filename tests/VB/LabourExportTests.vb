@@ -191,73 +191,11 @@ Public Class LabourExportTests
     End Sub
 End Class
 
-''' <summary>
-''' Test helper, as ModalDialogs but for a screen that opens its own windows (here the save dialog):
-''' opens frmLabour_Export for a user as the start does (Show(User, Parent)) on its own UI thread and
-''' drives it once shown. Every other window that opens is recorded in Dialogs and handed to the next
-''' of Answers, posted so that the timer stays free; a window with no answer left is closed.
-''' </summary>
+''' <summary>ActionDialogs opening frmLabour_Export for a user as the start does (Show(User, Parent)).</summary>
 Friend Class LabourExportDialogs
-    Public ReadOnly Dialogs As New List(Of String)
-    Public ReadOnly Answers As New Queue(Of Action(Of Form))
+    Inherits ActionDialogs
 
-    Public Sub Run(User As DalviTra.User, Drive As Action(Of Form))
-        Dim Failure As Exception = Nothing
-        Dim UiThread As New System.Threading.Thread(
-            Sub()
-                Try
-                    Dim Target As New frmLabour_Export()
-                    Dim Seen As New HashSet(Of Form)
-                    Dim Started As DateTime = DateTime.Now
-                    Dim Answerer As New System.Windows.Forms.Timer With {.Interval = 100}
-                    AddHandler Answerer.Tick,
-                        Sub()
-                            For Each OpenForm As Form In Application.OpenForms.Cast(Of Form).ToList()
-                                If OpenForm Is Target Then
-                                    If (DateTime.Now - Started).TotalSeconds > 60 Then
-                                        Dialogs.Add("time limit")
-                                        Target.Close()
-                                    End If
-                                ElseIf OpenForm.Visible AndAlso Seen.Add(OpenForm) Then
-                                    Dialogs.Add(Describe(OpenForm))
-                                    Dim Window As Form = OpenForm
-                                    If Answers.Count > 0 Then
-                                        Dim Answer As Action(Of Form) = Answers.Dequeue()
-                                        Window.BeginInvoke(Sub() Answer(Window))
-                                    Else
-                                        Window.Close()
-                                    End If
-                                End If
-                            Next
-                        End Sub
-                    AddHandler Target.Shown, Sub() Drive(Target)
-                    Answerer.Start()
-                    Target.Show(User, Nothing)
-                    If Not Target.IsDisposed Then Application.Run(New ApplicationContext(Target))
-                    Answerer.Stop()
-                Catch ex As Exception
-                    Failure = ex
-                End Try
-            End Sub)
-        UiThread.SetApartmentState(System.Threading.ApartmentState.STA)
-        UiThread.Start()
-        UiThread.Join()
-        If Failure IsNot Nothing Then Throw New Exception(Failure.Message & " | dialogs: " & String.Join(" ## ", Dialogs), Failure)
+    Public Overloads Sub Run(User As DalviTra.User, Drive As Action(Of Form))
+        Run(Function() New frmLabour_Export(), Sub(Window) DirectCast(Window, frmLabour_Export).Show(User, Nothing), Drive, Modal:=False)
     End Sub
-
-    ''' <summary>Caption and visible text of a window (Mono's MessageBox draws its text itself).</summary>
-    Private Shared Function Describe(Window As Form) As String
-        Dim Parts As New List(Of String) From {Window.Text}
-        Dim MonoText = Window.GetType.GetField("msgbox_text", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic)
-        If MonoText IsNot Nothing Then Parts.Add(CStr(MonoText.GetValue(Window)))
-        Dim Pending As New Stack(Of Control)(Window.Controls.Cast(Of Control).Reverse())
-        While Pending.Count > 0
-            Dim Shown As Control = Pending.Pop()
-            If (TypeOf Shown Is Label OrElse TypeOf Shown Is TextBox) AndAlso Shown.Visible AndAlso Shown.Text <> String.Empty Then Parts.Add(Shown.Text)
-            For Each Child As Control In Shown.Controls.Cast(Of Control).Reverse()
-                Pending.Push(Child)
-            Next
-        End While
-        Return String.Join(" | ", Parts)
-    End Function
 End Class

@@ -558,59 +558,12 @@ Public Class PeopleAllocationMaintenanceTests
     End Sub
 End Class
 
-''' <summary>
-''' Test helper, as ModalDialogs but for forms that open dialogs of their own: opens a form on its
-''' own UI thread and drives it once shown. Every other window that opens is recorded in Dialogs and
-''' handed to the next of Answers (posted, so that the timer stays free); a window with no answer
-''' left is closed.
-''' </summary>
+''' <summary>The shared driver (ActionDialogs), with the form shown as Show shows it (as a dialog or under a loop of its own).</summary>
 Friend Class AllocationDialogs
-    Public ReadOnly Dialogs As New List(Of String)
-    Public ReadOnly Answers As New Queue(Of Action(Of Form))
+    Inherits ActionDialogs
 
-    Public Sub Run(Open As Func(Of Form), Show As Action(Of Form), Drive As Action(Of Form))
-        Dim Failure As Exception = Nothing
-        Dim UiThread As New System.Threading.Thread(
-            Sub()
-                Try
-                    Dim Target As Form = Open()
-                    Dim Seen As New HashSet(Of Form)
-                    Dim Started As DateTime = DateTime.Now
-                    Dim Answerer As New System.Windows.Forms.Timer With {.Interval = 100}
-                    AddHandler Answerer.Tick,
-                        Sub()
-                            For Each OpenForm As Form In Application.OpenForms.Cast(Of Form).ToList()
-                                If OpenForm Is Target Then
-                                    If (DateTime.Now - Started).TotalSeconds > 60 Then
-                                        Dialogs.Add("time limit")
-                                        Target.Close()
-                                    End If
-                                ElseIf OpenForm.Visible AndAlso Seen.Add(OpenForm) Then
-                                    Dialogs.Add(Describe(OpenForm))
-                                    Dim Window As Form = OpenForm
-                                    If Answers.Count > 0 Then
-                                        Dim Answer As Action(Of Form) = Answers.Dequeue()
-                                        Window.BeginInvoke(Sub() Answer(Window))
-                                    Else
-                                        Window.Close()
-                                    End If
-                                End If
-                            Next
-                        End Sub
-                    AddHandler Target.Shown, Sub()
-                                                 If Target.IsHandleCreated AndAlso Not Target.IsDisposed Then Target.BeginInvoke(Sub() Drive(Target))
-                                             End Sub
-                    Answerer.Start()
-                    Show(Target)
-                    Answerer.Stop()
-                Catch ex As Exception
-                    Failure = ex
-                End Try
-            End Sub)
-        UiThread.SetApartmentState(System.Threading.ApartmentState.STA)
-        UiThread.Start()
-        UiThread.Join()
-        If Failure IsNot Nothing Then Throw New Exception(Failure.Message & " | dialogs: " & String.Join(" ## ", Dialogs), Failure)
+    Public Overloads Sub Run(Open As Func(Of Form), Show As Action(Of Form), Drive As Action(Of Form))
+        Run(Open, Show, Drive, Modal:=True)
     End Sub
 
     ''' <summary>Clicks a button of a dialog (a MessageBox's Yes, say) by its text.</summary>
@@ -631,16 +584,5 @@ Friend Class AllocationDialogs
                 Yield Inner
             Next
         Next
-    End Function
-
-    ''' <summary>Caption and visible text of a window (Mono's MessageBox draws its text itself).</summary>
-    Private Shared Function Describe(Window As Form) As String
-        Dim Parts As New List(Of String) From {Window.Text}
-        Dim MonoText = Window.GetType.GetField("msgbox_text", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic)
-        If MonoText IsNot Nothing Then Parts.Add(CStr(MonoText.GetValue(Window)))
-        For Each Shown As Control In AllControls(Window)
-            If (TypeOf Shown Is Label OrElse TypeOf Shown Is TextBox) AndAlso Shown.Visible AndAlso Shown.Text <> String.Empty Then Parts.Add(Shown.Text)
-        Next
-        Return String.Join(" | ", Parts)
     End Function
 End Class

@@ -352,99 +352,17 @@ Public Class PeopleMaintenanceTests
     End Sub
 End Class
 
-''' <summary>
-''' Test helper, as ModalDialogs but for forms that open their own dialogs: opens a form on its own
-''' UI thread and drives it once shown. Every other window that opens is recorded in Dialogs and
-''' handed to the next of Answers (posted, so that the timer stays free for the windows it opens in
-''' turn); a window with no answer left is closed.
-''' </summary>
+''' <summary>The shared driver (ActionDialogs), with the people list opened as the start opens it and Mono's file dialog answered by a file name.</summary>
 Friend Class PeopleDialogs
-    Public ReadOnly Dialogs As New List(Of String)
-    Public ReadOnly Answers As New Queue(Of Action(Of Form))
+    Inherits ActionDialogs
 
     ''' <summary>Opens the people list for a user as the start does (Show).</summary>
     Public Sub RunList(User As DalviTra.User, Drive As Action(Of Form))
-        Run(Function() New People_Maintenance.frmPeople(),
-            Sub(Window)
-                DirectCast(Window, People_Maintenance.frmPeople).Show(User)
-                If Not Window.IsDisposed AndAlso Window.Visible Then Application.Run(New ApplicationContext(Window))
-            End Sub, Drive)
+        Run(Function() New People_Maintenance.frmPeople(), Sub(Window) DirectCast(Window, People_Maintenance.frmPeople).Show(User), Drive, Modal:=False)
     End Sub
 
-    ''' <summary>Opens the form Open makes with Show, and runs Drive (posted) once it is shown.</summary>
-    Public Sub Run(Open As Func(Of Form), Show As Action(Of Form), Drive As Action(Of Form))
-        Dim Failure As Exception = Nothing
-        Dim UiThread As New System.Threading.Thread(
-            Sub()
-                Try
-                    Dim Target As Form = Open()
-                    Dim Seen As New HashSet(Of Form)
-                    Dim Started As DateTime = DateTime.Now
-                    Dim Answerer As New System.Windows.Forms.Timer With {.Interval = 100}
-                    AddHandler Answerer.Tick,
-                        Sub()
-                            For Each OpenForm As Form In Application.OpenForms.Cast(Of Form).ToList()
-                                If OpenForm Is Target Then
-                                    If (DateTime.Now - Started).TotalSeconds > 60 Then
-                                        Dialogs.Add("time limit")
-                                        Target.Close()
-                                    End If
-                                ElseIf OpenForm.Visible AndAlso Seen.Add(OpenForm) Then
-                                    Dialogs.Add(Describe(OpenForm))
-                                    Dim Window As Form = OpenForm
-                                    If Answers.Count > 0 Then
-                                        Dim Answer As Action(Of Form) = Answers.Dequeue()
-                                        Window.BeginInvoke(Sub() Answer(Window))
-                                    Else
-                                        Window.Close()
-                                    End If
-                                End If
-                            Next
-                        End Sub
-                    AddHandler Target.Shown, Sub()
-                                                 If Target.IsHandleCreated AndAlso Not Target.IsDisposed Then Target.BeginInvoke(Sub() Drive(Target))
-                                             End Sub
-                    Answerer.Start()
-                    Show(Target)
-                    Answerer.Stop()
-                Catch ex As Exception
-                    Failure = ex
-                End Try
-            End Sub)
-        UiThread.SetApartmentState(System.Threading.ApartmentState.STA)
-        UiThread.Start()
-        UiThread.Join()
-        If Failure IsNot Nothing Then Throw New Exception(Failure.Message & " | dialogs: " & String.Join(" ## ", Dialogs), Failure)
+    ''' <summary>Opens the form that Open makes with Show, which shows it to its end (as a dialog, or Show and its own loop), and runs Drive once it is shown.</summary>
+    Public Overloads Sub Run(Open As Func(Of Form), Show As Action(Of Form), Drive As Action(Of Form))
+        Run(Open, Show, Drive, Modal:=True)
     End Sub
-
-    ''' <summary>Picks a file in Mono's open-file dialog as a user would: its name typed in, then Open.</summary>
-    Public Shared Sub ChooseFile(Files As Form, Path As String)
-        Dim All As New List(Of Control)
-        Dim Pending As New Stack(Of Control)(Files.Controls.Cast(Of Control))
-        While Pending.Count > 0
-            Dim Shown As Control = Pending.Pop()
-            All.Add(Shown)
-            For Each Child As Control In Shown.Controls
-                Pending.Push(Child)
-            Next
-        End While
-        All.OfType(Of ComboBox).First(Function(Box) Box.DropDownStyle = ComboBoxStyle.DropDown).Text = Path
-        All.OfType(Of Button).First(Function(B) B.Text.Replace("&", "") = "Open").PerformClick()
-    End Sub
-
-    ''' <summary>Caption and visible text of a window (Mono's MessageBox draws its text itself).</summary>
-    Private Shared Function Describe(Window As Form) As String
-        Dim Parts As New List(Of String) From {Window.Text}
-        Dim MonoText = Window.GetType.GetField("msgbox_text", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic)
-        If MonoText IsNot Nothing Then Parts.Add(CStr(MonoText.GetValue(Window)))
-        Dim Pending As New Stack(Of Control)(Window.Controls.Cast(Of Control).Reverse())
-        While Pending.Count > 0
-            Dim Shown As Control = Pending.Pop()
-            If (TypeOf Shown Is Label OrElse TypeOf Shown Is TextBox) AndAlso Shown.Visible AndAlso Shown.Text <> String.Empty Then Parts.Add(Shown.Text)
-            For Each Child As Control In Shown.Controls.Cast(Of Control).Reverse()
-                Pending.Push(Child)
-            Next
-        End While
-        Return String.Join(" | ", Parts)
-    End Function
 End Class

@@ -245,102 +245,50 @@ Public Class QAAttributeMaintenanceTests
     End Sub
 End Class
 
-''' <summary>
-''' Opens frmQA_Attributes with Show(User, Product) on its own UI thread and drives it once shown.
-''' Every other window is recorded; it is answered in turn from Answers: a String presses the
-''' button with that text (a MessageBox), an Action drives a nested dialog; with no answer left it is closed.
-''' </summary>
+''' <summary>The shared driver (ActionDialogs), with frmQA_Attributes opened as the product details screen opens it and a MessageBox answered by a button's text.</summary>
 Friend Class QAAttributeDialogs
-    Public ReadOnly Dialogs As New List(Of String)
-    Public ReadOnly Answers As New Queue(Of Object)
+    Inherits ActionDialogs
+
+    ''' <summary>Answers in turn: a String presses the button with that text (a MessageBox); an Action (see Answer) drives a nested dialog.</summary>
+    Public Shadows ReadOnly Answers As Presses
+
+    Public Sub New()
+        Answers = New Presses(MyBase.Answers)
+    End Sub
 
     ''' <summary>Queues the driving of the next window opened.</summary>
     Public Sub Answer(Drive As Action(Of Form))
-        Answers.Enqueue(Drive)
+        MyBase.Answers.Enqueue(Drive)
     End Sub
 
-    Public Sub Run(User As DalviTra.User, Product As DalviTra.Product, Drive As Action(Of Form))
-        Dim Failure As Exception = Nothing
-        Dim UiThread As New System.Threading.Thread(
-            Sub()
-                Try
-                    Dim Target As frmQA_Attributes = Nothing
-                    Dim Seen As New HashSet(Of Form)
-                    Dim Started As DateTime = DateTime.Now
-                    Dim Answerer As New System.Windows.Forms.Timer With {.Interval = 100}
-                    AddHandler Answerer.Tick,
-                        Sub()
-                            ' Only this run's windows: a window of another thread is never touched from here.
-                            For Each OpenForm As Form In Application.OpenForms.Cast(Of Form).Where(Function(f) Not f.InvokeRequired).ToList()
-                                If OpenForm Is Target Then
-                                    If (DateTime.Now - Started).TotalSeconds > 40 Then
-                                        Dialogs.Add("time limit")
-                                        For Each Other As Form In Application.OpenForms.Cast(Of Form).Where(Function(f) Not f.InvokeRequired).Reverse().ToList()
-                                            Other.Close()
-                                        Next
-                                    End If
-                                ElseIf OpenForm.Visible AndAlso Seen.Add(OpenForm) Then
-                                    Dialogs.Add(Describe(OpenForm))
-                                    Dim Window As Form = OpenForm
-                                    Dim Answer As Object = If(Answers.Count > 0, Answers.Dequeue(), Nothing)
-                                    If TypeOf Answer Is String Then
-                                        Dim Pressed = AllControls(Window).OfType(Of Button).FirstOrDefault(Function(b) b.Text.Replace("&", "") = CStr(Answer))
-                                        If Pressed IsNot Nothing Then Window.BeginInvoke(Sub() Pressed.PerformClick()) Else Window.Close()
-                                    ElseIf TypeOf Answer Is Action(Of Form) Then
-                                        Window.BeginInvoke(Sub()
-                                                               Try
-                                                                   DirectCast(Answer, Action(Of Form))(Window)
-                                                               Catch ex As Exception
-                                                                   Dialogs.Add("driver: " & ex.Message)
-                                                                   Window.Close()
-                                                               End Try
-                                                           End Sub)
-                                    Else
-                                        Window.Close()
-                                    End If
-                                End If
-                            Next
-                        End Sub
-                    ' The answering starts before the form is made: a window its constructor opens is answered too.
-                    Answerer.Start()
-                    Target = New frmQA_Attributes()
-                    AddHandler Target.Shown,
-                        Sub()
-                            Try
-                                Drive(Target)
-                            Catch ex As Exception
-                                ' A driver that fails ends the run at once: no window is left open.
-                                Failure = ex
-                                If Not Target.IsDisposed Then Target.Close()
-                            End Try
-                        End Sub
-                    Target.Show(User, Product)
-                    If Not Target.IsDisposed Then Application.Run(New ApplicationContext(Target))
-                    Answerer.Stop()
-                Catch ex As Exception
-                    Failure = ex
-                End Try
-            End Sub)
-        UiThread.SetApartmentState(System.Threading.ApartmentState.STA)
-        UiThread.IsBackground = True
-        UiThread.Start()
-        If Not UiThread.Join(TimeSpan.FromMinutes(3)) Then Throw New TimeoutException("the screen did not end; dialogs: " & String.Join(" ## ", Dialogs))
-        If Failure IsNot Nothing Then Throw New Exception(Failure.Message & " | dialogs: " & String.Join(" ## ", Dialogs), Failure)
+    ''' <summary>Opens frmQA_Attributes for a user and product as the product details screen does (Show).</summary>
+    Public Overloads Sub Run(User As DalviTra.User, Product As DalviTra.Product, Drive As Action(Of Form))
+        Run(Function() New frmQA_Attributes(), Sub(Window) DirectCast(Window, frmQA_Attributes).Show(User, Product), Drive, Modal:=False)
     End Sub
 
-    Private Shared Function Describe(Window As Form) As String
-        Dim Parts As New List(Of String) From {Window.Text}
-        Dim MonoText = Window.GetType.GetField("msgbox_text", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic)
-        If MonoText IsNot Nothing Then Parts.Add(CStr(MonoText.GetValue(Window)))
-        Return String.Join(" | ", Parts)
-    End Function
+    ''' <summary>The shared answers, queued by a button's text: the window is closed if it has no such button.</summary>
+    Friend Class Presses
+        Private ReadOnly Queue As Queue(Of Action(Of Form))
 
-    Private Shared Iterator Function AllControls(Parent As Control) As IEnumerable(Of Control)
-        For Each Child As Control In Parent.Controls
-            Yield Child
-            For Each Inner In AllControls(Child)
-                Yield Inner
-            Next
-        Next
-    End Function
+        Public Sub New(Queue As Queue(Of Action(Of Form)))
+            Me.Queue = Queue
+        End Sub
+
+        Public Sub Enqueue(Text As String)
+            Queue.Enqueue(Sub(Window)
+                              Dim Pending As New Stack(Of Control)(Window.Controls.Cast(Of Control))
+                              While Pending.Count > 0
+                                  Dim Shown As Control = Pending.Pop()
+                                  If TypeOf Shown Is Button AndAlso Shown.Text.Replace("&", "") = Text Then
+                                      DirectCast(Shown, Button).PerformClick()
+                                      Return
+                                  End If
+                                  For Each Child As Control In Shown.Controls
+                                      Pending.Push(Child)
+                                  Next
+                              End While
+                              Window.Close()
+                          End Sub)
+        End Sub
+    End Class
 End Class

@@ -273,71 +273,12 @@ Public Class QACheckItemsMaintenanceTests
     End Sub
 End Class
 
-''' <summary>
-''' Runs a form of this part on its own UI thread (show opens it as its caller does), drives it
-''' once shown, and answers every other window in turn from Answers (closing it when none is left),
-''' recording its caption and text in Dialogs.
-''' </summary>
+''' <summary>The shared driver (ActionDialogs), with a form of this part opened as its caller opens it (Show or ShowDialog).</summary>
 Friend Class QADialogs
-    Public ReadOnly Dialogs As New List(Of String)
-    Public ReadOnly Answers As New Queue(Of Action(Of Form))
+    Inherits ActionDialogs
 
-    Public Sub Run(Of T As Form)(Create As Func(Of T), Show As Action(Of T), Drive As Action(Of T))
-        Dim Failure As Exception = Nothing
-        Dim UiThread As New System.Threading.Thread(
-            Sub()
-                Try
-                    Dim Target As T = Create()
-                    Dim Seen As New HashSet(Of Form)
-                    Dim Started As DateTime = DateTime.Now
-                    Dim Answerer As New System.Windows.Forms.Timer With {.Interval = 100}
-                    AddHandler Answerer.Tick,
-                        Sub()
-                            For Each OpenForm As Form In Application.OpenForms.Cast(Of Form).ToList()
-                                If OpenForm Is Target Then
-                                    If (DateTime.Now - Started).TotalSeconds > 60 Then
-                                        Dialogs.Add("time limit")
-                                        Target.Close()
-                                    End If
-                                ElseIf OpenForm.Visible AndAlso Seen.Add(OpenForm) Then
-                                    Dialogs.Add(Describe(OpenForm))
-                                    Dim Window As Form = OpenForm
-                                    If Answers.Count > 0 Then
-                                        Dim Answer As Action(Of Form) = Answers.Dequeue()
-                                        Window.BeginInvoke(Sub() Answer(Window))
-                                    Else
-                                        Window.Close()
-                                    End If
-                                End If
-                            Next
-                        End Sub
-                    AddHandler Target.Shown, Sub() Drive(Target)
-                    Answerer.Start()
-                    Show(Target)
-                    If Not Target.IsDisposed AndAlso Target.Visible Then Application.Run(New ApplicationContext(Target))
-                    Answerer.Stop()
-                Catch ex As Exception
-                    Failure = ex
-                End Try
-            End Sub)
-        UiThread.SetApartmentState(System.Threading.ApartmentState.STA)
-        UiThread.Start()
-        UiThread.Join()
-        If Failure IsNot Nothing Then Throw New Exception(Failure.Message & " | dialogs: " & String.Join(" ## ", Dialogs), Failure)
+    ''' <summary>Opens the form that Create makes with Show and runs Drive once it is shown.</summary>
+    Public Overloads Sub Run(Of T As Form)(Create As Func(Of T), Show As Action(Of T), Drive As Action(Of T))
+        Run(Function() Create(), Sub(Window) Show(DirectCast(Window, T)), Sub(Window) Drive(DirectCast(Window, T)), Modal:=False)
     End Sub
-
-    Private Shared Function Describe(Window As Form) As String
-        Dim Parts As New List(Of String) From {Window.Text}
-        Dim MonoText = Window.GetType.GetField("msgbox_text", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic)
-        If MonoText IsNot Nothing Then Parts.Add(CStr(MonoText.GetValue(Window)))
-        Dim Pending As New Stack(Of Control)(Window.Controls.Cast(Of Control).Reverse())
-        While Pending.Count > 0
-            Dim Shown As Control = Pending.Pop()
-            If (TypeOf Shown Is Label OrElse TypeOf Shown Is TextBox) AndAlso Shown.Visible AndAlso Shown.Text <> String.Empty Then Parts.Add(Shown.Text)
-            For Each Child As Control In Shown.Controls.Cast(Of Control).Reverse()
-                Pending.Push(Child)
-            Next
-        End While
-        Return String.Join(" | ", Parts)
-    End Function
 End Class

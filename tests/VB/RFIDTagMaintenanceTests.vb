@@ -317,61 +317,20 @@ Public Class RFIDTagMaintenanceTests
     End Sub
 End Class
 
-''' <summary>
-''' Test helper (shaped as SiteDialogs): opens frmRFID_Tags for a user as the start does
-''' (Show(Owner, User)) on its own UI thread and drives it once shown. Every other window that opens
-''' is recorded in Dialogs ("caption | message" for a MessageBox, the caption for a form) and handed
-''' to the next of Answers, posted so that the timer stays free for the windows it opens in turn; a
-''' window with no answer left is closed.
-''' </summary>
+''' <summary>The shared driver (ActionDialogs), with the RFID tags screen opened for a user as the start opens it (Show(Owner, User)).</summary>
 Friend Class RFIDTagDialogs
-    Public ReadOnly Dialogs As New List(Of String)
-    Public ReadOnly Answers As New Queue(Of Action(Of Form))
+    Inherits ActionDialogs
 
-    Public Sub Run(User As DalviTra.User, Drive As Action(Of Form))
-        Dim Failure As Exception = Nothing
-        Dim UiThread As New System.Threading.Thread(
-            Sub()
-                Try
-                    Dim Owner As New Form()
-                    Dim Target As New RFID_Tag_Maintenance.frmRFID_Tags()
-                    Dim Seen As New HashSet(Of Form)
-                    Dim Started As DateTime = DateTime.Now
-                    Dim Answerer As New System.Windows.Forms.Timer With {.Interval = 100}
-                    AddHandler Answerer.Tick,
-                        Sub()
-                            For Each OpenForm As Form In Application.OpenForms.Cast(Of Form).ToList()
-                                If OpenForm Is Target Then
-                                    If (DateTime.Now - Started).TotalSeconds > 60 Then
-                                        Dialogs.Add("time limit")
-                                        Target.Close()
-                                    End If
-                                ElseIf OpenForm IsNot Owner AndAlso OpenForm.Visible AndAlso Seen.Add(OpenForm) Then
-                                    Dim MonoText = OpenForm.GetType.GetField("msgbox_text", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic)
-                                    Dialogs.Add(OpenForm.Text & If(MonoText Is Nothing, "", " | " & CStr(MonoText.GetValue(OpenForm))))
-                                    Dim Window As Form = OpenForm
-                                    If Answers.Count > 0 Then
-                                        Dim Answer As Action(Of Form) = Answers.Dequeue()
-                                        Window.BeginInvoke(Sub() Answer(Window))
-                                    Else
-                                        Window.Close()
-                                    End If
-                                End If
-                            Next
-                        End Sub
-                    AddHandler Target.Shown, Sub() Drive(Target)
-                    Answerer.Start()
-                    Target.Show(Owner, User)
-                    If Not Target.IsDisposed AndAlso Target.Visible Then Application.Run(New ApplicationContext(Target))
-                    Answerer.Stop()
+    Public Overloads Sub Run(User As DalviTra.User, Drive As Action(Of Form))
+        Run(Function() New RFID_Tag_Maintenance.frmRFID_Tags(),
+            Sub(Window)
+                Dim Owner As New Form()
+                DirectCast(Window, RFID_Tag_Maintenance.frmRFID_Tags).Show(Owner, User)
+                If Window.Visible Then
+                    AddHandler Window.Disposed, Sub() Owner.Dispose()
+                Else
                     Owner.Dispose()
-                Catch ex As Exception
-                    Failure = ex
-                End Try
-            End Sub)
-        UiThread.SetApartmentState(System.Threading.ApartmentState.STA)
-        UiThread.Start()
-        UiThread.Join()
-        If Failure IsNot Nothing Then Throw New Exception(Failure.Message & " | dialogs: " & String.Join(" ## ", Dialogs), Failure)
+                End If
+            End Sub, Drive, Modal:=False)
     End Sub
 End Class

@@ -380,78 +380,11 @@ Public Class SearchTests
     End Sub
 End Class
 
-''' <summary>
-''' Test helper, as ModalDialogs but for a dialog that opens dialogs of its own: runs show on its
-''' own UI thread and drive once the target is shown. Every other window that opens is recorded in
-''' Dialogs and handed to the next of Answers (posted, so that the timer stays free for the windows
-''' it opens in turn); a window with no answer left is closed.
-''' </summary>
+''' <summary>ActionDialogs opening a dialog of this part, made by Create, with Show (which shows it as a dialog).</summary>
 Friend Class SearchDialogs
-    Public ReadOnly Dialogs As New List(Of String)
-    Public ReadOnly Answers As New Queue(Of Action(Of Form))
+    Inherits ActionDialogs
 
-    Public Sub Run(Of T As Form)(Create As Func(Of T), Show As Action(Of T), Drive As Action(Of T))
-        Dim Failure As Exception = Nothing
-        Dim UiThread As New System.Threading.Thread(
-            Sub()
-                Try
-                    Dim Target As T = Create()
-                    Dim Seen As New HashSet(Of Form)
-                    Dim Started As DateTime = DateTime.Now
-                    Dim Answerer As New System.Windows.Forms.Timer With {.Interval = 100}
-                    AddHandler Answerer.Tick,
-                        Sub()
-                            For Each OpenForm As Form In Application.OpenForms.Cast(Of Form).ToList()
-                                If OpenForm Is Target Then
-                                    If (DateTime.Now - Started).TotalSeconds > 60 Then
-                                        Dialogs.Add("time limit")
-                                        Target.Close()
-                                    End If
-                                ElseIf OpenForm.Visible AndAlso Seen.Add(OpenForm) Then
-                                    Dialogs.Add(Describe(OpenForm))
-                                    Dim Window As Form = OpenForm
-                                    If Answers.Count > 0 Then
-                                        Dim Answer As Action(Of Form) = Answers.Dequeue()
-                                        Window.BeginInvoke(Sub() Answer(Window))
-                                    Else
-                                        Window.Close()
-                                    End If
-                                End If
-                            Next
-                        End Sub
-                    ' Posted, so that Mono's modal loop has finished opening the form before the drive
-                    ' may close (and so dispose) it.
-                    AddHandler Target.Shown, Sub() Target.BeginInvoke(Sub() Drive(Target))
-                    Answerer.Start()
-                    Show(Target)
-                    Answerer.Stop()
-                Catch ex As Exception
-                    Failure = ex
-                End Try
-            End Sub)
-        UiThread.SetApartmentState(System.Threading.ApartmentState.STA)
-        UiThread.Start()
-        UiThread.Join()
-        If Failure IsNot Nothing Then Throw New Exception(Failure.Message & " | dialogs: " & String.Join(" ## ", Dialogs), Failure)
+    Public Overloads Sub Run(Of T As Form)(Create As Func(Of T), Show As Action(Of T), Drive As Action(Of T))
+        Run(Function() Create(), Sub(Window) Show(DirectCast(Window, T)), Sub(Window) Drive(DirectCast(Window, T)), Modal:=True)
     End Sub
-
-    ''' <summary>Caption and visible text of a window (Mono's MessageBox draws its text itself).</summary>
-    Private Shared Function Describe(Window As Form) As String
-        Dim Parts As New List(Of String) From {Window.Text}
-        Dim MonoText = Window.GetType.GetField("msgbox_text", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic)
-        If MonoText IsNot Nothing Then Parts.Add(CStr(MonoText.GetValue(Window)))
-        For Each Shown As Control In AllControls(Window)
-            If (TypeOf Shown Is Label OrElse TypeOf Shown Is TextBox) AndAlso Shown.Visible AndAlso Shown.Text <> String.Empty Then Parts.Add(Shown.Text)
-        Next
-        Return String.Join(" | ", Parts)
-    End Function
-
-    Private Shared Iterator Function AllControls(Parent As Control) As IEnumerable(Of Control)
-        For Each Child As Control In Parent.Controls
-            Yield Child
-            For Each Inner In AllControls(Child)
-                Yield Inner
-            Next
-        Next
-    End Function
 End Class

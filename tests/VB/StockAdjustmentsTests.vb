@@ -393,57 +393,12 @@ Public Class StockAdjustmentsTests
     End Sub
 End Class
 
-''' <summary>
-''' Test helper, as ModalDialogs but also for screens the start opens with Show(User): shows the form
-''' on its own UI thread, runs its message loop while it stays open and drives it once shown. Every
-''' other window that opens meanwhile (the MessageBoxes) is recorded in Dialogs and closed.
-''' </summary>
+''' <summary>The shared driver (ActionDialogs), with a screen of this part opened as its caller opens it (Show(User) or ShowDialog(User)).</summary>
 Friend Class StockDialogs
-    Public ReadOnly Dialogs As New List(Of String)
+    Inherits ActionDialogs
 
-    Public Sub Run(Of T As Form)(Open As Func(Of T), Show As Action(Of T), Drive As Action(Of T))
-        Dim Failure As Exception = Nothing
-        Dim UiThread As New System.Threading.Thread(
-            Sub()
-                Try
-                    Dim Earlier As New HashSet(Of Form)(Application.OpenForms.Cast(Of Form))
-                    Dim Target As T = Open()
-                    Dim Started As DateTime = DateTime.Now
-                    Dim Answerer As New System.Windows.Forms.Timer With {.Interval = 100}
-                    AddHandler Answerer.Tick,
-                        Sub()
-                            For Each OpenForm As Form In Application.OpenForms.Cast(Of Form).ToList()
-                                If OpenForm Is Target Then
-                                    If (DateTime.Now - Started).TotalSeconds > 60 Then
-                                        Dialogs.Add("time limit: " & Target.Name)
-                                        Target.Close()
-                                    End If
-                                ElseIf OpenForm.Visible AndAlso Not Earlier.Contains(OpenForm) Then
-                                    Dialogs.Add(Describe(OpenForm))
-                                    OpenForm.Close()
-                                End If
-                            Next
-                        End Sub
-                    AddHandler Target.Shown, Sub() Drive(Target)
-                    Answerer.Start()
-                    Show(Target)
-                    If Not Target.IsDisposed AndAlso Target.Visible Then Application.Run(New ApplicationContext(Target))
-                    Answerer.Stop()
-                Catch ex As Exception
-                    Failure = ex
-                End Try
-            End Sub)
-        UiThread.SetApartmentState(System.Threading.ApartmentState.STA)
-        UiThread.Start()
-        UiThread.Join()
-        If Failure IsNot Nothing Then Throw New Exception(Failure.Message & " | dialogs: " & String.Join(" ## ", Dialogs), Failure)
+    ''' <summary>Opens the form that Open makes with Show and runs Drive once it is shown.</summary>
+    Public Overloads Sub Run(Of T As Form)(Open As Func(Of T), Show As Action(Of T), Drive As Action(Of T))
+        Run(Function() Open(), Sub(Window) Show(DirectCast(Window, T)), Sub(Window) Drive(DirectCast(Window, T)), Modal:=False)
     End Sub
-
-    ''' <summary>Caption and text of a window (Mono's MessageBox draws its text itself).</summary>
-    Private Shared Function Describe(Window As Form) As String
-        Dim Parts As New List(Of String) From {Window.Text}
-        Dim MonoText = Window.GetType.GetField("msgbox_text", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic)
-        If MonoText IsNot Nothing Then Parts.Add(CStr(MonoText.GetValue(Window)))
-        Return String.Join(" | ", Parts)
-    End Function
 End Class
