@@ -164,6 +164,15 @@ Public Class DespatchTests
                     End Sub)
     End Sub
 
+    ''' <summary>Opens the order's despatch from the list (EDIT), as the user does.</summary>
+    Private Shared Sub EditDespatch(Dialogs As ScreenDialogs, S As Order)
+        OpenDespatches(Dialogs, Sub(Window)
+                                    SelectRow(Window, "dgDespatches", "Number", S.Despatch().Number.ToString)
+                                    ModalDialogs.Press(Window, "cmdEdit")
+                                    Window.Close()
+                                End Sub)
+    End Sub
+
     ''' <summary>Ticks the list's statuses by code (and clears the others).</summary>
     Private Shared Sub TickStatuses(Window As Form, ParamArray Codes() As String)
         Dim List = Find(Of CheckedListBox)(Window, "chkStatus")
@@ -310,11 +319,7 @@ Public Class DespatchTests
                                                      Find(Of EvtaVio.WELTERACombo)(Details, "cboStatus").SelectedValue = DespatchStatus("HOLD")
                                                      ModalDialogs.Press(Details, "cmdSave")
                                                  End Sub
-        OpenDespatches(Dialogs, Sub(Window)
-                                    SelectRow(Window, "dgDespatches", "Number", S.Despatch().Number.ToString)
-                                    ModalDialogs.Press(Window, "cmdEdit")
-                                    Window.Close()
-                                End Sub)
+        EditDespatch(Dialogs, S)
 
         Assert.Empty(Dialogs.Dialogs)
         Assert.Equal(6D, S.Line().QuantityRequired)
@@ -343,11 +348,7 @@ Public Class DespatchTests
                                                      Next
                                                      ModalDialogs.Press(Pallets, "cmdSave")
                                                  End Sub
-        OpenDespatches(Dialogs, Sub(Window)
-                                    SelectRow(Window, "dgDespatches", "Number", S.Despatch().Number.ToString)
-                                    ModalDialogs.Press(Window, "cmdEdit")
-                                    Window.Close()
-                                End Sub)
+        EditDespatch(Dialogs, S)
 
         Assert.Empty(Dialogs.Dialogs)
         Assert.Equal(Text("Pallet"), Headed)
@@ -393,11 +394,7 @@ Public Class DespatchTests
                                                    Manifest.Close()
                                                End Sub
         Dialogs.Drivers("frmPalletManifest_Detail") = Build
-        OpenDespatches(Dialogs, Sub(Window)
-                                    SelectRow(Window, "dgDespatches", "Number", S.Despatch().Number.ToString)
-                                    ModalDialogs.Press(Window, "cmdEdit")
-                                    Window.Close()
-                                End Sub)
+        EditDespatch(Dialogs, S)
     End Sub
 
     Private Shared Function Builds(S As Order) As DataTable
