@@ -301,8 +301,10 @@ INSERT INTO tblCONTROL_DATA (Application, Value, Display) VALUES
 -- these names): a fixed list that no screen enters.
 INSERT INTO tblSALES_INVOICE_FREQUENCY (Frequency) VALUES ('Daily'), ('Weekly'), ('Monthly');
 
--- The field-labour service's partner: blank, so users and people are not pushed to it.
-INSERT INTO tblSETTINGS (Setting, Value) VALUES ('FieldLabourPartner', '');
+-- The field-labour service's partner (the business): users and people are copied to the service
+-- (stubs/FieldLabourService) on save, and the field-labour database's stand-in holds its rows
+-- (Database/fieldlabour/seed.sql).
+INSERT INTO tblSETTINGS (Setting, Value) VALUES ('FieldLabourPartner', '00000000-0000-0000-0000-0000000000fa');
 
 -- Sales orders (075): the statuses of orders and their lines that the program names in its code
 -- (NEW, HOLD and PROGRESS are the list's default filter; complete and in-progress lines are
@@ -325,8 +327,8 @@ INSERT INTO tblSTATUS (Code, Type, Display, SortOrder) VALUES
     ('PROGRESS', 'Consignment', 'In Progress', 3), ('COMPLETE', 'Consignment', 'Complete', 4),
     ('CANCELLED', 'Consignment', 'Cancelled', 5);
 
--- The face-recognition service's key: blank, so people are saved without it.
-INSERT INTO tblSETTINGS (Setting, Value) VALUES ('FaceAzureSubscriptionKey', '');
+-- The face-recognition service's key; its stand-in (stubs/FaceService, the Launcher's FaceServiceUri) takes any.
+INSERT INTO tblSETTINGS (Setting, Value) VALUES ('FaceAzureSubscriptionKey', 'stand-in');
 
 -- Label types the screens name (no screen enters them), and whether pack labels are replaced.
 INSERT INTO tblCONTROL_DATA (Application, Value, Display) VALUES
@@ -452,3 +454,41 @@ INSERT INTO tblSETTINGS (Setting, Value) VALUES
 
 -- Production batch run by order (072): the rounding divergence it always reads as a number.
 INSERT INTO tblSETTINGS (Setting, Value) VALUES ('Production_RoudingAllowedDivergance', '0');
+
+-- The mixed pallet's product (027, 028, 051; 059 keeps its code), in a system group of its own.
+INSERT INTO tblPRODUCT_GROUP (ID, GroupCode, Name, SystemValue) VALUES
+    ('00000000-0000-0000-0000-0000000000e1', 'MIXED', 'Mixed', true);
+INSERT INTO tblPRODUCT (ID, ProductCode, Name, ProductGroup, UnitOfMeasure, LastModifiedBy)
+SELECT '00000000-0000-0000-0000-0000000000e2', 'WELTERA_MIXED', 'Mixed', '00000000-0000-0000-0000-0000000000e1', ID,
+       '00000000-0000-0000-0000-000000000001' FROM tblPRODUCT_UOM WHERE Name = 'MIXED';
+-- The reserved repack supplier (033 keeps it) that production's raw pallets come from, and the
+-- default haulier manifest (051) that despatches sit on until a haulier is given.
+INSERT INTO tblSUPPLIER (ID, Code, Name, Produce, Haulier) VALUES
+    ('00000000-0000-0000-0000-0000000000f2', 'REPACK', 'Repack', true, false),
+    ('00000000-0000-0000-0000-0000000000f3', 'UNASSIGNED', 'Not Assigned', false, true);
+INSERT INTO tblHAULIER_MANIFEST (ID, Supplier, DespatchDate, Comments, LastMofifiedBy) VALUES
+    ('00000000-0000-0000-0000-0000000000d1', '00000000-0000-0000-0000-0000000000f3', '1900-01-01', 'Loading',
+     '00000000-0000-0000-0000-000000000001');
+-- Settings the jobs read as a product, supplier or manifest, a label printer's address (the label
+-- printer stand-in), a true/false flag (off), a mode or a number; the mail server (stubs/Smtp) and
+-- the recipients of the facility check failure and temperature-alert override e-mails, which the
+-- program reads with decryption: rppsp_SETTINGS_Detail_Update stores an encrypted setting as given.
+INSERT INTO tblSETTINGS (Setting, Value) VALUES
+    ('Mixed_Product_Code', '00000000-0000-0000-0000-0000000000e2'),
+    ('RepackSupplier', '00000000-0000-0000-0000-0000000000f2'),
+    ('Haulier_Manifest_Default', '00000000-0000-0000-0000-0000000000d1'),
+    ('Production_Touchscreen_Printer_Address', '127.0.0.1'), ('RDT_Auto_Printer_Address', '127.0.0.1'),
+    ('QA_Allow_Bulk_Attribute_Copy', 'False'), ('QA_EatingQuality', 'False'), ('QA_ForeignMatter', 'False'),
+    ('Production_Raw_Materual_Usage_Mode', 'AUTOORDERALLOCATIONBATCH'), ('DefaultPackagingWasteDeduction', '0'),
+    ('SMTP Server', '127.0.0.1:2525'), ('SMTP Sender', 'enterprise@localhost'),
+    ('QA_Email_Faility_Check_Recipients', 'qa@localhost'), ('TempreatureAlertOverrideRecipient', 'qa@localhost');
+
+-- Production (072) and temperature-alert override e-mails (028, 072): {0} in the order messages is
+-- a line break; in the e-mails {0} is the pallet, {1} who authorised, {2} the line (or order), {3} why.
+INSERT INTO tblTEMPLATES (Template, Value, DisplayText) VALUES
+    ('Production_Order_Not_Started', 'This order is not running.{0}Start the order before packing it.', 'Order not started'),
+    ('Production_Order_Over_Allocated', 'This is more than the order still needs.{0}Pack it anyway?', 'Order over-allocated'),
+    ('TempreatureAlertOverrideEmail', '<p>Pallet {0} was put on production line {2} outside its temperature limits, authorised by {1}.</p><p>Reason: {3}</p>', 'Temperature alert override e-mail body'),
+    ('TempreatureAlertOverrideEmailSubject', 'Temperature alert overridden: pallet {0}', 'Temperature alert override e-mail subject'),
+    ('TempreatureAlertOverrideEmailProductionOrder', '<p>Pallet {0} was allocated to production order {2} outside its temperature limits, authorised by {1}.</p><p>Reason: {3}</p>', 'Temperature alert override (order) e-mail body'),
+    ('TempreatureAlertOverrideEmailProductionOrderSubj', 'Temperature alert overridden: pallet {0}', 'Temperature alert override (order) e-mail subject');

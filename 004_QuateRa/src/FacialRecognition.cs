@@ -53,10 +53,12 @@ namespace QuateRa
 
         /// <summary>
         /// This is rebuilt on each call, so a change made through setDatacentre applies to the next
-        /// request.
+        /// request. The appSettings entry FaceServiceUri of the running program's config, when given, is used instead.
         /// </summary>
         protected static string uriBase()
         {
+            string Setting = System.Configuration.ConfigurationManager.AppSettings["FaceServiceUri"];
+            if (!string.IsNullOrEmpty(Setting)) { return Setting; }
             return (string.Format("{0}{1}{2}", uriBase_Protocol, uriBase_Datacentre, uriBase_Address));
         }
         #region Setup and configuruation

@@ -112,7 +112,7 @@ namespace DalviTra
 				Command.Parameters.AddWithValue("@QuantityRequired", this.QuantityRequired);
 				Command.Parameters.AddWithValue("@DespatchedQuantity", this.DespatchedQuantity);
 				// An empty pallet or tray type is left out of the call, so the procedure's own
-				// default or the stored value applies.
+				// default applies.
 				if (this.PalletType != Guid.Empty) Command.Parameters.AddWithValue("@PalletType", this.PalletType);
 				if (this.TrayType != Guid.Empty) Command.Parameters.AddWithValue("@TrayType", this.TrayType);
 

@@ -34,7 +34,13 @@ namespace DalviTra
             public string userData;
         }
 
-        protected static string uriBase() => string.Format("{0}{1}{2}", uriBase_Protocol, uriBase_Datacentre, uriBase_Address);
+        protected static string uriBase()
+        {
+            // The appSettings entry FaceServiceUri of the running program's config, when given, is used instead.
+            string Setting = System.Configuration.ConfigurationManager.AppSettings["FaceServiceUri"];
+            if (!string.IsNullOrEmpty(Setting)) { return Setting; }
+            return string.Format("{0}{1}{2}", uriBase_Protocol, uriBase_Datacentre, uriBase_Address);
+        }
         public const string constPeronNotRecognised = "PERSON_NOT_RECOGNISED";
 
         #region " Setter "

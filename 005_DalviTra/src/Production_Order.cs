@@ -317,8 +317,7 @@ namespace DalviTra
                 cmd.Parameters.AddWithValue("@RequiredDate", this.RequiredDate);
                 cmd.Parameters.AddWithValue("@ModifiedBy", CurrentUser);
                 // Optional values are left off entirely when empty. The procedures must therefore
-                // give these parameters defaults, and saving cannot clear a value that was set
-                // before.
+                // give these parameters defaults.
                 if (this.ProductionLine != Guid.Empty)
                 {
                     cmd.Parameters.AddWithValue("@ProductionLine", this.ProductionLine);

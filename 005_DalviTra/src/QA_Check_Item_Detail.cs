@@ -117,8 +117,6 @@ namespace DalviTra
         }
         /// <summary>
         /// Unlike the check item version this is public, so it can reload from the current ID.
-        /// ItemHeader is not read back, so a loaded object keeps whatever ItemHeader it held
-        /// before.
         /// </summary>
         public void LoadDetails()
         {
@@ -141,6 +139,7 @@ namespace DalviTra
                         Name = (string)reader["Name"];
                         ID = (Guid)reader["ID"];
                         Enabled = (bool)reader["Enabled"];
+                        ItemHeader = (Guid)reader["ItemHeader"];
                         MandatoryComment = (bool)reader["MandatoryComment"];
                         SortOrder = (int)reader["SortOrder"];
                         // A direct cast: a NULL ManagementComment throws InvalidCastException

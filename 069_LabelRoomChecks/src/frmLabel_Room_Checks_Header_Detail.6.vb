@@ -145,16 +145,16 @@ Partial Public Class frmLabel_Room_Checks_Header_Detail
                 End If
             End If
 
-            ' This overrides the capture above. When the last-label group or signature box is
-            ' disabled, or the box has no image, Section2Signature becomes Nothing. That value
-            ' later decides whether the returns and completion block runs at all.
+            ' This overrides the capture above. When the signature box is open but has no image,
+            ' Section2Signature becomes Nothing; a locked box keeps the signature already on the
+            ' header. That value later decides whether the returns and completion block runs at all.
             If grpLastLabel.Enabled AndAlso imgSignatureBoxSection2.Enabled AndAlso Me.imgSignatureBoxSection2.Image IsNot Nothing Then
                 Dim ms As New System.IO.MemoryStream
                 Dim tmpImage As New Bitmap(Me.imgSignatureBoxSection2.Width, Me.imgSignatureBoxSection2.Height)
                 Me.imgSignatureBoxSection2.DrawToBitmap(tmpImage, New Rectangle(0, 0, Me.imgSignatureBoxSection2.Width, Me.imgSignatureBoxSection2.Height))
                 tmpImage.Save(ms, Drawing.Imaging.ImageFormat.Jpeg)
                 Label_Room_Check_Header.Section2Signature = ms.ToArray
-            Else
+            ElseIf imgSignatureBoxSection2.Enabled Then
                 Label_Room_Check_Header.Section2Signature = Nothing
             End If
 

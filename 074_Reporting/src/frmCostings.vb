@@ -83,6 +83,9 @@ Public Class frmCostings
   ''' </summary>
   Private Sub LoadCombos()
     Try
+      ' As in LoadConsignments, the flag is raised while the lists are bound, so the
+      ' SelectedValueChanged that each binding fires does not query against the combos not yet bound.
+      booRefreshingData = True
 
       'Product Group Combo Load
       If Me.booIsFormLoaded Then
@@ -192,6 +195,8 @@ Public Class frmCostings
       End If
       ' The plot combo stays hidden until chkPlots is checked.
       Me.cboPlots.Visible = False
+      booRefreshingData = False
+      LoadData()
     Catch ex As Exception
       MessageBox.Show(ex.Message & Environment.NewLine & "(" & "Reporting.frmCostings.LoadCombos" & ")")
       Log.Exception(Me.CurrentUser, ex)

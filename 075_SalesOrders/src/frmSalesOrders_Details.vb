@@ -275,7 +275,7 @@ Partial Public Class frmSalesOrders_Details
                     Next
                     predespatchline_.Delete()
                 Next
-                For Each row As DataRow In PreDespatch_Header.List(Nothing, Despatch.ID).Rows
+                For Each row As DataRow In PreDespatch_Header.List(Nothing, despatchDetail.HeaderID).Rows
                     Dim predespatchHeader As New PreDespatch_Header(New Guid(row("ID").ToString))
                     predespatchHeader.Delete()
                 Next

@@ -37,12 +37,12 @@ RETURNS uuid LANGUAGE sql AS $$
     VALUES ($1, $2, $3, $4, $5, $6, $7) RETURNING ID
 $$;
 
--- A despatch line saved again; a pallet or tray type not given stays as stored.
+-- A despatch line saved again; a pallet or tray type not given (None) is cleared.
 CREATE FUNCTION rppsp_DESPATCH_DETAIL_Detail_Update(ID uuid, HeaderID uuid, Product uuid, QuantityRequired numeric,
     DespatchedQuantity numeric, PalletType uuid DEFAULT NULL, TrayType uuid DEFAULT NULL)
 RETURNS uuid LANGUAGE sql AS $$
     UPDATE tblDESPATCH_DETAIL d SET HeaderID = $2, Product = $3, QuantityRequired = $4, DespatchedQuantity = $5,
-        PalletType = coalesce($6, d.PalletType), TrayType = coalesce($7, d.TrayType)
+        PalletType = $6, TrayType = $7
     WHERE d.ID = $1
     RETURNING d.ID
 $$;
@@ -53,4 +53,9 @@ CREATE FUNCTION rppsp_DESPATCH_DETAIL_SALES_LINE_List_Select(SalesLine uuid)
 RETURNS TABLE ("ID" uuid, "HeaderID" uuid, "QuantityRequired" numeric, "DespatchedQuantity" numeric)
 LANGUAGE sql AS $$
     SELECT d.ID, d.HeaderID, d.QuantityRequired, d.DespatchedQuantity FROM tblDESPATCH_DETAIL d WHERE d.SalesLine = $1
+$$;
+
+CREATE FUNCTION rppsp_DESPATCH_DETAIL_Detail_Delete(ID uuid)
+RETURNS void LANGUAGE sql AS $$
+    DELETE FROM tblDESPATCH_DETAIL WHERE tblDESPATCH_DETAIL.ID = $1
 $$;

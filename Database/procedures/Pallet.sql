@@ -52,7 +52,8 @@ LANGUAGE sql AS $$
 $$;
 
 -- An override of the original quantity sets it to the current one; extending a pallet adds what
--- its current quantity grew by. Values the data layer leaves out (sent only when set) keep theirs.
+-- its current quantity grew by. Values the data layer leaves out (sent only when set) keep theirs,
+-- but for the QA check link: left out, the pallet has none (an invalidated check unlinks it).
 CREATE FUNCTION rppsp_PALLET_Detail_Update(ID uuid, OriginalQuantityOverride boolean, WrittenOff boolean,
     PackedOutAvgWeight numeric, PackedOutUnitCount numeric, PackedOutTotalWeight numeric, ExtendingPallet boolean,
     Product uuid, QAStatusOverride boolean, ProductionLine uuid, ColdStore uuid, Lot uuid, Comments text,
@@ -75,7 +76,7 @@ LANGUAGE sql AS $$
         Region = $24, HarvestDate = $25, OriginalQAStatus = coalesce($26, p.OriginalQAStatus),
         Status = coalesce($27, p.Status), ExtendedDestination = coalesce($28, p.ExtendedDestination),
         BookedInDate = coalesce($29, p.BookedInDate), NextQACheck = coalesce($30, p.NextQACheck),
-        LastQACheck = coalesce($31, p.LastQACheck), QACheck = coalesce($32, p.QACheck),
+        LastQACheck = coalesce($31, p.LastQACheck), QACheck = $32,
         DepotDate = coalesce($33, p.DepotDate), MinimumDepotDate = coalesce($34, p.MinimumDepotDate),
         MaximumDepotDate = coalesce($35, p.MaximumDepotDate), LastModifiedDate = now()
     WHERE p.ID = $1
@@ -164,4 +165,17 @@ CREATE FUNCTION rppsp_PALLET_Children_List_Select(ID uuid)
 RETURNS TABLE ("ID" uuid, "Number" integer, "OriginalQuanity" numeric, "CurrentQuantity" numeric)
 LANGUAGE sql AS $$
     SELECT p.ID, p.Number, p.OriginalQuanity, p.CurrentQuantity FROM tblPALLET p WHERE p.ParentPallet = $1 ORDER BY p.Number
+$$;
+
+-- The on-stock pallet of a product with the earliest depot date that is still valid: not before
+-- the date given (a despatch's required date), nor before the minimum depot date given (051:
+-- pre-despatch asks before a newer pallet is chosen over it).
+CREATE FUNCTION rppsp_PALLET_OldestPallet_DepotDate(Product uuid, MinDepotDate timestamp, DepotDate timestamp)
+RETURNS TABLE ("ID" uuid)
+LANGUAGE sql AS $$
+    SELECT p.ID FROM tblPALLET p JOIN tblSTATUS s ON s.ID = p.Status AND upper(s.Code) = 'ONSTOCK'
+    WHERE p.Product = $1 AND p.ProductionLine IS NULL AND p.DepotDate IS NOT NULL
+      AND ($3 IS NULL OR p.DepotDate >= $3) AND ($2 IS NULL OR p.DepotDate >= $2)
+    ORDER BY p.DepotDate, p.Number
+    LIMIT 1
 $$;

@@ -7,3 +7,9 @@ LANGUAGE sql AS $$
     WHERE (p.Enabled OR NOT $1) AND ($2 IS NULL OR p.Type = $2)
     ORDER BY p.Name
 $$;
+
+CREATE FUNCTION rppsp_PLUGIN_Detail_Select(ID uuid)
+RETURNS TABLE ("ID" uuid, "Code" text, "Name" text, "Type" text, "Enabled" boolean)
+LANGUAGE sql AS $$
+    SELECT p.ID, p.Code, p.Name, p.Type, p.Enabled FROM tblPLUGIN p WHERE p.ID = $1
+$$;

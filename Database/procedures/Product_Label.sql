@@ -45,7 +45,7 @@ RETURNS uuid LANGUAGE sql AS $$
     RETURNING ID
 $$;
 
--- Without an image (the parameter left out) the stored picture stays.
+-- Without an image (the parameter left out, the picture cleared) the stored picture goes.
 CREATE FUNCTION rppsp_PRODUCT_LABEL_Update(ID uuid, LabelType uuid, LabelName uuid, Product uuid, UseFrom timestamp,
         UseTo timestamp, BarCode text, LastModifiedBy uuid, Enabled boolean, ProductGroup uuid,
         StandardPPlus integer, TempPPlus integer, TempPPlusFrom timestamp, TempPPlusTo timestamp,
@@ -53,7 +53,7 @@ CREATE FUNCTION rppsp_PRODUCT_LABEL_Update(ID uuid, LabelType uuid, LabelName uu
 RETURNS uuid LANGUAGE sql AS $$
     UPDATE tblPRODUCT_LABEL SET LabelType = $2, Label = $3, Product = $4, UseFrom = $5, UseTo = $6, BarCode = $7,
            LastModifiedBy = $8, Enabled = $9, ProductGroup = $10, StandardPPlus = $11, TempPPlus = $12,
-           TempPPlusFrom = $13, TempPPlusTo = $14, PPlusRequired = $15, Image = coalesce($16, tblPRODUCT_LABEL.Image),
+           TempPPlusFrom = $13, TempPPlusTo = $14, PPlusRequired = $15, Image = $16,
            Customer = $17, LastModified = now()
     WHERE tblPRODUCT_LABEL.ID = $1
     RETURNING tblPRODUCT_LABEL.ID

@@ -55,6 +55,8 @@ LANGUAGE sql AS $$
     RETURNING ID
 $$;
 
+-- A value the data layer leaves out (none chosen, the depot date unticked) is cleared; the line
+-- is kept, as 043 leaves it out too when the licence takes the line list away.
 CREATE FUNCTION rppsp_PRODUCTION_ORDER_Detail_Update(ID uuid, Status uuid, BatchPending boolean,
     LastBatchDate timestamp, Started timestamp, Finished timestamp, ProducedQty numeric, Product uuid,
     RequiredQty numeric, RequiredDate timestamp, ModifiedBy uuid, ProductionLine uuid DEFAULT NULL,
@@ -65,11 +67,9 @@ RETURNS uuid
 LANGUAGE sql AS $$
     UPDATE tblPRODUCTION_ORDER o SET Status = $2, BatchPending = $3, LastBatchDate = $4, Started = $5,
         Finished = $6, ProducedQty = $7, Product = $8, RequiredQty = $9, RequiredDate = $10, ModifiedBy = $11,
-        ModifiedDate = now(), ProductionLine = coalesce($12, o.ProductionLine), Customer = coalesce($13, o.Customer),
-        SalesOrderDetail = coalesce($14, o.SalesOrderDetail), Variety = coalesce($15, o.Variety),
-        TrayType = coalesce($16, o.TrayType), PalletType = coalesce($17, o.PalletType),
-        DepotDate = coalesce($18, o.DepotDate), MinimumDepotDate = coalesce($19, o.MinimumDepotDate),
-        MaximumDepotDate = coalesce($20, o.MaximumDepotDate)
+        ModifiedDate = now(), ProductionLine = coalesce($12, o.ProductionLine), Customer = $13,
+        SalesOrderDetail = $14, Variety = $15, TrayType = $16, PalletType = $17, DepotDate = $18,
+        MinimumDepotDate = $19, MaximumDepotDate = $20
     WHERE o.ID = $1
     RETURNING o.ID
 $$;

@@ -30,7 +30,7 @@ RETURNS uuid LANGUAGE sql AS $$
     VALUES ($1, $2, $3, coalesce($4, ''), $5, $6, $7, $8, $9, $10, $11, coalesce($12, false), $13) RETURNING ID
 $$;
 
--- With no @MapCheckFile the stored map is kept.
+-- With no @MapCheckFile (the map cleared or the map check unticked) the stored map goes.
 CREATE FUNCTION rppsp_QA_CHECK_TYPE_Detail_Update(ID uuid, Name text, Enabled boolean, FacilityCheck boolean,
     ValueColumnHeaderText text DEFAULT NULL, Value2ColumnHeaderText text DEFAULT NULL, Value3ColumnHeaderText text DEFAULT NULL,
     Value4ColumnHeaderText text DEFAULT NULL, Value5ColumnHeaderText text DEFAULT NULL, Value6ColumnHeaderText text DEFAULT NULL,
@@ -39,7 +39,7 @@ RETURNS uuid LANGUAGE sql AS $$
     UPDATE tblQA_CHECK_TYPES SET Name = $2, Enabled = $3, FacilityCheck = $4, ValueColumnHeaderText = coalesce($5, ''),
         Value2ColumnHeaderText = $6, Value3ColumnHeaderText = $7, Value4ColumnHeaderText = $8,
         Value5ColumnHeaderText = $9, Value6ColumnHeaderText = $10, Footer = $11, Header = $12,
-        MapCheck = coalesce($13, false), MapCheckFile = coalesce($14, tblQA_CHECK_TYPES.MapCheckFile), LastModified = now()
+        MapCheck = coalesce($13, false), MapCheckFile = $14, LastModified = now()
     WHERE tblQA_CHECK_TYPES.ID = $1 RETURNING ID
 $$;
 

@@ -7,14 +7,14 @@ LANGUAGE sql AS $$
     VALUES ($1, $2, $3, $4) RETURNING ID, CheckNumber
 $$;
 
--- What is not sent is kept.
+-- Signatures and the image check not sent are kept; a manifest not sent is unlinked.
 CREATE FUNCTION rppsp_QA_FACILITY_ANSWER_HEADER_Update(ID uuid, Signature bytea DEFAULT NULL, SupervisorSignature bytea DEFAULT NULL,
     ImageCheckResult bytea DEFAULT NULL, Manifest uuid DEFAULT NULL)
 RETURNS TABLE ("ID" uuid)
 LANGUAGE sql AS $$
     UPDATE tblQA_FACILITY_ANSWER_HEADER h SET Signature = coalesce($2, h.Signature),
         SupervisorSignature = coalesce($3, h.SupervisorSignature), ImageCheckResult = coalesce($4, h.ImageCheckResult),
-        Manifest = coalesce($5, h.Manifest)
+        Manifest = $5
     WHERE h.ID = $1 RETURNING h.ID
 $$;
 

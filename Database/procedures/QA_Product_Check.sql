@@ -92,3 +92,11 @@ LANGUAGE sql AS $$
       AND ($1 IS NULL OR pr.ProductGroup = $1)
     ORDER BY p.Number
 $$;
+
+-- How many checks a production order and/or a pallet has (072: a check falls due every so many
+-- trays produced on the order).
+CREATE FUNCTION rppsp_QA_PRODUCT_CHECK_Count_Select(ProductionOrder uuid DEFAULT NULL, Pallet uuid DEFAULT NULL)
+RETURNS integer LANGUAGE sql AS $$
+    SELECT count(*)::integer FROM tblQA_PRODUCT_CHECK_HEADER q
+    WHERE ($1 IS NULL OR q.ProductionOrder = $1) AND ($2 IS NULL OR q.Pallet = $2)
+$$;

@@ -62,7 +62,7 @@ RETURNS void LANGUAGE sql AS $$
 $$;
 
 -- The line of an order imported under a marketing organisation's line number (065_ImportExportData).
-CREATE FUNCTION rppsp_SALES_ORDER_Detail_Search_ID_Select(Header uuid, "LineNo" numeric)
+CREATE FUNCTION rppsp_SALES_ORDER_Detail_Search_ID_Select(Header uuid, LineNo numeric)
 RETURNS TABLE ("ID" uuid)
 LANGUAGE sql AS $$
     SELECT d.ID FROM tblSALES_ORDER_DETAIL d WHERE d.Header = $1 AND d.ImportLineNo = $2

@@ -19,7 +19,8 @@
 //   of a void function reports 1 row affected (ExecuteNonQuery returns 1); a call that returns rows
 //   reports them as a SELECT, which SqlClient doesn't count (ExecuteNonQuery returns -1).
 // - sp_executesql (parameterised CommandType.Text) and plain batches are translated a little:
-//   [ ] and dbo. are dropped, @name becomes $n (untyped), @@version becomes version(),
+//   dbo. is dropped, [Name] becomes "name", @name becomes $n (untyped), @@version becomes version(),
+//   GETDATE() becomes LOCALTIMESTAMP, CONVERT a CAST, DATEADD an interval sum, TOP n a LIMIT,
 //   SERVERPROPERTY(x) reads PostgreSQL's own settings, sp_spaceused reports pg_database_size, and a
 //   batch that is just a procedure name (optionally after EXEC) calls that procedure without arguments.
 // - Errors: unique violation 23505 -> 2627, foreign key 23503 and check 23514 -> 547, not null 23502
@@ -381,7 +382,7 @@ sealed class Session
         Respond(() => Query(sql, values), doneTok, more, text);
     }
 
-    /// <summary>Small T-SQL to PostgreSQL translation: [ ], dbo., @@version, SERVERPROPERTY, @name -> $n.</summary>
+    /// <summary>Small T-SQL to PostgreSQL translation: [ ], dbo., @@version, SERVERPROPERTY, @name -> $n, and the functions above.</summary>
     string Translate(string text, List<(string name, string value)> args, List<string> values)
     {
         var sb = new StringBuilder();
@@ -396,7 +397,14 @@ sealed class Session
                 while (j < text.Length && !(text[j] == '\'' && (j + 1 >= text.Length || text[j + 1] != '\''))) j += text[j] == '\'' ? 2 : 1;
                 sb.Append(text, i, Math.Min(j + 1, text.Length) - i); i = j + 1; continue;
             }
-            if (c == '[' || c == ']') { i++; continue; }
+            if (c == '[' && text.IndexOf(']', i) is int close && close > i)
+            {
+                // [Name] becomes "name": a reserved word or a name with spaces stays one name, and
+                // the lower case matches PostgreSQL's folding of the unquoted names in Database/.
+                string id = text[(i + 1)..close];
+                if (id.Equals("dbo", StringComparison.OrdinalIgnoreCase) && close + 1 < text.Length && text[close + 1] == '.' && (i == 0 || text[i - 1] != '.')) { i = close + 2; continue; }
+                sb.Append(Quote(id)); i = close + 1; continue;
+            }
             if (c == '@' && i + 1 < text.Length && text[i + 1] == '@')
             {
                 var m = Regex.Match(text[(i + 2)..], @"^\w+");
@@ -425,7 +433,7 @@ sealed class Session
             }
             sb.Append(c); i++;
         }
-        string sql = TopToLimit(ConvertToCast(sb.ToString()));
+        string sql = TopToLimit(DateAdd(ConvertToCast(Regex.Replace(sb.ToString(), @"\bGETDATE\s*\(\s*\)", "LOCALTIMESTAMP", RegexOptions.IgnoreCase))));
         if (sql.Contains("stand_in_serverproperty"))
         {
             string host = Environment.MachineName.Replace("'", "''");
@@ -447,19 +455,28 @@ sealed class Session
     }
 
     /// <summary>T-SQL CONVERT(type, expression[, style]) becomes CAST(expression AS type); the style is dropped.</summary>
-    static string ConvertToCast(string sql)
+    static string ConvertToCast(string sql) => RewriteCalls(sql, "CONVERT", a => a.Count < 2 ? null : $"CAST({a[1]} AS {a[0]})");
+
+    /// <summary>T-SQL DATEADD(part, number, date) becomes (date + CAST(number AS integer) * interval '1 part'), for the parts named in full.</summary>
+    static string DateAdd(string sql) => RewriteCalls(sql, "DATEADD", a =>
+        a.Count == 3 && Regex.IsMatch(a[0], @"^(year|month|week|day|hour|minute|second|millisecond)$", RegexOptions.IgnoreCase) ? $"({a[2]} + CAST({a[1]} AS integer) * interval '1 {a[0]}')" : null);
+
+    /// <summary>Rewrites each call name(a, b, ...) from its top-level arguments; a null rewrite leaves the rest as it is.</summary>
+    static string RewriteCalls(string sql, string name, Func<List<string>, string> rewrite)
     {
-        for (var m = Regex.Match(sql, @"\bCONVERT\s*\(", RegexOptions.IgnoreCase); m.Success; m = Regex.Match(sql, @"\bCONVERT\s*\(", RegexOptions.IgnoreCase))
+        for (var m = Regex.Match(sql, $@"\b{name}\s*\(", RegexOptions.IgnoreCase); m.Success; m = Regex.Match(sql, $@"\b{name}\s*\(", RegexOptions.IgnoreCase))
         {
-            int start = m.Index + m.Length, depth = 0, end = -1;
-            var commas = new List<int>();
+            int start = m.Index + m.Length, depth = 0, end = -1, from = start;
+            var args = new List<string>();
             for (int i = start; i < sql.Length && end < 0; i++)
                 if (sql[i] == '(') depth++;
                 else if (sql[i] == ')') { if (depth == 0) end = i; else depth--; }
-                else if (sql[i] == ',' && depth == 0) commas.Add(i);
-            if (commas.Count == 0 || end < 0) break;
-            int exprEnd = commas.Count > 1 ? commas[1] : end;
-            sql = $"{sql[..m.Index]}CAST({sql[(commas[0] + 1)..exprEnd].Trim()} AS {sql[start..commas[0]].Trim()}){sql[(end + 1)..]}";
+                else if (sql[i] == ',' && depth == 0) { args.Add(sql[from..i].Trim()); from = i + 1; }
+            if (end < 0) break;
+            args.Add(sql[from..end].Trim());
+            string call = rewrite(args);
+            if (call == null) break;
+            sql = $"{sql[..m.Index]}{call}{sql[(end + 1)..]}";
         }
         return sql;
     }

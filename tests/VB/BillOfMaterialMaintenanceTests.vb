@@ -13,15 +13,14 @@ Public Class BillOfMaterialMaintenanceTests
     Private Const UsageMode As String = "Production_Raw_Materual_Usage_Mode"
     Private ReadOnly UsageModeBefore As Object
 
-    ''' <summary>The overview sets the user its forms read; the usage mode lets a bill by units be kept.</summary>
+    ''' <summary>The overview sets the user its forms read; the usage mode is the seed's (by order: a bill by units may be kept).</summary>
     Public Sub New()
         TestDatabase.Connect()
         frmBillOfMaterials.CurrentUser = Admin()
         UsageModeBefore = Sql("SELECT Value FROM tblSETTINGS WHERE Setting = @p0", UsageMode)
-        SetUsageMode("AUTOORDERALLOCATIONBATCH")
     End Sub
 
-    ''' <summary>The setting is shared with the other parts' tests: it is put back as it was.</summary>
+    ''' <summary>A test that changes the setting (shared with the other parts' tests) has it put back as it was.</summary>
     Public Sub Dispose() Implements IDisposable.Dispose
         SetUsageMode(If(UsageModeBefore Is Nothing OrElse IsDBNull(UsageModeBefore), Nothing, CStr(UsageModeBefore)))
     End Sub

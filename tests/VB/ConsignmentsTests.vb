@@ -30,7 +30,12 @@ Public Class ConsignmentsTests
 
     ''' <summary>Runs SQL against the test database; values are passed as @p0, @p1, ...</summary>
     Private Shared Function Sql(Statement As String, ParamArray Values() As Object) As Object
-        Using Connection As New SqlConnection(DalviTra.Database_Connection.ConnectionString)
+        Return SqlOn(DalviTra.Database_Connection.ConnectionString, Statement, Values)
+    End Function
+
+    ''' <summary>Runs SQL against a database (the program's own or the external Woodstar one).</summary>
+    Private Shared Function SqlOn(Database As String, Statement As String, ParamArray Values() As Object) As Object
+        Using Connection As New SqlConnection(Database)
             Using Command As New SqlCommand(Statement, Connection)
                 For i As Integer = 0 To Values.Length - 1
                     Command.Parameters.AddWithValue("@p" & i, If(Values(i), DBNull.Value))
@@ -580,6 +585,39 @@ Public Class ConsignmentsTests
         Dim Picked = Lines(Header.ID).Where(Function(Line) Line.ProductID = S.Product).ToList()
         Assert.Equal({40D, 20D}, Picked.Select(Function(Line) Line.Quantity).OrderByDescending(Function(Q) Q))
         Assert.All(Picked, Sub(Line) Assert.Equal({S.Field, S.Plot, S.PlotReference, S.Variety}, {Line.FieldID, Line.PlotID, Line.PlotRefID, Line.Variety}))
+    End Sub
+
+    ''' <summary>A tray picked half an hour ago, as the harvest data (Woodstar) holds it, is found with its field, product and variety.</summary>
+    <Fact>
+    Public Sub ScannedTrayIsFoundInTheHarvestData()
+        Dim S As New Setup()
+        Dim Woodstar As String = DalviTra.Settings.Setting("WoodStarConnection")
+        Dim Variety = SqlOn(Woodstar, "INSERT INTO Varieties (Name) VALUES (@p0) RETURNING VarietyID", "Variety " & S.Code)
+        Dim Location = SqlOn(Woodstar, "INSERT INTO Locations (Name, VarietyID) VALUES (@p0, @p1) RETURNING LocationID", "Field " & S.Code, Variety)
+        Dim Task = SqlOn(Woodstar, "INSERT INTO Tasks (Description) VALUES (@p0) RETURNING TaskID", "Picking " & S.Code)
+        Dim Payroll As String = S.Code.Substring(0, 4)
+        Dim Employee = SqlOn(Woodstar, "INSERT INTO Employees (PayrollID) VALUES (@p0) RETURNING EmployeeID", Payroll)
+        Dim Booked = SqlOn(Woodstar, "INSERT INTO BookingSessionLocations (LocationID) VALUES (@p0) RETURNING BookingSessionLocationID", Location)
+        Dim BookedTask = SqlOn(Woodstar, "INSERT INTO BookingSessionLocationTasks (BookingSessionLocationID, TaskID) VALUES (@p0, @p1) RETURNING BookingSessionLocationTaskID", Booked, Task)
+        SqlOn(Woodstar, "INSERT INTO RawScanData (EmployeeID, BookingSessionLocationTaskID, UnitScanned, ScanDT) VALUES (@p0, @p1, 42, @p2)", Employee, BookedTask, Now.AddMinutes(-30))
+        Sql("UPDATE tblFIELD SET ExternalCode = @p0 WHERE ID = @p1", Location.ToString, S.Field)
+        Sql("UPDATE tblPRODUCT SET ExternalCode = @p0 WHERE ID = @p1", Task.ToString, S.Product)
+        Sql("UPDATE tblVARIETY SET ExternalCode = @p0 WHERE ID = @p1", Variety.ToString, S.Variety)
+        Dim Barcode As String = "X" & Payroll & "00042"
+        Dim Shown As New List(Of Object)
+        Dim Dialogs As New ConsignmentDialogs()
+        Dialogs.Run(Function() New frmConsignment_TrayScan(),
+                    Sub(Window)
+                        ModalDialogs.Type(Window, "txtTrayBarcode", Barcode)
+                        ModalDialogs.Press(Window, "btnTrayBarcode")
+                        Shown.AddRange({Find(Of ComboBox)(Window, "cboField").SelectedValue, Find(Of ComboBox)(Window, "cboProduct").SelectedValue,
+                                        Find(Of Label)(Window, "lblVariety").Text, Find(Of Label)(Window, "lblBarcode").Text})
+                        Window.Close()
+                    End Sub,
+                    Sub(Window) DirectCast(Window, frmConsignment_TrayScan).ShowDialog(Admin()))
+
+        Assert.Empty(Dialogs.Dialogs)
+        Assert.Equal({CObj(S.Field), S.Product, "Variety " & S.Code, Barcode}, Shown)
     End Sub
 
 #End Region

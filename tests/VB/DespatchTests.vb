@@ -251,13 +251,33 @@ Public Class DespatchTests
 
     <Fact>
     Public Sub ConfirmingADespatchCompletesItAndTakesItsPalletsOffStock()
-        Dim S As New Order(10)
+        Dim S As New Order(20)
         Dim Pallet As Guid = S.Pallet(10)
+        Dim Unreleased As Guid = S.Pallet(10)
         S.Load(Pallet)
+        S.Load(Unreleased)
         S.OnManifest()
+        ' With positive release at despatch, the pallet without a passed release is let go by a supervisor's override.
+        Dim Release As Guid = CType(Sql("INSERT INTO tblQA_POSITIVE_RELEASE_HEADER (DespatchLineID, PassedForRelease, EnteredBy) VALUES (@p0, true, @p1) RETURNING ID", S.Line().ID, Admin().ID), Guid)
+        Sql("INSERT INTO tblQA_POSITIVE_RELEASE_DETAIL_PALLET (HeaderID, StockPallet, TrayCount) VALUES (@p0, @p1, 10)", Release, Pallet)
         Dim Dialogs As New ScreenDialogs()
-        Despatch(Dialogs, S, Sub(Details) ModalDialogs.Press(Details, "cmdConfirmDespatch"))
+        Dialogs.Answers.Enqueue("Yes")
+        Dialogs.Drivers("frmDespatch_Supervisor_Override") = Sub(Override)
+                                                                 ModalDialogs.Type(Override, "txtUserName", TestDatabase.AdminUsername)
+                                                                 ModalDialogs.Type(Override, "txtPassword", TestDatabase.AdminPassword)
+                                                                 ModalDialogs.Type(Override, "txtReason", "Released by QA")
+                                                                 ModalDialogs.Press(Override, "cmdAuthorise")
+                                                             End Sub
+        DalviTra.Settings.Setting("UseDespatchPositiveRelease", "True", False)
+        Try
+            Despatch(Dialogs, S, Sub(Details) ModalDialogs.Press(Details, "cmdConfirmDespatch"))
+        Finally
+            DalviTra.Settings.Setting("UseDespatchPositiveRelease", "False", False)
+        End Try
 
+        Assert.Equal({$"{Text("PalletsMissingValidPositiveReleaseCaption")} | {String.Format(Text("PalletsMissingValidPositiveRelease"), Environment.NewLine & New DalviTra.Pallet(Unreleased).Number & Environment.NewLine, Environment.NewLine)}",
+                      $"{Text("Override")} | {Text("SupervisorOverrideAccepted")}"}, Dialogs.Dialogs.Take(2))
+        Assert.Equal(1L, CLng(Sql("SELECT count(*) FROM tblQA_POSITIVE_RELEASE_OVERRIDE_LOG WHERE DespatchDetailID = @p0 AND EnteredBy = @p1", S.Line().ID, Admin().ID)))
         Assert.Equal(DespatchStatus("COMPLETE"), S.Despatch().Status)
         Assert.Equal(PalletStatus("OFFSTOCK"), New DalviTra.Pallet(Pallet).Status)
         Assert.Equal(New DalviTra.Status("COMPLETE", "SalesOrder").ID, New DalviTra.Sales_Order(S.SalesOrder.ID, False).Status)
@@ -844,10 +864,15 @@ Public Class DespatchTests
         S.OnManifest()
         DalviTra.PreDespatch_Header.Create(Admin(), S.Despatch())
         Dim Pallet As Guid = S.Pallet(12)
+        ' A pallet of the product with an earlier depot date, still valid for the despatch, is offered first.
+        Dim Older As Guid = S.Pallet(12)
+        Sql("UPDATE tblPALLET SET DepotDate = @p1 WHERE ID = @p0", Pallet, Today.AddDays(3))
+        Sql("UPDATE tblPALLET SET DepotDate = @p1 WHERE ID = @p0", Older, Today.AddDays(1))
         Dim Dialogs As New ScreenDialogs()
+        Dialogs.Answers.Enqueue("Yes")
         PickByNumber(Dialogs, S, New DalviTra.Pallet(Pallet).Number)
 
-        Assert.Empty(Dialogs.Dialogs)
+        Assert.Equal({Text("Depot_Date_Header") & " | " & String.Format(Text("Pallet_DepotDate_OlderPallet"), New DalviTra.Pallet(Older).Number)}, Dialogs.Dialogs)
         Assert.Equal({Pallet}, PickedOnLine(S))
     End Sub
 

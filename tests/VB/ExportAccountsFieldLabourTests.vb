@@ -9,22 +9,25 @@ Imports Export_Accounts
 ''' database that the setting FieldLabourConnection names: its stand-in "&lt;database&gt;_fieldlabour",
 ''' where the jobs the field app collects are entered here directly; processing also asks the
 ''' field-labour web service (its stand-in stubs/FieldLabourService) for the partner's workers. Each test is a partner of its
-''' own (the setting FieldLabourPartner, blank again afterwards), so it sees only its own rows.
+''' own (the setting FieldLabourPartner, the seed's again afterwards), so it sees only its own rows.
 ''' </summary>
 Public Class ExportAccountsFieldLabourTests
     Implements IDisposable
 
     Private ReadOnly Partner As Guid = Guid.NewGuid()
+    ''' <summary>The partner the seed names (Database/seed.sql), read before the test's own is set.</summary>
+    Private ReadOnly SeededPartner As String
     ''' <summary>The Monday of last week: a week that is over, so its entries may be changed.</summary>
     Private ReadOnly Monday As Date = Today.AddDays(-((Today.DayOfWeek + 6) Mod 7) - 7)
 
     Public Sub New()
         TestDatabase.Connect()
+        SeededPartner = DalviTra.Settings.Setting("FieldLabourPartner", False)
         DalviTra.Settings.Setting("FieldLabourPartner", Partner.ToString(), False)
     End Sub
 
     Public Sub Dispose() Implements IDisposable.Dispose
-        DalviTra.Settings.Setting("FieldLabourPartner", "", False)
+        DalviTra.Settings.Setting("FieldLabourPartner", SeededPartner, False)
     End Sub
 
     Private Shared Function Admin() As DalviTra.User
@@ -164,6 +167,23 @@ Public Class ExportAccountsFieldLabourTests
     Private Shared Function Entry(ID As Guid, Field As String) As Object
         Return Labour("SELECT " & Field & " FROM Job_Details WHERE ID = @p0", ID)
     End Function
+
+    ''' <summary>
+    ''' Both screens, opened as the start opens them on the seed's partner (set back for this test),
+    ''' list the rows the field-labour database's stand-in holds for it (Database/fieldlabour/seed.sql).
+    ''' </summary>
+    <Fact>
+    Public Sub TheScreensListTheSeededPartnersLabourAndCosts()
+        DalviTra.Settings.Setting("FieldLabourPartner", SeededPartner, False)
+        Dim Listed, Costed As List(Of String)
+        Dim Dialogs As New ScreenDialogs()
+        Assert.True(Open(Dialogs, Function() New frmFieldLabour_Labour(), Sub(Window) Listed = Column(Window, "Full Name")))
+        Assert.True(Open(Dialogs, Function() New frmFieldLabour_Export(), Sub(Window) Costed = Column(Window, "Person_FullName")))
+
+        Assert.Empty(Dialogs.Dialogs)
+        Assert.Contains("Field Worker", Listed)
+        Assert.Contains("Field Worker", Costed)
+    End Sub
 
     ' ---- Job 6: a week's field labour reviewed, changed, deleted and processed ----
 
@@ -337,7 +357,7 @@ Public Class ExportAccountsFieldLabourTests
     ''' Mono's WinForms resumes every Await on the UI thread that first made its context (one shared
     ''' control), which an earlier test's window has ended; the screen's own thread takes them here.
     ''' </summary>
-    Private Class ScreenContext
+    Friend Class ScreenContext
         Inherits Threading.SynchronizationContext
         Private ReadOnly Window As Form
 

@@ -67,13 +67,13 @@ Public Class ImportExportDataTests
         End Sub
 
         ''' <summary>An order file as the organisation sends it, of one line of the given product code.</summary>
-        Public Function OrderFile(OrderNumber As String, ProductCode As String) As String
+        Public Function OrderFile(OrderNumber As String, ProductCode As String, Optional Quantity As Integer = 40) As String
             Dim Name As String = IO.Path.Combine(Orders, "R554211X_91B100T_" & OrderNumber & ".xml")
             IO.File.WriteAllText(Name,
                 "<R554211X_91B100T xmlns=""http://www.schemas.e1.oracle.com""><SalesOrder>" &
                 "<SalesOrderNumber>" & OrderNumber & "</SalesOrderNumber><OrderType>SO</OrderType><CustomerPO>PO" & OrderNumber & "</CustomerPO>" &
                 "<RequestDate>2030-06-01</RequestDate><Customer><CustomerCode>CUST</CustomerCode></Customer><Depot><DepotCode>DEPOT</DepotCode></Depot>" &
-                "<OrderDetail><LineNumber>1</LineNumber><ShortItem>1</ShortItem><ProductCode>" & ProductCode & "</ProductCode><Quantity>40</Quantity>" &
+                "<OrderDetail><LineNumber>1</LineNumber><ShortItem>1</ShortItem><ProductCode>" & ProductCode & "</ProductCode><Quantity>" & Quantity & "</Quantity>" &
                 "<UnitOfMeasure>TR</UnitOfMeasure><Container>BOX</Container></OrderDetail></SalesOrder></R554211X_91B100T>")
             Return Name
         End Function
@@ -142,6 +142,12 @@ Public Class ImportExportDataTests
                                                                  CDec(Pallet.Element("Quantity").Value).ToString("0"), Pallet.Element("Supplier").Value,
                                                                  Pallet.Element("TrayTypeNo").Value})
         Assert.Empty(DalviTra.Despatch.UnExported(Org.ID).Rows)
+
+        ' The order sent again with another quantity updates the order and its line.
+        Org.OrderFile("7001" & Org.Code, "ITEM", 60)
+        Assert.Equal({"1", "0"}, RunManually(Dialogs))
+        Assert.Equal(Order, DalviTra.Sales_Order.FindID(Org.ID, "7001" & Org.Code))
+        Assert.Equal("60", CStr(Sql("SELECT string_agg(Qty::integer::text, ',') FROM tblSALES_ORDER_DETAIL WHERE Header = @p0", Order)))
     End Sub
 
     <Fact>

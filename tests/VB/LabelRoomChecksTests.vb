@@ -2,9 +2,10 @@ Imports DalviTra
 
 ''' <summary>
 ''' Jobs of 069_LabelRoomChecks. The list (frmLabel_Room_Checks) is licensed and no licence is
-''' installed, so it refuses and the check screen behind it can't be reached; what the check screen's
-''' jobs rest on is tested through the data layer it calls: a check saved, listed from its day,
-''' invalidated (listed only with the invalidated), and an extra roll saved under it.
+''' installed, so it refuses; behind it (its Load taken off) a check is taken through the check
+''' screen from new to COMPLETE and printed, and a COMPLETE check is edited where the site allows it.
+''' Other jobs are tested through the data layer the check screen calls: a check saved, listed from
+''' its day, invalidated (listed only with the invalidated), and an extra roll saved under it.
 ''' </summary>
 Public Class LabelRoomChecksTests
 
@@ -44,6 +45,222 @@ Public Class LabelRoomChecksTests
         Check.Save()
         Return Check
     End Function
+
+    ''' <summary>A label of the LABEL group, its type a punnet label.</summary>
+    Private Shared Function NewLabel() As Guid
+        Scalar("INSERT INTO tblPRODUCT_GROUP (GroupCode, Name, Produce, RawMaterial, Packaging) VALUES ('LABEL', 'Labels', false, false, true) ON CONFLICT (GroupCode) DO NOTHING")
+        Dim Code As String = "L" & Guid.NewGuid.ToString("N").Substring(0, 7).ToUpper
+        Return CType(Scalar("INSERT INTO tblPRODUCT (ProductCode, Name, ProductGroup, Produce, Type, LastModifiedBy) VALUES (@p0, @p1, @p2, false, @p3, @p4) RETURNING ID",
+                            Code, "Punnet label " & Code, New Product_Group("LABEL").ID, New Control_Data("PRODUCT_LABEL_TYPE", "Punnet Label").ID, Admin().ID), Guid)
+    End Function
+
+    Private Shared Function Find(Of T As Control)(Window As Form, Name As String) As T
+        Return DirectCast(Window.Controls.Find(Name, True).Single(), T)
+    End Function
+
+    ''' <summary>Draws a stroke on a box as the mouse does with its left button held.</summary>
+    Private Shared Sub Draw(Window As Form, Box As String)
+        Dim Move = GetType(Control).GetMethod("OnMouseMove", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic)
+        For x As Integer = 10 To 60 Step 5
+            Move.Invoke(Find(Of PictureBox)(Window, Box), {New MouseEventArgs(MouseButtons.Left, 0, x, 20, 0)})
+        Next
+    End Sub
+
+    ''' <summary>A photo of a label, in a file as the camera or a user leaves one.</summary>
+    Private Shared Function Photo() As String
+        Dim File As String = IO.Path.Combine(IO.Path.GetTempPath(), "label_" & Guid.NewGuid.ToString("N") & ".png")
+        Using Picture As New Bitmap(320, 240)
+            Using Paint As Graphics = Graphics.FromImage(Picture)
+                Paint.Clear(Color.Gold)
+            End Using
+            Picture.Save(File, Imaging.ImageFormat.Png)
+        End Using
+        Return File
+    End Function
+
+    ''' <summary>
+    ''' The list as the menu makes it, its Load (the role and licence checks, which refuse with no licence
+    ''' installed) taken off: the drive lists the checks from a day, as Load goes on to do, and acts on
+    ''' them. Gives back the windows it opened; each is handed to the next answer.
+    ''' </summary>
+    Private Shared Function FromTheList(Day As Date, Drive As Action(Of Form), ParamArray Answers As Action(Of Form)()) As List(Of String)
+        Dim User As User = Admin()
+        Dim Dialogs As New ActionDialogs()
+        For Each Answer In Answers
+            Dialogs.Answers.Enqueue(Answer)
+        Next
+        Dialogs.Run(Function() ScreenDialogs.WithoutLoad(New Label_Room_Checks.frmLabel_Room_Checks(), "frmLabel_Room_Checks_Load"),
+                    Sub(Window) DirectCast(Window, Label_Room_Checks.frmLabel_Room_Checks).Show(User),
+                    Sub(List)
+                        Find(Of DateTimePicker)(List, "dtpDateFrom").Value = Day
+                        Drive(List)
+                        List.Close()
+                    End Sub, Modal:=False)
+        Return Dialogs.Dialogs
+    End Function
+
+    ''' <summary>Opens a check from the list (View on its row), or a new one (New), and drives the check screen.</summary>
+    Private Shared Function Session(Day As Date, Check As Guid, Drive As Action(Of Form), ParamArray Files As Action(Of Form)()) As List(Of String)
+        Return FromTheList(Day, Sub(List)
+                                    Choose(List, Check)
+                                    ModalDialogs.Press(List, If(Check = Guid.Empty, "cmdNew", "cmdView"))
+                                End Sub, {Drive}.Concat(Files).ToArray())
+    End Function
+
+    Private Shared Sub Choose(List As Form, Check As Guid)
+        Dim Grid As DataGridView = Find(Of DataGridView)(List, "dgChecks")
+        For Each Row As DataGridViewRow In Grid.Rows
+            If Check <> Guid.Empty AndAlso CType(Row.Cells("ID").Value, Guid) = Check Then Grid.CurrentCell = Row.Cells("Number")
+        Next
+    End Sub
+
+    ''' <summary>One of section 3's three write-ups of the printed label, and its signature.</summary>
+    Private Shared Sub WriteUp(Window As Form, Column As Integer, Day As Date)
+        Find(Of TabControl)(Window, "TabControl1").SelectedTab = Find(Of TabPage)(Window, "tabSection3")
+        For Each Field In {"Customer", "Product", "Variety", "SupplierCode", "Class", "BarCode", "PunnetWeight", "Scan"}
+            ModalDialogs.Type(Window, "txtWrite" & Field & Column, If(Field = "Class", "Class 1", Field & " as printed"))
+        Next
+        ModalDialogs.Type(Window, "txtCorrectFlash" & Column, "Half price")
+        Find(Of DateTimePicker)(Window, If(Column = 3, "dtpDepotDEliveryDate3", "dtpDepotDeliveryDate" & Column)).Value = Day.AddDays(2)
+        Find(Of DateTimePicker)(Window, "dtpDisplayUntil" & Column).Value = Day.AddDays(5)
+        Find(Of DateTimePicker)(Window, "dtpBestBefore" & Column).Value = Day.AddDays(6)
+        Find(Of NumericUpDown)(Window, "numPrice" & Column).Value = 1.5D
+        Find(Of RadioButton)(Window, "optFlashCorrect" & Column & "_Yes").Checked = True
+        Find(Of RadioButton)(Window, "optSame" & Column & "Yes").Checked = True
+        Draw(Window, "imgSection3Chk" & Column & "Sig")
+    End Sub
+
+    <Fact>
+    Public Sub ACheckGoesThroughEverySectionToCompleteAndIsPrinted()
+        Dim Product As Guid = NewProduct(), Label As Guid = NewLabel(), Picture As String = Photo()
+        Dim Day As Date = Date.Today
+        Dim Check As Guid
+        Dim Said As New List(Of String)
+        Dim Status = Function() New Status(New Label_Room_Check_Header(Check).Status).Code
+
+        ' Section 1 and the first label: the job, the first label's photo and its signature.
+        Said.AddRange(Session(Day, Guid.Empty,
+            Sub(Window)
+                Find(Of EvtaVio.WELTERACombo)(Window, "cboFinishedProduct").SelectedValue = Product
+                Find(Of EvtaVio.WELTERACombo)(Window, "cboLabel").SelectedValue = Label
+                Find(Of NumericUpDown)(Window, "numQtyToPrint").Value = 500
+                Find(Of NumericUpDown)(Window, "numRolls").Value = 2
+                Find(Of TabControl)(Window, "TabControl1").SelectedTab = Find(Of TabPage)(Window, "tabSection2")
+                ModalDialogs.Press(Window, "cmdSection2FirstImage")
+                Draw(Window, "imgSignatureBoxSection21stLabel")
+                ModalDialogs.Press(Window, "cmdSave")
+            End Sub, Sub(Files) ActionDialogs.ChooseFile(Files, Picture)))
+        Check = CType(Scalar("SELECT ID FROM tblLabel_Room_Check_Header WHERE Product = @p0", Product), Guid)
+        Assert.Equal("INPROG1", Status())
+
+        ' Section 3: the three write-ups, each signed in its own opening.
+        For Column As Integer = 1 To 3
+            Dim C As Integer = Column
+            Said.AddRange(Session(Day, Check, Sub(Window)
+                                                                           WriteUp(Window, C, Day)
+                                                                           ModalDialogs.Press(Window, "cmdSave")
+                                                                       End Sub))
+            Assert.Equal("INPROG" & (Column + 1), Status())
+        Next
+        Assert.True(New Label_Room_Check_Header(Check).Section3Complete)
+
+        ' The last label: its photo, the two answers and its signature.
+        Said.AddRange(Session(Day, Check,
+            Sub(Window)
+                Find(Of TabControl)(Window, "TabControl1").SelectedTab = Find(Of TabPage)(Window, "tabSection2")
+                ModalDialogs.Press(Window, "cmdSection2LastImage")
+                Find(Of RadioButton)(Window, "optPreprintedFilmFinalCheclYes").Checked = True
+                Find(Of RadioButton)(Window, "optLabelSameAsFirstYes").Checked = True
+                Draw(Window, "imgSignatureBoxSection2")
+                ModalDialogs.Press(Window, "cmdSave")
+            End Sub, Sub(Files) ActionDialogs.ChooseFile(Files, Picture)))
+        Assert.Equal("INPROG6", Status())
+
+        ' Returns and the section 1 sign-off complete it.
+        Said.AddRange(Session(Day, Check,
+            Sub(Window)
+                Find(Of TabControl)(Window, "TabControl1").SelectedTab = Find(Of TabPage)(Window, "tabSection1")
+                Find(Of NumericUpDown)(Window, "numReturnQty").Value = 35
+                Draw(Window, "imgSignatureBoxSection1")
+                ModalDialogs.Press(Window, "cmdSave")
+            End Sub))
+        IO.File.Delete(Picture)
+
+        ' Only the check screen and its picture picker opened: no message, no error.
+        Assert.Empty(Said.Where(Function(Window) Not Window.StartsWith("Label Room Checks Detail |") AndAlso Not Window.StartsWith("Select Image |")))
+        Dim Done As New Label_Room_Check_Header(Check)
+        Assert.Equal("COMPLETE", Status())
+        Assert.Equal(35, Done.QtyReturned)
+        Assert.NotNull(Done.Section1Signature)
+        Assert.NotNull(Done.Section2LastImage)
+        Assert.Equal("Class 1", Done.Section3Chk3Class)
+
+        ' The PDF of the check, from the list's print.
+        Dim Pdf As String = IO.Path.Combine(IO.Path.GetTempPath(), "label_room_" & Guid.NewGuid.ToString("N") & ".pdf")
+        Dim Offered As String = Nothing
+        FromTheList(Day, Sub(List)
+                             Choose(List, Check)
+                             ModalDialogs.Press(List, "cmdPrint")
+                         End Sub,
+                    Sub(SaveAs)
+                        Dim Name As ComboBox = SaveAs.Controls.OfType(Of ComboBox).Single(Function(c) c.Text.EndsWith(".pdf") AndAlso Not c.Text.StartsWith("*"))
+                        Offered = Name.Text
+                        Name.Text = Pdf
+                        SaveAs.Controls.OfType(Of Button).Single(Function(b) b.Text.Replace("&", "") = "Save").PerformClick()
+                    End Sub)
+        Assert.Equal($"Label Room check {Done.Number}.pdf", Offered)
+        Dim Written As String = IO.File.ReadAllText(Pdf)
+        IO.File.Delete(Pdf)
+        Assert.Contains("Label_Room_Check.rpt", Written)
+        Assert.Contains($"@CheckNumber = {Done.Number}", Written)
+    End Sub
+
+    ''' <summary>
+    ''' A COMPLETE check stays locked unless the site option QA_LabelRoomCheckAllowCompleteEditing is on;
+    ''' with it, the check screen opens it for editing and saves the change, still COMPLETE.
+    ''' </summary>
+    <Fact>
+    Public Sub ACompleteCheckIsEditedOnlyWhereTheSiteAllowsIt()
+        Dim Day As Date = Date.Today.AddDays(-4)
+        Dim Check As New Label_Room_Check_Header(NewCheck(NewProduct(), Day).ID)
+        Dim Signed As Byte()
+        Using Picture As New Bitmap(40, 20), Stream As New IO.MemoryStream()
+            Picture.Save(Stream, Imaging.ImageFormat.Jpeg)
+            Signed = Stream.ToArray()
+        End Using
+        With Check
+            .Section2FirstImage = Signed : .Section2Signature1stLabel = Signed : .Section2LastImage = Signed : .Section2Signature = Signed
+            .Section3Chk1Sig = Signed : .Section3Chk2Sig = Signed : .Section3Chk3Sig = Signed : .Section3Complete = True
+            .Section1Signature = Signed : .QtyReturned = 10 : .Status = New Status("COMPLETE", "QA_LABELROOM").ID
+        End With
+        Check.Save()
+        Dim Editable As New List(Of Boolean)
+        Dim Said As New List(Of String)
+        Dim Edit As Action(Of Form) = Sub(Window)
+                                          Dim Returned As NumericUpDown = Find(Of NumericUpDown)(Window, "numReturnQty")
+                                          Editable.Add(Returned.Enabled)
+                                          If Returned.Enabled Then
+                                              Returned.Value = 40
+                                              ModalDialogs.Press(Window, "cmdSave")
+                                          End If
+                                          Window.Close()
+                                      End Sub
+
+        Said.AddRange(Session(Day, Check.ID, Edit))
+        Dim Before As Object = Scalar("SELECT Value FROM tblSETTINGS WHERE Setting = 'QA_LabelRoomCheckAllowCompleteEditing'")
+        Scalar("UPDATE tblSETTINGS SET Value = 'True' WHERE Setting = 'QA_LabelRoomCheckAllowCompleteEditing'")
+        Try
+            Said.AddRange(Session(Day, Check.ID, Edit))
+        Finally
+            Scalar("UPDATE tblSETTINGS SET Value = @p0 WHERE Setting = 'QA_LabelRoomCheckAllowCompleteEditing'", Before)
+        End Try
+
+        Assert.Empty(Said.Where(Function(Window) Not Window.StartsWith("Label Room Checks Detail |")))
+        Assert.Equal({False, True}, Editable)
+        Dim Saved As New Label_Room_Check_Header(Check.ID)
+        Assert.Equal(40, Saved.QtyReturned)
+        Assert.Equal("COMPLETE", New Status(Saved.Status).Code)
+    End Sub
 
     Private Shared Function Listed(Day As Date, Invalidated As Boolean, Check As Label_Room_Check_Header) As DataRow
         Return Label_Room_Check_Header.List(Day, Invalidated).Rows.Cast(Of DataRow).FirstOrDefault(Function(r) CType(r("ID"), Guid) = Check.ID)

@@ -41,13 +41,9 @@ Public Class PalletMergerTests
                      Code, Name & " " & Code, Group, Admin().ID)
     End Function
 
-    ''' <summary>The product of mixed pallets (setting Mixed_Product_Code), made once.</summary>
+    ''' <summary>The product of mixed pallets, as the seed names it (setting Mixed_Product_Code).</summary>
     Private Shared Function MixedProduct() As Guid
-        Dim Setting As DataTable = Query("SELECT s.Value FROM tblSETTINGS s JOIN tblPRODUCT p ON p.ID::text = s.Value WHERE s.Setting = 'Mixed_Product_Code'")
-        If Setting.Rows.Count = 1 Then Return New Guid(CStr(Setting.Rows(0)(0)))
-        Dim Mixed As Guid = AddProduct("Mixed")
-        Query("INSERT INTO tblSETTINGS (Setting, Value) VALUES ('Mixed_Product_Code', @p0) ON CONFLICT (Setting) DO UPDATE SET Value = EXCLUDED.Value", Mixed.ToString)
-        Return Mixed
+        Return New Guid(DalviTra.Settings.Setting("Mixed_Product_Code"))
     End Function
 
     ''' <summary>An on-stock, QA green pallet saved through the data layer.</summary>

@@ -9,7 +9,6 @@ Public Class PalletMovementsTests
 
     Public Sub New()
         TestDatabase.Connect()
-        Prepare()
     End Sub
 
     Private Shared Function Admin() As DalviTra.User
@@ -31,27 +30,6 @@ Public Class PalletMovementsTests
             End Using
         End Using
     End Function
-
-    ''' <summary>
-    ''' The despatch statuses, the mixed pallets' product and the settings these screens read as true/false (no screen enters
-    ''' them; they belong in the seed; a setting not there reads as its own name), and the default
-    ''' manifest despatches start on.
-    ''' </summary>
-    Private Shared Sub Prepare()
-        Sql("INSERT INTO tblSTATUS (Code, Type, Display, SortOrder) SELECT c.Code, 'Despatch', c.Display, c.SortOrder " &
-            "FROM (VALUES ('NEW', 'New', 1), ('PROGRESS', 'In Progress', 3), ('COMPLETE', 'Complete', 5)) AS c (Code, Display, SortOrder) " &
-            "WHERE NOT EXISTS (SELECT 1 FROM tblSTATUS s WHERE upper(s.Type) = 'DESPATCH')")
-        If DalviTra.Settings.Setting("Mixed_Product_Code", False) = "Mixed_Product_Code" Then DalviTra.Settings.Setting("Mixed_Product_Code", NewProduct().ToString, False)
-        For Each Name As String In {"AskManifestQuestionsBeforeLoading", "AskManifestQuestionsSecondSet", "QA_Check_At_Intake"}
-            If DalviTra.Settings.Setting(Name, False) = Name Then DalviTra.Settings.Setting(Name, "False", False)
-        Next
-        If DalviTra.Settings.Setting("Haulier_Manifest_Default", False) = "Haulier_Manifest_Default" Then
-            Dim Loading As New DalviTra.Haulier_Manifest With {.Supplier = NewSupplier(True), .DespatchDate = New Date(1900, 1, 1), .VehicleReg = "",
-                                                               .Trailer = "", .Comments = "Loading", .LastModifiedBy = Admin().ID}
-            Loading.Save()
-            DalviTra.Settings.Setting("Haulier_Manifest_Default", Loading.ID.ToString, False)
-        End If
-    End Sub
 
     ''' <summary>Runs an action with a setting so, and puts the setting back (or away) afterwards.</summary>
     Private Shared Function WithSetting(Of T)(Name As String, Value As String, Action As Func(Of T)) As T
@@ -351,8 +329,11 @@ Public Class PalletMovementsTests
     Public Sub SplittingAPalletMakesANewOneAndPrintsItsLabel()
         Dim Folder As String = LabelFolder()
         Dim Pallet As DalviTra.Pallet = NewPallet(NewProduct(), 30)
+        ' The pallet's positive release is shared with the new pallet when the setting says so.
+        Dim Release As Guid = CType(Sql("INSERT INTO tblQA_POSITIVE_RELEASE_HEADER (PassedForRelease, EnteredBy) VALUES (true, @p0) RETURNING ID", Admin().ID), Guid)
+        Sql("INSERT INTO tblQA_POSITIVE_RELEASE_DETAIL_PALLET (HeaderID, StockPallet, TrayCount) VALUES (@p0, @p1, 30)", Release, Pallet.ID)
 
-        Dim Dialogs = WithSetting("RDT_Auto_Printer_Address", "127.0.0.1",
+        Dim Dialogs = WithSetting("QA_CopyPositiveReleaseFromParent", "True",
                                   Function() Run(Function() New Pallet_Movements.frmPallet_Split(), Admin(),
                                                  Sub(Window)
                                                      ModalDialogs.Type(Window, "txtPallet", Pallet.Number.ToString)
@@ -366,6 +347,7 @@ Public Class PalletMovementsTests
         Assert.Equal({String.Format("New Pallet | A new pallet has been created with the number of {0}", Made.Number)}, Dialogs)
         Assert.Equal(12D, Made.CurrentQuantity)
         Assert.Equal(18D, New DalviTra.Pallet(Pallet.ID).CurrentQuantity)
+        Assert.Equal($"{Pallet.ID} 18,{Made.ID} 12", CStr(Sql("SELECT string_agg(StockPallet || ' ' || TrayCount::integer, ',' ORDER BY TrayCount DESC) FROM tblQA_POSITIVE_RELEASE_DETAIL_PALLET WHERE HeaderID = @p0", Release)))
         Threading.Thread.Sleep(300)
         Assert.Contains(IO.Directory.GetFiles(Folder), Function(File) IO.File.ReadAllText(File).Contains(Made.Number.ToString))
     End Sub

@@ -5,8 +5,9 @@ Imports People_Maintenance
 ''' Jobs of 019_PeopleMaintenance. The people list (frmPeople) is opened as the start opens it and
 ''' refuses, as no Human Resources licence is installed; the person's details behind it are driven
 ''' as the list opens them (New frmPeople_Details().ShowDialog(User, Person)), and its list and
-''' delete through the calls the list makes. Face recognition is an outside service: its key is
-''' left blank here, as is the field-labour partner, so people are saved without a face.
+''' delete through the calls the list makes. People are copied to the seed's field-labour partner
+''' (stubs/FieldLabourService) on save. The face-recognition key is left blank here, so people are
+''' saved without a face, but for the face's own test, which runs against the face service's stand-in.
 ''' </summary>
 Public Class PeopleMaintenanceTests
 
@@ -82,6 +83,16 @@ Public Class PeopleMaintenanceTests
         ModalDialogs.Type(Details, "txtFirstName", "Tom")
         ModalDialogs.Type(Details, "txtSurname", Surname)
         ModalDialogs.Type(Details, "cboGender", "Male")
+    End Sub
+
+    ''' <summary>
+    ''' Presses Save: the save goes on to the field-labour service (the seed names a partner, whom
+    ''' people are copied to), and the details' own thread takes the awaited rest of the handler, as
+    ''' the program's one UI thread does.
+    ''' </summary>
+    Private Shared Sub PressSave(Details As Form)
+        Threading.SynchronizationContext.SetSynchronizationContext(New ExportAccountsFieldLabourTests.ScreenContext(Details))
+        ModalDialogs.Press(Details, "cmdSave")
     End Sub
 
     ''' <summary>Opens a person's details as the list's New and Edit buttons do; the dialog's result.</summary>
@@ -168,7 +179,7 @@ Public Class PeopleMaintenanceTests
                 Number(Details, "numNormalHours_Weekly", 40)
                 Number(Details, "numMonday", 9)
                 Number(Details, "numSunday", 4)
-                ModalDialogs.Press(Details, "cmdSave")
+                PressSave(Details)
             End Sub)
         Sql("DELETE FROM tblSETTINGS WHERE Setting IN ('Costings_OvertimeByDay_Monday', 'Costings_OvertimeByDay_Tuesday')")
 
@@ -209,7 +220,7 @@ Public Class PeopleMaintenanceTests
                 ModalDialogs.Type(Details, "txtSurname", Person.Surname & "-Jones")
                 Find(Of RadioButton)(Details, "optSalary").Checked = True
                 Number(Details, "numSalary", 24000)
-                ModalDialogs.Press(Details, "cmdSave")
+                PressSave(Details)
             End Sub)
 
         Assert.Empty(Dialogs.Dialogs)
@@ -231,7 +242,7 @@ Public Class PeopleMaintenanceTests
         Dim Result As DialogResult = OpenDetails(Dialogs, New DalviTra.Person(Person.ID),
             Sub(Details)
                 Find(Of CheckBox)(Details, "chkEnabled").Checked = False
-                ModalDialogs.Press(Details, "cmdSave")
+                PressSave(Details)
             End Sub)
 
         Assert.Empty(Dialogs.Dialogs)
@@ -262,7 +273,7 @@ Public Class PeopleMaintenanceTests
             Sub(Details)
                 Find(Of TabControl)(Details, "taCustomer").SelectedTab = Find(Of TabPage)(Details, "tabPhoto")
                 ModalDialogs.Press(Details, "cmdFromCamera")
-                ModalDialogs.Press(Details, "cmdSave")
+                PressSave(Details)
             End Sub)
         OpenDetails(New PeopleDialogs(), New DalviTra.Person(Person.ID),
             Sub(Details)
@@ -280,6 +291,88 @@ Public Class PeopleMaintenanceTests
         Assert.True(Reopened)
     End Sub
 
+    ''' <summary>
+    ''' The face-recognition service: its stand-in (stubs/FaceService), started at the address the
+    ''' test's config gives 005 (appSettings FaceServiceUri), which must be this machine.
+    ''' </summary>
+    Private Class FaceService
+        Inherits DalviTra.FacialRecognition
+
+        Public Shared Sub Start()
+            Dim Address As New Uri(uriBase())
+            Assert.Equal("127.0.0.1", Address.Host)
+            Dim Root As New IO.DirectoryInfo(IO.Path.GetDirectoryName(GetType(PeopleMaintenanceTests).Assembly.Location))
+            While Root IsNot Nothing AndAlso Not IO.File.Exists(IO.Path.Combine(Root.FullName, "stubs/FaceService/start"))
+                Root = Root.Parent
+            End While
+            If Root IsNot Nothing Then Process.Start(New ProcessStartInfo("bash", $"{IO.Path.Combine(Root.FullName, "stubs/FaceService/start")} {Address.Port}") With {.UseShellExecute = False}).WaitForExit()
+        End Sub
+    End Class
+
+    ''' <summary>A picture no other test or run has: its own colour and text.</summary>
+    Private Shared Function Picture(File As String) As String
+        Using Drawn As New Bitmap(320, 240)
+            Using Paint As Graphics = Graphics.FromImage(Drawn)
+                Paint.Clear(Color.FromArgb(New Random().Next(&H1000000) Or &HFF000000))
+                Paint.DrawString(Unique(), SystemFonts.DefaultFont, Brushes.White, 10, 10)
+            End Using
+            Drawn.Save(File, Imaging.ImageFormat.Png)
+        End Using
+        Return File
+    End Function
+
+    <Fact>
+    Public Async Function FaceAddedToAPersonIsRecognisedByIt() As Task
+        FaceService.Start()
+        SetSetting("FaceAzureSubscriptionKey", "stand-in")
+        ' The list hands the face service its key from the settings as it opens, then refuses without a licence.
+        Call New PeopleDialogs().RunList(Admin(), Sub(Window) Window.Close())
+        ' The list's Train button makes the service's person group when there is none yet (a new service).
+        Await DalviTra.Person_Face.Train()
+        Dim Person As DalviTra.Person = SavedPerson()
+        Dim File As String = Picture(IO.Path.Combine(IO.Path.GetTempPath(), "face_" & Unique() & ".png"))
+        Dim Result As DialogResult, Menu As Form = Nothing
+        Dim Dialogs As New PeopleDialogs()
+        ' Save hands the face to the service and closes: the awaits resume on the UI thread's main
+        ' window (the Launcher's menu, here a plain window), which runs on until the face is stored.
+        Dialogs.Answers.Enqueue(Sub(Details)
+                                    Find(Of TabControl)(Details, "taCustomer").SelectedTab = Find(Of TabPage)(Details, "tabPhoto")
+                                    ModalDialogs.Press(Details, "cmdFromCamera")
+                                    Threading.SynchronizationContext.SetSynchronizationContext(New ExportAccountsFieldLabourTests.ScreenContext(Menu))
+                                    ModalDialogs.Press(Details, "cmdSave")
+                                End Sub)
+        Dialogs.Answers.Enqueue(Sub(Camera)
+                                    Camera.Controls.Cast(Of Control).OfType(Of Button).Single(Function(B) B.Text.StartsWith("Choose")).PerformClick()
+                                    Camera.AcceptButton.PerformClick()
+                                End Sub)
+        Dialogs.Answers.Enqueue(Sub(Files) PeopleDialogs.ChooseFile(Files, File))
+        Dialogs.Run(Function() New Form(), Sub(Main) Main.Show(),
+                    Sub(Main)
+                        Menu = Main
+                        Result = New frmPeople_Details().ShowDialog(Admin(), New DalviTra.Person(Person.ID))
+                        Dim Until As Date = Now.AddSeconds(30)
+                        While CLng(Sql("SELECT count(*) FROM tblPEOPLE_FACE WHERE Person = @p0", Person.ID)) = 0 AndAlso Now < Until
+                            Application.DoEvents()
+                            Threading.Thread.Sleep(20)
+                        End While
+                        Main.Close()
+                    End Sub, Modal:=False)
+        IO.File.Delete(File)
+        Dim Saved As New DalviTra.Person(Person.ID)
+        Dim Same As New List(Of String), Other As New List(Of String)
+        Await DalviTra.Person_Face.Identify(Saved.Photo, AddressOf Same.Add)
+        Await DalviTra.Person_Face.Identify(IO.File.ReadAllBytes(Picture(File)), AddressOf Other.Add)
+        IO.File.Delete(File)
+
+        Assert.Equal(3, Dialogs.Dialogs.Count)
+        Assert.Equal(DialogResult.OK, Result)
+        Assert.False(String.IsNullOrEmpty(Saved.FacialRecognition_PersonID))
+        Assert.Equal(1L, CLng(Sql("SELECT count(*) FROM tblPEOPLE_FACE WHERE Person = @p0", Person.ID)))
+        Assert.Equal({Saved.FacialRecognition_PersonID}, Same)
+        Assert.Equal(Person.ID, New DalviTra.Person(Same.Single(), DalviTra.Person.IDType.Face).ID)
+        Assert.Equal({DalviTra.FacialRecognition.constPeronNotRecognised}, Other.Distinct())
+    End Function
+
     <Fact>
     Public Sub SaveDoesNothingWithoutTheRequiredFields()
         Dim Surname As String = "Green " & Unique()
@@ -290,11 +383,11 @@ Public Class PeopleMaintenanceTests
                 ModalDialogs.Type(Details, "cboSalut", "Mr")
                 ModalDialogs.Type(Details, "txtFirstName", "Tom")
                 ModalDialogs.Type(Details, "txtSurname", Surname)
-                ModalDialogs.Press(Details, "cmdSave")
+                PressSave(Details)
                 StillOpen.Add(Details.Visible)
                 ModalDialogs.Type(Details, "cboGender", "Male")
                 ModalDialogs.Type(Details, "txtFirstName", String.Empty)
-                ModalDialogs.Press(Details, "cmdSave")
+                PressSave(Details)
                 StillOpen.Add(Details.Visible)
                 Details.Close()
             End Sub)
@@ -317,7 +410,7 @@ Public Class PeopleMaintenanceTests
             Sub(Details)
                 Required(Details, Surname)
                 ModalDialogs.Type(Details, "txtExternalPayrollCode", Person.ExternalNumber)
-                ModalDialogs.Press(Details, "cmdSave")
+                PressSave(Details)
                 StillOpen = Details.Visible
                 Details.Close()
             End Sub)

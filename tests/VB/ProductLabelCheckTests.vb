@@ -93,6 +93,39 @@ Public Class ProductLabelCheckTests
         Assert.False(StayedOpen)
     End Sub
 
+    ''' <summary>The list behind its licence check (its Load, which refuses, skipped) prints the check chosen.</summary>
+    <Fact>
+    Public Sub ListPrintsTheChosenCheck()
+        Dim LabelType As Guid = AddLabelType("Print " & NewCode(""))
+        Dim Result As DialogResult
+        RunDetail(Function(Window) Window.ShowDialog(Admin(), New Form(), New List(Of Guid) From {LabelType, Guid.Empty}), Sub(Window) Return, Result)
+        Dim Check As Guid = CType(Query("SELECT ID FROM tblPRODUCT_LABEL_CHECK ORDER BY Number DESC LIMIT 1").Rows(0)(0), Guid)
+        Dim Pdf As String = IO.Path.Combine(IO.Path.GetTempPath(), "Label check " & NewCode("") & ".pdf")
+        Dim Dialogs As New ScreenDialogs()
+        Dialogs.Drivers("") =
+            Sub(Dialog)
+                Dialogs.Drivers.Remove("")
+                Dialog.Controls.OfType(Of ComboBox).First(Function(c) Not c.Text.StartsWith("*")).Text = Pdf
+                Dialog.Controls.OfType(Of Button).Single(Function(b) b.Text.Replace("&", "") = "Save").PerformClick()
+            End Sub
+        Dim LoadData As Action(Of frmProduct_Label_Check) =
+            Sub(Window) Window.GetType.GetMethod("LoadData", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(Window, Nothing)
+        Dialogs.Run(Function() ScreenDialogs.WithoutLoad(New frmProduct_Label_Check(), "frmProduct_Label_Check_Load", LoadData),
+                    Sub(Window)
+                        Dim Grid = Find(Of DataGridView)(Window, "dgvProduct_Label_Checks")
+                        Grid.CurrentCell = Grid.Rows.Cast(Of DataGridViewRow).Single(Function(r) r.Cells("ID").Value.Equals(Check)).Cells.Cast(Of DataGridViewCell).First(Function(c) c.Visible)
+                        ModalDialogs.Press(Window, "cmdPrint")
+                        Window.Close()
+                    End Sub,
+                    Sub(Window) Window.ShowDialog(Admin(), New Form()))
+
+        Assert.Equal({"Saved | File Exported"}, Dialogs.Dialogs)
+        Dim Text As String = IO.File.ReadAllText(Pdf)
+        IO.File.Delete(Pdf)
+        Assert.Contains("Product_Label_Check.rpt", Text)
+        Assert.Contains($"(@ID = {{{Check}}}) Tj", Text)
+    End Sub
+
     ''' <summary>Runs the type selection as cmdNew does and ticks the types whose Display is in Tick.</summary>
     Private Shared Function SelectTypes(Tick As String(), ByRef Chosen As List(Of Guid)) As List(Of String)
         Dim Result As DialogResult

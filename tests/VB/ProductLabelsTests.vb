@@ -195,6 +195,25 @@ Public Class ProductLabelsTests
     End Sub
 
     <Fact>
+    Public Sub ClearedPictureIsRemovedFromTheAssignment()
+        Dim GroupProduct = AddProduct()
+        Dim Label As Guid = AddLabel()
+        RunDetails(New LabelDialogs(), New DalviTra.Product_Label(), Sub(Window) Choose(Window, Label, Guid.Empty, GroupProduct))
+        Dim ID As Guid = CType(Stored(Label).Rows(0)("id"), Guid)
+        Using Bitmap As New Bitmap(4, 3), Stream As New IO.MemoryStream()
+            Bitmap.Save(Stream, Imaging.ImageFormat.Png)
+            Query("UPDATE tblPRODUCT_LABEL SET Image = @p1 WHERE ID = @p0", ID, Stream.ToArray())
+        End Using
+        RunDetails(New LabelDialogs(), New DalviTra.Product_Label(ID),
+                   Sub(Window)
+                       Find(Of TabControl)(Window, "tabLabel").SelectedTab = Find(Of TabPage)(Window, "tabPageImage")
+                       ModalDialogs.Press(Window, "cmdClear")
+                   End Sub)
+
+        Assert.True(IsDBNull(Stored(Label).Rows(0)("image")))
+    End Sub
+
+    <Fact>
     Public Sub PPlusNotRequiredSavesNoDays()
         Dim GroupProduct = AddProduct()
         Dim Label As Guid = AddLabel()

@@ -352,6 +352,24 @@ Public Class ProductionOrderTests
         Assert.True(Saved.MinimumDepotDate.HasValue AndAlso Saved.MaximumDepotDate.HasValue)
     End Sub
 
+    <Fact>
+    Public Sub UntickedDepotDateIsClearedFromTheOrder()
+        Dim S As New Stock()
+        Dim Order As DalviTra.Production_Order = S.Order(100)
+        Order.DepotDate = Today.AddDays(4) : Order.MinimumDepotDate = Today : Order.MaximumDepotDate = Today.AddDays(2)
+        Order.Save(Admin().ID)
+        Dim Dialogs As New ScreenDialogs()
+        Dim Result As DialogResult = OpenDetails(Dialogs, Order.ID,
+            Sub(Window)
+                Find(Of CheckBox)(Window, "chkDepotDate").Checked = False
+                ModalDialogs.Press(Window, "cmdSave")
+            End Sub)
+
+        Dim Saved As New DalviTra.Production_Order(Order.ID)
+        Assert.Equal(DialogResult.OK, Result)
+        Assert.False(Saved.DepotDate.HasValue OrElse Saved.MinimumDepotDate.HasValue OrElse Saved.MaximumDepotDate.HasValue)
+    End Sub
+
 #End Region
 
 #Region "Order packaging"

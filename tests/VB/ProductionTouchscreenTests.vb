@@ -103,6 +103,17 @@ Public Class ProductionTouchscreenTests
         Return CStr(Sql("SELECT s.Code FROM tblPRODUCTION_ORDER o JOIN tblSTATUS s ON s.ID = o.Status WHERE o.ID = @p0", Order))
     End Function
 
+    ''' <summary>Runs an action with a setting so (a mode the user chooses), and puts the setting back (or away) afterwards.</summary>
+    Private Shared Sub WithSetting(Name As String, Value As String, Action As Action)
+        Dim Before As Object = Sql("SELECT Value FROM tblSETTINGS WHERE Setting = @p0", Name)
+        DalviTra.Settings.Setting(Name, Value, False)
+        Try
+            Action()
+        Finally
+            If Before Is Nothing Then Sql("DELETE FROM tblSETTINGS WHERE Setting = @p0", Name) Else DalviTra.Settings.Setting(Name, CStr(Before), False)
+        End Try
+    End Sub
+
 #Region "Own start and log-in"
 
     <Fact>
@@ -184,18 +195,52 @@ Public Class ProductionTouchscreenTests
         Dim Order As DalviTra.Production_Order = S.Order(100)
         Dim Shown As String = Nothing
         Dim Dialogs As New ScreenDialogs()
-        Dialogs.Run(Function() New frmRAWMaterialUsage(),
-                    Sub(Window)
-                        Shown = Find(Of Label)(Window, "lblProduct").Text & " " & Find(Of Label)(Window, "lblQty").Text & " " & Find(Of Label)(Window, "lblProductionOrder").Text
-                        ModalDialogs.Press(Window, "cmdConfirm")
-                    End Sub,
-                    Sub(Window) Window.ShowDialog(New Form(), Admin(), Order, 12D))
+        ' With QA checks on a share of the order's pallets (5%: one each 20 trays), none is due yet and the pallet is passed green.
+        Dim Confirm As Action = Sub() Dialogs.Run(Function() New frmRAWMaterialUsage(),
+                                                  Sub(Window)
+                                                      Shown = Find(Of Label)(Window, "lblProduct").Text & " " & Find(Of Label)(Window, "lblQty").Text & " " & Find(Of Label)(Window, "lblProductionOrder").Text
+                                                      ModalDialogs.Press(Window, "cmdConfirm")
+                                                  End Sub,
+                                                  Sub(Window) Window.ShowDialog(New Form(), Admin(), Order, 12D))
+        WithSetting("UseProductionLinePercentQAChecks", "TRUE", Sub() WithSetting("ProductionLineQAChecksPercentage", "5", Confirm))
 
         Assert.Empty(Dialogs.Dialogs)
         Assert.Equal($"Cherries {S.Code} 12 {Order.Number}", Shown)
         Assert.Equal(12D, New DalviTra.Production_Order(Order.ID).ProducedQty)
         Dim Number As Integer = CInt(Sql("SELECT Number FROM tblPALLET WHERE Production = @p0 AND CurrentQuantity = 12", Order.ID))
         Assert.Equal(1, LabelsOf(Folder, Number, "Cherries " & S.Code))
+        Assert.Equal(New DalviTra.Status("GREEN", "QA_RAG").ID, New DalviTra.Pallet(Number).QAStatus)
+    End Sub
+
+    <Fact>
+    Public Sub WithTheLabelPrintingServiceThePalletsLabelIsQueuedForIt()
+        Dim Order As DalviTra.Production_Order = New Setup().Order(100)
+        Dim Dialogs As New ScreenDialogs()
+        WithSetting("General_UseLabelPrintingService", "True", Sub() Dialogs.Run(Function() New frmRAWMaterialUsage(), Sub(Window) ModalDialogs.Press(Window, "cmdConfirm"),
+                                                                                  Sub(Window) Window.ShowDialog(New Form(), Admin(), Order, 12D)))
+
+        Assert.Empty(Dialogs.Dialogs)
+        Assert.Equal("127.0.0.1 9100 false", CStr(Sql("SELECT q.PrinterAddress || ' ' || q.Port || ' ' || q.RawPalletLabel FROM tblLABEL_PRINT_QUEUE q JOIN tblPALLET p ON p.ID = q.Pallet WHERE p.Production = @p0", Order.ID)))
+    End Sub
+
+    <Fact>
+    Public Sub ExtendingAnExistingPalletPutsTheTraysMadeOnIt()
+        Dim S As New Setup()
+        Dim Order As DalviTra.Production_Order = S.Order(100)
+        Dim Existing As New DalviTra.Pallet With {.Product = S.Product, .CurrentQuantity = 40, .OriginalQuanity = 40, .Status = New DalviTra.Status("ONSTOCK", "PALLET").ID}
+        Existing.Save(Admin().ID, False, False)
+        Dim Dialogs As New ScreenDialogs()
+        TypeOnNumberPads(Dialogs, New DalviTra.Pallet(Existing.ID).Number)
+        Dialogs.Run(Function() New frmRAWMaterialUsage(),
+                    Sub(Window)
+                        ModalDialogs.Press(Window, "cmdExtendExistingPallet")
+                        If Not Window.IsDisposed Then Window.Close()
+                    End Sub,
+                    Sub(Window) Window.ShowDialog(New Form(), Admin(), Order, 12D))
+
+        Assert.Equal({Text("Pallet_Extended")}, Dialogs.Dialogs)
+        Assert.Equal(52D, New DalviTra.Pallet(Existing.ID).CurrentQuantity)
+        Assert.Equal("OFFSTOCK 0", CStr(Sql("SELECT s.Code || ' ' || p.CurrentQuantity::integer FROM tblPALLET p JOIN tblSTATUS s ON s.ID = p.Status WHERE p.Production = @p0", Order.ID)))
     End Sub
 
 #End Region
@@ -449,6 +494,52 @@ Public Class ProductionTouchscreenTests
         Dim Line As String = IO.File.ReadLines($"/tmp/checkweigher.{External_Plugins.Belbevik.Port}.log").First()
         Return Line.Substring(Line.IndexOf(" to ") + 4).Split(","c)(0).Trim()
     End Function
+
+    <Fact>
+    Public Sub TheCheckweighersAnswerForAPalletSetAsideIsLoggedAndSavedOnThePallet()
+        ' The line's check-weigher is the stand-in on this machine; it answers to the plug-in's listener, which (on one machine) listens on another port.
+        Const Device As Integer = 21010, Listener As Integer = 21011
+        Process.Start(New ProcessStartInfo("bash", $"{IO.Path.Combine(Root(), "stubs/Checkweigher/start")} {Device} /tmp/checkweigher.{Device} 127.0.0.1:{Listener}") With {.UseShellExecute = False}).WaitForExit()
+        Dim G As New RawOnLine()
+        Dim Plugin As Guid = NewID("INSERT INTO tblPLUGIN (Code, Name, Type) VALUES (@p0, 'Check-weigher', 'CHECKWEIGHER')", "CW" & G.S.Code)
+        Sql("UPDATE tblPRODUCTION_LINE SET WeighingMachine_Finished = '127.0.0.1', WeighingMachine_FinishedType = @p1 WHERE ID = @p0", G.S.Line, Plugin)
+        Sql("UPDATE tblPALLET SET AvgTrayWeight = 2.5 WHERE ID = @p0", G.RawPallet.ID)
+        Dim PortBefore As Integer = External_Plugins.Belbevik.Port
+        Dim Belbevik As New External_Plugins.Belbevik(Admin())
+        Dim Answer As String = Nothing, Failure As Exception = Nothing
+        External_Plugins.Belbevik.Port = Listener
+        Dim Listening As New Threading.Thread(Sub()
+                                                  Try
+                                                      Answer = Belbevik.ListenForPallets()
+                                                  Catch ex As Exception
+                                                      Failure = ex
+                                                  End Try
+                                              End Sub)
+        Listening.Start()
+        Dim Dialogs As New ScreenDialogs()
+        Try
+            While Belbevik.TCPListener Is Nothing : Threading.Thread.Sleep(50) : End While
+            External_Plugins.Belbevik.Port = Device
+            Dialogs.Run(Function() New frmRawMaterialPreallocation(),
+                        Sub(Window)
+                            CallOn(Window, "lblAllocate_Click", RowButton(Window, G.RawPallet.ID), EventArgs.Empty)
+                            Window.Close()
+                        End Sub,
+                        Sub(Window) Window.ShowDialog(New Form(), Admin(), New DalviTra.Production_Line(G.S.Line), G.Order))
+            Assert.True(Listening.Join(30000))
+        Finally
+            Belbevik.KillListener()
+            External_Plugins.Belbevik.Port = PortBefore
+            G.Restore()
+        End Try
+
+        Assert.Empty(Dialogs.Dialogs)
+        Assert.Null(Failure)
+        Assert.Equal("BELBEVIK Recieved Pallet", CStr(Sql("SELECT Application FROM tblLOGS_EXTERNALDATA WHERE Data = @p0", Answer)))
+        Assert.Equal($"{G.S.Line} 50 125.0", CStr(Sql("SELECT ProductionLine || ' ' || TotalCount::integer || ' ' || TotalWeight::numeric(9, 1) FROM tblRECIEVED_PALLETS_BELBEVIK WHERE Pallet = @p0", G.RawPallet.ID)))
+        Dim Weighed As New DalviTra.Pallet(G.RawPallet.ID)
+        Assert.Equal("50 125.0 2.5", $"{Weighed.PackedOutUnitCount:0} {Weighed.PackedOutTotalWeight:0.0} {Weighed.PackedOutAvgWeight:0.0}")
+    End Sub
 
 #End Region
 

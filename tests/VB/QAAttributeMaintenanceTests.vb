@@ -176,7 +176,6 @@ Public Class QAAttributeMaintenanceTests
 
     <Fact>
     Public Sub BulkCopyCopiesEveryAttributeToTheTickedProducts()
-        Query("INSERT INTO tblSETTINGS (Setting, Value) VALUES ('QA_Allow_Bulk_Attribute_Copy', 'False') ON CONFLICT DO NOTHING")
         Dim Group As Guid = AddGroup()
         Dim Product As DalviTra.Product = AddProduct(Group)
         Dim Other As DalviTra.Product = AddProduct(Group)
@@ -200,6 +199,7 @@ Public Class QAAttributeMaintenanceTests
                                          List.Close()
                                      End Sub)
 
+        Assert.DoesNotContain(Driver.Dialogs, Function(d) d.Contains("Bulk_Copy.LoadAttributes"))
         Assert.Equal({"Brix", "Firmness"}, Names(Other))
     End Sub
 

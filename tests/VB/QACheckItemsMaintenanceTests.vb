@@ -168,6 +168,7 @@ Public Class QACheckItemsMaintenanceTests
         Assert.Equal({Text("ImageCheck")}, DetailRows.Rows.Cast(Of DataRow).Select(Function(Row) CStr(Row("Name"))))
         Assert.Equal(0, DalviTra.QA_Check_Item.List(False, Type.ID).Rows.Count)
         Assert.False(New DalviTra.QA_Check_Type(Type.ID).MapCheck)
+        Assert.Null(New DalviTra.QA_Check_Type(Type.ID).MapCheckFile)
     End Sub
 
     <Fact>
@@ -252,6 +253,30 @@ Public Class QACheckItemsMaintenanceTests
         Assert.False(IDShown)
         Assert.Empty(AfterDelete)
         Assert.Equal(0L, CLng(Scalar("SELECT count(*) FROM tblQA_CHECK_ITEMS_DETAIL WHERE Name = @p0", Name)))
+    End Sub
+
+    <Fact>
+    Public Sub SavedCheckDetailIsEditedUnderItsItem()
+        Dim Type As DalviTra.QA_Check_Type = SavedType()
+        Dim Item As DalviTra.QA_Check_Item = SavedItem(Type.ID)
+        Dim Detail As New DalviTra.QA_Check_Item_Detail With {.Name = Unique("Walls clean"), .Enabled = True, .ItemHeader = Item.ID, .LoggedBy = Admin().ID}
+        Detail.Save()
+        Dim Name As String = Unique("Walls washed")
+        Dim Listed As New List(Of String)
+        Dim Dialogs As New QADialogs()
+        Dialogs.Answers.Enqueue(Sub(Edit)
+                                    ModalDialogs.Type(Edit, "txtName", Name)
+                                    ModalDialogs.Press(Edit, "cmdSave")
+                                End Sub)
+        Dialogs.Run(Function() New frmQA_Check_Items_Details(), Sub(Details) Modal(Details, Sub() Details.ShowDialog(Admin(), Type.ID, Item.ID)),
+                    Sub(Details)
+                        ModalDialogs.Press(Details, "cmdEdit")
+                        Listed.AddRange(Names(Details, "dgItem_Details"))
+                        Details.Close()
+                    End Sub)
+        Assert.Single(Dialogs.Dialogs)
+        Assert.Equal({Name}, Listed)
+        Assert.Equal(Item.ID, CType(Scalar("SELECT ItemHeader FROM tblQA_CHECK_ITEMS_DETAIL WHERE ID = @p0", Detail.ID), Guid))
     End Sub
 
     <Fact>

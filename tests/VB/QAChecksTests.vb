@@ -127,6 +127,42 @@ Public Class QAChecksTests
         Assert.StartsWith("Access Denied | ", Dialogs.Dialogs(0))
     End Sub
 
+    ''' <summary>The check list behind its licence check (its Load, which refuses, skipped) prints the check chosen.</summary>
+    <Fact>
+    Public Sub CheckListPrintsTheChosenCheck()
+        Dim Group As Object = Scalar("INSERT INTO tblPRODUCT_GROUP (GroupCode, Name) VALUES (@p0, @p0) RETURNING ID", Unique("G"))
+        Dim Film As Object = Scalar("INSERT INTO tblPRODUCT (ProductCode, Name, ProductGroup, Produce, LastModifiedBy) VALUES (@p0, @p0, @p1, false, @p2) RETURNING ID", Unique("Film"), Group, Admin().ID)
+        Dim Supplier As Object = Scalar("INSERT INTO tblSUPPLIER (Code, Name) VALUES (@p0, @p0) RETURNING ID", Unique("S"))
+        Dim Batch As Object = Scalar("INSERT INTO tblPACKAGING_STOCK (Product, Supplier, ValidFrom, ValidTo, CreatedBy) VALUES (@p0, @p1, now(), now(), @p2) RETURNING ID", Film, Supplier, Admin().ID)
+        Dim Check As New QA_Checks_Packaging With {.Packaging = CType(Batch, Guid), .Template = SavedTemplate().ID, .Status = New Status("GREEN", "QA_RAG").ID}
+        Check.Save(Admin())
+        Dim Pdf As String = IO.Path.Combine(IO.Path.GetTempPath(), Unique("Packaging check") & ".pdf")
+        Dim Dialogs As New ScreenDialogs()
+        Dialogs.Drivers("") =
+            Sub(Dialog)
+                Dialogs.Drivers.Remove("")
+                Dialog.Controls.OfType(Of ComboBox).First(Function(c) Not c.Text.StartsWith("*")).Text = Pdf
+                Dialog.Controls.OfType(Of Button).Single(Function(b) b.Text.Replace("&", "") = "Save").PerformClick()
+            End Sub
+        ' Past its checks, Load lists the checks from a date, as setting the date does.
+        Dim ListFromYesterday As Action(Of frmCheck_Answer_Header) =
+            Sub(Screen) DirectCast(Screen.Controls.Find("dtpDateFrom", True).Single(), DateTimePicker).Value = Today.AddDays(-1)
+        Dialogs.Run(Function() ScreenDialogs.WithoutLoad(New frmCheck_Answer_Header(), "frmCheck_Answer_Header_Load", ListFromYesterday),
+                    Sub(Screen)
+                        Dim Checks = Grid(Screen, "dgChecks")
+                        Checks.CurrentCell = Checks.Rows.Cast(Of DataGridViewRow).Single(Function(r) r.Cells("ID").Value.Equals(Check.ID)).Cells.Cast(Of DataGridViewCell).First(Function(c) c.Visible)
+                        ModalDialogs.Press(Screen, "cmdPrint")
+                        Screen.Close()
+                    End Sub,
+                    Sub(Screen) Screen.ShowDialog(Admin(), frmCheck_Answer_Header.emQAType.Packaging))
+
+        Assert.Equal({"Saved | File Exported"}, Dialogs.Dialogs)
+        Dim Text As String = IO.File.ReadAllText(Pdf)
+        IO.File.Delete(Pdf)
+        Assert.Contains("QA_Checks_Packaging.rpt", Text)
+        Assert.Contains($"(@CheckNumber = {Check.Number}) Tj", Text)
+    End Sub
+
     <Fact>
     Public Sub PackagingCheckIsNotShownWithoutTheLicence()
         Dim Shown As Boolean = False

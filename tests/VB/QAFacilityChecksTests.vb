@@ -195,44 +195,60 @@ Public Class QAFacilityChecksTests
         Assert.Equal("3|Tight", CStr(Scalar("SELECT Value || '|' || Comments FROM tblQA_FACILITY_ANSWER_DETAIL WHERE CheckDetail = @p0", F.Details(0))))
     End Sub
 
+    ''' <summary>
+    ''' The folder the mail server stand-in (stubs/Smtp) on the port of the seed's "SMTP Server" writes
+    ''' the messages to; it is started when the port is not answering.
+    ''' </summary>
+    Private Shared Function MailFolder() As String
+        Dim Port As String = DalviTra.Settings.Setting("SMTP Server").Split(":"c).Last()
+        Try
+            Using Client As New Net.Sockets.TcpClient("127.0.0.1", CInt(Port))
+            End Using
+        Catch ex As Net.Sockets.SocketException
+            Dim Root As New IO.DirectoryInfo(IO.Path.GetDirectoryName(GetType(QAFacilityChecksTests).Assembly.Location))
+            While Root IsNot Nothing AndAlso Not IO.File.Exists(IO.Path.Combine(Root.FullName, "stubs/Smtp/start"))
+                Root = Root.Parent
+            End While
+            Process.Start(New ProcessStartInfo("bash", $"{IO.Path.Combine(Root.FullName, "stubs/Smtp/start")} {Port}") With {.UseShellExecute = False}).WaitForExit()
+        End Try
+        Dim Line As String = IO.File.ReadLines($"/tmp/smtp.{Port}.log").First()
+        Return Line.Substring(Line.IndexOf(" to ") + 4).Trim()
+    End Function
+
     <Fact>
     Public Sub AFailedCheckIsSignedOffByASupervisorAndMailed()
         Dim F As New Facility("Seals", False)
-        Dim Mail As New MailCatcher()
-        Dim Sent As String = Nothing
+        Dim Folder As String = MailFolder()
         Dim Screens As New ScreenDialogs()
         Dim Window As frmQA_Facility_Check_Items = Nothing
         Dim StayedOpen As Boolean
-        Scalar("INSERT INTO tblTEMPLATES (Template, Value) VALUES ('QA_Email_FacilityCheck_Fail_Subject', 'Facility check {CheckNumber} failed: {Facility}') ON CONFLICT (Template) DO NOTHING")
-        Scalar("INSERT INTO tblTEMPLATES (Template, Value) VALUES ('QA_Email_FacilityCheck_Fail_Body', '<p>Facility check {CheckNumber} of {Facility} has failed and was signed off by a supervisor. The check report is attached.</p>') ON CONFLICT (Template) DO NOTHING")
         Screens.Drivers("frmQA_Facility_Check_Item_Details") = Sub(Details) Answer(Details, False, "9", "Torn")
-        WithSettings(New Dictionary(Of String, String) From {{"SMTP Server", "127.0.0.1:" & Mail.Port}, {"SMTP Sender", "qa@localhost"},
-                                                             {"QA_Email_Faility_Check_Recipients", "manager@localhost;nobody"}},
-            Sub()
-                CarryOut(Screens, F.Type,
-                         Sub(Form)
-                             Find(Of CheckBox)(Form, "chkAutoPrint").Checked = False
-                             ClickButton(Form, "dgFacilityCheckItems", "Check")
-                             Draw(Find(Of PictureBox)(Form, "imgSignatureBox"))
-                             ModalDialogs.Press(Form, "cmdCancel")
-                             StayedOpen = Form.Visible AndAlso Find(Of PictureBox)(Form, "imgSupervisorSignatureBox").Visible
-                             Draw(Find(Of PictureBox)(Form, "imgSupervisorSignatureBox"))
-                             ModalDialogs.Press(Form, "cmdCancel")
-                         End Sub, Window)
-                Mail.Messages.TryTake(Sent, 20000)
-            End Sub)
-        Mail.Stop()
+        CarryOut(Screens, F.Type,
+                 Sub(Form)
+                     Find(Of CheckBox)(Form, "chkAutoPrint").Checked = False
+                     ClickButton(Form, "dgFacilityCheckItems", "Check")
+                     Draw(Find(Of PictureBox)(Form, "imgSignatureBox"))
+                     ModalDialogs.Press(Form, "cmdCancel")
+                     StayedOpen = Form.Visible AndAlso Find(Of PictureBox)(Form, "imgSupervisorSignatureBox").Visible
+                     Draw(Find(Of PictureBox)(Form, "imgSupervisorSignatureBox"))
+                     ModalDialogs.Press(Form, "cmdCancel")
+                 End Sub, Window)
 
         Assert.Equal("Saved | Facility Checks Saved // Facility check has failed, supervisors signature is required | Manager signature required", Said(Screens))
         Assert.True(StayedOpen)
         Dim Header As New DalviTra.QA_Facility_Answer_Header(CType(F.Header, Guid))
         Assert.NotNull(Header.Signature)
         Assert.NotNull(Header.SupervisorSignature)
+        Dim Subject As String = $"Subject: Facility check {Header.CheckNumber} failed: {F.Name}"
+        Dim Sent As String = Nothing
+        For Wait As Integer = 1 To 100
+            Sent = IO.Directory.GetFiles(Folder).Select(Function(File) IO.File.ReadAllText(File)).FirstOrDefault(Function(Mail) Mail.Contains(Subject))
+            If Sent IsNot Nothing Then Exit For
+            Threading.Thread.Sleep(200)
+        Next
         Assert.NotNull(Sent)
-        Assert.Contains("manager@localhost", Sent)
-        Assert.Contains("Facility check " & Header.CheckNumber & " failed", Sent)
-        Assert.Contains(F.Name, Sent)
-        Assert.Contains("QA_Facility_Check.pdf", Sent)
+        Assert.Contains("To: qa@localhost" & vbLf, Sent)
+        Assert.Contains("Attachments: QA_Facility_Check.pdf" & vbLf, Sent)
     End Sub
 
     <Fact>
@@ -530,64 +546,5 @@ Public Class QAFacilityChecksTests
         Screens.Run(Function() New frmQA_Facility_Checks(), Sub(Screen) Screen.Close(), Sub(Screen) Screen.Show(Clerk))
         Assert.StartsWith("Access Denied | You do not have access to this screen.", Said(Screens))
     End Sub
-
-    ''' <summary>
-    ''' Test helper: a minimal mail server on a free local port that takes each message sent to it
-    ''' and keeps its text.
-    ''' </summary>
-    Private Class MailCatcher
-        Private ReadOnly Listener As New Net.Sockets.TcpListener(Net.IPAddress.Loopback, 0)
-        Public ReadOnly Messages As New Concurrent.BlockingCollection(Of String)
-
-        Public Sub New()
-            Listener.Start()
-            Dim Worker As New Threading.Thread(AddressOf Serve) With {.IsBackground = True}
-            Worker.Start()
-        End Sub
-
-        Public ReadOnly Property Port As Integer
-            Get
-                Return CType(Listener.LocalEndpoint, Net.IPEndPoint).Port
-            End Get
-        End Property
-
-        Public Sub [Stop]()
-            Listener.Stop()
-        End Sub
-
-        Private Sub Serve()
-            Try
-                Do
-                    Using Client As Net.Sockets.TcpClient = Listener.AcceptTcpClient(), Stream As IO.Stream = Client.GetStream(),
-                          Reader As New IO.StreamReader(Stream), Writer As New IO.StreamWriter(Stream) With {.AutoFlush = True, .NewLine = vbCrLf}
-                        Writer.WriteLine("220 localhost")
-                        Dim Message As New Text.StringBuilder, InData As Boolean = False
-                        Do
-                            Dim Line As String = Reader.ReadLine()
-                            If Line Is Nothing Then Exit Do
-                            If InData Then
-                                If Line = "." Then
-                                    InData = False
-                                    Messages.Add(Message.ToString.Replace("=" & vbCrLf, ""))
-                                    Writer.WriteLine("250 OK")
-                                Else
-                                    Message.Append(Line).Append(vbCrLf)
-                                End If
-                            ElseIf Line.ToUpper.StartsWith("DATA") Then
-                                InData = True
-                                Writer.WriteLine("354 End with .")
-                            ElseIf Line.ToUpper.StartsWith("QUIT") Then
-                                Writer.WriteLine("221 Bye")
-                                Exit Do
-                            Else
-                                Writer.WriteLine("250 OK")
-                            End If
-                        Loop
-                    End Using
-                Loop
-            Catch ex As Exception When TypeOf ex Is Net.Sockets.SocketException OrElse TypeOf ex Is ObjectDisposedException
-            End Try
-        End Sub
-    End Class
 
 End Class

@@ -487,6 +487,39 @@ Public Class QAProductChecksTests
         Assert.False(StayedOpen)
     End Sub
 
+    ''' <summary>The check list behind its licence check (its Load, which refuses, skipped) invalidates the check chosen.</summary>
+    <Fact>
+    Public Sub InvalidatingACheckUnlinksItsPalletAndSetsItRed()
+        Dim S As New Scenario()
+        Dim Result As DialogResult
+        Perform(S.Pallet, Sub(Window)
+                              Find(Of NumericUpDown)(Window, "Brix").Value = 11
+                              Find(Of NumericUpDown)(Window, "calcDefects2").Value = 50
+                              Find(Of TextBox)(Window, "Notes").Text = "Fine"
+                              Sign(Find(Of PictureBox)(Window, "imgSignatureBox"))
+                              ModalDialogs.Press(Window, "cmdSave")
+                          End Sub, Result)
+        Dim Check As Guid = CType(CheckOf(S.Pallet), Guid)
+        Dim Dialogs As New ScreenDialogs()
+        Dialogs.Answers.Enqueue("Yes")
+        ' Past its checks, Load lists the checks of the last seven days, as setting the date does.
+        Dialogs.Run(Function() ScreenDialogs.WithoutLoad(New QA_Product_Checks.frmQAChecks(), "frmQAChecks_Load",
+                                                          Sub(Screen) Find(Of DateTimePicker)(Screen, "dtpDateFrom").Value = Now.AddDays(-7).Date),
+                    Sub(Screen)
+                        Dim Checks = Find(Of DataGridView)(Screen, "dgChecks")
+                        Checks.CurrentCell = Checks.Rows.Cast(Of DataGridViewRow).Single(Function(r) r.Cells("ID").Value.Equals(Check)).Cells.Cast(Of DataGridViewCell).First(Function(c) c.Visible)
+                        ModalDialogs.Press(Screen, "cmdInvalidate")
+                        Screen.Close()
+                    End Sub,
+                    Sub(Screen) Screen.ShowDialog(Admin()))
+
+        Assert.Single(Dialogs.Dialogs)
+        Assert.StartsWith("Invalidate QA Check | ", Dialogs.Dialogs(0))
+        Assert.True(CBool(Scalar("SELECT Invalidated FROM tblQA_PRODUCT_CHECK_HEADER WHERE ID = @p0", Check)))
+        Assert.Equal(DBNull.Value, Scalar("SELECT QACheck FROM tblPALLET WHERE ID = @p0", S.Pallet))
+        Assert.Equal(Rag("RED"), CType(Scalar("SELECT QAStatus FROM tblPALLET WHERE ID = @p0", S.Pallet), Guid))
+    End Sub
+
     ''' <summary>Runs the template screen with the template product set, restoring the setting after.</summary>
     Private Shared Function OnTemplate(Template As Guid, Drive As Action(Of QA_Product_Checks.frmQAProductItemTemplate)) As List(Of String)
         Dim User = Admin()

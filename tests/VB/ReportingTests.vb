@@ -6,7 +6,8 @@ Imports Reporting
 ''' Jobs of 074_Reporting through its report screens with their user: production, yield, grading
 ''' (with its detail and print), consignment receipts, consignment waste (with its selected and
 ''' range prints), purchases, sales, despatch by depot, field source and source, packaging waste,
-''' and the refusals of the screens (roles, mixed pallets, no licence). Each test enters its own
+''' the refusals of the screens (roles, mixed pallets, no licence), and the prints of the licensed
+''' costings, labour cost and people screens behind their refusal. Each test enters its own
 ''' consignment, pallets and production use, mostly on a day of its own.
 ''' </summary>
 Public Class ReportingTests
@@ -687,6 +688,103 @@ Public Class ReportingTests
 
         Dim Refusal As String = PritaRia.Licensed_Modules.LicenseMessage_Title & " | " & PritaRia.Licensed_Modules.Not_Licensed_Module_Message
         Assert.Equal({Refusal, Refusal, Refusal}, Seen)
+    End Sub
+
+    ''' <summary>
+    ''' What a licensed screen's Load does past its checks, which the test skips
+    ''' (ScreenDialogs.WithoutLoad): the screen marked loaded and its lists filled by its own loaders.
+    ''' </summary>
+    Private Shared Sub PastTheLicence(Window As Form, ParamArray Loaders() As String)
+        Dim Loaded = Window.GetType.GetField("booIsFormLoaded", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic)
+        If Loaded IsNot Nothing Then Loaded.SetValue(Window, True)
+        For Each Loader As String In Loaders
+            Raise(Window, Loader)
+        Next
+    End Sub
+
+    ''' <summary>Presses the screen's print, saves the PDF it offers and returns its text.</summary>
+    Private Shared Function Printed(Dialogs As ScreenDialogs, Window As Form) As String
+        Dim Pdf As String = IO.Path.Combine(IO.Path.GetTempPath(), "Print " & Code() & ".pdf")
+        SaveAs(Dialogs, Pdf, Sub(Offered) Return)
+        ModalDialogs.Press(Window, "cmdPrint")
+        Return If(IO.File.Exists(Pdf), Written(Pdf), "")
+    End Function
+
+    <Fact>
+    Public Sub CostingsPrintTheTemplateOfTheModeAndConsignmentChosen()
+        Dim P As New Plant(New Date(2024, 2, 19))
+        Dim Texts As New List(Of String)
+        Dim Dialogs As New ScreenDialogs()
+        Dialogs.Run(Function() ScreenDialogs.WithoutLoad(New frmCostings(), "frmCostings_Load", Sub(Window) PastTheLicence(Window, "LoadCombos")),
+                    Sub(Window)
+                        Dates(Window, P.Day)
+                        Find(Of CheckBox)(Window, "chkAutoPrint").Checked = False
+                        For Each Mode As String In {"optDetailed", "optSummary"}
+                            For Each Consignment As Guid In {Guid.Empty, P.Consignment}
+                                Find(Of RadioButton)(Window, Mode).Checked = True
+                                Find(Of ComboBox)(Window, "cboConsignment").SelectedValue = Consignment
+                                Texts.Add(Printed(Dialogs, Window))
+                            Next
+                        Next
+                        Window.Close()
+                    End Sub,
+                    Sub(Window) Window.ShowDialog(New Form(), Admin()))
+
+        Assert.Empty(Dialogs.Dialogs)
+        Assert.Contains("Costings_Detailed.rpt", Texts(0))
+        Assert.Contains("Costings_Consignment_Detailed.rpt", Texts(1))
+        Assert.Contains("Costings_Summary.rpt", Texts(2))
+        Assert.Contains("Costings_Consignment_Summary.rpt", Texts(3))
+        Assert.Contains("(@DateFrom = 19/02/2024 00:00:00) Tj", Texts(0))
+        Assert.Contains($"@Consignment = {{{P.Consignment}}}", Texts(3))
+    End Sub
+
+    <Fact>
+    Public Sub LabourCostPrintsTheTemplateOfEachReport()
+        Dim Texts As New List(Of String)
+        Dim Dialogs As New ScreenDialogs()
+        Dialogs.Run(Function() ScreenDialogs.WithoutLoad(New frmLabourCost(), "frmLabourCost_Load", Sub(Window) PastTheLicence(Window, "LoadCombos")),
+                    Sub(Window)
+                        Find(Of CheckBox)(Window, "chkAutoPrint").Checked = False
+                        For Each Report As String In {"optPerson", "optPersonPayAudit", "optIndirectReport", "optGang", "optGang_ByDay"}
+                            Find(Of RadioButton)(Window, Report).Checked = True
+                            Texts.Add(Printed(Dialogs, Window))
+                        Next
+                        Window.Close()
+                    End Sub,
+                    Sub(Window) Window.ShowDialog(New Form(), Admin()))
+
+        Assert.Empty(Dialogs.Dialogs)
+        Assert.Contains("Labour_Gross_Pay.rpt", Texts(0))
+        Assert.Contains("Labour_Gross_Pay_Audit.rpt", Texts(1))
+        Assert.Contains("Labour_Indirect_Task.rpt", Texts(2))
+        Assert.Contains("Labour_Gang_Report.rpt", Texts(3))
+        Assert.Contains("Labour_Gang_Report_By_Day.rpt", Texts(4))
+        Assert.Contains("(@Person = ) Tj", Texts(0))
+        Assert.Contains("(@AllGangs = True) Tj", Texts(3))
+    End Sub
+
+    <Fact>
+    Public Sub PeoplePrintsTheTemplateOfEachReport()
+        Dim Texts As New List(Of String)
+        Dim Dialogs As New ScreenDialogs()
+        Dialogs.Run(Function() ScreenDialogs.WithoutLoad(New frmPeople(), "frmPeople_Load", Sub(Window) PastTheLicence(Window, "LoadSiteCombo", "LoadProductionLineCombo", "LoadPersonCombo")),
+                    Sub(Window)
+                        Find(Of CheckBox)(Window, "chkAutoPrint").Checked = False
+                        For Each Report As String In {"optOnSite", "optPeopleOnLine", "optIndirectException"}
+                            Find(Of RadioButton)(Window, Report).Checked = True
+                            Texts.Add(Printed(Dialogs, Window))
+                        Next
+                        Window.Close()
+                    End Sub,
+                    Sub(Window) Window.ShowDialog(New Form(), Admin()))
+
+        Assert.Empty(Dialogs.Dialogs)
+        Assert.Contains("PeopleOnSite.rpt", Texts(0))
+        Assert.Contains("(@Site = ) Tj", Texts(0))
+        Assert.Contains("PeopleOnLine.rpt", Texts(1))
+        Assert.Contains("(@OnLine = True) Tj", Texts(1))
+        Assert.Contains("IndirectException.rpt", Texts(2))
     End Sub
 #End Region
 End Class

@@ -80,6 +80,15 @@ Public Class SalesOrdersTests
             Return SalesOrder
         End Function
 
+        ''' <summary>A despatch of the order, nothing loaded yet, with a line for each of its lines.</summary>
+        Public Function Despatch(SalesOrder As Guid) As Guid
+            Dim ID As Guid = CType(Sql("INSERT INTO tblDESPATCH_HEADER (SalesOrder, Customer, Depot, RequiredDate, Status, LastModifiedBy) " &
+                                       "VALUES (@p0, @p1, @p2, @p3, (SELECT ID FROM tblSTATUS WHERE upper(Type) = 'DESPATCH' AND Code = 'NEW'), @p4) RETURNING ID",
+                                       SalesOrder, Customer, Depot, Today, Admin().ID), Guid)
+            Sql("INSERT INTO tblDESPATCH_DETAIL (HeaderID, SalesLine, Product, QuantityRequired) SELECT @p0, d.ID, d.Product, d.Qty FROM tblSALES_ORDER_DETAIL d WHERE d.Header = @p1", ID, SalesOrder)
+            Return ID
+        End Function
+
         Public Function Lines(SalesOrder As Guid) As DataTable
             Return DalviTra.Sales_Order_Detail.List(SalesOrder)
         End Function
@@ -212,6 +221,7 @@ Public Class SalesOrdersTests
     Public Sub DeletedLineGoesOnlyWhenConfirmed()
         Dim S As New Setup()
         Dim SalesOrder As DalviTra.Sales_Order = S.Order(S.Apples, S.Pears)
+        Dim Despatch As Guid = S.Despatch(SalesOrder.ID)
         Dim AfterNo, AfterYes As New List(Of String)
         Dim Dialogs As New SalesDialogs()
         Dialogs.Answers.Enqueue(Sub(Box) Box.DialogResult = DialogResult.No)
@@ -231,6 +241,7 @@ Public Class SalesOrdersTests
         Assert.Equal({"Apples " & S.Code, "Pears " & S.Code}, AfterNo)
         Assert.Equal({"Apples " & S.Code}, AfterYes)
         Assert.Equal({S.Apples}, S.Lines(SalesOrder.ID).Rows.Cast(Of DataRow).Select(Function(Row) CType(Row("ProductID"), Guid)))
+        Assert.Equal({S.Apples}, DalviTra.Despatch_Detail.List(Despatch, Guid.Empty).Rows.Cast(Of DataRow).Select(Function(Row) New DalviTra.Despatch_Detail(CType(Row("ID"), Guid)).Product))
     End Sub
 
     <Fact>
@@ -271,6 +282,11 @@ Public Class SalesOrdersTests
     Public Sub CancelledOrderIsSavedOnceConfirmed()
         Dim S As New Setup()
         Dim SalesOrder As DalviTra.Sales_Order = S.Order(S.Apples)
+        ' Its despatch, with a positive release of a pallet on the despatch line, goes with it.
+        Dim Despatch As Guid = S.Despatch(SalesOrder.ID)
+        Dim Release As Guid = CType(Sql("INSERT INTO tblQA_POSITIVE_RELEASE_HEADER (DespatchLineID, EnteredBy) SELECT ID, @p1 FROM tblDESPATCH_DETAIL WHERE HeaderID = @p0 RETURNING ID", Despatch, Admin().ID), Guid)
+        Sql("WITH p AS (INSERT INTO tblPALLET (Product, CurrentQuantity, LastModifiedBy) VALUES (@p1, 10, @p2) RETURNING ID) " &
+            "INSERT INTO tblQA_POSITIVE_RELEASE_DETAIL_PALLET (HeaderID, StockPallet, TrayCount) SELECT @p0, ID, 10 FROM p", Release, S.Apples, Admin().ID)
         Dim Dialogs As New SalesDialogs()
         Dialogs.Answers.Enqueue(Sub(Box) Box.DialogResult = DialogResult.Yes)
         Dim Result = OpenOrder(Dialogs, SalesOrder.ID, Sub(Order)
@@ -281,6 +297,8 @@ Public Class SalesOrdersTests
         Assert.Equal({"Cancel Sales Order | " & Text("Cancel_Sales")}, Dialogs.Dialogs)
         Assert.Equal(DialogResult.OK, Result)
         Assert.Equal(Status("CANCELLED"), New DalviTra.Sales_Order(SalesOrder.ID).Status)
+        Assert.Equal(0L, CLng(Sql("SELECT (SELECT count(*) FROM tblDESPATCH_HEADER WHERE ID = @p0) + (SELECT count(*) FROM tblDESPATCH_DETAIL WHERE HeaderID = @p0) + " &
+                                  "(SELECT count(*) FROM tblQA_POSITIVE_RELEASE_HEADER WHERE ID = @p1) + (SELECT count(*) FROM tblQA_POSITIVE_RELEASE_DETAIL_PALLET WHERE HeaderID = @p1)", Despatch, Release)))
     End Sub
 
 #End Region

@@ -59,6 +59,18 @@ Friend Class ScreenDialogs
         If Failure IsNot Nothing Then Throw New Exception(Failure.Message, Failure)
     End Sub
 
+    ''' <summary>
+    ''' A licensed screen as the menu makes it, with its Load handler (the user, role and licence
+    ''' checks, which refuse as no licence is installed) taken off, and PastTheChecks (what that
+    ''' handler does past the checks, through the screen's own members) run on Load in its place.
+    ''' </summary>
+    Public Shared Function WithoutLoad(Of T As Form)(Screen As T, Handler As String, Optional PastTheChecks As Action(Of T) = Nothing) As T
+        Dim Method = GetType(T).GetMethod(Handler, Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic)
+        RemoveHandler Screen.Load, DirectCast([Delegate].CreateDelegate(GetType(EventHandler), Screen, Method), EventHandler)
+        If PastTheChecks IsNot Nothing Then AddHandler Screen.Load, Sub() PastTheChecks(Screen)
+        Return Screen
+    End Function
+
     ''' <summary>Caption and text of a window (Mono's MessageBox draws its text itself).</summary>
     Private Shared Function Describe(Window As Form) As String
         Dim Parts As New List(Of String) From {Window.Text}

@@ -1,5 +1,4 @@
 Imports System.Data.SqlClient
-Imports System.Globalization
 Imports Standalone_Forecasting
 
 ''' <summary>
@@ -7,8 +6,8 @@ Imports Standalone_Forecasting
 ''' (New frmMain().ShowDialog(Owner, User)), and the order import through the part's Orders class.
 ''' The screen has no user, role or licence check. It reads the settings
 ''' StaplesForecasting_NumberOfHarvestDays and StaplesForecasting_DefaultNumberOfBags as it is made
-''' and names its day columns by the short date, as on a UK machine (dd/MM/yyyy), so the tests run
-''' in that culture.
+''' and names its day columns by the short date, as on a UK machine (dd/MM/yyyy): the tests run in the
+''' culture that .ci/run gives the program (LANG=en_GB.UTF-8).
 ''' </summary>
 Public Class StandaloneForecastingTests
 
@@ -110,31 +109,25 @@ Public Class StandaloneForecastingTests
     End Sub
 
     ''' <summary>
-    ''' Opens frmMain as the start does in the culture its column names need, waits for the
+    ''' Opens frmMain as the start does, waits for the
     ''' forecast and drives it; anything the drive throws is recorded with the dialogs.
     ''' </summary>
     Private Shared Function RunMain(Drive As Action(Of Form), Optional Answers() As String = Nothing) As ScreenDialogs
         Dim Dialogs As New ScreenDialogs()
         If Answers IsNot Nothing Then Array.ForEach(Answers, Sub(a) Dialogs.Answers.Enqueue(a))
-        Dim Previous = CultureInfo.DefaultThreadCurrentCulture
-        CultureInfo.DefaultThreadCurrentCulture = New CultureInfo("en-GB")
-        Try
-            Forecasts.dtValue = Nothing
-            Dialogs.Run(Function() New frmMain(),
-                        Sub(Window)
-                            Try
-                                WaitForForecast(Window)
-                                Drive(Window)
-                            Catch ex As Exception
-                                Dialogs.Dialogs.Add("Test failed: " & ex.ToString())
-                            End Try
-                            ' Cancel leaves without the question about unsaved changes.
-                            If Window.Visible Then ModalDialogs.Press(Window, "cmdCancel")
-                        End Sub,
-                        Sub(Window) Window.ShowDialog(Nothing, Admin()))
-        Finally
-            CultureInfo.DefaultThreadCurrentCulture = Previous
-        End Try
+        Forecasts.dtValue = Nothing
+        Dialogs.Run(Function() New frmMain(),
+                    Sub(Window)
+                        Try
+                            WaitForForecast(Window)
+                            Drive(Window)
+                        Catch ex As Exception
+                            Dialogs.Dialogs.Add("Test failed: " & ex.ToString())
+                        End Try
+                        ' Cancel leaves without the question about unsaved changes.
+                        If Window.Visible Then ModalDialogs.Press(Window, "cmdCancel")
+                    End Sub,
+                    Sub(Window) Window.ShowDialog(Nothing, Admin()))
         Return Dialogs
     End Function
 
@@ -227,20 +220,14 @@ Public Class StandaloneForecastingTests
         Dim Data As New Setup()
         Dim Dialogs As New ScreenDialogs()
         Dialogs.Answers.Enqueue("Yes")
-        Dim Previous = CultureInfo.DefaultThreadCurrentCulture
-        CultureInfo.DefaultThreadCurrentCulture = New CultureInfo("en-GB")
-        Try
-            Forecasts.dtValue = Nothing
-            Dialogs.Run(Function() New frmMain(),
-                        Sub(Window)
-                            WaitForForecast(Window)
-                            SetCell(Window, Data, Day(3), 8)
-                            Window.Close()
-                        End Sub,
-                        Sub(Window) Window.ShowDialog(Nothing, Admin()))
-        Finally
-            CultureInfo.DefaultThreadCurrentCulture = Previous
-        End Try
+        Forecasts.dtValue = Nothing
+        Dialogs.Run(Function() New frmMain(),
+                    Sub(Window)
+                        WaitForForecast(Window)
+                        SetCell(Window, Data, Day(3), 8)
+                        Window.Close()
+                    End Sub,
+                    Sub(Window) Window.ShowDialog(Nothing, Admin()))
 
         Assert.Equal({"Unsaved Changes | There are unsaved changes. Do you want to save them?"}, Dialogs.Dialogs)
         Assert.Equal(8D, Data.Stored(Date.Today.AddDays(3)).OrderQuantity)
@@ -290,25 +277,19 @@ Public Class StandaloneForecastingTests
         Dialogs.Drivers("frmHarvests") =
             Sub(Harvest)
                 Dim View = Control(Of DataGridView)(Harvest, "dgvHarvests")
-                View.Rows(0).Cells(Today.ToString("dd/MM/yyyy dddd", New CultureInfo("en-GB"))).Value = 25D
+                View.Rows(0).Cells(Today.ToString("dd/MM/yyyy dddd")).Value = 25D
                 ModalDialogs.Press(Harvest, "cmdSave")
             End Sub
-        Dim Previous = CultureInfo.DefaultThreadCurrentCulture
-        CultureInfo.DefaultThreadCurrentCulture = New CultureInfo("en-GB")
-        Try
-            Forecasts.dtValue = Nothing
-            Dialogs.Run(Function() New frmMain(),
-                        Sub(Window)
-                            WaitForForecast(Window)
-                            Dim View = Grid(Window)
-                            Dim Click = GetType(DataGridView).GetMethod("OnCellClick", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic)
-                            Click.Invoke(View, {New DataGridViewCellEventArgs(View.Columns(Day(0, "Harvests")).Index, Row(Window, Data).Index)})
-                            ModalDialogs.Press(Window, "cmdSave")
-                        End Sub,
-                        Sub(Window) Window.ShowDialog(Nothing, Admin()))
-        Finally
-            CultureInfo.DefaultThreadCurrentCulture = Previous
-        End Try
+        Forecasts.dtValue = Nothing
+        Dialogs.Run(Function() New frmMain(),
+                    Sub(Window)
+                        WaitForForecast(Window)
+                        Dim View = Grid(Window)
+                        Dim Click = GetType(DataGridView).GetMethod("OnCellClick", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic)
+                        Click.Invoke(View, {New DataGridViewCellEventArgs(View.Columns(Day(0, "Harvests")).Index, Row(Window, Data).Index)})
+                        ModalDialogs.Press(Window, "cmdSave")
+                    End Sub,
+                    Sub(Window) Window.ShowDialog(Nothing, Admin()))
 
         NoDialogs(Dialogs)
         Dim Saved = Harvests.List(Data.Product, Data.Customer, Today, Nothing, Today)
@@ -373,21 +354,15 @@ Public Class StandaloneForecastingTests
                 Chooser.Controls.OfType(Of ComboBox).Single(Function(c) c.Text = String.Empty).Text = Path
                 Chooser.Controls.OfType(Of Button).Single(Function(b) b.Text = "Save").PerformClick()
             End Sub
-        Dim Previous = CultureInfo.DefaultThreadCurrentCulture
-        CultureInfo.DefaultThreadCurrentCulture = New CultureInfo("en-GB")
-        Try
-            Forecasts.dtValue = Nothing
-            Dialogs.Run(Function() New frmMain(),
-                        Sub(Window)
-                            WaitForForecast(Window)
-                            Shown = Grid(Window).Columns.Cast(Of DataGridViewColumn).Where(Function(c) c.Visible AndAlso c.CellType IsNot GetType(DataGridViewButtonCell)).Select(Function(c) c.Name).ToList()
-                            ModalDialogs.Press(Window, "cmdPrint")
-                            ModalDialogs.Press(Window, "cmdCancel")
-                        End Sub,
-                        Sub(Window) Window.ShowDialog(Nothing, Admin()))
-        Finally
-            CultureInfo.DefaultThreadCurrentCulture = Previous
-        End Try
+        Forecasts.dtValue = Nothing
+        Dialogs.Run(Function() New frmMain(),
+                    Sub(Window)
+                        WaitForForecast(Window)
+                        Shown = Grid(Window).Columns.Cast(Of DataGridViewColumn).Where(Function(c) c.Visible AndAlso c.CellType IsNot GetType(DataGridViewButtonCell)).Select(Function(c) c.Name).ToList()
+                        ModalDialogs.Press(Window, "cmdPrint")
+                        ModalDialogs.Press(Window, "cmdCancel")
+                    End Sub,
+                    Sub(Window) Window.ShowDialog(Nothing, Admin()))
 
         NoDialogs(Dialogs)
         Using Book As New ClosedXML.Excel.XLWorkbook(Path)

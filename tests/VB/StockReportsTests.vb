@@ -36,10 +36,6 @@ Public Class StockReportsTests
         Return CType(Query(Sql & " RETURNING ID", Values).Rows(0)(0), Guid)
     End Function
 
-    Private Shared Sub Setting(Name As String, Value As String)
-        Query("INSERT INTO tblSETTINGS (Setting, Value) VALUES (@p0, @p1) ON CONFLICT (Setting) DO UPDATE SET Value = @p1", Name, Value)
-    End Sub
-
     Private Shared Function Unique() As String
         Return Guid.NewGuid.ToString("N").Substring(0, 8).ToUpper
     End Function
@@ -371,9 +367,6 @@ Public Class StockReportsTests
     <Fact>
     Public Sub ReprintSendsTheSelectedPalletsLabelToThePrinter()
         Dim Folder As String = LabelFolder()
-        Setting("Production_Touchscreen_Printer_Address", "127.0.0.1")
-        Setting("Production_Pallet_Label_Copies", "1")
-        Query("INSERT INTO tblTEMPLATES (Template, Value) VALUES ('Pallet_Label_Production', '^XA^FDPALLET {Pallet_No}^FS^FD{Product_Name}^FS^XZ') ON CONFLICT (Template) DO NOTHING")
         Dim P As New Produce()
         Dim Number As Integer = P.Pallet(P.Leeks, 30)
         Dim Shown As String = Nothing

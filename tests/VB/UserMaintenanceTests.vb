@@ -7,14 +7,23 @@ Public Class UserMaintenanceTests
 
     Private Const Details As String = "User Details || System | User Maintenance | User Details"
 
-    ''' <summary>
-    ''' The start points the data layer at the database. A business without field labour has the
-    ''' setting FieldLabourPartner blank (a missing row reads as its own name, which the save would
-    ''' take for a partner): the row is made here when the seed does not hold it.
-    ''' </summary>
     Public Sub New()
         TestDatabase.Connect()
-        Scalar("INSERT INTO tblSETTINGS (Setting, Value) SELECT 'FieldLabourPartner', '' WHERE NOT EXISTS (SELECT 1 FROM tblSETTINGS WHERE Setting = 'FieldLabourPartner')")
+    End Sub
+
+    ''' <summary>
+    ''' Presses a button whose save or delete goes on to the field-labour service (the seed names a
+    ''' partner, whom users are copied to) and waits until Done: the screen's own thread takes the
+    ''' awaited rest of the handler, as the program's one UI thread does.
+    ''' </summary>
+    Private Shared Sub PressAndWait(Window As Form, Button As String, Optional Done As Func(Of Boolean) = Nothing)
+        Threading.SynchronizationContext.SetSynchronizationContext(New ExportAccountsFieldLabourTests.ScreenContext(Window))
+        ModalDialogs.Press(Window, Button)
+        Dim Until As Date = Now.AddSeconds(30)
+        While Done IsNot Nothing AndAlso Not Done() AndAlso Now < Until
+            Application.DoEvents()
+            Threading.Thread.Sleep(20)
+        End While
     End Sub
 
     Private Shared Function Admin() As DalviTra.User
@@ -111,7 +120,7 @@ Public Class UserMaintenanceTests
                                     Fill(Window, Username, "New Person", "Pa55word!", "Pa55word!")
                                     ModalDialogs.Type(Window, "txteMailAddress", "new.person@example.com")
                                     Tick(Window, "Sales", True)
-                                    ModalDialogs.Press(Window, "cmdSave")
+                                    PressAndWait(Window, "cmdSave")
                                 End Sub)
         Dialogs.Run(Admin(), Sub(Users)
                                  ModalDialogs.Press(Users, "cmdNew")
@@ -145,7 +154,7 @@ Public Class UserMaintenanceTests
                                     ModalDialogs.Type(Window, "txtConfirmPassword", "N3wSecret")
                                     Tick(Window, "Sales", False)
                                     Tick(Window, "Stock", True, True)
-                                    ModalDialogs.Press(Window, "cmdSave")
+                                    PressAndWait(Window, "cmdSave")
                                 End Sub)
         Dialogs.Run(Admin(), Sub(Users)
                                  Search(Users, User.Username)
@@ -172,7 +181,7 @@ Public Class UserMaintenanceTests
         Dim Dialogs As New UserDialogs()
         Dialogs.Run(Admin(), Sub(Users)
                                  Search(Users, User.Username)
-                                 ModalDialogs.Press(Users, "cmdDelete")
+                                 PressAndWait(Users, "cmdDelete", Function() Not Column(Users, "Username").Contains(User.Username))
                                  After.AddRange(Column(Users, "Username"))
                                  Users.Close()
                              End Sub)
@@ -191,7 +200,7 @@ Public Class UserMaintenanceTests
         Dim Dialogs As New UserDialogs()
         Dialogs.Run(Admin(), Sub(Users)
                                  Search(Users, User.Username)
-                                 ModalDialogs.Press(Users, "cmdDelete")
+                                 PressAndWait(Users, "cmdDelete", Function() Not Column(Users, "Username").Contains(User.Username))
                                  After.AddRange(Column(Users, "Username"))
                                  Users.Close()
                              End Sub)
@@ -243,7 +252,7 @@ Public Class UserMaintenanceTests
         Dim StillOpen As Boolean
         Dialogs.Answers.Enqueue(Sub(Window)
                                     Fill(Window, Username, "Some Person", Password, Confirm)
-                                    ModalDialogs.Press(Window, "cmdSave")
+                                    PressAndWait(Window, "cmdSave")
                                     StillOpen = Window.Visible
                                     Window.Close()
                                 End Sub)
