@@ -363,9 +363,21 @@ Public Class ExportAccountsTests
 
     ''' <summary>
     ''' A field-labour list opened as the start opens it (Show) and driven by Drive; the detail
-    ''' window it opens is driven by Detail (and closed if still open).
+    ''' window it opens is driven by Detail (and closed if still open). The lists are run for a
+    ''' business with no field-labour partner (the seed's is put back after): with one, a detail's
+    ''' save awaits the field-labour service, whose answer this driver's nested dialog doesn't take.
     ''' </summary>
     Private Shared Function OpenList(Of T As Form)(Create As Func(Of T), DetailName As String, Detail As Action(Of Form), Drive As Action(Of Form)) As ScreenDialogs
+        Dim SeededPartner As String = DalviTra.Settings.Setting("FieldLabourPartner", False)
+        DalviTra.Settings.Setting("FieldLabourPartner", String.Empty, False)
+        Try
+            Return RunList(Create, DetailName, Detail, Drive)
+        Finally
+            DalviTra.Settings.Setting("FieldLabourPartner", SeededPartner, False)
+        End Try
+    End Function
+
+    Private Shared Function RunList(Of T As Form)(Create As Func(Of T), DetailName As String, Detail As Action(Of Form), Drive As Action(Of Form)) As ScreenDialogs
         Dim Dialogs As New ScreenDialogs()
         Dialogs.Drivers(DetailName) = Sub(Window)
                                           Detail(Window)
