@@ -492,3 +492,10 @@ INSERT INTO tblTEMPLATES (Template, Value, DisplayText) VALUES
     ('TempreatureAlertOverrideEmailSubject', 'Temperature alert overridden: pallet {0}', 'Temperature alert override e-mail subject'),
     ('TempreatureAlertOverrideEmailProductionOrder', '<p>Pallet {0} was allocated to production order {2} outside its temperature limits, authorised by {1}.</p><p>Reason: {3}</p>', 'Temperature alert override (order) e-mail body'),
     ('TempreatureAlertOverrideEmailProductionOrderSubj', 'Temperature alert overridden: pallet {0}', 'Temperature alert override (order) e-mail subject');
+
+-- The business's own site (022 maintains it), and DefaultSite naming it: the site a person who is
+-- not on site is clocked in at by an open line allocation (029, 052, 072) or an indirect task booking
+-- (029, 052, 072).
+INSERT INTO tblSITE (ID, Code, Name, LastModifiedBy) VALUES
+    ('00000000-0000-0000-0000-0000000000c1', 'MAIN', 'Main Site', '00000000-0000-0000-0000-000000000001');
+INSERT INTO tblSETTINGS (Setting, Value) VALUES ('DefaultSite', '00000000-0000-0000-0000-0000000000c1');

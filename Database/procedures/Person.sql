@@ -122,10 +122,10 @@ $$;
 CREATE FUNCTION rppsp_REPORTING_People_On_Site(DateFrom timestamp, DateTo timestamp, OnSite boolean DEFAULT false,
     PeopleEncryptionKey text DEFAULT NULL, Site uuid DEFAULT NULL)
 RETURNS TABLE ("ID" uuid, "Number" integer, "First Name" text, "Surname" text, "Site" text, "Clocked In" timestamp,
-               "Clocked Out" timestamp, "Lunch Minutes" integer, "Minutes On Site" integer)
+               "Clocked Out" timestamp, "Lunch Minutes" integer, "Minutes On Site" integer, "SiteID" uuid)
 LANGUAGE sql AS $$
     SELECT p.ID, p.Number, p.FirstName, p.Surname, s.Name, a.Clocked_In, a.Clocked_Out, a.Lunch_Minutes,
-           (extract(epoch FROM coalesce(a.Clocked_Out, localtimestamp) - a.Clocked_In) / 60)::integer
+           (extract(epoch FROM coalesce(a.Clocked_Out, localtimestamp) - a.Clocked_In) / 60)::integer, a.Site
     FROM tblPERSON_TIME_OF_ATTENDANCE_SITE a
     JOIN tblPEOPLE p ON p.ID = a.Person
     JOIN tblSITE s ON s.ID = a.Site

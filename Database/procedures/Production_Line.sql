@@ -12,12 +12,14 @@ LANGUAGE sql AS $$
     FROM tblPRODUCTION_LINE l WHERE l.ID = $1 OR l.Number = $2
 $$;
 
--- The lines to pick from (the clocking terminal 052, the overlay screen 070): enabled ones only
--- when Enabled, and only grading (or only non-grading) lines when Grading is given.
+-- The lines to pick from (the clocking terminal 052, the overlay screen 070, 072's line choosers):
+-- enabled ones only when Enabled, and only grading (or only non-grading) lines when Grading is
+-- given. Started is shown by 072's line chooser; Status is the text of 072's select label, which
+-- shows no text, only its tick.
 CREATE FUNCTION rppsp_PRODUCTION_LINE_List_Select(Enabled boolean, Grading boolean DEFAULT NULL)
-RETURNS TABLE ("ID" uuid, "Number" integer, "Name" text, "Enabled" boolean)
+RETURNS TABLE ("ID" uuid, "Number" integer, "Name" text, "Enabled" boolean, "Started" boolean, "Status" text)
 LANGUAGE sql AS $$
-    SELECT l.ID, l.Number, l.Name, l.Enabled FROM tblPRODUCTION_LINE l
+    SELECT l.ID, l.Number, l.Name, l.Enabled, l.Started, '' FROM tblPRODUCTION_LINE l
     WHERE (l.Enabled OR NOT $1) AND ($2 IS NULL OR l.Grading = $2)
     ORDER BY l.Number
 $$;

@@ -74,10 +74,10 @@ $$;
 CREATE FUNCTION rppsp_REPORTING_People_On_Production_Line(DateFrom timestamp, DateTo timestamp, OnLine boolean DEFAULT false,
     PeopleEncryptionKey text DEFAULT NULL)
 RETURNS TABLE ("ID" uuid, "Number" integer, "First Name" text, "Surname" text, "Production Line" text, "Start" timestamp,
-               "End" timestamp, "Lunch Minutes" integer, "Minutes On Line" integer)
+               "End" timestamp, "Lunch Minutes" integer, "Minutes On Line" integer, "ProductionLineID" uuid, "PersonID" uuid)
 LANGUAGE sql AS $$
     SELECT p.ID, p.Number, p.FirstName, p.Surname, pl.Name, a.StartDate, a.EndDate, a.Lunch_Minutes,
-           (extract(epoch FROM coalesce(a.EndDate, localtimestamp) - a.StartDate) / 60)::integer
+           (extract(epoch FROM coalesce(a.EndDate, localtimestamp) - a.StartDate) / 60)::integer, a.ProductionLine, a.Person
     FROM tblPRODUCTION_LINE_PERSON_ALLOCATIONS a
     JOIN tblPEOPLE p ON p.ID = a.Person
     JOIN tblPRODUCTION_LINE pl ON pl.ID = a.ProductionLine

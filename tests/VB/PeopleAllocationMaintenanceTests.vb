@@ -236,6 +236,25 @@ Public Class PeopleAllocationMaintenanceTests
     End Sub
 
     <Fact>
+    Public Sub OpenLineAllocationClocksAPersonNotOnSiteInAtTheDefaultSite()
+        Dim Person As Guid = NewPerson(), Line As Guid = NewLine()
+        Dim Entry As New DalviTra.Production_Line_Person_Allocations()
+        Dim Dialogs As New AllocationDialogs()
+        Dim Result As DialogResult = LineDetail(Dialogs, Entry,
+            Sub(Window)
+                Pick(Window, "cboPerson", Person)
+                Pick(Window, "cboProductionLine", Line)
+                Times(Window, Day(16).AddHours(8), Nothing)
+                ModalDialogs.Press(Window, "cmdSave")
+            End Sub)
+
+        Assert.Empty(Dialogs.Dialogs)
+        Assert.Equal(DialogResult.OK, Result)
+        Assert.False(New DalviTra.Production_Line_Person_Allocations(Entry.ID).EndDate.HasValue)
+        Assert.Equal(Sql("SELECT ID FROM tblSITE WHERE Code = 'MAIN'"), Sql("SELECT Site FROM tblPERSON_TIME_OF_ATTENDANCE_SITE WHERE Person = @p0 AND Clocked_Out IS NULL", Person))
+    End Sub
+
+    <Fact>
     Public Sub EditedLineAllocationShowsAndKeepsItsTimes()
         Dim Person As Guid = NewPerson(), Line As Guid = NewLine()
         Dim Worked As Date = Day(3)

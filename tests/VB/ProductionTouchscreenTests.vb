@@ -379,9 +379,9 @@ Public Class ProductionTouchscreenTests
             Select(Function(Item) String.Join(" ", {"lblPalletNo", "lblRawAvailableQty", "lblRawProductDesc"}.Select(Function(Name) Item.Controls.Find(Name, True).Single().Text))).ToArray()
     End Function
 
-    ''' <summary>The action label of a pallet's row, as the operator taps it.</summary>
-    Private Shared Function RowButton(Window As Form, Pallet As Guid) As Control
-        Return Find(Of Control)(Window, "drRAWMaterial").Controls.Find("lblAllocate", True).Single(Function(Label) Label.Tag IsNot Nothing AndAlso Label.Tag.ToString() = Pallet.ToString())
+    ''' <summary>The action label of a pallet's (or line's) row, as the operator taps it.</summary>
+    Private Shared Function RowButton(Window As Form, Pallet As Guid, Optional Repeater As String = "drRAWMaterial", Optional Name As String = "lblAllocate") As Control
+        Return Find(Of Control)(Window, Repeater).Controls.Find(Name, True).Single(Function(Label) Label.Tag IsNot Nothing AndAlso Label.Tag.ToString() = Pallet.ToString())
     End Function
 
     <Fact>
@@ -544,6 +544,56 @@ Public Class ProductionTouchscreenTests
 #End Region
 
 #Region "Order board: the list"
+
+#End Region
+
+#Region "Order board: choosing lines"
+
+    ''' <summary>The lines this terminal shows: its own setting, which the lines screen saves and the line chooser reads.</summary>
+    Private Shared Function TerminalLines() As Specialized.StringCollection
+        Dim Settings As Type = GetType(frmLines).Assembly.GetType("Production_Touchscreen.My.MySettings")
+        Return CType(Settings.GetProperty("ProductionLines").GetValue(Settings.GetProperty("Default").GetValue(Nothing)), Specialized.StringCollection)
+    End Function
+
+    <Fact>
+    Public Sub TheLineChooserListsTheEnabledLinesAndReturnsThePickedOne()
+        Dim S As New Setup(), Off As New Setup(False)
+        Sql("UPDATE tblPRODUCTION_LINE SET Enabled = false WHERE ID = @p0", Off.Line)
+        Dim Listed As String() = Nothing
+        Dim Picked As DalviTra.Production_Line = Nothing
+        Dim Dialogs As New ScreenDialogs()
+        Dialogs.Run(Function() New frmLines(),
+                    Sub(Window)
+                        Listed = Find(Of Control)(Window, "drLines").Controls.Cast(Of Control)().
+                            Select(Function(Item) Item.Controls.Find("lblProductionLine", True).Single().Text & " " & Item.Controls.Find("lblLineStatus", True).Single().Text).ToArray()
+                        CallOn(Window, "lblSelect_Click", RowButton(Window, S.Line, "drLines", "lblSelect"), EventArgs.Empty)
+                    End Sub,
+                    Sub(Window) Picked = Window.ShowDialog(New Form(), Admin()))
+
+        Assert.Empty(Dialogs.Dialogs)
+        Assert.Contains($"Line {S.Code} True", Listed)
+        Assert.DoesNotContain(Listed, Function(Row) Row.StartsWith($"Line {Off.Code}"))
+        Assert.Equal(S.Line, Picked.ID)
+    End Sub
+
+    <Fact>
+    Public Sub TheLinesScreenSavesTheTickedLines()
+        Dim S As New Setup()
+        Dim Dialogs As New ScreenDialogs()
+        Try
+            Dialogs.Run(Function() New frmActiveLinesMaintenance(),
+                        Sub(Window)
+                            CallOn(Window, "lblSelect_Click", RowButton(Window, S.Line, "drLines", "lblSelect"), EventArgs.Empty)
+                            ModalDialogs.Press(Window, "cmdCancel")
+                        End Sub,
+                        Sub(Window) Window.ShowDialog(New Form(), Admin()))
+
+            Assert.Empty(Dialogs.Dialogs)
+            Assert.Equal({S.Line.ToString()}, TerminalLines().Cast(Of String)())
+        Finally
+            TerminalLines().Clear()
+        End Try
+    End Sub
 
 #End Region
 

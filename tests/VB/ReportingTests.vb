@@ -786,5 +786,51 @@ Public Class ReportingTests
         Assert.Contains("(@OnLine = True) Tj", Texts(1))
         Assert.Contains("IndirectException.rpt", Texts(2))
     End Sub
+
+    ''' <summary>
+    ''' On a day of its own: Ann on site A and on lines 1 and 2, Bob on site B and on line 2. The site,
+    ''' line and person chosen each narrow the list to their rows.
+    ''' </summary>
+    <Fact>
+    Public Sub PeopleListsOnlyTheSiteLineAndPersonChosen()
+        Dim Day As New Date(2024, 3, 11), By As Guid = Admin().ID
+        Dim Ann As String = "Ann " & Code(), Bob As String = "Bob " & Code()
+        Dim People = {Ann, Bob}.Select(Function(Name) NewID("INSERT INTO tblPEOPLE (FirstName, Surname, LastModifiedBy) VALUES ('P', @p0, @p1)", Name, By)).ToArray()
+        Dim Sites = People.Select(Function(Person)
+                                      Dim Site As Guid = NewID("INSERT INTO tblSITE (Code, Name, LastModifiedBy) VALUES (@p0, @p0, @p1)", Code(), By)
+                                      Query("INSERT INTO tblPERSON_TIME_OF_ATTENDANCE_SITE (Person, Site, Clocked_In, Clocked_Out, Last_Updated_By) VALUES (@p0, @p1, @p2, @p3, @p4)", Person, Site, Day.AddHours(7), Day.AddHours(15), By)
+                                      Return Site
+                                  End Function).ToArray()
+        Dim Lines = {1, 2}.Select(Function(i) NewID("INSERT INTO tblPRODUCTION_LINE (Number, Name) VALUES ((SELECT coalesce(max(Number), 0) + 1 FROM tblPRODUCTION_LINE), @p0)", "Line " & Code())).ToArray()
+        For Each Allocation In {({People(0), Lines(0)}), ({People(0), Lines(1)}), ({People(1), Lines(1)})}
+            Query("INSERT INTO tblPRODUCTION_LINE_PERSON_ALLOCATIONS (Person, ProductionLine, StartDate, EndDate, EnteredBy, LastModifiedBy) VALUES (@p0, @p1, @p2, @p3, @p4, @p4)",
+                  Allocation(0), Allocation(1), Day.AddHours(8), Day.AddHours(12), By)
+        Next
+        Dim Listed As New List(Of String())
+        Dim Dialogs As New ScreenDialogs()
+        Dialogs.Run(Function() ScreenDialogs.WithoutLoad(New frmPeople(), "frmPeople_Load", Sub(Window) PastTheLicence(Window, "LoadSiteCombo", "LoadProductionLineCombo", "LoadPersonCombo")),
+                    Sub(Window)
+                        Find(Of CheckBox)(Window, "chkLive").Checked = False
+                        Dates(Window, Day)
+                        Find(Of ComboBox)(Window, "cboSite").SelectedValue = Sites(1)
+                        Raise(Window, "cboSite_SelectedValueChanged", Window, EventArgs.Empty)
+                        Listed.Add(Rows(Window, "dgvPeople", "Surname"))
+                        Find(Of RadioButton)(Window, "optPeopleOnLine").Checked = True
+                        Find(Of ComboBox)(Window, "rppcboProductionLine").SelectedValue = Lines(1)
+                        Raise(Window, "rppcboProductionLine_SelectedIndexChanged", Window, EventArgs.Empty)
+                        Listed.Add(Rows(Window, "dgvPeople", "Surname"))
+                        Find(Of ComboBox)(Window, "rppcboProductionLine").SelectedValue = Guid.Empty
+                        Find(Of ComboBox)(Window, "cboPeople").SelectedValue = People(0)
+                        Raise(Window, "cboPeople_SelectedIndexChanged", Window, EventArgs.Empty)
+                        Listed.Add(Rows(Window, "dgvPeople", "Surname"))
+                        Window.Close()
+                    End Sub,
+                    Sub(Window) Window.ShowDialog(New Form(), Admin()))
+
+        Assert.Empty(Dialogs.Dialogs)
+        Assert.Equal({"Surname=" & Bob}, Listed(0))
+        Assert.Equal({"Surname=" & Ann, "Surname=" & Bob}, Listed(1))
+        Assert.Equal({"Surname=" & Ann, "Surname=" & Ann}, Listed(2))
+    End Sub
 #End Region
 End Class
