@@ -157,6 +157,7 @@ Public Class frmConsignment_TrayScan
                 Else
                     MessageBox.Show(CType(ScanResults, ScannedInfo).ErrorText, String.Empty, MessageBoxButtons.OK, MessageBoxIcon.Error)
                 End If
+                ScanResults = Nothing
                 Exit Sub
             End If
 

@@ -98,7 +98,9 @@ Partial Public Class frmLabel_Room_Checks_Header_Detail
 
                     ' For a flash label, when the site skips section 3, this marks section 3
                     ' complete and saves the header during the load itself. Every open of such a
-                    ' check with a signed first label writes the record again.
+                    ' check with a signed first label writes the record again. The first such open
+                    ' moves the status to INPROG4, as the third write-up's save does.
+                    If Not booSection3Complete Then Label_Room_Check_Header.Status = (New Status("INPROG4", "QA_LABELROOM")).ID
                     Label_Room_Check_Header.Section3Complete = True
                     booSection3Complete = True
                     Label_Room_Check_Header.Save()

@@ -127,7 +127,7 @@ Partial Public Class frmLabel_Room_Checks_Header_Detail
 
             ' The grower handler is still idle here, so the origin fields for this default grower
             ' are filled further down.
-            cboGrower.SelectedValue = Settings.Setting("OwnSupplier", False)
+            cboGrower.SelectedValue = New Guid(Settings.Setting("OwnSupplier", False))
 
             ' The variety list depends on the finished product picked above. With an empty product
             ' list, the Guid parse throws and the load fails.

@@ -46,12 +46,12 @@ Public Class LabelRoomChecksTests
         Return Check
     End Function
 
-    ''' <summary>A label of the LABEL group, its type a punnet label.</summary>
-    Private Shared Function NewLabel() As Guid
+    ''' <summary>A label of the LABEL group, of a type (a punnet label unless named).</summary>
+    Private Shared Function NewLabel(Optional Type As String = "Punnet Label") As Guid
         Scalar("INSERT INTO tblPRODUCT_GROUP (GroupCode, Name, Produce, RawMaterial, Packaging) VALUES ('LABEL', 'Labels', false, false, true) ON CONFLICT (GroupCode) DO NOTHING")
         Dim Code As String = "L" & Guid.NewGuid.ToString("N").Substring(0, 7).ToUpper
         Return CType(Scalar("INSERT INTO tblPRODUCT (ProductCode, Name, ProductGroup, Produce, Type, LastModifiedBy) VALUES (@p0, @p1, @p2, false, @p3, @p4) RETURNING ID",
-                            Code, "Punnet label " & Code, New Product_Group("LABEL").ID, New Control_Data("PRODUCT_LABEL_TYPE", "Punnet Label").ID, Admin().ID), Guid)
+                            Code, Type & " " & Code, New Product_Group("LABEL").ID, New Control_Data("PRODUCT_LABEL_TYPE", Type).ID, Admin().ID), Guid)
     End Function
 
     Private Shared Function Find(Of T As Control)(Window As Form, Name As String) As T
@@ -130,16 +130,9 @@ Public Class LabelRoomChecksTests
         Draw(Window, "imgSection3Chk" & Column & "Sig")
     End Sub
 
-    <Fact>
-    Public Sub ACheckGoesThroughEverySectionToCompleteAndIsPrinted()
-        Dim Product As Guid = NewProduct(), Label As Guid = NewLabel(), Picture As String = Photo()
-        Dim Day As Date = Date.Today
-        Dim Check As Guid
-        Dim Said As New List(Of String)
-        Dim Status = Function() New Status(New Label_Room_Check_Header(Check).Status).Code
-
-        ' Section 1 and the first label: the job, the first label's photo and its signature.
-        Said.AddRange(Session(Day, Guid.Empty,
+    ''' <summary>A new check: section 1 (the grower left as it comes), the first label's photo and its signature.</summary>
+    Private Shared Function FirstLabel(Day As Date, Product As Guid, Label As Guid, Picture As String) As List(Of String)
+        Return Session(Day, Guid.Empty,
             Sub(Window)
                 Find(Of EvtaVio.WELTERACombo)(Window, "cboFinishedProduct").SelectedValue = Product
                 Find(Of EvtaVio.WELTERACombo)(Window, "cboLabel").SelectedValue = Label
@@ -149,7 +142,49 @@ Public Class LabelRoomChecksTests
                 ModalDialogs.Press(Window, "cmdSection2FirstImage")
                 Draw(Window, "imgSignatureBoxSection21stLabel")
                 ModalDialogs.Press(Window, "cmdSave")
-            End Sub, Sub(Files) ActionDialogs.ChooseFile(Files, Picture)))
+            End Sub, Sub(Files) ActionDialogs.ChooseFile(Files, Picture))
+    End Function
+
+    ''' <summary>The last label: its photo, the two answers and its signature.</summary>
+    Private Shared Function LastLabel(Day As Date, Check As Guid, Picture As String) As List(Of String)
+        Return Session(Day, Check,
+            Sub(Window)
+                Find(Of TabControl)(Window, "TabControl1").SelectedTab = Find(Of TabPage)(Window, "tabSection2")
+                ModalDialogs.Press(Window, "cmdSection2LastImage")
+                Find(Of RadioButton)(Window, "optPreprintedFilmFinalCheclYes").Checked = True
+                Find(Of RadioButton)(Window, "optLabelSameAsFirstYes").Checked = True
+                Draw(Window, "imgSignatureBoxSection2")
+                ModalDialogs.Press(Window, "cmdSave")
+                Window.Close()
+            End Sub, Sub(Files) ActionDialogs.ChooseFile(Files, Picture))
+    End Function
+
+    ''' <summary>Returns and the section 1 sign-off.</summary>
+    Private Shared Function SignOff(Day As Date, Check As Guid) As List(Of String)
+        Return Session(Day, Check,
+            Sub(Window)
+                Find(Of TabControl)(Window, "TabControl1").SelectedTab = Find(Of TabPage)(Window, "tabSection1")
+                Find(Of NumericUpDown)(Window, "numReturnQty").Value = 35
+                Draw(Window, "imgSignatureBoxSection1")
+                ModalDialogs.Press(Window, "cmdSave")
+                Window.Close()
+            End Sub)
+    End Function
+
+    ''' <summary>Windows other than the check screen and its picture picker: messages and errors.</summary>
+    Private Shared Function Messages(Said As List(Of String)) As IEnumerable(Of String)
+        Return Said.Where(Function(Window) Not Window.StartsWith("Label Room Checks Detail |") AndAlso Not Window.StartsWith("Select Image |"))
+    End Function
+
+    <Fact>
+    Public Sub ACheckGoesThroughEverySectionToCompleteAndIsPrinted()
+        Dim Product As Guid = NewProduct(), Label As Guid = NewLabel(), Picture As String = Photo()
+        Dim Day As Date = Date.Today
+        Dim Check As Guid
+        Dim Said As New List(Of String)
+        Dim Status = Function() New Status(New Label_Room_Check_Header(Check).Status).Code
+
+        Said.AddRange(FirstLabel(Day, Product, Label, Picture))
         Check = CType(Scalar("SELECT ID FROM tblLabel_Room_Check_Header WHERE Product = @p0", Product), Guid)
         Assert.Equal("INPROG1", Status())
 
@@ -164,30 +199,14 @@ Public Class LabelRoomChecksTests
         Next
         Assert.True(New Label_Room_Check_Header(Check).Section3Complete)
 
-        ' The last label: its photo, the two answers and its signature.
-        Said.AddRange(Session(Day, Check,
-            Sub(Window)
-                Find(Of TabControl)(Window, "TabControl1").SelectedTab = Find(Of TabPage)(Window, "tabSection2")
-                ModalDialogs.Press(Window, "cmdSection2LastImage")
-                Find(Of RadioButton)(Window, "optPreprintedFilmFinalCheclYes").Checked = True
-                Find(Of RadioButton)(Window, "optLabelSameAsFirstYes").Checked = True
-                Draw(Window, "imgSignatureBoxSection2")
-                ModalDialogs.Press(Window, "cmdSave")
-            End Sub, Sub(Files) ActionDialogs.ChooseFile(Files, Picture)))
+        Said.AddRange(LastLabel(Day, Check, Picture))
         Assert.Equal("INPROG6", Status())
 
-        ' Returns and the section 1 sign-off complete it.
-        Said.AddRange(Session(Day, Check,
-            Sub(Window)
-                Find(Of TabControl)(Window, "TabControl1").SelectedTab = Find(Of TabPage)(Window, "tabSection1")
-                Find(Of NumericUpDown)(Window, "numReturnQty").Value = 35
-                Draw(Window, "imgSignatureBoxSection1")
-                ModalDialogs.Press(Window, "cmdSave")
-            End Sub))
+        Said.AddRange(SignOff(Day, Check))
         IO.File.Delete(Picture)
 
         ' Only the check screen and its picture picker opened: no message, no error.
-        Assert.Empty(Said.Where(Function(Window) Not Window.StartsWith("Label Room Checks Detail |") AndAlso Not Window.StartsWith("Select Image |")))
+        Assert.Empty(Messages(Said))
         Dim Done As New Label_Room_Check_Header(Check)
         Assert.Equal("COMPLETE", Status())
         Assert.Equal(35, Done.QtyReturned)
@@ -260,6 +279,49 @@ Public Class LabelRoomChecksTests
         Dim Saved As New Label_Room_Check_Header(Check.ID)
         Assert.Equal(40, Saved.QtyReturned)
         Assert.Equal("COMPLETE", New Status(Saved.Status).Code)
+    End Sub
+
+    ''' <summary>A new check saved without picking a grower has the own supplier (setting OwnSupplier), with its country and region.</summary>
+    <Fact>
+    Public Sub ANewCheckIsGrownByTheOwnSupplier()
+        Dim Own As New Guid(CStr(Scalar("SELECT Value FROM tblSETTINGS WHERE Setting = 'OwnSupplier'")))
+        Dim Country As Guid = CType(Scalar("SELECT ID FROM tblCOUNTRY WHERE ISO2 = 'GB'"), Guid)
+        Dim Region As Guid = CType(Scalar("INSERT INTO tblREGION (Country, Region) VALUES (@p0, @p1) RETURNING ID", Country, "Kent " & Guid.NewGuid.ToString("N")), Guid)
+        Scalar("UPDATE tblSUPPLIER SET DefaultProduceCountry = @p0, DefaultProduceRegion = @p1 WHERE ID = @p2", Country, Region, Own)
+        Dim Product As Guid = NewProduct(), Picture As String = Photo()
+        Dim Said As List(Of String) = FirstLabel(Date.Today, Product, NewLabel(), Picture)
+        IO.File.Delete(Picture)
+
+        Assert.Empty(Messages(Said))
+        Dim Saved As New Label_Room_Check_Header(CType(Scalar("SELECT ID FROM tblLabel_Room_Check_Header WHERE Product = @p0", Product), Guid))
+        Assert.Equal({Own, Country, Region}, {Saved.Grower, Saved.Country, Saved.Region})
+    End Sub
+
+    ''' <summary>
+    ''' Where the site skips section 3 for flash labels (QA_SkipSection3FlashLabels), a flash-label check goes
+    ''' from its first label to its last label, and returns complete it.
+    ''' </summary>
+    <Fact>
+    Public Sub AFlashLabelCheckSkipsSection3WhereTheSiteSaysSo()
+        Dim Product As Guid = NewProduct(), Picture As String = Photo()
+        Dim Day As Date = Date.Today.AddDays(-5)
+        Dim Said As New List(Of String), Statuses As New List(Of String)
+        Dim Before As Object = Scalar("SELECT Value FROM tblSETTINGS WHERE Setting = 'QA_SkipSection3FlashLabels'")
+        Scalar("UPDATE tblSETTINGS SET Value = 'True' WHERE Setting = 'QA_SkipSection3FlashLabels'")
+        Try
+            Said.AddRange(FirstLabel(Day, Product, NewLabel("Flash Label"), Picture))
+            Dim Check As Guid = CType(Scalar("SELECT ID FROM tblLabel_Room_Check_Header WHERE Product = @p0", Product), Guid)
+            Said.AddRange(LastLabel(Day, Check, Picture))
+            Statuses.Add(New Status(New Label_Room_Check_Header(Check).Status).Code)
+            Said.AddRange(SignOff(Day, Check))
+            Statuses.Add(New Status(New Label_Room_Check_Header(Check).Status).Code)
+        Finally
+            Scalar("UPDATE tblSETTINGS SET Value = @p0 WHERE Setting = 'QA_SkipSection3FlashLabels'", Before)
+            IO.File.Delete(Picture)
+        End Try
+
+        Assert.Empty(Messages(Said))
+        Assert.Equal({"INPROG6", "COMPLETE"}, Statuses)
     End Sub
 
     Private Shared Function Listed(Day As Date, Invalidated As Boolean, Check As Label_Room_Check_Header) As DataRow
