@@ -61,9 +61,6 @@ Public Class ImportExportDataTests
             Sql("INSERT INTO tblMARKETING_ORG_HAULIER (MarketingOrg, Haulier, MarketingOrg_Haulier, LastModifiedBy) VALUES (@p0, @p1, 'HAUL', @p2)", ID, Haulier, User)
             Sql("INSERT INTO tblMARKETING_ORG_PRODUCT (MarketingOrg, ProductGroup, Product, MarketingOrg_Product, LastModifiedBy) VALUES (@p0, @p1, @p2, 'ITEM', @p3)", ID, Group, Product, User)
             Sql("INSERT INTO tblMARKETING_ORG_TRAYTYPE (MarketingOrg, TrayType, MarketingOrg_Tray, LastModifiedBy) VALUES (@p0, @p1, 'BOX', @p2)", ID, Tray, User)
-            ' Pallets of our own stock are sent under our own supplier's code.
-            Dim Own = CType(Sql("INSERT INTO tblSUPPLIER (Code, Name, Enabled) VALUES (@p0, @p0, true) RETURNING ID", "O" & Code), Guid)
-            DalviTra.Settings.Setting("OwnSupplier", Own.ToString, False)
         End Sub
 
         ''' <summary>An order file as the organisation sends it, of one line of the given product code.</summary>
@@ -138,7 +135,8 @@ Public Class ImportExportDataTests
         Assert.Equal({"CUST", "DEPOT", "HAUL", "MO" & Org.Code}, {Written.Element("Customer").Value, Written.Element("Depot").Value,
                                                                Written.Element("Haulier").Value, Written.Element("SalesOrder").Value})
         Dim Pallet As XElement = Written.Element("Pallets").Element("Pallet")
-        Assert.Equal({"3", "ITEM", "12", "O" & Org.Code, "BOX"}, {CDec(Pallet.Element("LineNumber").Value).ToString("0"), Pallet.Element("ProductCode").Value,
+        ' Pallets of our own stock are sent under the code of the seed's own supplier (setting OwnSupplier).
+        Assert.Equal({"3", "ITEM", "12", "OWN", "BOX"}, {CDec(Pallet.Element("LineNumber").Value).ToString("0"), Pallet.Element("ProductCode").Value,
                                                                  CDec(Pallet.Element("Quantity").Value).ToString("0"), Pallet.Element("Supplier").Value,
                                                                  Pallet.Element("TrayTypeNo").Value})
         Assert.Empty(DalviTra.Despatch.UnExported(Org.ID).Rows)

@@ -285,8 +285,8 @@ Public Class LabelRoomChecksTests
     <Fact>
     Public Sub ANewCheckIsGrownByTheOwnSupplier()
         Dim Own As New Guid(CStr(Scalar("SELECT Value FROM tblSETTINGS WHERE Setting = 'OwnSupplier'")))
-        Dim Country As Guid = CType(Scalar("SELECT ID FROM tblCOUNTRY WHERE ISO2 = 'GB'"), Guid)
-        Dim Region As Guid = CType(Scalar("INSERT INTO tblREGION (Country, Region) VALUES (@p0, @p1) RETURNING ID", Country, "Kent " & Guid.NewGuid.ToString("N")), Guid)
+        Dim Country As Guid = CType(Scalar("SELECT ID FROM tblCOUNTRY WHERE ISO2 = 'NZ'"), Guid)
+        Dim Region As Guid = CType(Scalar("INSERT INTO tblREGION (Country, Region) VALUES (@p0, @p1) RETURNING ID", Country, "Canterbury " & Guid.NewGuid.ToString("N")), Guid)
         Scalar("UPDATE tblSUPPLIER SET DefaultProduceCountry = @p0, DefaultProduceRegion = @p1 WHERE ID = @p2", Country, Region, Own)
         Dim Product As Guid = NewProduct(), Picture As String = Photo()
         Dim Said As List(Of String) = FirstLabel(Date.Today, Product, NewLabel(), Picture)
