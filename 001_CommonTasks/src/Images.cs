@@ -64,6 +64,7 @@ namespace Common_Tasks
 
                 // Set resolution of original image to jpeg
                 OriginalImage.Save(MS, GetEncoderInfo("image/jpeg"), encoderParameters);
+                MS.Position = 0;
 
                 // Read resolution back from MemoryStream
                 Image imgPhoto = Image.FromStream(MS);
@@ -123,6 +124,7 @@ namespace Common_Tasks
 
                 // Set resolution of original image to jpeg
                 OriginalImage.Save(MS, GetEncoderInfo("image/jpeg"), encoderParameters);
+                MS.Position = 0;
 
                 // Read resolution back from MemoryStream
                 Image imgPhoto = Image.FromStream(MS);
