@@ -28,11 +28,13 @@ namespace Eldadex.Field.Labour.Common.Data.API
                     httpClient.DefaultRequestHeaders.Add("auth-key", Model.Auth.key);
                     httpClient.DefaultRequestHeaders.Add("Partner", Partner);
                     var URI = string.Format("{0}Field_Crop/{1}", General.Connections.uriBase(), ID);
-                    // The status code is not checked, so an error body goes to the deserializer
-                    // and surfaces either as a wrapped exception or as whatever object it yields.
+                    // A failed status code is raised as an error before the body reaches the
+                    // deserializer.
                     using (var response = await httpClient.GetAsync(URI))
                     {
                         string apiResponse = await response.Content.ReadAsStringAsync();
+                        if (!response.IsSuccessStatusCode)
+                        { throw General.ErrorHandler.GenericErrorResponse(apiResponse, response.StatusCode); }
                         // The object created above is replaced here, so a JSON "null" body returns
                         // null rather than an empty crop.
                         Value = JsonConvert.DeserializeObject<Field_Crop>(apiResponse);
