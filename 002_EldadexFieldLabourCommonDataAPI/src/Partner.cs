@@ -32,6 +32,7 @@ namespace Eldadex.Field.Labour.Common.Data.API
                     var URI = string.Format("{0}Partner/{1}", Connections.uriBase(), ID);
                     using (var response = await httpClient.GetAsync(URI))
                     {
+                        response.EnsureSuccessStatusCode();
                         var apiResponse = await response.Content.ReadAsStringAsync();
                         Value = JsonConvert.DeserializeObject<Data.API.Partner>(apiResponse);
                     }
