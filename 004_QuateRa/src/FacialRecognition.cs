@@ -93,11 +93,7 @@ namespace QuateRa
                     // When no face was detected, personID stays empty, so the caller gets an empty
                     // string rather than the not-recognised constant.
                     if (faceID != string.Empty)
-                        if (!(Callback is null))
-                        {
-                            Callback(constPeronNotRecognised);
-                            personID = constPeronNotRecognised;
-                        }
+                        personID = constPeronNotRecognised;
                 }
                 else
                 {
