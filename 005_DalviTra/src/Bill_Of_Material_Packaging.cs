@@ -87,10 +87,9 @@ namespace DalviTra
                     LastModifiedBy = (Guid)DataReader["LastModifiedBy"];
                     Packaging = (Guid)DataReader["Packaging"];
                     Product = (Guid)DataReader["Product"];
-                    // The value goes through an Int32 conversion, so a fractional quantity such as
-                    // 2.5 is rounded to the nearest even integer, giving 2, before it is stored in
-                    // the decimal field.
-                    Quantity = Convert.ToInt32(DataReader["Quantity"]);
+                    // The value goes through a Decimal conversion, so a fractional quantity such as
+                    // 2.5 keeps its fractional part when it is stored in the decimal field.
+                    Quantity = Convert.ToDecimal(DataReader["Quantity"]);
                 }
             }
             catch (Exception ex)
