@@ -57,7 +57,7 @@ namespace DalviTra
                 // every list call.
                 da.SelectCommand.Parameters.AddWithValue("@SupplierEncryptionKey", Encryption.Key_Suppliers);
                 da.SelectCommand.Parameters.AddWithValue("@DateFrom", DateFrom);
-                da.SelectCommand.Parameters.AddWithValue("@DateTo", DateTo);
+                da.SelectCommand.Parameters.AddWithValue("@DateTo", DateTo.HasValue ? (object)DateTo.Value : DBNull.Value);
 
                 if (AlwaysInclude.HasValue && AlwaysInclude != Guid.Empty)
                 {
