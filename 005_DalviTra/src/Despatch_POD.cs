@@ -349,9 +349,8 @@ namespace DalviTra
                     sqlComm.CommandTimeout = 600;
                     sqlComm.CommandType = CommandType.StoredProcedure;
                     if (SQLConn.State == ConnectionState.Closed) SQLConn.Open();
-                    // ID is overwritten with the procedure's scalar result, so the procedure must
-                    // return this POD's ID or the object ends up pointing elsewhere.
-                    this.ID = (Guid)sqlComm.ExecuteScalar();
+                    // The procedure's result is not used, so this POD keeps its own ID.
+                    sqlComm.ExecuteNonQuery();
                 }
                 return;
             }
