@@ -452,8 +452,11 @@ namespace DalviTra
                 }
 
                 // If the order has no lines, Holder is still null at this point.
-                SOrder.Status = Holder.ID;
-                SOrder.Save();
+                if (Holder != null)
+                {
+                    SOrder.Status = Holder.ID;
+                    SOrder.Save();
+                }
 
                 Return.Result = "Pallet Removed";
                 Return.Errored = false;
