@@ -145,6 +145,7 @@ namespace DalviTra.EDI.Core
         public StringBuilder ErrorChecker_Orders()
         {
             StringBuilder sbError = new StringBuilder();
+            List<string> reportedInThisOrder = new List<string>();
             try
             {
 
@@ -178,11 +179,15 @@ namespace DalviTra.EDI.Core
                 {
                     if (oLine.Product == Guid.Empty)
                     {
-                        if (AlreadyReportedNotSetupProducts.Contains(oLine.ProductCodeRAW) == false)  //If we have already told the EDI client about a Product we dont know about, dont tell them everytime the same problem exists on the Order !
+                        if (reportedInThisOrder.Contains(oLine.ProductCodeRAW) == false)  //If we have already told the EDI client about a Product we dont know about, dont tell them everytime the same problem exists on the Order !
                         {
                             string strProductNotFoundError = string.Format(Strings.EDI_Invalid_Product, oLine.ProductCodeRAW, oLine.ProductName);
                             sbError.AppendLine(strProductNotFoundError);
-                            AlreadyReportedNotSetupProducts.Add(oLine.ProductCodeRAW);
+                            reportedInThisOrder.Add(oLine.ProductCodeRAW);
+                            if (AlreadyReportedNotSetupProducts.Contains(oLine.ProductCodeRAW) == false)
+                            {
+                                AlreadyReportedNotSetupProducts.Add(oLine.ProductCodeRAW);
+                            }
                         }
                     }
                     else
