@@ -63,9 +63,8 @@ namespace DalviTra.External
                 else
                     da.SelectCommand.Parameters.AddWithValue("@DateOfInstruction", DateOfInstruction.Value.Date);
 
-                // Only Guid.Empty becomes DBNull. A null Bay does not match this test, so it goes
-                // down the other branch and is added as a null value instead.
-                if (Bay == Guid.Empty)
+                // A null Bay or Guid.Empty becomes DBNull.
+                if (Bay == null || Bay == Guid.Empty)
                     da.SelectCommand.Parameters.AddWithValue("@Bay", DBNull.Value);
                 else
                     da.SelectCommand.Parameters.AddWithValue("@Bay", Bay);
