@@ -79,14 +79,14 @@ namespace DalviTra
 
                 // With an empty candidate list, the result stays empty unless there is a face ID
                 // and a callback. In that case the callback is called here with
-                // PERSON_NOT_RECOGNISED and is called a second time below.
+                // PERSON_NOT_RECOGNISED and the method returns straight away.
                 if (PeopleCandidates?.Count == 0)
                 {
                     //If there are no faces associated with this ID then Not Recognised
                     if (faceID != string.Empty && Callback != null)
                     {
                         Callback(constPeronNotRecognised);
-                        ReturnValue = constPeronNotRecognised;
+                        return constPeronNotRecognised;
                     }
                 }
                 else
@@ -136,8 +136,8 @@ namespace DalviTra
                 client.DefaultRequestHeaders.Add("Ocp-Apim-Subscription-Key", subscriptionKey);
 
                 // The group and person IDs are lower-cased before they go into the path.
-                // DeletePerson and DeleteFace send them as given, so callers should pass them
-                // already in lower case.
+                // DeletePerson and DeleteFace lower-case the group ID but send the other IDs
+                // as given.
                 string uri = string.Format("{0}persongroups/{1}/persons/{2}/persistedFaces", uriBase(), personGroupId.ToLower(), personID.ToLower());
 
                 var content = new ByteArrayContent(faceImage);
@@ -173,7 +173,7 @@ namespace DalviTra
         }
         /// <summary>
         /// Deletes a person from a group. An empty personID is a no-op, but a missing subscription
-        /// key still throws. The IDs are not lower-cased here.
+        /// key still throws. Only the group ID is lower-cased here.
         /// </summary>
         public static async Task DeletePerson(string personID, string PersonGroup)
         {
@@ -193,7 +193,7 @@ namespace DalviTra
                     // Request headers.
                     client.DefaultRequestHeaders.Add("Ocp-Apim-Subscription-Key", subscriptionKey);
 
-                    string uri = string.Format("{0}persongroups/{1}/persons/{2}", uriBase(), PersonGroup, personID);
+                    string uri = string.Format("{0}persongroups/{1}/persons/{2}", uriBase(), PersonGroup.ToLower(), personID);
 
                     HttpResponseMessage Response = await client.DeleteAsync(uri);
 
@@ -493,7 +493,7 @@ namespace DalviTra
 
         /// <summary>
         /// Removes one stored face from a person. An empty faceID skips the request, and the path
-        /// segments are used as given, without lower-casing.
+        /// segments other than the group ID are used as given, without lower-casing.
         /// </summary>
         public static async Task DeleteFace(string faceID, string personID, string PersonGroup)
         {
@@ -513,7 +513,7 @@ namespace DalviTra
                     // Request headers.
                     client.DefaultRequestHeaders.Add("Ocp-Apim-Subscription-Key", subscriptionKey);
 
-                    string uri = string.Format("{0}persongroups/{1}/persons/{2}/persistedFaces/{3}", uriBase(), PersonGroup, personID, faceID);
+                    string uri = string.Format("{0}persongroups/{1}/persons/{2}/persistedFaces/{3}", uriBase(), PersonGroup.ToLower(), personID, faceID);
 
                     HttpResponseMessage Response = await client.DeleteAsync(uri);
 
