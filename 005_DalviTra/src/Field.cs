@@ -82,9 +82,9 @@ namespace DalviTra
                         Location = myRead["Location"].ToString();
                         LastModifiedBy = new Guid(myRead["LastModifiedBy"].ToString());
                         Acreage = Convert.ToDecimal(myRead["Acreage"]);
-                        // This is a direct cast, so a NULL ExternalCode column fails here with an
-                        // invalid cast, unlike the other text columns, which go through ToString.
-                        ExternalCode = (string)myRead["ExternalCode"];
+                        // Like the other text columns, this goes through ToString, so a NULL
+                        // ExternalCode column reads as an empty string.
+                        ExternalCode = myRead["ExternalCode"].ToString();
 
                         // Supplier and FarmID are optional; when the column is NULL the property
                         // keeps its prior value, Guid.Empty on a fresh object.
