@@ -228,6 +228,7 @@ namespace DalviTra
                 DateTime dtEnd = DateTime.Parse(inProcessRecords.Select(string.Empty, "Time_On DESC")[0]["Time_Off"].ToString());
 
                 //  Find Start of Week Date (Monday)
+                dtStart = dtStart.Date;
                 while (dtStart.DayOfWeek != DayOfWeek.Monday)
                 {
                     // Walks back one day at a time to the Monday and drops the time of day, e.g.
