@@ -157,8 +157,11 @@ namespace DalviTra
                     Purchase = (int)dReader["Purchase"];
                     Usage = (int)dReader["Usage"];
                     Stock = (int)dReader["Stock"];
-                    // A direct cast, so this throws if the Comments column is null.
-                    Comments = (string)dReader["Comments"];
+                    // A null Comments column leaves the property as it was.
+                    if (dReader["Comments"] != DBNull.Value)
+                    {
+                        Comments = (string)dReader["Comments"];
+                    }
                     LastModified = (DateTime)dReader["LastModified"];
                     LastModifiedBy = new Guid(dReader["LastModifiedBy"].ToString());
                 }
