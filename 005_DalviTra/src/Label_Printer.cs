@@ -440,7 +440,7 @@ namespace DalviTra
                     // printed.
                     PrintCode.Replace("{Intermediate_CreatedDate}", SourcePalletData.CreatedDate.ToString(Localistaion.Strings.ShortDateString));
                     Production_Order Order = new Production_Order(SourcePalletData.Production);
-                    GetPalletSourceData(LoopCount, SourcePalletData, Production);
+                    GetPalletSourceData(LoopCount, SourcePalletData, Order);
                 }
             }
             else
