@@ -130,8 +130,8 @@ namespace DalviTra
                c.Parameters.AddWithValue("@ID", this.ID);
                c.Parameters.AddWithValue("@QtyReturned", this.QtyReturned);
                // DateTime.MinValue is the unset marker, and it is sent as DBNull rather than as a
-               // date. LoadDetails replaces a stored null with today's date, so loading and then
-               // saving a check writes today's date into this column.
+               // date. LoadDetails maps a stored null to DateTime.MinValue, so loading and then
+               // saving a check keeps this column null.
                if (ReturnRollTime > DateTime.MinValue) c.Parameters.AddWithValue("@ReturnRollTime", this.ReturnRollTime);
                else c.Parameters.AddWithValue("@ReturnRollTime", DBNull.Value);
                c.Parameters.AddWithValue("@StartTime", this.StartTime);
@@ -337,10 +337,10 @@ namespace DalviTra
                // holds a real date after a load.
                if (dr["TimeOfFirstCheck"] != null && dr["TimeOfFirstCheck"] != DBNull.Value) TimeOfFirstCheck = Convert.ToDateTime(dr["TimeOfFirstCheck"]);
                else TimeOfFirstCheck = System.DateTime.Now.Date;
-               // A missing return time also becomes today's midnight, not DateTime.MinValue. Save
-               // then sends that date instead of DBNull.
+               // A missing return time becomes DateTime.MinValue, not today's midnight. Save
+               // then sends DBNull for it.
                if(dr["ReturnRollTime"] != null && dr["ReturnRollTime"] != DBNull.Value) ReturnRollTime = Convert.ToDateTime(dr["ReturnRollTime"]);
-               else ReturnRollTime = System.DateTime.Now.Date;
+               else ReturnRollTime = DateTime.MinValue;
 
                // A null column leaves DoLabelsMatch unchanged, the same as
                // PrePrintedFilmFinalCheck above.
