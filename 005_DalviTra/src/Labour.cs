@@ -302,8 +302,8 @@ namespace DalviTra
                     }
                     ProcessPart = "4";
                     // Direct normal time is the smaller of the allowance and the direct minutes.
-                    // Indirect rows then start from this same figure, not from what is left after
-                    // the direct rows.
+                    // Indirect rows then start from what is left of the allowance after the
+                    // direct rows.
                     Int32 DirectNormalMinutes = PeopleWorkedMinutes;
                     if (OvertimeMinutes < PeopleWorkedMinutes)
                     {
@@ -335,11 +335,11 @@ namespace DalviTra
                      * Update Indirect and Direct Labour rates for people with working minutes
                      */
                     ProcessPart = "7";
-                    // Direct rows are costed before indirect rows, but both are given the same
-                    // normal minutes.
+                    // Direct rows are costed before indirect rows, and indirect rows are given
+                    // the normal minutes the direct rows did not use.
                     CalculateDirectLabourOvertime(drPerson, DirectNormalMinutes, IncludeSalariedIndirectTasks);
                     ProcessPart = "8";
-                    CalculateIndirectLabourOvertime(drPerson, DirectNormalMinutes, IncludeSalariedIndirectTasks, OvertimeMinutes);
+                    CalculateIndirectLabourOvertime(drPerson, OvertimeMinutes - DirectNormalMinutes, IncludeSalariedIndirectTasks, OvertimeMinutes);
                 }
 
                 ProcessPart = "17";
