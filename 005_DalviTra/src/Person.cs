@@ -557,9 +557,12 @@ namespace DalviTra
                 cmd.CommandTimeout = 600;
                 cmd.CommandType = CommandType.StoredProcedure;
                 object result = cmd.ExecuteScalar();
-                // ExecuteScalar returns null when the procedure yields no rows, and calling
-                // ToString on it throws, which comes back wrapped as an exception.
-                bool.TryParse(result.ToString(), out functionReturnValue);
+                // ExecuteScalar returns null when the procedure yields no rows, which counts as
+                // not on site.
+                if (result != null && result != DBNull.Value)
+                {
+                    bool.TryParse(result.ToString(), out functionReturnValue);
+                }
             }
             catch (Exception ex)
             {
