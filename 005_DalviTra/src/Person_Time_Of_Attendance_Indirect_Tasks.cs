@@ -135,7 +135,7 @@ namespace DalviTra
                     // current time.
                     if (this.ClockedIn != DateTime.MinValue)
                     {
-                        if (!person.InOnSite(person, null, this.ClockedOut, this.ClockedOut))
+                        if (!person.InOnSite(person, null, this.ClockedIn, this.ClockedOut))
                         {
                             Time_of_Attendance_Clocking clocking = new Time_of_Attendance_Clocking()
                             {
