@@ -78,9 +78,8 @@ namespace DalviTra
 
             try
             {
-                // The shared connection is opened only if closed and is neither closed here nor is
-                // the reader disposed, so it may stay open with the reader attached after this
-                // call.
+                // The shared connection is opened only if closed and is not closed here, so it
+                // may stay open after this call; the reader is closed once loading finishes.
                 SQLConn = Database_Connection.SQLConnection;
                 //Create the Command object
                 SqlCommand SQLCommand = new SqlCommand("rppsp_PLUGIN_Detail_Select", SQLConn);
@@ -108,6 +107,11 @@ namespace DalviTra
             catch (Exception ex)
             {
                 throw new Exception(string.Format("{0} | {1}", ex.Message, "LoadDetails"), ex);
+            }
+            finally
+            {
+                if (SQLDataReader != null)
+                    SQLDataReader.Close();
             }
         }
     }
