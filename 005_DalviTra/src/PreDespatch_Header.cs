@@ -178,10 +178,9 @@ namespace DalviTra
 
         public static PreDespatch_Header Create(User CurrentUser, Despatch Despatch)
         {
+            PreDespatch_Header PreDespatchHeader = new PreDespatch_Header();
             try
             {
-                PreDespatch_Header PreDespatchHeader = new PreDespatch_Header();
-
                 PreDespatchHeader.Customer = Despatch.Customer;
                 PreDespatchHeader.LastModifiedBy = CurrentUser.ID;
                 PreDespatchHeader.SalesOrder = Despatch.SalesOrder;
@@ -211,6 +210,12 @@ namespace DalviTra
             }
             catch (Exception ex)
             {
+                // A header already saved is deleted again, and its lines with it, so a failed line
+                // leaves no half-made pre-despatch behind.
+                if (PreDespatchHeader.ID != Guid.Empty)
+                {
+                    PreDespatchHeader.Delete();
+                }
                 throw new Exception(ex.Message + Environment.NewLine + "{PreDespatch.Create}");
             }
         }
