@@ -431,9 +431,9 @@ namespace DalviTra {
                         Costing_Overhead_Rate_Tray = Convert.ToDecimal( reader[ "Costing_Overhead_Rate_Tray" ]);
                         Costing_Transport_Rate_Tray = Convert.ToDecimal( reader[ "Costing_Transport_Rate_Tray" ]);
                         Grading_Last_Yield = Convert.ToDecimal( reader[ "Grading_Last_Yield" ]);
-                        // Cast rather than Convert, so a NULL ExternalCode makes the whole load
-                        // fail.
-                        ExternalCode = (string)reader[ "ExternalCode" ];
+                        // Convert rather than cast, so a NULL ExternalCode is read as an empty
+                        // string.
+                        ExternalCode = Convert.ToString( reader[ "ExternalCode" ] );
                         WarnBeforeUsingOnTS = Convert.ToBoolean( reader[ "WarnBeforeUsingOnTS" ] );
                         ShortName = Convert.ToString(reader["ShortName"]);
                         ExportStock = Convert.ToBoolean(reader["ExportStock"]);
