@@ -313,6 +313,11 @@ namespace DalviTra
             {
                 throw new Exception(ex.Message + System.Environment.NewLine + "{DalviTra.Product_Date_Code.LoadDetails}");
             }
+            finally
+            {
+                if (sqlCon.State == System.Data.ConnectionState.Open)
+                    sqlCon.Close();
+            }
         }
 
     }
