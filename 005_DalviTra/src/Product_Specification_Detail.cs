@@ -203,6 +203,7 @@ namespace DalviTra
         public void Delete()
         {
             System.Data.SqlClient.SqlConnection oConn = null;
+            bool bConnOpen = false;
 
             try
             {
@@ -212,8 +213,9 @@ namespace DalviTra
                 oCmd.CommandTimeout = 600;
                 oCmd.CommandType = System.Data.CommandType.StoredProcedure;
 
-                // Delete opens the shared connection only if closed, but always closes it
-                // afterwards, even if it was open before the call.
+                // Delete opens the shared connection only if closed, and closes it afterwards
+                // only if Delete opened it.
+                bConnOpen = oConn.State == System.Data.ConnectionState.Open;
                 if (oConn.State == System.Data.ConnectionState.Closed)
                 {
                     oConn.Open();
@@ -245,7 +247,7 @@ namespace DalviTra
             }
             finally
             {
-                if (oConn.State == System.Data.ConnectionState.Open)
+                if (oConn.State == System.Data.ConnectionState.Open && !bConnOpen)
                 {
                     oConn.Close();
                 }
