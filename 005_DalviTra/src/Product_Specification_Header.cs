@@ -174,11 +174,11 @@ namespace DalviTra {
                 // The insert procedure returns both the new ID and the generated Number, but the
                 // update procedure returns only the ID as a scalar.
                 if (ID == Guid.Empty) {
-                    SqlDataReader dr = cmd.ExecuteReader();
-
-                    while (dr.Read()) {
-                        Number = Convert.ToInt32(dr["Number"]);
-                        ID = (Guid)dr["ID"];
+                    using (SqlDataReader dr = cmd.ExecuteReader()) {
+                        while (dr.Read()) {
+                            Number = Convert.ToInt32(dr["Number"]);
+                            ID = (Guid)dr["ID"];
+                        }
                     }
                 } else {
                     ID = (Guid)cmd.ExecuteScalar();
