@@ -41,15 +41,15 @@ namespace DalviTra {
 
                 if (!ConnectionWasOpen) { cnn.Open(); }
 
-                SqlDataReader dr = cmd.ExecuteReader();
-
-                // If no row matches, the fields keep their defaults and only ID stays as set.
-                while (dr.Read()) {
-                    ID = (Guid)dr["ID"];
-                    Product = (Guid)dr["Product"];
-                    NewProduct = (Guid)dr["NewProduct"];
-                    AddedBy = (Guid)dr["AddedBy"];
-                    AddedDate = (DateTime)dr["AddedDate"];
+                using (SqlDataReader dr = cmd.ExecuteReader()) {
+                    // If no row matches, the fields keep their defaults and only ID stays as set.
+                    while (dr.Read()) {
+                        ID = (Guid)dr["ID"];
+                        Product = (Guid)dr["Product"];
+                        NewProduct = (Guid)dr["NewProduct"];
+                        AddedBy = (Guid)dr["AddedBy"];
+                        AddedDate = (DateTime)dr["AddedDate"];
+                    }
                 }
 
                 return;
