@@ -181,11 +181,11 @@ namespace DalviTra {
 
                     foreach (DataRow drAllocatable in dtAllocatable.Rows) {
                         if ((decimal)drAllocatable["Current Net Weight"] == 0) {
-                            dr["Available"] = decimal.Round((decimal)dr["Available"] + decimal.Round((decimal)drAllocatable["Available"] * (decimal)drAllocatable["Units"], 2));
+                            dr["Available"] = decimal.Round((decimal)dr["Available"] + decimal.Round((decimal)drAllocatable["Available"] * (decimal)drAllocatable["Units"], 2), 2);
                             dr["RAWUnitCount"] = (decimal)drAllocatable["Units"];
                         }
                         else {
-                            dr["Available"] = decimal.Round((decimal)dr["Available"] + decimal.Round((decimal)drAllocatable["Current Net Weight"], 2));
+                            dr["Available"] = decimal.Round((decimal)dr["Available"] + decimal.Round((decimal)drAllocatable["Current Net Weight"], 2), 2);
                             // Weight per unit. It throws if Available is zero on a row that has a
                             // net weight.
                             dr["RAWUnitCount"] = (decimal)drAllocatable["Current Net Weight"] / (decimal)drAllocatable["Available"];
@@ -393,6 +393,7 @@ namespace DalviTra {
                                    
                                     drFinished["OriginalQuanity"] = Convert.ToDecimal(drFinished["OriginalQuanity"]) - Original / BOM_Qty;
                                     drRaw["Available"] = Convert.ToDecimal(drRaw["Available"]) - (AvailableStart / Convert.ToDecimal(drRaw["Units"]));
+                                    drRaw["Current Net Weight"] = (decimal)drRaw["Current Net Weight"] - AvailableStart;
                                 }
                                 
                                 if (AvailableStart > 0) {
@@ -470,12 +471,13 @@ namespace DalviTra {
 
                     if (FinishedPallet == null || FinishedPallet.ID != PackedPallet.ID) {
                         FullPackOutCovered = false;
+                        dtBom = null;
                     }
                     FinishedPallet = PackedPallet;
                     Product RawProduct = new Product(RawPallet.Product);
                     Product PackedProduct = new Product(PackedPallet.Product);
-                    // The BOM is loaded only once, from the first packed product, and is reused
-                    // for every later row.
+                    // The BOM is loaded once per finished pallet, from its packed product, and is
+                    // reused for that pallet's rows.
                     if(dtBom == null)
                         dtBom = Bill_Of_Material.List(PackedProduct.ID);
 
