@@ -77,13 +77,13 @@ namespace DalviTra
 
         /// <summary>
         /// Filters by whichever of ID and Production_Order are set; if several rows come back, the
-        /// last one read wins. The reader and connection are never closed here.
+        /// last one read wins. The connection, and with it the reader, is closed before returning.
         /// </summary>
         public void LoadDetails()
         {
+            SqlConnection conn = new SqlConnection(Database_Connection.ConnectionString);
             try
             {
-                SqlConnection conn = new SqlConnection(Database_Connection.ConnectionString);
                 SqlCommand comm = new SqlCommand("rppsp_PRODUCTION_Graded_Header_Select", conn);
                 comm.CommandTimeout = 600;
                 comm.CommandType = CommandType.StoredProcedure;
@@ -130,6 +130,13 @@ namespace DalviTra
                 string strFunction = "DalviTra.Production_Graded.LoadDetails";
 
                 throw new System.Exception(string.Format(DalviTra_Portable.Localistaion.Strings.Error_Message, exc.Message, strFunction), exc);
+            }
+            finally
+            {
+                if (conn.State == ConnectionState.Open)
+                {
+                    conn.Close();
+                }
             }
         }
 
