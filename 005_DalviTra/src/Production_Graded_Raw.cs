@@ -43,9 +43,9 @@ namespace DalviTra
         /// </summary>
         protected void LoadData()
         {
+            SqlConnection conn = new SqlConnection(Database_Connection.ConnectionString);
             try
             {
-                SqlConnection conn = new SqlConnection(Database_Connection.ConnectionString);
                 SqlCommand comm = new SqlCommand("rppsp_PRODUCTION_Graded_Raw_Pallet_Detail_Select", conn);
                 comm.CommandTimeout = 600;
                 comm.CommandType = CommandType.StoredProcedure;
@@ -76,6 +76,13 @@ namespace DalviTra
                 string strFunction = "DalviTra.Production_Graded_Raw.LoadDetails";
 
                 throw new System.Exception(string.Format(DalviTra_Portable.Localistaion.Strings.Error_Message, exc.Message, strFunction), exc);
+            }
+            finally
+            {
+                if (conn.State == ConnectionState.Open)
+                {
+                    conn.Close();
+                }
             }
         }
 
