@@ -138,6 +138,7 @@ namespace DalviTra
                     else
                     {
                         onSite = person.InOnSite(person, null, null, this.EndDate);
+                        this.StartDate = DateTime.Now;
                     }
 
                     // A clock-in is only recorded for an open allocation (no EndDate) when the
@@ -239,8 +240,8 @@ namespace DalviTra
                     sqlCmd.Parameters.AddWithValue("@EndDate", DBNull.Value);
                 }
 
-                // With no StartDate nothing is written, yet the on-site clock-in, the
-                // previous-allocation close and the indirect clock-off above have already run.
+                // On an update with no StartDate nothing is written; a new allocation without one
+                // was given the current time above.
                 if (this.StartDate != DateTime.MinValue)
                 {
                     SQLConn.Open();
