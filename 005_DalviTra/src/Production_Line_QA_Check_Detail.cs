@@ -222,9 +222,9 @@ namespace DalviTra
                 sqlCmd.Parameters.AddWithValue("@LoggedBy", CurrentUser.ID);
 
                 sqlCmd.Parameters.AddWithValue("@Passed", this.Passed);
-                // A null Comments leaves @Comments with no value, and with AddWithValue SQL Server
-                // then reports the parameter as not supplied instead of storing NULL.
-                sqlCmd.Parameters.AddWithValue("@Comments", this.Comments);
+                // A null Comments is sent as DBNull, so SQL Server stores NULL rather than
+                // reporting the parameter as not supplied.
+                sqlCmd.Parameters.AddWithValue("@Comments", (object)this.Comments ?? DBNull.Value);
 
                 SQLConn.Open();
                 sqlCmd.CommandTimeout = 600;
