@@ -125,12 +125,12 @@ namespace DalviTra
         {
             SqlCommand cmd = null;
             SqlConnection conn = null;
+            bool opened = false;
 
             try
             {
                 // The connection comes from Database_Connection, so it may already be open; it is
-                // opened only when closed. It is still closed in finally, which would affect other
-                // code sharing it.
+                // opened only when closed. It is closed in finally only if it was opened here.
                 conn = Database_Connection.SQLConnection;
        
                 if (this.ID == Guid.Empty)
@@ -152,6 +152,7 @@ namespace DalviTra
                 if (conn.State == System.Data.ConnectionState.Closed)
                 {
                     conn.Open();
+                    opened = true;
                 }
                 this.ID = (Guid)cmd.ExecuteScalar();
             }
@@ -172,7 +173,7 @@ namespace DalviTra
             }
             finally
             {
-                if (conn.State == System.Data.ConnectionState.Open)
+                if (opened && conn.State == System.Data.ConnectionState.Open)
                 {
                     conn.Close();
                 }
