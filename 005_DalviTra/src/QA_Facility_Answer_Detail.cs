@@ -150,9 +150,8 @@ namespace DalviTra
                 }
 
                 dr = cmd.ExecuteReader();
-                // Only ID, Header, CheckDetail, Passed, LastModified, LoggedBy, Comments and Value
-                // are read. Value2 to Value6 keep what they held before. Convert.ToString turns a
-                // DBNull into an empty string.
+                // ID, Header, CheckDetail, Passed, LastModified, LoggedBy, Comments and Value to
+                // Value6 are read. Convert.ToString turns a DBNull into an empty string.
                 while (dr.Read())
                 {
                     ID = (Guid)dr["ID"];
@@ -163,6 +162,11 @@ namespace DalviTra
                     LoggedBy = (Guid)dr["LoggedBy"];
                     Comments = System.Convert.ToString(dr["Comments"]);
                     Value = System.Convert.ToString(dr["Value"]);
+                    Value2 = System.Convert.ToString(dr["Value2"]);
+                    Value3 = System.Convert.ToString(dr["Value3"]);
+                    Value4 = System.Convert.ToString(dr["Value4"]);
+                    Value5 = System.Convert.ToString(dr["Value5"]);
+                    Value6 = System.Convert.ToString(dr["Value6"]);
                 }
             }
             catch (Exception ex)

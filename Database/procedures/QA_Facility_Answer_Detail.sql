@@ -22,9 +22,10 @@ $$;
 -- One answer by its ID, or by its check and check item detail.
 CREATE FUNCTION rppsp_QA_FACILITY_ANSWER_DETAIL_Select(ID uuid DEFAULT NULL, Header uuid DEFAULT NULL, CheckDetail uuid DEFAULT NULL)
 RETURNS TABLE ("ID" uuid, "Header" uuid, "CheckDetail" uuid, "Passed" boolean, "LastModified" timestamp, "LoggedBy" uuid,
-               "Comments" text, "Value" text)
+               "Comments" text, "Value" text, "Value2" text, "Value3" text, "Value4" text, "Value5" text, "Value6" text)
 LANGUAGE sql AS $$
-    SELECT d.ID, d.Header, d.CheckDetail, d.Passed, d.LastModified, d.LoggedBy, d.Comments, d.Value
+    SELECT d.ID, d.Header, d.CheckDetail, d.Passed, d.LastModified, d.LoggedBy, d.Comments, d.Value, d.Value2, d.Value3,
+        d.Value4, d.Value5, d.Value6
     FROM tblQA_FACILITY_ANSWER_DETAIL d
     WHERE d.ID = $1 OR ($1 IS NULL AND d.Header = $2 AND d.CheckDetail = $3)
 $$;
