@@ -224,9 +224,8 @@ namespace DalviTra
                 {
                     connection.Open();
                 }
-                // The procedure returns NewID and Number, and these overwrite ID and Number. The
-                // reader is not closed if reading throws, and this method never closes the
-                // connection.
+                // The procedure returns NewID and Number, and these overwrite ID and Number. If
+                // reading throws, the reader is ended when the connection is closed below.
                 SqlDataReader objreader = command.ExecuteReader();
                 while (objreader.Read())
                 {
@@ -251,6 +250,13 @@ namespace DalviTra
             catch (Exception ex)
             {
                 throw new Exception(string.Format("{0} | {1}", ex.Message, "DalviTra.QA_Positive_Release_Header.Save"), ex);
+            }
+            finally
+            {
+                if (connection != null && connection.State == ConnectionState.Open)
+                {
+                    connection.Close();
+                }
             }
         }
 
