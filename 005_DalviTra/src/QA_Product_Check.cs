@@ -552,7 +552,7 @@ namespace DalviTra
 				}
 				if (base.Attribute == Guid.Empty)
 				{
-					cmd.Parameters.AddWithValue("@Attribute", base.Attribute);
+					cmd.Parameters.AddWithValue("@Attribute", System.DBNull.Value);
 				}
 				else
 				{
