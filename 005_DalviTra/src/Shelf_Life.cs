@@ -893,7 +893,8 @@ namespace DalviTra
                     }
                 }
 
-                SqlConnection Connection = new SqlConnection(Database_Connection.ConnectionString);
+                using (SqlConnection Connection = new SqlConnection(Database_Connection.ConnectionString))
+                {
                 SqlCommand SQL = new SqlCommand("rppsp_SHELF_LIFE_Forecast_Temperature_Select", Connection);
                 SQL.CommandTimeout = 600;
                 SQL.CommandType = CommandType.StoredProcedure;
@@ -926,6 +927,7 @@ namespace DalviTra
                     // Any failure other than a SQL error, including the null result, falls back to
                     // day 99.
                     Day = 99;
+                }
                 }
             }
             catch (Exception ex)
