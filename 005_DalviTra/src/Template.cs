@@ -163,9 +163,10 @@ namespace DalviTra
 
                 Con.Open();
 
-                // The new ID is not read back, so the object keeps Guid.Empty and saving it again
-                // inserts another row.
+                // After an insert the template is reloaded by name so the object picks up its new ID
+                // and saving it again updates that row.
                 a.ExecuteNonQuery();
+                if (this.ID == Guid.Empty) { LoadTemplate(); }
             }
             catch (Exception EX)
             {
