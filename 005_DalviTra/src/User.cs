@@ -301,10 +301,13 @@ namespace DalviTra
                 if (NewUser)
                 {
                     Password = PasswordEnc;
-                    ChangePassword();
                 }
                 if (!UpdatingPassword)
                     await SyncFieldLabour(NewUser);
+                if (NewUser)
+                {
+                    await ChangePassword();
+                }
             }
             catch (SqlException ex)
             {
