@@ -90,7 +90,7 @@ namespace DalviTra
                             // decimal, and then they use equality.
                             if (decimal.TryParse(PassedSearchString, out Number))
                             {
-                                if (Column.DataType == typeof(decimal) || Column.DataType == typeof(int) || Column.DataType == typeof(Int64) || Column.DataType == typeof(float))
+                                if (Column.DataType == typeof(decimal) || ((Column.DataType == typeof(int) || Column.DataType == typeof(Int64)) && Number == decimal.Truncate(Number)) || Column.DataType == typeof(float))
                                 {
                                     fltrTxt.Append(string.Format("[{0}] = '{1}' OR ", Column.ColumnName ,PassedSearchString));
                                     continue;

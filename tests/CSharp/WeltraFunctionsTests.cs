@@ -41,6 +41,16 @@ namespace Tests.CSharp
         }
 
         [Fact]
+        public void Search_OfAFractionalNumber_LeavesWholeNumberColumnsOut()
+        {
+            DataView View = Pallets();
+
+            View.RowFilter = WELTERA_Functions.Search(View, "1002.5");
+
+            Assert.Equal(0, View.Count);
+        }
+
+        [Fact]
         public void Search_OfAnEmptyTable_FiltersNothing()
         {
             DataView View = new DataView(Pallets().Table.Clone());
