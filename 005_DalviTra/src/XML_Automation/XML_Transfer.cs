@@ -55,9 +55,7 @@ namespace DalviTra.XML_Automation
                 }
 
                 XmlSerializer x = new XmlSerializer(typeof(XML_Despatch));
-                // The writer is opened before the lookups. If a lookup throws, it stays open with
-                // an empty file on disk.
-                TextWriter writer = new StreamWriter(SaveLocation);
+                // The writer is opened only after the lookups, just before serialising.
 
                 var XML_Despatch = new XML_Despatch();
 
@@ -209,9 +207,12 @@ namespace DalviTra.XML_Automation
                 }
 
                 // Serialising happens only after every pallet has been built, so a thrown lookup
-                // leaves the file without content.
-                x.Serialize(writer, XML_Despatch);
-                writer.Close();
+                // writes no file.
+                using (TextWriter writer = new StreamWriter(SaveLocation))
+                {
+                    x.Serialize(writer, XML_Despatch);
+                    writer.Close();
+                }
 
 
             }
@@ -251,15 +252,18 @@ namespace DalviTra.XML_Automation
                     XmlRootAttribute xRoot = new XmlRootAttribute($"{FileNameParts[0]}_{FileNameParts[1]}");
                     xRoot.Namespace = "http://www.schemas.e1.oracle.com";
                     XmlSerializer serializer = new XmlSerializer(typeof(DalviTra.XML_Automation.JDEdwards_DV910.Header), xRoot);
-                    StreamReader reader = new StreamReader(XMLFileLocation);
 
                     var XMLFileText = File.ReadAllText(XMLFileLocation);
                     // The raw file text is logged before parsing, so malformed files can still be
                     // inspected.
                     Log.Generic(CurrentUser, "Import XML", "Sales Order XML Import Log", XMLFileText);
 
-                    var lstHeader = (DalviTra.XML_Automation.JDEdwards_DV910.Header)serializer.Deserialize(reader);
-                    reader.Close();
+                    DalviTra.XML_Automation.JDEdwards_DV910.Header lstHeader;
+                    using (StreamReader reader = new StreamReader(XMLFileLocation))
+                    {
+                        lstHeader = (DalviTra.XML_Automation.JDEdwards_DV910.Header)serializer.Deserialize(reader);
+                        reader.Close();
+                    }
 
                     foreach (var SO_DV910 in lstHeader.SalesOrders)
                     {
