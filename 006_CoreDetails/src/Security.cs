@@ -55,6 +55,7 @@ namespace Core_Details
             {
 
                 SQLCmd = new SqlCommand("rppspSEC_Category_Select", SQLConn);
+                SQLCmd.CommandType = CommandType.StoredProcedure;
                 SQLCmd.Parameters.AddWithValue("@UserID", intUserID);
                 SQLCmd.Parameters.AddWithValue("@CategoryID", CategoryID);
 
@@ -97,6 +98,7 @@ namespace Core_Details
             {
 
                 SQLCmd = new SqlCommand("rppspSEC_SubCategory_Select", SQLConn);
+                SQLCmd.CommandType = CommandType.StoredProcedure;
                 SQLCmd.Parameters.AddWithValue("@UserID", intUserID);
                 SQLCmd.Parameters.AddWithValue("@SubCategoryID", SubCategoryID);
 
