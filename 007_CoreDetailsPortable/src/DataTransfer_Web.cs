@@ -56,13 +56,12 @@ namespace Core_Details_Portable
                     // The query string starts with "?", so Server plus API must not already
                     // contain one or the URL gets two.
                     URLBuilder.Append("?");
-                    // Keys and values are appended without URL encoding; a value holding "&", "=",
-                    // "#" or spaces changes the query. For example {a:"1", b:"2"} yields
-                    // "?a=1&b=2" after the trailing "&" is trimmed.
+                    // Keys are appended as given and values are URL encoded. For example
+                    // {a:"1", b:"2"} yields "?a=1&b=2" after the trailing "&" is trimmed.
                     foreach (KeyValuePair<string, string> Pair in Params)
                     {
                         //optional\/
-                        URLBuilder.Append(string.Format("{0}={1}&", Pair.Key, Pair.Value));
+                        URLBuilder.Append(string.Format("{0}={1}&", Pair.Key, Uri.EscapeDataString(Pair.Value ?? string.Empty)));
                     }
                     //remove the "&" part on the end of the string builder
                     URLBuilder = URLBuilder.Remove(URLBuilder.Length - 1, 1);
@@ -179,9 +178,9 @@ namespace Core_Details_Portable
                     URLBuilder.Append("?");
                     foreach (KeyValuePair<string, string> Pair in Params)
                     {
-                        // Pairs are written raw with a trailing "&" that is removed after the
-                        // loop, so {x:"5"} becomes "?x=5".
-                        URLBuilder.Append(string.Format("{0}={1}&", Pair.Key, Pair.Value));
+                        // Pairs are written with URL-encoded values and a trailing "&" that is
+                        // removed after the loop, so {x:"5"} becomes "?x=5".
+                        URLBuilder.Append(string.Format("{0}={1}&", Pair.Key, Uri.EscapeDataString(Pair.Value ?? string.Empty)));
                     }
                     //remove the "&" part on the end of the string builder
                     URLBuilder = URLBuilder.Remove(URLBuilder.Length - 1, 1);
