@@ -226,17 +226,21 @@ namespace External_Plugins
         protected void SendData(string JSONString)
         {
             Console.WriteLine("Connecting to server");
-            TcpClient client = new TcpClient(DeviceAddress, Port);
-            Console.WriteLine("Connected");
+            using (TcpClient client = new TcpClient(DeviceAddress, Port))
+            {
+                Console.WriteLine("Connected");
 
-            // Translate the passed message into ASCII and store it as a Byte array.
-            Byte[] data = System.Text.Encoding.ASCII.GetBytes(JSONString);
+                // Translate the passed message into ASCII and store it as a Byte array.
+                Byte[] data = System.Text.Encoding.ASCII.GetBytes(JSONString);
 
-            // Send the message to the connected TcpServer.
-            NetworkStream stream = client.GetStream();
-            stream.Write(data, 0, data.Length);
+                // Send the message to the connected TcpServer.
+                using (NetworkStream stream = client.GetStream())
+                {
+                    stream.Write(data, 0, data.Length);
+                }
 
-            Console.WriteLine("Sent {0} bytes to server...", data.Length);
+                Console.WriteLine("Sent {0} bytes to server...", data.Length);
+            }
         }
 
         public CheckWeigher_FinishedPallet DeserializeFinishedPallet(string JSONString)

@@ -1,7 +1,7 @@
 // Stand-in for the production line's check-weigher that 009 External_Plugins.Belbevik talks to:
 // listens on 127.0.0.1 (TCP, port 21000 by default) for the JSON messages Belbevik.SendRawPallet,
-// SendFinishedPallet and OrderStop send ({"cmd" or "sig": type, "par": pallet}; the sender does not
-// close its connection, so a message ends where its JSON object does), and appends each, one line
+// SendFinishedPallet and OrderStop send ({"cmd" or "sig": type, "par": pallet}; a message ends where
+// its JSON object does, or where the sender closes its connection), and appends each, one line
 // of JSON, to a file in a folder (messages.jsonl). With an answer address it reports back as the
 // device does, to the plug-in's listener (Belbevik.ListenForPallets): for a raw pallet put on the
 // line (Process ADDED) the trays it weighed off that pallet (its TrayCount at its AvgWeight), in the
