@@ -265,7 +265,7 @@ namespace External_Plugins
                 foreach (DataRow rM in dtMaterial.Rows)
                 {
                     row["Available"] = Math.Round(((decimal)row["Available"] + (decimal)rM["Total Count"] * (decimal)rM["AverageWeight"] / 1000), 2);
-                    row["RAWUnitCount"] = Math.Round((decimal)rM["Total Count"] / (decimal)rM["Units In Tray"], 2);
+                    row["RAWUnitCount"] = Math.Round((decimal)row["RAWUnitCount"] + (decimal)rM["Total Count"] / (decimal)rM["Units In Tray"], 2);
                 }
             }
             return dtRequiredRawMaterial;
