@@ -57,8 +57,8 @@ namespace TimeOfAttendance.Windows
                 if (Properties.Settings.Default.UpdateRequired)
                 {
                     Properties.Settings.Default.Upgrade();
-                    Properties.Settings.Default.Save();
                     Properties.Settings.Default.UpdateRequired = false;
+                    Properties.Settings.Default.Save();
                 }
 
                 if (!Debugger.IsAttached)
