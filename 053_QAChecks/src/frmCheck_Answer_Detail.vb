@@ -1029,6 +1029,7 @@ Public Class frmCheck_Answer_Detail
                 ' empty Value.
                 If Not kvPair.Value.Image Is Nothing Then
                     kvPair.Value.Image.Save(CType(ImageStream, IO.Stream), System.Drawing.Imaging.ImageFormat.Jpeg)
+                    ImageStream.Position = 0
                     Dim img As Image = Image.FromStream(ImageStream)
 
                     ' The longer side becomes 500 px and the other keeps the ratio. 2000x1000
