@@ -26,6 +26,8 @@ namespace Eldadex.Field.Labour.Common.Data.API
                     using (var response = await httpClient.GetAsync(URI))
                     {
                         string apiResponse = await response.Content.ReadAsStringAsync();
+                        if (!response.IsSuccessStatusCode)
+                        { throw General.ErrorHandler.GenericErrorResponse(apiResponse, response.StatusCode); }
                         Value = JsonConvert.DeserializeObject<Field_Person>(apiResponse);
                     }
                 }
