@@ -30,8 +30,8 @@ namespace Eldadex.Field.Labour.Common.Data.API
                     using (var response = await httpClient.GetAsync(URI))
                     {
                         string apiResponse = await response.Content.ReadAsStringAsync();
-                        // The status code is not checked; an error body either fails to parse, and
-                        // is wrapped, or yields an odd object.
+                        if (!response.IsSuccessStatusCode)
+                        { throw General.ErrorHandler.GenericErrorResponse(apiResponse, response.StatusCode); }
                         Value = JsonConvert.DeserializeObject<Field_Rig>(apiResponse);
                     }
                 }
