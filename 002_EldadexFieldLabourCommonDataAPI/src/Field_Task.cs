@@ -30,8 +30,8 @@ namespace Eldadex.Field.Labour.Common.Data.API
                     using (var response = await httpClient.GetAsync(URI))
                     {
                         string apiResponse = await response.Content.ReadAsStringAsync();
-                        // The status code is not checked, so an error response surfaces as a parse
-                        // failure wrapped below.
+                        if (!response.IsSuccessStatusCode)
+                        { throw General.ErrorHandler.GenericErrorResponse(apiResponse, response.StatusCode); }
                         Value = JsonConvert.DeserializeObject<Field_Task>(apiResponse);
                     }
                 }
