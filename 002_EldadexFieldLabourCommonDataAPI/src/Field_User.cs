@@ -36,8 +36,8 @@ namespace Eldadex.Field.Labour.Common.Data.API
                     using (var response = await httpClient.GetAsync(URI))
                     {
                         var apiResponse = await response.Content.ReadAsStringAsync();
-                        // The response status is not checked, so the result is whatever the body
-                        // deserializes to.
+                        if (!response.IsSuccessStatusCode)
+                        { throw ErrorHandler.GenericErrorResponse(apiResponse, response.StatusCode); }
                         Value = JsonConvert.DeserializeObject<Data.API.Field_User>(apiResponse);
                     }
                 }
