@@ -619,7 +619,7 @@ namespace DalviTra
             {
                 SqlCommand cmd = new SqlCommand("rppsp_PALLET_OldestPallet_DepotDate", avCon);
                 cmd.Parameters.AddWithValue("@Product", product);
-                cmd.Parameters.AddWithValue("@MinDepotDate", MinDepotDate);
+                cmd.Parameters.AddWithValue("@MinDepotDate", MinDepotDate.HasValue ? (object)MinDepotDate.Value : DBNull.Value);
                 cmd.Parameters.AddWithValue("@DepotDate", DepotDate);
 
                 cmd.CommandType = System.Data.CommandType.StoredProcedure;
