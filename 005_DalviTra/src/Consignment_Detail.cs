@@ -307,7 +307,7 @@ namespace DalviTra
                     {
                         // Quantity, prices, IDs and flags are required. A NULL in any of them
                         // makes the cast or conversion throw, and the throw is rewrapped below.
-                        Quantity = Convert.ToInt32(dr["Quantity"]);
+                        Quantity = Convert.ToDecimal(dr["Quantity"]);
                         UnitPrice = Convert.ToDecimal(dr["UnitPrice"]);
                         this.ProductID = (Guid)dr["ProductID"];
                         this.ProductGroupID = (Guid)dr["ProductGroupID"];
