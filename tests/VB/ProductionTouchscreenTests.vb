@@ -451,6 +451,76 @@ Public Class ProductionTouchscreenTests
         End Try
     End Sub
 
+    ''' <summary>A pallet of the product received on GradingSetup's consignment, on the line and set aside for it as the pre-allocation screen does it.</summary>
+    Private Shared Function SetAside(G As RawOnLine, Product As Guid, Quantity As Decimal) As Guid
+        Dim Received As New DalviTra.Pallet With {.Product = Product, .CurrentQuantity = Quantity, .OriginalQuanity = Quantity, .ConsignmentHeader = G.Consignment.ID,
+                                                  .ConsignmentLine = G.Line.ID, .ProductionLine = G.S.Line, .Status = New DalviTra.Status("OFFSTOCK", "PALLET").ID}
+        Received.Save(Admin().ID, False, False)
+        Call New DalviTra.Production_Raw_Material_Preallocation With {.Pallet = Received.ID, .ProductionLine = G.S.Line}.Save(Admin())
+        Return Received.ID
+    End Function
+
+    ''' <summary>A raw pallet's allocations as "amount produced", largest first.</summary>
+    Private Shared Function UsedFrom(RawPallet As Guid) As String()
+        Return DalviTra.Production_Raw_Material_Allocation.List(Guid.Empty, RawPallet, Guid.Empty, Guid.Empty, Guid.Empty).Rows.Cast(Of DataRow).
+            Select(Function(R) $"{CDec(R("RAW Amount")):0} {CDec(R("Produced Qty")):0}").OrderByDescending(Function(Used) Used).ToArray()
+    End Function
+
+    <Fact>
+    Public Sub TheBatchRunTakesWhatAPalletHasLeftAfterItsFirstShareAndTheRestFromTheNextPallet()
+        Dim G As New RawOnLine()
+        Try
+            ' Two pallets of 20 trays, one raw tray a tray, made from 40 and then 10 trays set aside.
+            Sql("UPDATE tblPRODUCT SET BOMPercentage = false WHERE ID = @p0", G.Graded)
+            Sql("INSERT INTO tblBOM (Product, Material, ProductGroup, Units, LastModifiedBy) VALUES (@p0, @p1, @p2, 1, @p3)", G.Graded, G.S.Product, G.S.Group, Admin().ID)
+            Sql("UPDATE tblPALLET SET CurrentQuantity = 40 WHERE ID = @p0", G.RawPallet.ID)
+            Call New DalviTra.Production_Raw_Material_Preallocation With {.Pallet = G.RawPallet.ID, .ProductionLine = G.S.Line}.Save(Admin())
+            Dim Second As Guid = SetAside(G, G.S.Product, 10)
+            Dim Order As Guid = G.S.Order(40, G.Graded).ID
+            For Each Made As Integer In {1, 2}
+                Call New DalviTra.Pallet With {.Product = G.Graded, .CurrentQuantity = 20, .OriginalQuanity = 20, .Production = Order,
+                                               .ProductionLine = G.S.Line, .Status = New DalviTra.Status("ONSTOCK", "PALLET").ID}.Save(Admin().ID, False, False)
+            Next
+
+            Assert.Null(New DalviTra.Production_Line(G.S.Line).ProcessAutoAllocations(Admin()))
+
+            Assert.Equal({"25 20", "15 12"}, UsedFrom(G.RawPallet.ID))
+            Assert.Equal({"10 8"}, UsedFrom(Second))
+            Assert.Equal({0D, 0D}, {New DalviTra.Pallet(G.RawPallet.ID).CurrentQuantity, New DalviTra.Pallet(Second).CurrentQuantity})
+        Finally
+            G.Restore()
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub TheBatchRunSharesOutToPalletsOfProductsMadeFromDifferentRawMaterials()
+        Dim G As New RawOnLine()
+        Try
+            ' The graded product is made from the raw product, a mix from another group's product,
+            ' one tray a tray; a pallet of 10 of each is made on the line from 10 set aside.
+            Dim Other As New Setup()
+            Dim Mix As Guid = NewID("INSERT INTO tblPRODUCT (ProductCode, Name, ProductGroup, Finished, BOMPercentage, LastModifiedBy) VALUES (@p0, @p1, @p2, true, false, @p3)",
+                                    "M" & Other.Code, "Mix " & Other.Code, Other.Group, Admin().ID)
+            Sql("UPDATE tblPRODUCT SET BOMPercentage = false WHERE ID = @p0", G.Graded)
+            Sql("INSERT INTO tblBOM (Product, Material, ProductGroup, Units, LastModifiedBy) VALUES (@p0, @p1, @p2, 1, @p3)", G.Graded, G.S.Product, G.S.Group, Admin().ID)
+            Sql("INSERT INTO tblBOM (Product, Material, ProductGroup, Units, LastModifiedBy) VALUES (@p0, @p1, @p2, 1, @p3)", Mix, Other.Product, Other.Group, Admin().ID)
+            Sql("UPDATE tblPALLET SET CurrentQuantity = 10 WHERE ID = @p0", G.RawPallet.ID)
+            Call New DalviTra.Production_Raw_Material_Preallocation With {.Pallet = G.RawPallet.ID, .ProductionLine = G.S.Line}.Save(Admin())
+            Dim OtherRaw As Guid = SetAside(G, Other.Product, 10)
+            For Each Made As Guid In {G.Graded, Mix}
+                Call New DalviTra.Pallet With {.Product = Made, .CurrentQuantity = 10, .OriginalQuanity = 10, .Production = G.S.Order(10, Made).ID,
+                                               .ProductionLine = G.S.Line, .Status = New DalviTra.Status("ONSTOCK", "PALLET").ID}.Save(Admin().ID, False, False)
+            Next
+
+            Assert.Null(New DalviTra.Production_Line(G.S.Line).ProcessAutoAllocations(Admin()))
+
+            Assert.Equal({"10 10"}, UsedFrom(G.RawPallet.ID))
+            Assert.Equal({"10 10"}, UsedFrom(OtherRaw))
+        Finally
+            G.Restore()
+        End Try
+    End Sub
+
     <Fact>
     Public Sub TheBatchRunForAnOrderListsTheShortageAndSharesNothingOutWhenTooLittleIsSetAside()
         Dim G As New RawOnLine()
