@@ -70,7 +70,7 @@ namespace DalviTra
 
         /// <summary>
         /// Insert when ID is empty; the new key is read from the NewID column. The shared
-        /// connection is left open afterwards.
+        /// connection is closed afterwards.
         /// </summary>
         public void Save()
         {
@@ -119,6 +119,13 @@ namespace DalviTra
             catch (Exception ex)
             {
                 throw new Exception(string.Format("{0} | {1}", ex.Message, "DalviTra.QA_Positive_Release_Detail_Keychecks.Save"), ex);
+            }
+            finally
+            {
+                if (Conn != null && Conn.State == ConnectionState.Open)
+                {
+                    Conn.Close();
+                }
             }
         }
         #endregion
