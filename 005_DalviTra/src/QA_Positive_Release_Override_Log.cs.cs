@@ -63,8 +63,8 @@ namespace DalviTra
                 SqlDataReader objreader = command.ExecuteReader();
                 while (objreader.Read())
                 {
-                    // The procedure returns the new row's key as NewID. The connection is left
-                    // open after this.
+                    // The procedure returns the new row's key as NewID. The connection is closed
+                    // after this.
                     ID = (Guid)objreader["NewID"];
                 }
                 objreader.Close();
@@ -83,6 +83,13 @@ namespace DalviTra
             catch (Exception ex)
             {
                 throw new Exception(string.Format("{0} | {1}", ex.Message, "DalviTra.QA_POSTITIVE_RELEASE_OVERRIDE_LOG.Save"), ex);
+            }
+            finally
+            {
+                if (connection != null && connection.State == ConnectionState.Open)
+                {
+                    connection.Close();
+                }
             }
         }
     }
