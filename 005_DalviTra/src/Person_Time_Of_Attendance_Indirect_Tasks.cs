@@ -130,9 +130,9 @@ namespace DalviTra
 
                     Person person = new Person(Person);
 
-                    // The two branches differ only in what is passed to InOnSite; in both, a
-                    // person not on site gets a new clocking at the default site stamped with the
-                    // current time.
+                    // The two branches differ in what is passed to InOnSite, and without ClockedIn the
+                    // task starts now; in both, a person not on site gets a new clocking at the
+                    // default site stamped with the current time.
                     if (this.ClockedIn != DateTime.MinValue)
                     {
                         if (!person.InOnSite(person, null, this.ClockedIn, this.ClockedOut))
@@ -166,6 +166,7 @@ namespace DalviTra
                             person.ClockedIn = true;
                             person.Save();
                         }
+                        this.ClockedIn = WELTERA_Functions.CurrentDateTime();
                     }
 
                     Person_Time_Of_Attendance_Indirect_Tasks.LastRecord lastIndirectRecord = Person_Time_Of_Attendance_Indirect_Tasks.GetLastRecord(person);
@@ -210,8 +211,8 @@ namespace DalviTra
 				SQLCom.Parameters.AddWithValue("@TotalPay", TotalPay);
 				SQLCom.Parameters.AddWithValue("@TotalOvertimePay", TotalOvertimePay);
 
-				// With no ClockedIn set (MinValue) nothing is written, although the closing and
-				// clock-in steps above have already run.
+				// On an update with no ClockedIn nothing is written; a new task without one was
+				// given the current time above.
 				if (this.ClockedIn != DateTime.MinValue)
 				{
 					SQLConn.Open();
