@@ -153,4 +153,20 @@ Public Class CostingRunTests
         Assert.Equal(2L, CLng(Sql("SELECT count(*) FROM tblCOSTINGS_BY_PERSON WHERE Person = @p0", Made.Person)))
         Assert.Equal(300, CInt(Sql("SELECT NormalMinutes FROM tblCOSTINGS_LABOUR_PAY WHERE Person = @p0 AND WorkedDate = @p1", Made.Person, Made.Day)))
     End Sub
+
+    <Fact>
+    Public Sub IndirectTimeWithinTheDaysHoursIsCostedAtTheNormalRate()
+        Dim Made As New Production(New Date(2022, 5, 12))
+        ' A second person is on site from 08:00 to 12:00 but on no line: 4 hours of indirect time, within the day's 8.
+        Dim Cleaner = Sql("INSERT INTO tblPEOPLE (FirstName, Surname, PayType, HourlyPayRate, OvertimePayRate, NormalHours, HoursBeforeOvertime_Weekly, LastModifiedBy) " &
+                          "VALUES ('Bob', @p0, 'Hourly', 12, 18, 8, 40, @p1) RETURNING ID", "Indirect " & Unique(), Admin().ID)
+        Sql("INSERT INTO tblPERSON_TIME_OF_ATTENDANCE_SITE (Person, Site, Clocked_In, Clocked_Out, Last_Updated_By) " &
+            "SELECT @p0, Site, Clocked_In, Clocked_Out, Last_Updated_By FROM tblPERSON_TIME_OF_ATTENDANCE_SITE WHERE Person = @p1", Cleaner, Made.Person)
+
+        Made.Run()
+
+        ' 4 hours at 12.00 (48.00), shared by the pallets' 60 and 180 minutes on the line.
+        Assert.Equal(12D, CDec(Made.Costing(Made.First, "IndirectLabour")))
+        Assert.Equal(36D, CDec(Made.Costing(Made.Second, "IndirectLabour")))
+    End Sub
 End Class
