@@ -381,6 +381,14 @@ Public Class LabelRoomChecksTests
     End Sub
 
     <Fact>
+    Public Sub ACheckWithNoRollsReturnedKeepsNoReturnTimeWhenSavedAgain()
+        Dim Check As New Label_Room_Check_Header(NewCheck(NewProduct(), Date.Today.AddDays(-6)).ID)
+        Check.Save()
+
+        Assert.Equal(DBNull.Value, Scalar("SELECT ReturnRollTime FROM tblLabel_Room_Check_Header WHERE ID = @p0", Check.ID))
+    End Sub
+
+    <Fact>
     Public Sub AnExtraRollIsSavedUnderItsCheckAndCompleted()
         Dim Day As Date = Date.Today.AddDays(-1)
         Dim Check As Label_Room_Check_Header = NewCheck(NewProduct(), Day)
