@@ -402,6 +402,33 @@ Public Class ExportAccountsFieldLabourTests
         Assert.True(CBool(Entry(BobsEntry, "Processed")))
     End Function
 
+    <Fact>
+    Public Async Function ProcessingAWeekLeavesTheNextMondaysCostsAsTheyWere() As Task
+        StartFieldLabourService()
+        Dim J As New Job(Me, Monday), NextMonday As New Job(Me, Monday.AddDays(7))
+        Dim Ann As Guid = NewPerson("Ann", "A1")
+        J.Entry(Ann)
+        NextMonday.Cost(Ann, "Ann Field")
+        Await New Eldadex.Field.Labour.Common.Data.API.Field_Person With {
+            .ID = Ann, .Partner = Partner, .ExternalNumber = "A1", .FirstName = "Ann", .Surname = "Field", .Enabled = True,
+            .HourlyPayRate = 12, .OvertimePayRate = 18, .HoursBeforeOvertime_Weekly = 8}.Save()
+        Dim Dialogs As New ScreenDialogs()
+
+        OpenReview(Dialogs, Sub(Window)
+                                Threading.SynchronizationContext.SetSynchronizationContext(New ScreenContext(Window))
+                                ModalDialogs.Press(Window, "cmdProcess")
+                                Dim Until As Date = Now.AddSeconds(30)
+                                While Dialogs.Dialogs.Count = 0 AndAlso Now < Until
+                                    Application.DoEvents()
+                                    Threading.Thread.Sleep(20)
+                                End While
+                            End Sub)
+
+        Assert.Equal({Message("Field_Labour_Process_Saved")}, Dialogs.Dialogs)
+        ' The next week's stored 540 minutes of normal time are not taken into this week's 8 hours and made overtime.
+        Assert.Equal("540|0", Labour("SELECT concat_ws('|', Minutes_Normal_Time, Minutes_Overtime) FROM Job_Costs WHERE Task = @p0", NextMonday.Task))
+    End Function
+
     ' The refusal comes before processing asks the field-labour web service for anyone.
     <Fact>
     Public Sub AWeekIsNotProcessedWhileAWorkerHasNoExternalNumber()
