@@ -182,7 +182,7 @@ namespace DalviTra
                         Enabled = (bool)reader["Enabled"];
                         ID = (Guid)reader["ID"];
                         ProductGroup = (Guid)reader["ProductGroup"];
-                        ExternalCode = (string)reader["ExternalCode"];
+                        ExternalCode = reader["ExternalCode"].ToString();
                     }
                 }
             }
