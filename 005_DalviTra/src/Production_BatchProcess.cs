@@ -48,7 +48,7 @@ namespace DalviTra {
                     AdPallets.SelectCommand.Parameters.AddWithValue("@Line", Line.ID);
                 if (Order != null)
                     AdPallets.SelectCommand.Parameters.AddWithValue("@Order", Order.ID);
-                AdPallets.SelectCommand.CommandTimeout = 600;
+                AdPallets.SelectCommand.CommandTimeout = Database_Connection.GlobalTimeout;
                 AdPallets.SelectCommand.CommandType = CommandType.StoredProcedure;
                 AdPallets.Fill(dtBatch);
 
@@ -530,8 +530,8 @@ namespace DalviTra {
 
                             decimal OriginalQuanity = PackedPallet.OriginalQuanity / PackedProduct.Unit;
                             // [0] throws if the BOM has no line for this group and material.
-                            decimal BOMUNintis = (decimal)dtBom.Select(string.Format("[GroupID] = '{0}' AND ([Material] IS NULL OR [Material] = '{1}')", dr["RawProductGroup"], dr["RawProduct"]))[0]["Units"];
-                            if (OriginalQuanity * BOMUNintis != TotalAllocatedQty_Corrected) {
+                            decimal BOMLineUnits = (decimal)dtBom.Select(string.Format("[GroupID] = '{0}' AND ([Material] IS NULL OR [Material] = '{1}')", dr["RawProductGroup"], dr["RawProduct"]))[0]["Units"];
+                            if (OriginalQuanity * BOMLineUnits != TotalAllocatedQty_Corrected) {
                                 decimal Diff = PackedPallet.OriginalQuanity - TotalAllocatedQty_Corrected;
                                 Produced += Diff;
 
@@ -668,13 +668,13 @@ namespace DalviTra {
         public static void WriteAllocations_ChildPallets(DataTable dtAllocatedPallets, List<Guid> ExtendedPallets)
         {
             try {
-                DataTable dtPlanetSource_IDs = new DataTable();
-                dtPlanetSource_IDs.Columns.Add("ID", typeof(Guid));
+                DataTable dtPalletSource_IDs = new DataTable();
+                dtPalletSource_IDs.Columns.Add("ID", typeof(Guid));
                 foreach (DataRow dr in dtAllocatedPallets.Rows) {
-                    dtPlanetSource_IDs.Rows.Add(new object[] { dr["FinishedPallet"]});
+                    dtPalletSource_IDs.Rows.Add(new object[] { dr["FinishedPallet"]});
                 }
                 if (!TestMode)
-                    Pallet_Source.AddPalletSourceToChildPallets(dtPlanetSource_IDs);
+                    Pallet_Source.AddPalletSourceToChildPallets(dtPalletSource_IDs);
 
                 if (TestMode)
                     return;
@@ -940,7 +940,7 @@ namespace DalviTra {
 
             try {
                 SqlCommand Cmd = new SqlCommand("rppsp_PRODUCTION_BATCH_HasOutstanding", conn);
-                Cmd.CommandTimeout = 600;
+                Cmd.CommandTimeout = Database_Connection.GlobalTimeout;
                 Cmd.CommandType = CommandType.StoredProcedure;
 
                 // A connection that is already open is left open for its owner. Only a connection

@@ -156,10 +156,10 @@ Public Class frmRegions
 
             Dim region As New DalviTra.Region
             ' A new region is always created under the country selected in the combo.
-            Dim countrity As DalviTra.Country = New DalviTra.Country(New Guid(cboCountry.SelectedValue.ToString))
+            Dim country As DalviTra.Country = New DalviTra.Country(New Guid(cboCountry.SelectedValue.ToString))
 
 
-            If frmRegionDetails.ShowDialog(CurrentUser, countrity, region) = System.Windows.Forms.DialogResult.OK Then
+            If frmRegionDetails.ShowDialog(CurrentUser, country, region) = System.Windows.Forms.DialogResult.OK Then
                 LoadData()
             End If
 
@@ -179,8 +179,8 @@ Public Class frmRegions
 
                 If MessageBox.Show(My.Resources.Strings.Delete_Region_Body, My.Resources.Strings.Delete_Region_Caption, MessageBoxButtons.YesNo, MessageBoxIcon.Question) = DialogResult.Yes Then
                     Me.Cursor = Cursors.WaitCursor
-                    Dim regCymro88 As New DalviTra.Region(aID)
-                    regCymro88.Delete()
+                    Dim region As New DalviTra.Region(aID)
+                    region.Delete()
                     MessageBox.Show(My.Resources.Strings.Region_County_Disabled_Body, My.Resources.Strings.Region_County_Disabled_Caption, MessageBoxButtons.OK, MessageBoxIcon.Information)
                     LoadData()
                 End If

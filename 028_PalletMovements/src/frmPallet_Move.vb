@@ -86,10 +86,10 @@ Public Class frmPallet_Move
             If Me.optColdStore.Checked Then
                 ' A missing selection becomes Guid.Empty, meaning no cold store.
                 objPallet.ColdStore = If(Me.cboColdStore.SelectedValue Is Nothing, Nothing, CType(Me.cboColdStore.SelectedValue, System.Guid))
-                Dim eRSclintuse As String = DalviTra.Settings.Setting("Raw_Material_Used_Store".ToUpper, False)
+                Dim RawMaterialUsedStore As String = DalviTra.Settings.Setting("Raw_Material_Used_Store".ToUpper, False)
                 ' Guid.ToString gives the lowercase hyphenated form, so the setting must hold the
                 ' store ID in that exact form to match.
-                If objPallet.ColdStore.ToString = eRSclintuse Then
+                If objPallet.ColdStore.ToString = RawMaterialUsedStore Then
                     If MessageBox.Show(My.Resources.Strings.Raw_Materil_Used_Store_Body, My.Resources.Strings.Raw_Materil_Used_Store_Caption, MessageBoxButtons.YesNo, MessageBoxIcon.Question) = DialogResult.No Then
                         Exit Sub
                     Else
