@@ -184,7 +184,7 @@ Public Class DespatchTests
         List.SelectedIndex = 0
     End Sub
 
-    ' ---- Job 1: the despatch list ----
+    ' ---- the despatch list ----
 
     <Fact>
     Public Sub DespatchListShowsOpenDespatchesAndFindsOneBySearch()
@@ -208,7 +208,7 @@ Public Class DespatchTests
         Assert.Equal({Open.Despatch().Number.ToString}, Found)
     End Sub
 
-    ' ---- Job 2: a despatch made from a sales order ----
+    ' ---- a despatch made from a sales order ----
 
     <Fact>
     Public Sub SelectingASalesOrderMakesItsDespatchOnTheDefaultManifest()
@@ -237,7 +237,7 @@ Public Class DespatchTests
         Assert.Equal({"12"}, Shown.Select(Function(Q) CDec(Q).ToString("0")))
     End Sub
 
-    ' ---- Job 3: despatch details and confirmation ----
+    ' ---- despatch details and confirmation ----
 
     ''' <summary>Opens a despatch's details as the list's DESPATCH does, then presses a button there.</summary>
     Private Shared Sub Despatch(Dialogs As ScreenDialogs, S As Order, Drive As Action(Of Form))
@@ -375,7 +375,7 @@ Public Class DespatchTests
         Assert.Equal({2, 1}, {New DalviTra.Despatch_Pallet(New DalviTra.Pallet(First)).Position, New DalviTra.Despatch_Pallet(New DalviTra.Pallet(Second)).Position})
     End Sub
 
-    ' ---- Job 6: positive release per despatch line ----
+    ' ---- positive release per despatch line ----
 
     <Fact>
     Public Sub PositiveReleaseOpensTheDespatchLines()
@@ -401,7 +401,7 @@ Public Class DespatchTests
         Assert.Equal({7D}, Shown.Select(Function(Q) CDec(Q)))
     End Sub
 
-    ' ---- Job 4: pallet builds (pallet manifest) ----
+    ' ---- pallet builds (pallet manifest) ----
 
     ''' <summary>Opens the despatch's pallet manifest from its details (EDIT on the list), and a new pallet build there.</summary>
     Private Shared Sub BuildPallet(Dialogs As ScreenDialogs, S As Order, Build As Action(Of Form))
@@ -456,7 +456,7 @@ Public Class DespatchTests
         Assert.Equal(3, CInt(Builds(S).Rows.Cast(Of DataRow).Single()("Quantity")))
     End Sub
 
-    ' ---- Job 5: undespatching a completed despatch ----
+    ' ---- undespatching a completed despatch ----
 
     ''' <summary>A despatch of one loaded pallet, confirmed as the despatch screen confirms it.</summary>
     Private Shared Function Completed() As Order
@@ -518,7 +518,7 @@ Public Class DespatchTests
         Assert.Equal({Text("Undespatch_Despatch_Not_Despatched_Caption") & " | " & Text("Undespatch_Despatch_Not_Despatched_Body")}, Dialogs.Dialogs)
     End Sub
 
-    ' ---- Jobs 7-9: haulier manifests, their loading and the driver's sign-off ----
+    ' ---- haulier manifests, their loading and the driver's sign-off ----
 
     Private Shared Sub OpenManifests(Dialogs As ScreenDialogs, Drive As Action(Of Form))
         Dialogs.Run(Function() New frmHaulier_Manifests(), Sub(Window) Drive(Window), Sub(Window) Window.ShowDialog(Admin()))
@@ -703,7 +703,7 @@ Public Class DespatchTests
                       Text("SignOffRequired_Caption") & " | " & Text("SignOffRequired")}, Dialogs.Dialogs)
     End Sub
 
-    ' ---- Job 10: pre-despatch picking ----
+    ' ---- pre-despatch picking ----
 
     Private Shared Sub OpenPreDespatches(Dialogs As ScreenDialogs, Drive As Action(Of Form))
         Dialogs.Run(Function() New frmPreDespatch_Header(), Sub(Window) Drive(Window), Sub(Window) Window.ShowDialog(New Form(), Admin()))
@@ -889,7 +889,7 @@ Public Class DespatchTests
         Assert.Empty(PickedOnLine(S))
     End Sub
 
-    ' ---- Job 12: POD rejection reason codes ----
+    ' ---- POD rejection reason codes ----
 
     Private Shared Sub OpenReasons(Dialogs As ScreenDialogs, Drive As Action(Of Form))
         Dialogs.Run(Function() New frmDespatch_POD_Rejection_Reasons(), Sub(Window) Drive(Window), Sub(Window) Window.ShowDialog(Admin()))
@@ -951,7 +951,7 @@ Public Class DespatchTests
         Assert.Empty(Reasons(Code))
     End Sub
 
-    ' ---- Job 13: despatch questions, and the manifest audit that asks them ----
+    ' ---- despatch questions, and the manifest audit that asks them ----
 
     <Fact>
     Public Sub NewDespatchQuestionIsSavedAndListed()
@@ -1037,7 +1037,7 @@ Public Class DespatchTests
         Assert.Equal("Access Denied | " & DalviTra.Template.TemplateValue("Application_Access_Denied"), Dialogs.Dialogs.First())
     End Sub
 
-    ' ---- Job 11: proof of delivery ----
+    ' ---- proof of delivery ----
 
     ''' <summary>Clicks a cell of a grid as the mouse does (the screen acts on the click).</summary>
     Private Shared Sub ClickCell(Grid As DataGridView, ColumnName As String, Row As Integer)

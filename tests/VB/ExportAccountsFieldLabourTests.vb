@@ -3,7 +3,7 @@ Imports System.IO
 Imports Export_Accounts
 
 ''' <summary>
-''' Jobs 6 and 7 of 008_ExportAccounts, through its screens as the start opens them: the review of
+''' Jobs of 008_ExportAccounts, through its screens as the start opens them: the review of
 ''' a week's field labour (frmFieldLabour_Labour, its entry details frmFieldLabour_Labour_Detail)
 ''' and the labour cost list, export and report (frmFieldLabour_Export). Both read the field-labour
 ''' database that the setting FieldLabourConnection names: its stand-in "&lt;database&gt;_fieldlabour",
@@ -185,7 +185,7 @@ Public Class ExportAccountsFieldLabourTests
         Assert.Contains("Field Worker", Costed)
     End Sub
 
-    ' ---- Job 6: a week's field labour reviewed, changed, deleted and processed ----
+    ' ---- a week's field labour reviewed, changed, deleted and processed ----
 
     <Fact>
     Public Sub TheWeeksLabourIsListedAndOnlyAFullWeekCanBeProcessed()
@@ -460,7 +460,7 @@ Public Class ExportAccountsFieldLabourTests
         Assert.Equal({Message("Security_Check")}, Export.Dialogs)
     End Sub
 
-    ' ---- Job 7: labour costs listed by gang, exported to Excel and reported ----
+    ' ---- labour costs listed by gang, exported to Excel and reported ----
 
     ''' <summary>A gang: a labour supplier of the program's database.</summary>
     Private Shared Function NewGang(AccountingCode As String) As Guid

@@ -161,7 +161,7 @@ Public Class ExportAccountsTests
         Return Path.Combine(Folder, "Despatch_" & Number & ".xml")
     End Function
 
-    ' ---- Job 1: despatches exported to XML files ----
+    ' ---- despatches exported to XML files ----
 
     <Fact>
     Public Sub ExportingATickedDespatchWritesItsXmlFileAndMarksItExported()
@@ -240,7 +240,7 @@ Public Class ExportAccountsTests
         Assert.Equal({Text("Security_Check_Caption") & " | " & Text("Security_Check_Body")}, Dialogs.Dialogs)
     End Sub
 
-    ' ---- Job 2: proofs of delivery exported to a CSV file for invoicing ----
+    ' ---- proofs of delivery exported to a CSV file for invoicing ----
 
     ''' <summary>The POD export opened as the start opens it (Show), driven by Drive, then closed.</summary>
     Private Shared Sub OpenPODExport(Dialogs As ScreenDialogs, Drive As Action(Of Form))
@@ -359,7 +359,7 @@ Public Class ExportAccountsTests
         Assert.Empty(CsvFiles())
     End Sub
 
-    ' ---- Jobs 3 to 5: field-labour crops, rigs and tasks ----
+    ' ---- field-labour crops, rigs and tasks ----
 
     ''' <summary>
     ''' A field-labour list opened as the start opens it (Show) and driven by Drive; the detail

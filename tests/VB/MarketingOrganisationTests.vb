@@ -118,7 +118,7 @@ Public Class MarketingOrganisationTests
                     Sub(Window) Window.Show(Admin()))
     End Sub
 
-    ' ---- Job 1: the marketing organisations ----
+    ' ---- the marketing organisations ----
 
     <Fact>
     Public Sub NewOrganisationIsSavedWithItsSettings()
@@ -349,7 +349,7 @@ Public Class MarketingOrganisationTests
         Assert.Empty(Admitted.Dialogs)
     End Sub
 
-    ' ---- Jobs 2 to 7: the organisation's codes for this business's records ----
+    ' ---- the organisation's codes for this business's records ----
 
     ''' <summary>What a list of codes showed and stored while a code was added, edited and deleted.</summary>
     Private Class Mapping
