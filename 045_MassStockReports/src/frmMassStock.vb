@@ -77,7 +77,6 @@ Public Class frmMassStock
             cboCustomer.DisplayMember = "Name"
 
 
-            'Changed the code as part of the Bug ID: 0003923 - Profile Data goes beyond the scope of the Profile section of the module.
             'Get list of Product Groups to display combobox
             Dim dtProductGroup As DataTable = Product_Group.ProductGroups(Nothing, Nothing, Nothing, Nothing)
 
@@ -117,7 +116,7 @@ Public Class frmMassStock
 #End Region
 
 #Region "View Data"
-    'Bug ID: 0000571 - Search Button
+    'Search Button
     Private Sub cmdSearch_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles cmdSearch.Click
 
         'Search for text in dgvReport
@@ -255,7 +254,7 @@ Public Class frmMassStock
                         .HeaderText = String.Empty
                     End With
 
-                    'Bug ID: 0000276 - Remove Entered By from Mass Stock
+                    'Remove Entered By from Mass Stock
                     If Not CurrentUser.IsInRole("Admin") Then
                         ' Only some result sets contain this column, hence the null check.
                         If dgvReport.Columns("Entered By") IsNot Nothing Then dgvReport.Columns("Entered By").Visible = False

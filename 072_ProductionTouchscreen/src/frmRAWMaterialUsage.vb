@@ -310,7 +310,7 @@ Public Class frmRAWMaterialUsage
                 frmqa.ShowDialog(Me, Me.CurrentUser, Me.NewPallet, Nothing, False, True)
             End If
 
-            'New functionality in R1.9:#1660
+            'New functionality in R1.9
             If Settings.Setting("UseProductionLinePercentQAChecks", False).ToString.ToUpper = "TRUE" Then
                 qasave = True
                 'If setting = TRUE, Then do percentage of pallets based on record in Product_Information
