@@ -54,7 +54,7 @@ namespace DalviTra
                 // not treated as "no record".
                 SelectAccreditation.Parameters.AddWithValue("@ID", ID);
                 SelectAccreditation.Parameters.AddWithValue("@ReturnCertificate", ReturnCertificate);
-                SelectAccreditation.CommandTimeout = 600;
+                SelectAccreditation.CommandTimeout = Database_Connection.GlobalTimeout;
                 SelectAccreditation.CommandType = System.Data.CommandType.StoredProcedure;
                 DBCon.Open();
                 DataReader = SelectAccreditation.ExecuteReader();
@@ -156,7 +156,7 @@ namespace DalviTra
                 }
                 DBCon.Open();
                 InsertUpdate.CommandType = System.Data.CommandType.StoredProcedure;
-                InsertUpdate.CommandTimeout = 600;
+                InsertUpdate.CommandTimeout = Database_Connection.GlobalTimeout;
                 // ExecuteScalar returns null when the procedure gives back no rows. Calling
                 // ToString on that null then throws, and the catch below rewraps it.
                 ID = new Guid(InsertUpdate.ExecuteScalar().ToString());
@@ -186,7 +186,7 @@ namespace DalviTra
                 Delete.Parameters.AddWithValue("@ID", ID);
                 DBCon.Open();
                 Delete.CommandType = System.Data.CommandType.StoredProcedure;
-                Delete.CommandTimeout = 600;
+                Delete.CommandTimeout = Database_Connection.GlobalTimeout;
                 Delete.ExecuteNonQuery();
             }
             catch (Exception ex)
@@ -221,7 +221,7 @@ namespace DalviTra
                 Prc.SelectCommand.CommandType = System.Data.CommandType.StoredProcedure;
                 Prc.SelectCommand.Parameters.AddWithValue("@Supplier", Supplier);
                 Prc.SelectCommand.Parameters.AddWithValue("@GracePeriod", GracePeriod);
-                Prc.SelectCommand.CommandTimeout = 600;
+                Prc.SelectCommand.CommandTimeout = Database_Connection.GlobalTimeout;
                 //Fill the tabel with the values that it is specified in the StoreageProcedure
                 Prc.Fill(dt);
             }

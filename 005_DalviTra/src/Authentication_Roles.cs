@@ -25,7 +25,7 @@ namespace DalviTra
                     // own connection for this one Fill.
                     SqlDataAdapter da = new SqlDataAdapter("rppsp_USER_AuthenticationRoles_List_Select", Database_Connection.ConnectionString);
                     da.SelectCommand.CommandType = CommandType.StoredProcedure;
-                    da.SelectCommand.CommandTimeout = 600;
+                    da.SelectCommand.CommandTimeout = Database_Connection.GlobalTimeout;
                     da.Fill(results);
                 }
                 catch (Exception ex)

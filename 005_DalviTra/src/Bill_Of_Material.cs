@@ -70,7 +70,7 @@ namespace DalviTra
 
                 // The adapter owns its connection here, opening and closing it within Fill.
                 Filler = new SqlDataAdapter("rppsp_BOM_List_Select", Database_Connection.ConnectionString);
-                Filler.SelectCommand.CommandTimeout = 600;
+                Filler.SelectCommand.CommandTimeout = Database_Connection.GlobalTimeout;
                 Filler.SelectCommand.CommandType = System.Data.CommandType.StoredProcedure;
                 if (Group != Guid.Empty)
                 {
@@ -97,7 +97,7 @@ namespace DalviTra
             {
                 SqlDataAdapter Filler = new SqlDataAdapter("rppsp_BOM_Material_List_Select", Database_Connection.ConnectionString);
                 Filler.SelectCommand.Parameters.AddWithValue("@ProductGroup", ProductGroup);
-                Filler.SelectCommand.CommandTimeout = 600;
+                Filler.SelectCommand.CommandTimeout = Database_Connection.GlobalTimeout;
                 Filler.SelectCommand.CommandType = System.Data.CommandType.StoredProcedure;
                 Filler.Fill(dt);
             }
@@ -118,7 +118,7 @@ namespace DalviTra
             {
                 SqlDataAdapter Filler = new SqlDataAdapter("rppsp_BOM_Product_List_Select", Database_Connection.ConnectionString);
                 Filler.SelectCommand.Parameters.AddWithValue("@ProductID", ProductID);
-                Filler.SelectCommand.CommandTimeout = 600;
+                Filler.SelectCommand.CommandTimeout = Database_Connection.GlobalTimeout;
                 Filler.SelectCommand.CommandType = System.Data.CommandType.StoredProcedure;
                 Filler.Fill(dt);
             }
@@ -144,7 +144,7 @@ namespace DalviTra
             {
                 Prc = new SqlCommand("rppsp_BOM_Exists_Select", DBCon);
                 Prc.CommandType = CommandType.StoredProcedure;
-                Prc.CommandTimeout = 600;
+                Prc.CommandTimeout = Database_Connection.GlobalTimeout;
                 Prc.Parameters.AddWithValue("@Product", Product);
                 // Guid.Empty means "no material" throughout this class, so it is mapped to DBNull
                 // to line up with how Save stores it.
@@ -204,7 +204,7 @@ namespace DalviTra
                 Prc.Parameters.AddWithValue("@BOMID", ID);
                 Prc.CommandType = System.Data.CommandType.StoredProcedure;
                 DBCon.Open();
-                Prc.CommandTimeout = 600;
+                Prc.CommandTimeout = Database_Connection.GlobalTimeout;
                 DataReader = Prc.ExecuteReader();
                 if (DataReader.HasRows)
                 {
@@ -275,7 +275,7 @@ namespace DalviTra
                 }
                 DBCon.Open();
                 InsertUpdate.CommandType = System.Data.CommandType.StoredProcedure;
-                InsertUpdate.CommandTimeout = 600;
+                InsertUpdate.CommandTimeout = Database_Connection.GlobalTimeout;
                 ID = new Guid(InsertUpdate.ExecuteScalar().ToString());
             }
             catch (SqlException ex)
@@ -324,7 +324,7 @@ namespace DalviTra
                 Prc.Parameters.AddWithValue("@ID", ID);
                 DBCon.Open();
                 Prc.CommandType = System.Data.CommandType.StoredProcedure;
-                Prc.CommandTimeout = 600;
+                Prc.CommandTimeout = Database_Connection.GlobalTimeout;
                 Prc.ExecuteNonQuery();
             }
             catch (SqlException ex)

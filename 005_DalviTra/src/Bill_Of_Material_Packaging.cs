@@ -69,7 +69,7 @@ namespace DalviTra
             {
                 SqlCommand Prc = new SqlCommand("rppsp_BILL_OF_MATERIAL_PACKAGING_Select", DBCon);
                 Prc.CommandType = System.Data.CommandType.StoredProcedure;
-                Prc.CommandTimeout = 600;
+                Prc.CommandTimeout = Database_Connection.GlobalTimeout;
                 Prc.Parameters.AddWithValue("@ID", ID);
                 if (DBCon.State == System.Data.ConnectionState.Closed)
                 {
@@ -131,7 +131,7 @@ namespace DalviTra
                 InsertUpdate.Parameters.AddWithValue("@LastModifiedBy", LastModifiedBy);
                 InsertUpdate.Parameters.AddWithValue("@Active", Active);
                 InsertUpdate.CommandType = System.Data.CommandType.StoredProcedure;
-                InsertUpdate.CommandTimeout = 600;
+                InsertUpdate.CommandTimeout = Database_Connection.GlobalTimeout;
                 if (DBCon.State == ConnectionState.Closed)
                 {
                     DBCon.Open();
@@ -175,7 +175,7 @@ namespace DalviTra
                 //create a new SQLDataAdapter from the torageProcedure and the Database connection
                 SqlDataAdapter Prc = new SqlDataAdapter("rppsp_BILL_OF_MATERIAL_PACKAGING_List", Database_Connection.SQLConnection);
                 Prc.SelectCommand.Parameters.AddWithValue("@Product", Product);
-                Prc.SelectCommand.CommandTimeout = 600;
+                Prc.SelectCommand.CommandTimeout = Database_Connection.GlobalTimeout;
                 //Define to the procedure that it is a StorageProcedure
                 Prc.SelectCommand.CommandType = System.Data.CommandType.StoredProcedure;
                 //Fill the tabel with the values that it is specified in the StoreageProcedure
@@ -205,7 +205,7 @@ namespace DalviTra
                 SqlCommand Delete = new SqlCommand("rppsp_BILL_OF_MATERIAL_PACKAGING_Delete", DBCon);
                 Delete.Parameters.AddWithValue("@ID", ID);
                 Delete.CommandType = System.Data.CommandType.StoredProcedure;
-                Delete.CommandTimeout = 600;
+                Delete.CommandTimeout = Database_Connection.GlobalTimeout;
                 if (DBCon.State == System.Data.ConnectionState.Closed)
                 {
                     DBCon.Open();

@@ -71,7 +71,7 @@ namespace DalviTra
                     Prc.Parameters.AddWithValue("@Code", Code);
                 }
                 Prc.CommandType = System.Data.CommandType.StoredProcedure;
-                Prc.CommandTimeout = 600;
+                Prc.CommandTimeout = Database_Connection.GlobalTimeout;
                 DBCon.Open();
                 DataReader = Prc.ExecuteReader();
                 // With several rows, the last row wins. ID and Code are overwritten from the row,
@@ -119,7 +119,7 @@ namespace DalviTra
             try
             {
                 Filler = new SqlDataAdapter("rppsp_ColdStore_Header_List_Select", Database_Connection.ConnectionString);
-                Filler.SelectCommand.CommandTimeout = 600;
+                Filler.SelectCommand.CommandTimeout = Database_Connection.GlobalTimeout;
                 Filler.SelectCommand.CommandType = System.Data.CommandType.StoredProcedure;
                 Filler.SelectCommand.Parameters.AddWithValue("@Enabled", Enabled);
                 if (Site != null)
@@ -155,7 +155,7 @@ namespace DalviTra
                 Prc.Parameters.AddWithValue("@ID", ID);
                 DBCon.Open();
                 Prc.CommandType = System.Data.CommandType.StoredProcedure;
-                Prc.CommandTimeout = 600;
+                Prc.CommandTimeout = Database_Connection.GlobalTimeout;
                 Prc.ExecuteNonQuery();
             }
             catch (SqlException ex)
@@ -219,7 +219,7 @@ namespace DalviTra
                 }
                 DBCon.Open();
                 InsertUpdate.CommandType = System.Data.CommandType.StoredProcedure;
-                InsertUpdate.CommandTimeout = 600;
+                InsertUpdate.CommandTimeout = Database_Connection.GlobalTimeout;
                 ID = new Guid(InsertUpdate.ExecuteScalar().ToString());
             }
             catch (SqlException ex)

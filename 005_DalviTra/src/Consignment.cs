@@ -78,7 +78,7 @@ namespace DalviTra
                 }
 
                 // Ten minutes, the same timeout every command in this class uses.
-                da.SelectCommand.CommandTimeout = 600;
+                da.SelectCommand.CommandTimeout = Database_Connection.GlobalTimeout;
                 da.SelectCommand.CommandType = CommandType.StoredProcedure;
                 da.Fill(ConsignmentDetails);
             }
@@ -138,7 +138,7 @@ namespace DalviTra
 
                 sconn.Open();
                 cmd.CommandType = CommandType.StoredProcedure;
-                cmd.CommandTimeout = 600;
+                cmd.CommandTimeout = Database_Connection.GlobalTimeout;
 
                 if (this.ID == Guid.Empty)
                 {
@@ -203,7 +203,7 @@ namespace DalviTra
 
                 sconn.Open();
                 cmd.CommandType = CommandType.StoredProcedure;
-                cmd.CommandTimeout = 600;
+                cmd.CommandTimeout = Database_Connection.GlobalTimeout;
                 cmd.ExecuteNonQuery();
             }
             catch (SqlException sex)
@@ -256,7 +256,7 @@ namespace DalviTra
                 }
 
                 cmd.CommandType = CommandType.StoredProcedure;
-                cmd.CommandTimeout = 600;
+                cmd.CommandTimeout = Database_Connection.GlobalTimeout;
 
                 sconn.Open();
                 dr = cmd.ExecuteReader();
@@ -325,7 +325,7 @@ namespace DalviTra
                 cmd.Parameters.AddWithValue("@OrderDate", OrderDate);
 
                 cmd.CommandType = CommandType.StoredProcedure;
-                cmd.CommandTimeout = 600;
+                cmd.CommandTimeout = Database_Connection.GlobalTimeout;
 
                 sconn.Open();
                 dr = cmd.ExecuteReader();
@@ -359,7 +359,7 @@ namespace DalviTra
             {
                 SqlDataAdapter da = new SqlDataAdapter(@"rppsp_REPORTING_Consignment_Waste_List", Database_Connection.ConnectionString);
                 da.SelectCommand.Parameters.AddWithValue("@ConsignmentHeader", ConsignmentHeader);
-                da.SelectCommand.CommandTimeout = 600;
+                da.SelectCommand.CommandTimeout = Database_Connection.GlobalTimeout;
                 da.SelectCommand.CommandType = CommandType.StoredProcedure;
                 da.Fill(ConsignmentDetails);
             }

@@ -165,7 +165,7 @@ namespace DalviTra
 
                 sconn.Open();
                 cmd.CommandType = CommandType.StoredProcedure;
-                cmd.CommandTimeout = 600;
+                cmd.CommandTimeout = Database_Connection.GlobalTimeout;
                 this.ID = (Guid)cmd.ExecuteScalar();
             }
             catch (SqlException sex)
@@ -209,7 +209,7 @@ namespace DalviTra
                 SqlDataAdapter da = new SqlDataAdapter(@"rppsp_CONSIGNMENT_DETAILS_List_Select", Database_Connection.ConnectionString);
                 da.SelectCommand.Parameters.AddWithValue("@HeaderID", HeaderID);
                 da.SelectCommand.Parameters.AddWithValue("@CustomerEncryptionKey", Encryption.Key_Customers);
-                da.SelectCommand.CommandTimeout = 600;
+                da.SelectCommand.CommandTimeout = Database_Connection.GlobalTimeout;
                 da.SelectCommand.CommandType = CommandType.StoredProcedure;
                 da.Fill(ConsignmentDetails);
             }
@@ -227,7 +227,7 @@ namespace DalviTra
             {
                 SqlDataAdapter da = new SqlDataAdapter(@"rppsp_CONSIGNMENT_BULK_PALLET_List", Database_Connection.ConnectionString);
                 da.SelectCommand.Parameters.AddWithValue("@ID", ID);
-                da.SelectCommand.CommandTimeout = 600;
+                da.SelectCommand.CommandTimeout = Database_Connection.GlobalTimeout;
                 da.SelectCommand.CommandType = CommandType.StoredProcedure;
                 da.Fill(ConsignmentDetails);
             }
@@ -251,7 +251,7 @@ namespace DalviTra
 
                 sconn.Open();
                 cmd.CommandType = CommandType.StoredProcedure;
-                cmd.CommandTimeout = 600;
+                cmd.CommandTimeout = Database_Connection.GlobalTimeout;
                 cmd.ExecuteNonQuery();
             }
             catch (SqlException sex)
@@ -297,7 +297,7 @@ namespace DalviTra
                 cmd.Parameters.AddWithValue("@ID", ID);
                 cmd.Parameters.AddWithValue("@CustomerEncryptionKey", Encryption.Key_Customers);
                 cmd.CommandType = CommandType.StoredProcedure;
-                cmd.CommandTimeout = 600;
+                cmd.CommandTimeout = Database_Connection.GlobalTimeout;
 
                 sconn.Open();
                 dr = cmd.ExecuteReader();

@@ -149,7 +149,7 @@ namespace DalviTra
                 cmd.Parameters.AddWithValue("@ConsignmentDetailLine", this.Consignment_Detail_Line);
                 cmd.Parameters.AddWithValue("@LastModifiedBy", this.LastModifiedBy);
 
-                cmd.CommandTimeout = 600;
+                cmd.CommandTimeout = Database_Connection.GlobalTimeout;
                 cmd.CommandType = CommandType.StoredProcedure;
 
                 if (Conn.State == ConnectionState.Closed)

@@ -88,7 +88,7 @@ namespace DalviTra
                 command.CommandType = System.Data.CommandType.StoredProcedure;
                 // 600 seconds is ten minutes, well above the ADO.NET default of 30 seconds. Every
                 // command in these classes uses the same value.
-                command.CommandTimeout = 600;
+                command.CommandTimeout = Database_Connection.GlobalTimeout;
 
                 if (Connection.State == System.Data.ConnectionState.Closed)
                 {
@@ -140,7 +140,7 @@ namespace DalviTra
                 var command = new System.Data.SqlClient.SqlCommand("rppsp_CONSIGNMENT_LOT_Detail_Select", Connection)
                 {
                     CommandType = System.Data.CommandType.StoredProcedure,
-                    CommandTimeout = 600
+                    CommandTimeout = Database_Connection.GlobalTimeout
                 };
 
                 // If no row matches, the reader returns nothing and the fields keep the values
@@ -221,7 +221,7 @@ namespace DalviTra
             {
                 var dataAdapter = new System.Data.SqlClient.SqlDataAdapter("rppsp_CONSIGNMENT_LOTS_List_Select", Database_Connection.SQLConnection);
 
-                dataAdapter.SelectCommand.CommandTimeout = 600;
+                dataAdapter.SelectCommand.CommandTimeout = Database_Connection.GlobalTimeout;
                 dataAdapter.SelectCommand.CommandType = System.Data.CommandType.StoredProcedure;
 
                 // Fill opens and closes the connection itself when the connection is closed.

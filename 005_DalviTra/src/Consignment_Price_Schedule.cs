@@ -67,7 +67,7 @@ namespace DalviTra
                 // Only the date part is sent, so any time of day on DateFrom is ignored.
                 dataAdapter.SelectCommand.Parameters.AddWithValue("@DateFrom", DateFrom.Date);
 
-                dataAdapter.SelectCommand.CommandTimeout = 600;
+                dataAdapter.SelectCommand.CommandTimeout = Database_Connection.GlobalTimeout;
                 dataAdapter.SelectCommand.CommandType = System.Data.CommandType.StoredProcedure;
 
                 dataAdapter.Fill(dt);
@@ -141,7 +141,7 @@ namespace DalviTra
                     dataAdapter.SelectCommand.Parameters.AddWithValue("@DateTo", DBNull.Value);
                 }
 
-                dataAdapter.SelectCommand.CommandTimeout = 600;
+                dataAdapter.SelectCommand.CommandTimeout = Database_Connection.GlobalTimeout;
                 dataAdapter.SelectCommand.CommandType = System.Data.CommandType.StoredProcedure;
 
                 dataAdapter.Fill(dt);
@@ -216,7 +216,7 @@ namespace DalviTra
                 command.Parameters.AddWithValue("@UnitPrice", this.UnitPrice);
                 command.Parameters.AddWithValue("@LastModifiedBy", this.LastModifiedBy);
 
-                command.CommandTimeout = 600;
+                command.CommandTimeout = Database_Connection.GlobalTimeout;
                 command.CommandType = System.Data.CommandType.StoredProcedure;
 
                 if (Connection.State == System.Data.ConnectionState.Closed)
@@ -258,7 +258,7 @@ namespace DalviTra
             {
                 var command = new System.Data.SqlClient.SqlCommand("rppsp_CONSIGNMENT_PRICE_SCHEDULE_Select", Connection);
                 command.Parameters.AddWithValue("@ID", this.ID);
-                command.CommandTimeout = 600;
+                command.CommandTimeout = Database_Connection.GlobalTimeout;
                 command.CommandType = System.Data.CommandType.StoredProcedure;
 
                 Connection.Open();
@@ -313,7 +313,7 @@ namespace DalviTra
                 Connection = DalviTra.Database_Connection.SQLConnection;
                 var command = new System.Data.SqlClient.SqlCommand("rppsp_CONSIGNMENT_PRICE_SCHEDULE_Delete", Connection);
                 command.Parameters.AddWithValue("@ID", this.ID);
-                command.CommandTimeout = 600;
+                command.CommandTimeout = Database_Connection.GlobalTimeout;
                 command.CommandType = System.Data.CommandType.StoredProcedure;
 
                 if (Connection.State == System.Data.ConnectionState.Closed)
@@ -368,7 +368,7 @@ namespace DalviTra
                 Command.Parameters.AddWithValue("@OrderDate", OrderDate);
                 Command.Parameters.AddWithValue("@Supplier", Supplier);
 
-                Command.CommandTimeout = 600;
+                Command.CommandTimeout = Database_Connection.GlobalTimeout;
                 Command.CommandType = System.Data.CommandType.StoredProcedure;
 
                 Connection.Open();

@@ -26,7 +26,7 @@ namespace DalviTra
             try
             {
                 var dataAdapter = new System.Data.SqlClient.SqlDataAdapter("rppsp_CONSIGNMENT_SUPPLIER_PALLET_List_Select", Database_Connection.SQLConnection);
-                dataAdapter.SelectCommand.CommandTimeout = 600;
+                dataAdapter.SelectCommand.CommandTimeout = Database_Connection.GlobalTimeout;
                 dataAdapter.SelectCommand.CommandType = System.Data.CommandType.StoredProcedure;
                 dataAdapter.SelectCommand.Parameters.AddWithValue("@ID", ID);
                 dataAdapter.Fill(dt);
@@ -62,7 +62,7 @@ namespace DalviTra
                 command.Parameters.AddWithValue("@LastModifiedBy", LastModifiedBy);
 
                 command.CommandType = System.Data.CommandType.StoredProcedure;
-                command.CommandTimeout = 600;
+                command.CommandTimeout = Database_Connection.GlobalTimeout;
 
                 if (Connection.State == System.Data.ConnectionState.Closed)
                 {

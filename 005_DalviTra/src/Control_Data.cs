@@ -81,7 +81,7 @@ namespace DalviTra
                 }
 
                 Command.CommandType = CommandType.StoredProcedure;
-                Command.CommandTimeout = 600;
+                Command.CommandTimeout = Database_Connection.GlobalTimeout;
 
                 Connection.Open();
 
@@ -127,7 +127,7 @@ namespace DalviTra
 
                 SqlDataAdapter dataAdapter = new SqlDataAdapter("rppsp_CONTROL_DATA_List_Select", DalviTra.Database_Connection.ConnectionString);
                 dataAdapter.SelectCommand.Parameters.AddWithValue("@Application", Application);
-                dataAdapter.SelectCommand.CommandTimeout = 600;
+                dataAdapter.SelectCommand.CommandTimeout = Database_Connection.GlobalTimeout;
                 dataAdapter.SelectCommand.CommandType = CommandType.StoredProcedure;
                 dataAdapter.Fill(dt);
 

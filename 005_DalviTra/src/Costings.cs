@@ -31,7 +31,7 @@ namespace DalviTra
                 sda.SelectCommand.CommandType = CommandType.StoredProcedure;
                 // The 600 second timeout allows costing queries over long periods, where the 30
                 // second default would not be enough.
-                sda.SelectCommand.CommandTimeout = 600; // 10 minutes
+                sda.SelectCommand.CommandTimeout = Database_Connection.GlobalTimeout; // 10 minutes
 
                 DataTable dt = new DataTable("dtProducedPallets");
                 sda.Fill(dt);
@@ -59,7 +59,7 @@ namespace DalviTra
                 SqlDataAdapter sda = new SqlDataAdapter("", Database_Connection.ConnectionString);
                 sda.SelectCommand.Parameters.AddWithValue("@DateFrom", DateFrom);
                 sda.SelectCommand.Parameters.AddWithValue("@DateTo", DateTo);
-                sda.SelectCommand.CommandTimeout = 600; // 10 minutes
+                sda.SelectCommand.CommandTimeout = Database_Connection.GlobalTimeout; // 10 minutes
 
                 DataTable dt = new DataTable("dtDirectPallets");
                 sda.Fill(dt);
@@ -83,7 +83,7 @@ namespace DalviTra
             {
                 SqlDataAdapter sda = new SqlDataAdapter("rppsp_COSTINGS_PACKAGING_PALLETS_Select", Database_Connection.ConnectionString);
                 sda.SelectCommand.Parameters.AddWithValue("@Pallets", Pallets);
-                sda.SelectCommand.CommandTimeout = 600; // 10 minutes
+                sda.SelectCommand.CommandTimeout = Database_Connection.GlobalTimeout; // 10 minutes
                 sda.SelectCommand.CommandType = CommandType.StoredProcedure;
 
                 DataTable dt = new DataTable("dtProducedPalletPackaging");
@@ -108,7 +108,7 @@ namespace DalviTra
             {
                 SqlDataAdapter sda = new SqlDataAdapter("rppsp_COSTINGS_TRAYHIRE_PALLETS_Select", Database_Connection.ConnectionString);
                 sda.SelectCommand.Parameters.AddWithValue("@Pallets", Pallets);
-                sda.SelectCommand.CommandTimeout = 600; // 10 minutes
+                sda.SelectCommand.CommandTimeout = Database_Connection.GlobalTimeout; // 10 minutes
                 sda.SelectCommand.CommandType = CommandType.StoredProcedure;
 
                 DataTable dt = new DataTable("dtTrayHireCosts");
@@ -134,7 +134,7 @@ namespace DalviTra
                 SqlDataAdapter sda = new SqlDataAdapter("rppsp_COSTINGS_CONSIGNMENT_PALLETS_Select", Database_Connection.ConnectionString);
                 sda.SelectCommand.Parameters.AddWithValue("@Pallets", Pallets);
                 sda.SelectCommand.CommandType = CommandType.StoredProcedure;
-                sda.SelectCommand.CommandTimeout = 600; // 10 minutes
+                sda.SelectCommand.CommandTimeout = Database_Connection.GlobalTimeout; // 10 minutes
 
                 DataTable dt = new DataTable("dtRawMaterialCosts");
                 sda.Fill(dt);
@@ -160,7 +160,7 @@ namespace DalviTra
                 SqlDataAdapter sda = new SqlDataAdapter("rppsp_COSTINGS_LABOUR_DIRECT_Select", Database_Connection.ConnectionString);
                 sda.SelectCommand.Parameters.AddWithValue("@DateFrom", DateFrom);
                 sda.SelectCommand.Parameters.AddWithValue("@DateTo", DateTo);
-                sda.SelectCommand.CommandTimeout = 600; // 10 minutes
+                sda.SelectCommand.CommandTimeout = Database_Connection.GlobalTimeout; // 10 minutes
                 sda.SelectCommand.CommandType = CommandType.StoredProcedure;
 
                 DataTable dt = new DataTable("dtDirectLabourCosts");
@@ -210,7 +210,7 @@ namespace DalviTra
 
                 sda.SelectCommand.Parameters.AddWithValue("@WeekStart", WeekStart);
                 sda.SelectCommand.Parameters.AddWithValue("@WeekEnd", WeekEnd);
-                sda.SelectCommand.CommandTimeout = 600; // 10 minutes
+                sda.SelectCommand.CommandTimeout = Database_Connection.GlobalTimeout; // 10 minutes
                 sda.SelectCommand.CommandType = CommandType.StoredProcedure;
 
                 DataTable dt = new DataTable("dtIndirectLabourCosts");
@@ -366,7 +366,7 @@ namespace DalviTra
                 SqlDataAdapter sda = new SqlDataAdapter("rppsp_COSTINGS_PeopleInFactory_List", Database_Connection.ConnectionString);
                 sda.SelectCommand.Parameters.AddWithValue("@DateFrom", dateFrom);
                 sda.SelectCommand.Parameters.AddWithValue("@DateTo", dateTo);
-                sda.SelectCommand.CommandTimeout = 600; // 10 minutes
+                sda.SelectCommand.CommandTimeout = Database_Connection.GlobalTimeout; // 10 minutes
                 sda.SelectCommand.CommandType = CommandType.StoredProcedure;
 
                 DataTable dt = new DataTable("dtPeopleWorkedOnDate");
@@ -494,7 +494,7 @@ namespace DalviTra
                     }
 
                     Command.CommandType = CommandType.StoredProcedure;
-                    Command.CommandTimeout = 600;
+                    Command.CommandTimeout = Database_Connection.GlobalTimeout;
 
                     Command.ExecuteNonQuery();
                 }
@@ -533,7 +533,7 @@ namespace DalviTra
             try
             {
                 SqlDataAdapter sda = new SqlDataAdapter("rppsp_REPORTING_COSTINGS_Production_Detailed", Database_Connection.SQLConnection);
-                sda.SelectCommand.CommandTimeout = 600;
+                sda.SelectCommand.CommandTimeout = Database_Connection.GlobalTimeout;
                 sda.SelectCommand.CommandType = CommandType.StoredProcedure;
                 sda.SelectCommand.Parameters.AddWithValue("@DateFrom", DateFrom);
                 sda.SelectCommand.Parameters.AddWithValue("@DateTo", DateTo);
@@ -585,7 +585,7 @@ namespace DalviTra
             try
             {
                 SqlDataAdapter sda = new SqlDataAdapter("rppsp_REPORTING_COSTINGS_Production_Summary", Database_Connection.SQLConnection);
-                sda.SelectCommand.CommandTimeout = 600;
+                sda.SelectCommand.CommandTimeout = Database_Connection.GlobalTimeout;
                 sda.SelectCommand.CommandType = CommandType.StoredProcedure;
                 sda.SelectCommand.Parameters.AddWithValue("@DateFrom", DateFrom);
                 sda.SelectCommand.Parameters.AddWithValue("@DateTo", DateTo);
@@ -640,7 +640,7 @@ namespace DalviTra
             try
             {
                 SqlDataAdapter sda = new SqlDataAdapter("rppsp_REPORTING_COSTINGS_Consignment_Detailed", Database_Connection.SQLConnection);
-                sda.SelectCommand.CommandTimeout = 600;
+                sda.SelectCommand.CommandTimeout = Database_Connection.GlobalTimeout;
                 sda.SelectCommand.CommandType = CommandType.StoredProcedure;
                 sda.SelectCommand.Parameters.AddWithValue("@DateFrom", DateFrom);
                 sda.SelectCommand.Parameters.AddWithValue("@DateTo", DateTo);
@@ -701,7 +701,7 @@ namespace DalviTra
             try
             {
                 SqlDataAdapter sda = new SqlDataAdapter("rppsp_REPORTING_COSTINGS_Consignemnt_Summary", Database_Connection.SQLConnection);
-                sda.SelectCommand.CommandTimeout = 600;
+                sda.SelectCommand.CommandTimeout = Database_Connection.GlobalTimeout;
                 sda.SelectCommand.CommandType = CommandType.StoredProcedure;
                 sda.SelectCommand.Parameters.AddWithValue("@DateFrom", DateFrom);
                 sda.SelectCommand.Parameters.AddWithValue("@DateTo", DateTo);

@@ -57,7 +57,7 @@ namespace DalviTra
 
                 sqlCommand.Parameters.AddWithValue("@ID", this.ID);
                 sqlCommand.CommandType = CommandType.StoredProcedure;
-                sqlCommand.CommandTimeout = 600;
+                sqlCommand.CommandTimeout = Database_Connection.GlobalTimeout;
 
                 conn.Open();
 
@@ -116,7 +116,7 @@ namespace DalviTra
                 conn.Open();
 
                 sqlCommand.CommandType = CommandType.StoredProcedure;
-                sqlCommand.CommandTimeout = 600;
+                sqlCommand.CommandTimeout = Database_Connection.GlobalTimeout;
 
                 sqlCommand.ExecuteNonQuery();
             }
@@ -142,7 +142,7 @@ namespace DalviTra
             try
             {
                 da = new SqlDataAdapter("rppsp_Costings_By_Person_List", Database_Connection.ConnectionString);
-                da.SelectCommand.CommandTimeout = 600;
+                da.SelectCommand.CommandTimeout = Database_Connection.GlobalTimeout;
                 da.SelectCommand.CommandType = CommandType.StoredProcedure;                
                 // The filter uses the date part only, which matches how Save stores it.
                 da.SelectCommand.Parameters.AddWithValue("@CostingsDate", CostingsDate.Date);
@@ -186,7 +186,7 @@ namespace DalviTra
                 conn.Open();
 
                 sqlCommand.CommandType = CommandType.StoredProcedure;
-                sqlCommand.CommandTimeout = 600;
+                sqlCommand.CommandTimeout = Database_Connection.GlobalTimeout;
 
                 sqlCommand.ExecuteNonQuery();
             }
@@ -229,7 +229,7 @@ namespace DalviTra
                 conn.Open();
 
                 sqlCommand.CommandType = CommandType.StoredProcedure;
-                sqlCommand.CommandTimeout = 600;
+                sqlCommand.CommandTimeout = Database_Connection.GlobalTimeout;
 
                 sqlCommand.ExecuteNonQuery();
             }

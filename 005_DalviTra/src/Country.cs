@@ -40,7 +40,7 @@ namespace DalviTra
             try
             {
             var da = new SqlDataAdapter("rppsp_COUNTRY_List_Select", Database_Connection.ConnectionString);
-            da.SelectCommand.CommandTimeout = 600;
+            da.SelectCommand.CommandTimeout = Database_Connection.GlobalTimeout;
             da.SelectCommand.CommandType = CommandType.StoredProcedure;
             da.SelectCommand.Parameters.AddWithValue("@Enabled", Enabled);
             da.Fill(dt);
@@ -64,7 +64,7 @@ namespace DalviTra
 
                 sqlCommand.Parameters.AddWithValue("@ID", this.ID);
                 sqlCommand.CommandType = CommandType.StoredProcedure;
-                sqlCommand.CommandTimeout = 600;
+                sqlCommand.CommandTimeout = Database_Connection.GlobalTimeout;
 
                 conn.Open();
                 SqlDataReader dr = sqlCommand.ExecuteReader();
@@ -111,7 +111,7 @@ namespace DalviTra
                 conn.Open();
 
                 sqlCommand.CommandType = CommandType.StoredProcedure;
-                sqlCommand.CommandTimeout = 600;
+                sqlCommand.CommandTimeout = Database_Connection.GlobalTimeout;
 
                 // ID is replaced with whatever the procedure returns. A null result makes ToString
                 // throw a NullReferenceException, which is rethrown as Country.Save.

@@ -66,7 +66,7 @@ namespace DalviTra
                 sqlCommand.Parameters.AddWithValue("@EDICompanyGLN", EDICompanyGLN);
 
                 sqlCommand.CommandType = CommandType.StoredProcedure;
-                sqlCommand.CommandTimeout = 600;
+                sqlCommand.CommandTimeout = Database_Connection.GlobalTimeout;
 
                 conn.Open();
 
@@ -208,7 +208,7 @@ namespace DalviTra
                 if(AllwaysInclude != null)
                  da.SelectCommand.Parameters.AddWithValue("@AllwaysInclude", AllwaysInclude.Value);
 
-                da.SelectCommand.CommandTimeout = 600;
+                da.SelectCommand.CommandTimeout = Database_Connection.GlobalTimeout;
                 da.SelectCommand.CommandType = CommandType.StoredProcedure;
                 da.Fill(dt);
             }
@@ -288,7 +288,7 @@ namespace DalviTra
                 conn.Open();
 
                 sqlCommand.CommandType = CommandType.StoredProcedure;
-                sqlCommand.CommandTimeout = 600;
+                sqlCommand.CommandTimeout = Database_Connection.GlobalTimeout;
 
                 // A null scalar throws a NullReferenceException, which is reported as
                 // Customer.Save.
@@ -336,7 +336,7 @@ namespace DalviTra
                 conn.Open();
 
                 sqlCommand.CommandType = CommandType.StoredProcedure;
-                sqlCommand.CommandTimeout = 600;
+                sqlCommand.CommandTimeout = Database_Connection.GlobalTimeout;
 
                 sqlCommand.ExecuteNonQuery();
             }
@@ -383,7 +383,7 @@ namespace DalviTra
                 var sqlCommand = new SqlCommand("rppsp_CUSTOMER_Exists_Select", conn);
 
                 sqlCommand.CommandType = CommandType.StoredProcedure;
-                sqlCommand.CommandTimeout = 600;
+                sqlCommand.CommandTimeout = Database_Connection.GlobalTimeout;
 
                 sqlCommand.Parameters.AddWithValue("AccountCode", AccountCode);
 

@@ -46,7 +46,7 @@ namespace DalviTra
                 sqlAdapter.SelectCommand.Parameters.AddWithValue("@CustomerID", CustomerID);
                 sqlAdapter.SelectCommand.Parameters.AddWithValue("@Enabled", Enabled);
                 // 600 seconds, ten minutes, the same timeout used by every command in these files.
-                sqlAdapter.SelectCommand.CommandTimeout = 600;
+                sqlAdapter.SelectCommand.CommandTimeout = Database_Connection.GlobalTimeout;
                 sqlAdapter.SelectCommand.CommandType = CommandType.StoredProcedure;
 
                 sqlAdapter.Fill(dtTable);
@@ -99,7 +99,7 @@ namespace DalviTra
                 sqlConn.Open();
 
                 sqlCmd.CommandType = CommandType.StoredProcedure;
-                sqlCmd.CommandTimeout = 600;
+                sqlCmd.CommandTimeout = Database_Connection.GlobalTimeout;
                 // The procedure must return the record ID as its first column; a null result
                 // throws at ToString and is rethrown with the Customer_Depot.Save suffix.
                 ID = new Guid(sqlCmd.ExecuteScalar().ToString());
@@ -149,7 +149,7 @@ namespace DalviTra
             {
                 SqlCommand sqlCmd = new SqlCommand("rppsp_CUSTOMER_DEPOT_Exists_Select", sqlConnection);
                 sqlCmd.CommandType = CommandType.StoredProcedure;
-                sqlCmd.CommandTimeout = 600;
+                sqlCmd.CommandTimeout = Database_Connection.GlobalTimeout;
 
                 // These parameter names have no "@" prefix.
                 sqlCmd.Parameters.AddWithValue("DepotCode", DepotCode);
@@ -212,7 +212,7 @@ namespace DalviTra
                 sqlComm.Parameters.AddWithValue("@EDIReference", EDILocationCode);
 
                 sqlComm.CommandType = CommandType.StoredProcedure;
-                sqlComm.CommandTimeout = 600;
+                sqlComm.CommandTimeout = Database_Connection.GlobalTimeout;
 
                 sqlConn.Open();
 
@@ -280,7 +280,7 @@ namespace DalviTra
                 sqlConn.Open();
 
                 sqlComm.CommandType = CommandType.StoredProcedure;
-                sqlComm.CommandTimeout = 600;
+                sqlComm.CommandTimeout = Database_Connection.GlobalTimeout;
 
                 sqlComm.ExecuteNonQuery();
             }

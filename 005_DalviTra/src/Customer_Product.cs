@@ -28,7 +28,7 @@ namespace DalviTra
             try
             {
                 SqlDataAdapter sqlAdapter = new SqlDataAdapter("rppsp_CUSTOMER_PRODUCT_List_Select", Database_Connection.ConnectionString);
-                sqlAdapter.SelectCommand.CommandTimeout = 600;
+                sqlAdapter.SelectCommand.CommandTimeout = Database_Connection.GlobalTimeout;
                 sqlAdapter.SelectCommand.CommandType = CommandType.StoredProcedure;
 
                 // Guid.Empty leaves out @CustomerID entirely, so the procedure uses its own
@@ -56,7 +56,7 @@ namespace DalviTra
             try
             {
                 SqlDataAdapter sqlAdapter = new SqlDataAdapter("rppsp_CUSTOMER_SELECTED_PRODUCTS_Select", Database_Connection.ConnectionString);
-                sqlAdapter.SelectCommand.CommandTimeout = 600;
+                sqlAdapter.SelectCommand.CommandTimeout = Database_Connection.GlobalTimeout;
                 sqlAdapter.SelectCommand.CommandType = CommandType.StoredProcedure;
 
                 sqlAdapter.SelectCommand.Parameters.AddWithValue("@Customer", Customer);
@@ -89,7 +89,7 @@ namespace DalviTra
                 sqlConn.Open();
 
                 sqlCmd.CommandType = CommandType.StoredProcedure;
-                sqlCmd.CommandTimeout = 600;
+                sqlCmd.CommandTimeout = Database_Connection.GlobalTimeout;
                 // The procedure must return the new ID as text or a Guid in its first column.
                 ID = new Guid(sqlCmd.ExecuteScalar().ToString());
             }
@@ -137,7 +137,7 @@ namespace DalviTra
                 sqlConn.Open();
 
                 sqlComm.CommandType = CommandType.StoredProcedure;
-                sqlComm.CommandTimeout = 600;
+                sqlComm.CommandTimeout = Database_Connection.GlobalTimeout;
                 sqlComm.ExecuteNonQuery();
             }
             catch (SqlException sqlEx)
@@ -178,7 +178,7 @@ namespace DalviTra
                 sqlComm.Parameters.AddWithValue("@ID", ID);
 
                 sqlComm.CommandType = CommandType.StoredProcedure;
-                sqlComm.CommandTimeout = 600;
+                sqlComm.CommandTimeout = Database_Connection.GlobalTimeout;
 
                 sqlConn.Open();
                 // The reader is not closed directly; closing the connection in finally ends it.

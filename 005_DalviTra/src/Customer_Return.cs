@@ -21,7 +21,7 @@ namespace DalviTra
                 // Uses the shared Database_Connection.SQLConnection object, not a connection
                 // string, so the adapter opens and closes that connection around Fill.
                 SqlDataAdapter sqlAdapter = new SqlDataAdapter("rppsp_CUSTOMER_RETURN_List_Select", Database_Connection.SQLConnection);
-                sqlAdapter.SelectCommand.CommandTimeout = 600;
+                sqlAdapter.SelectCommand.CommandTimeout = Database_Connection.GlobalTimeout;
                 sqlAdapter.SelectCommand.CommandType = CommandType.StoredProcedure;
 
                 sqlAdapter.SelectCommand.Parameters.AddWithValue("@Customer", Customer);
@@ -51,7 +51,7 @@ namespace DalviTra
             try
             {
                 SqlDataAdapter sqlAdapter = new SqlDataAdapter("rppsp_CUSTOMER_RETURN_PALLET_List_Select", Database_Connection.SQLConnection);
-                sqlAdapter.SelectCommand.CommandTimeout = 600;
+                sqlAdapter.SelectCommand.CommandTimeout = Database_Connection.GlobalTimeout;
                 sqlAdapter.SelectCommand.CommandType = CommandType.StoredProcedure;
 
                 sqlAdapter.SelectCommand.Parameters.AddWithValue("@ID", ID);
@@ -79,7 +79,7 @@ namespace DalviTra
                 sqlCommand.Parameters.AddWithValue("@LastModifiedBy", LastModifiedBy);
                 sqlCommand.Parameters.AddWithValue("@Reason", Reason);
                 sqlCommand.CommandType = CommandType.StoredProcedure;
-                sqlCommand.CommandTimeout = 600;
+                sqlCommand.CommandTimeout = Database_Connection.GlobalTimeout;
 
                 // The shared connection may already be open; it is only opened when Closed.
                 if (sqlConnection.State == ConnectionState.Closed)

@@ -104,7 +104,7 @@ namespace DalviTra
             {
                 SqlCommand sqlComm = new SqlCommand("rppsp_DASHBOARD_Purchase", sqlConn);
                 sqlComm.CommandType = CommandType.StoredProcedure;
-                sqlComm.CommandTimeout = 600;
+                sqlComm.CommandTimeout = Database_Connection.GlobalTimeout;
 
                 sqlConn.Open();
 
@@ -147,7 +147,7 @@ namespace DalviTra
             {
                 SqlCommand sqlComm = new SqlCommand("rppsp_DASHBOARD_SalesHeader", sqlConn);
                 sqlComm.CommandType = CommandType.StoredProcedure;
-                sqlComm.CommandTimeout = 600;
+                sqlComm.CommandTimeout = Database_Connection.GlobalTimeout;
 
                 sqlConn.Open();
 
@@ -188,7 +188,7 @@ namespace DalviTra
             {
                 SqlCommand sqlComm = new SqlCommand("rppsp_DASHBOARD_Production", sqlConn);
                 sqlComm.CommandType = CommandType.StoredProcedure;
-                sqlComm.CommandTimeout = 600;
+                sqlComm.CommandTimeout = Database_Connection.GlobalTimeout;
 
                 sqlConn.Open();
 
@@ -229,7 +229,7 @@ namespace DalviTra
             {
                 SqlCommand sqlComm = new SqlCommand("rppsp_DASHBOARD_Stock", sqlConn);
                 sqlComm.CommandType = CommandType.StoredProcedure;
-                sqlComm.CommandTimeout = 600;
+                sqlComm.CommandTimeout = Database_Connection.GlobalTimeout;
 
                 sqlConn.Open();
 
@@ -270,7 +270,7 @@ namespace DalviTra
             {
                 SqlCommand sqlComm = new SqlCommand("rppsp_DASHBOARD_QA_Pallet", sqlConn);
                 sqlComm.CommandType = CommandType.StoredProcedure;
-                sqlComm.CommandTimeout = 600;
+                sqlComm.CommandTimeout = Database_Connection.GlobalTimeout;
 
                 sqlConn.Open();
 
@@ -314,7 +314,7 @@ namespace DalviTra
             {
                 SqlCommand sqlComm = new SqlCommand("rppsp_DASHBOARD_HRPeople", sqlConn);
                 sqlComm.CommandType = CommandType.StoredProcedure;
-                sqlComm.CommandTimeout = 600;
+                sqlComm.CommandTimeout = Database_Connection.GlobalTimeout;
 
                 sqlConn.Open();
 
@@ -351,7 +351,7 @@ namespace DalviTra
             try
             {
                 SqlDataAdapter sqlAdapter = new SqlDataAdapter("rppsp_DASHBOARD_Users", Database_Connection.ConnectionString);
-                sqlAdapter.SelectCommand.CommandTimeout = 600;
+                sqlAdapter.SelectCommand.CommandTimeout = Database_Connection.GlobalTimeout;
                 sqlAdapter.SelectCommand.CommandType = CommandType.StoredProcedure;
                 sqlAdapter.Fill(dtLoader);
 
@@ -381,7 +381,7 @@ namespace DalviTra
             {
                 SqlCommand sqlComm = new SqlCommand("rppsp_DASHBOARD_Costings", sqlConn);
                 sqlComm.CommandType = CommandType.StoredProcedure;
-                sqlComm.CommandTimeout = 600;
+                sqlComm.CommandTimeout = Database_Connection.GlobalTimeout;
 
                 sqlConn.Open();
                 

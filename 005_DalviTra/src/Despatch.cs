@@ -81,7 +81,7 @@ namespace DalviTra
                 {
                     da.SelectCommand.Parameters.AddWithValue("@SalesOrder", SalesOrder.Value);
                 }
-                da.SelectCommand.CommandTimeout = 600;
+                da.SelectCommand.CommandTimeout = Database_Connection.GlobalTimeout;
                 da.SelectCommand.CommandType = CommandType.StoredProcedure;
                 da.Fill(dt);
             }
@@ -178,7 +178,7 @@ namespace DalviTra
 
                 conn.Open();
                 sqlcmd.CommandType = System.Data.CommandType.StoredProcedure;
-                sqlcmd.CommandTimeout = 600;
+                sqlcmd.CommandTimeout = Database_Connection.GlobalTimeout;
                 // The stored procedure returns the row's ID, which replaces an empty ID after an
                 // insert so a later Save takes the update path.
                 ID = (Guid)sqlcmd.ExecuteScalar();
@@ -306,7 +306,7 @@ namespace DalviTra
                     sqlcmdLoadDetails.Parameters.AddWithValue("@SalesOrder", SalesOrder);
                 }
                 sqlcmdLoadDetails.CommandType = System.Data.CommandType.StoredProcedure;
-                sqlcmdLoadDetails.CommandTimeout = 600;
+                sqlcmdLoadDetails.CommandTimeout = Database_Connection.GlobalTimeout;
                 conn.Open();
                 rdr = sqlcmdLoadDetails.ExecuteReader();
                 if (rdr.HasRows)
@@ -414,7 +414,7 @@ namespace DalviTra
                     sqlcmd.Parameters.AddWithValue("@XMLExported", XMLExported);
                     conn.Open();
                     sqlcmd.CommandType = System.Data.CommandType.StoredProcedure;
-                    sqlcmd.CommandTimeout = 600;
+                    sqlcmd.CommandTimeout = Database_Connection.GlobalTimeout;
                     ID = (Guid)sqlcmd.ExecuteScalar();
                 }
             }
@@ -451,7 +451,7 @@ namespace DalviTra
                     sqlcmd.Parameters.AddWithValue("@ID", ID);
                     conn.Open();
                     sqlcmd.CommandType = System.Data.CommandType.StoredProcedure;
-                    sqlcmd.CommandTimeout = 600;
+                    sqlcmd.CommandTimeout = Database_Connection.GlobalTimeout;
                     sqlcmd.ExecuteNonQuery();
                 }
             }
@@ -482,7 +482,7 @@ namespace DalviTra
             {
                 SqlDataAdapter da = new SqlDataAdapter("rppsp_DESPATCH_Header_NotExported_List_Select", Database_Connection.ConnectionString);
                 da.SelectCommand.Parameters.AddWithValue("@MarketingOrg", MarketingOrg);
-                da.SelectCommand.CommandTimeout = 600;
+                da.SelectCommand.CommandTimeout = Database_Connection.GlobalTimeout;
                 da.SelectCommand.CommandType = CommandType.StoredProcedure;
                 da.Fill(dt);
             }
@@ -499,7 +499,7 @@ namespace DalviTra
             {
                 SqlCommand cmd = new SqlCommand("rppsp_Despatch_Log_Insert", conn);
                 cmd.CommandType = CommandType.StoredProcedure;
-                cmd.CommandTimeout = 600;
+                cmd.CommandTimeout = Database_Connection.GlobalTimeout;
                 cmd.Parameters.AddWithValue("@Despatch", ID);
                 cmd.Parameters.AddWithValue("@Message", Message);
                 cmd.Parameters.AddWithValue("@LastModifiedBy", User);
@@ -528,7 +528,7 @@ namespace DalviTra
             {
                 SqlCommand cmd = new SqlCommand("rppsp_DESPATCH_HEADER_Detail_Delete", conn);
                 cmd.CommandType = CommandType.StoredProcedure;
-                cmd.CommandTimeout = 600;
+                cmd.CommandTimeout = Database_Connection.GlobalTimeout;
                 cmd.Parameters.AddWithValue("@ID", ID);
                 conn.Open();
                 cmd.ExecuteNonQuery();

@@ -55,7 +55,7 @@ namespace DalviTra
 			{
 				Data = new SqlDataAdapter("rppsp_DESPATCH_DETAIL_List_Select", Database_Connection.ConnectionString);
 
-				Data.SelectCommand.CommandTimeout = 600;
+				Data.SelectCommand.CommandTimeout = Database_Connection.GlobalTimeout;
 				Data.SelectCommand.CommandType = CommandType.StoredProcedure;
 				if (HeaderID != Guid.Empty) Data.SelectCommand.Parameters.AddWithValue("@HeaderID", HeaderID);
 				if (SalesOrderDetail != Guid.Empty) Data.SelectCommand.Parameters.AddWithValue("@SalesOrderDetail", SalesOrderDetail);
@@ -119,7 +119,7 @@ namespace DalviTra
 				Connection.Open();
 
 				Command.CommandType = CommandType.StoredProcedure;
-				Command.CommandTimeout = 600;
+				Command.CommandTimeout = Database_Connection.GlobalTimeout;
 
 				// Both the insert and the update procedure must return the row ID as their first
 				// column. An insert needs it to take a new ID.
@@ -204,7 +204,7 @@ namespace DalviTra
 				if (this.SalesLine != Guid.Empty) Command.Parameters.AddWithValue("@SalesLine", this.SalesLine);
 
 				Command.CommandType = CommandType.StoredProcedure;
-				Command.CommandTimeout = 600;
+				Command.CommandTimeout = Database_Connection.GlobalTimeout;
 
 				Connection.Open();
 				Reader = Command.ExecuteReader();
@@ -250,7 +250,7 @@ namespace DalviTra
 				Command.Parameters.AddWithValue("@ID", this.ID);
 
 				Command.CommandType = CommandType.StoredProcedure;
-				Command.CommandTimeout = 600;
+				Command.CommandTimeout = Database_Connection.GlobalTimeout;
 
 				if (Connection.State == ConnectionState.Closed) Connection.Open();
 
@@ -285,7 +285,7 @@ namespace DalviTra
             {
                 SqlDataAdapter Data = new SqlDataAdapter("rppsp_DESPATCH_DETAIL_SALES_LINE_List_Select", Database_Connection.ConnectionString);
 
-                Data.SelectCommand.CommandTimeout = 600;
+                Data.SelectCommand.CommandTimeout = Database_Connection.GlobalTimeout;
                 Data.SelectCommand.CommandType = CommandType.StoredProcedure;
                 Data.SelectCommand.Parameters.AddWithValue("@SalesLine", Salesline);
 

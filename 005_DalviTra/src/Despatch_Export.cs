@@ -20,7 +20,7 @@ namespace DalviTra
                 da.SelectCommand.Parameters.AddWithValue("@DateFrom", DateFrom.Date);
                 da.SelectCommand.Parameters.AddWithValue("@DateTo", DateTo.Date);
                 da.SelectCommand.Parameters.AddWithValue("@CustomerEncryptionKey", Encryption.Key_Customers);
-                da.SelectCommand.CommandTimeout = 600;
+                da.SelectCommand.CommandTimeout = Database_Connection.GlobalTimeout;
                 da.SelectCommand.CommandType = CommandType.StoredProcedure;
                 da.Fill(dt);
             }

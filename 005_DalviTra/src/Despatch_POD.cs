@@ -50,7 +50,7 @@ namespace DalviTra
                 adpr.SelectCommand.Parameters.AddWithValue("@EncryptionKey", Encryption.Key_Customers);
 
                 if (AllwaysInclude.HasValue) adpr.SelectCommand.Parameters.AddWithValue("@AllwaysInclude", AllwaysInclude.Value);
-                adpr.SelectCommand.CommandTimeout = 600;
+                adpr.SelectCommand.CommandTimeout = Database_Connection.GlobalTimeout;
                 adpr.SelectCommand.CommandType = CommandType.StoredProcedure;
                 adpr.Fill(OutputTable);
             }
@@ -79,7 +79,7 @@ namespace DalviTra
                 adpr.SelectCommand.Parameters.AddWithValue("@DateTo", DateTo.Date.AddDays(1).AddSeconds(-1));
                 adpr.SelectCommand.Parameters.AddWithValue("@Sales_Invoice_Frequency", Sales_Invoice_Frequency);
                 adpr.SelectCommand.Parameters.AddWithValue("@EncryptionKey", Encryption.Key_Customers);
-                adpr.SelectCommand.CommandTimeout = 600;
+                adpr.SelectCommand.CommandTimeout = Database_Connection.GlobalTimeout;
                 adpr.SelectCommand.CommandType = CommandType.StoredProcedure;
                 adpr.Fill(OutputTable);
             }
@@ -108,7 +108,7 @@ namespace DalviTra
                 if (this.ID != System.Guid.Empty)
                     sqlComm.Parameters.AddWithValue("@ID", this.ID);
                 else
-                    sqlComm.CommandTimeout = 600;
+                    sqlComm.CommandTimeout = Database_Connection.GlobalTimeout;
 
                 sqlComm.CommandType = CommandType.StoredProcedure;
                 SQLConn.Open();
@@ -175,7 +175,7 @@ namespace DalviTra
                 adapt.SelectCommand.Parameters.AddWithValue("@DateFrom", DateFrom.Date);
                 adapt.SelectCommand.Parameters.AddWithValue("@DateTo", DateTo.Date.AddDays(1).AddSeconds(-1));
                 adapt.SelectCommand.Parameters.AddWithValue("@Posted", PostedPODs);
-                adapt.SelectCommand.CommandTimeout = 600;
+                adapt.SelectCommand.CommandTimeout = Database_Connection.GlobalTimeout;
                 adapt.SelectCommand.CommandType = CommandType.StoredProcedure;
 
                 adapt.Fill(tblDespatches);
@@ -194,7 +194,7 @@ namespace DalviTra
             {
                 SqlDataAdapter adapt = new SqlDataAdapter("rppsp_DESPATCH_LINES_POD_List", Database_Connection.ConnectionString);
                 adapt.SelectCommand.Parameters.AddWithValue("@Despatch_Header", Despatch_Header);
-                adapt.SelectCommand.CommandTimeout = 600;
+                adapt.SelectCommand.CommandTimeout = Database_Connection.GlobalTimeout;
                 adapt.SelectCommand.CommandType = CommandType.StoredProcedure;
 
                 adapt.Fill(tblDespatche_Lines);
@@ -213,7 +213,7 @@ namespace DalviTra
             {
                 SqlDataAdapter adapt = new SqlDataAdapter("rppsp_DESPATCH_LINES_POSTED_POD_List", Database_Connection.ConnectionString);
                 adapt.SelectCommand.Parameters.AddWithValue("@Despatch_Header", Despatch_Header);
-                adapt.SelectCommand.CommandTimeout = 600;
+                adapt.SelectCommand.CommandTimeout = Database_Connection.GlobalTimeout;
                 adapt.SelectCommand.CommandType = CommandType.StoredProcedure;
 
                 adapt.Fill(tblDespatch_Lines_Posted_POD);
@@ -238,7 +238,7 @@ namespace DalviTra
                 SqlCommand SQLComm = new SqlCommand("rppsp_SALES_INVOICE_FREQUENCY_Select_Detail", SQLConn);
                 SQLComm.Parameters.AddWithValue("@InvoiceFrequency", InvoiceFrequency);
 
-                SQLComm.CommandTimeout = 600;
+                SQLComm.CommandTimeout = Database_Connection.GlobalTimeout;
                 SQLComm.CommandType = CommandType.StoredProcedure;
 
                 SQLConn.Open();
@@ -299,7 +299,7 @@ namespace DalviTra
                 if (this.Comments != null)
                     sqlComm.Parameters.AddWithValue("@Comments", this.Comments);
 
-                sqlComm.CommandTimeout = 600;
+                sqlComm.CommandTimeout = Database_Connection.GlobalTimeout;
                 sqlComm.CommandType = CommandType.StoredProcedure;
                 if (SQLConn.State == ConnectionState.Closed) SQLConn.Open();
 
@@ -346,7 +346,7 @@ namespace DalviTra
                     sqlComm.Parameters.AddWithValue("@ID", this.Despatch_Header);
                     sqlComm.Parameters.AddWithValue("@LastModifiedBy", this.LastModifiedBy);
                     
-                    sqlComm.CommandTimeout = 600;
+                    sqlComm.CommandTimeout = Database_Connection.GlobalTimeout;
                     sqlComm.CommandType = CommandType.StoredProcedure;
                     if (SQLConn.State == ConnectionState.Closed) SQLConn.Open();
                     // The procedure's result is not used, so this POD keeps its own ID.
@@ -394,7 +394,7 @@ namespace DalviTra
                 adapt.SelectCommand.Parameters.AddWithValue("@ToRequiredDate", ToRequiredDate);
                 adapt.SelectCommand.Parameters.AddWithValue("@Exported", Exported);
                 adapt.SelectCommand.Parameters.AddWithValue("@Frequency", Frequency);
-                adapt.SelectCommand.CommandTimeout = 600;
+                adapt.SelectCommand.CommandTimeout = Database_Connection.GlobalTimeout;
                 adapt.SelectCommand.CommandType = CommandType.StoredProcedure;
 
                 adapt.Fill(tblPOD_Waiting_Invoicex);
@@ -426,7 +426,7 @@ namespace DalviTra
                     sqlComm.Parameters.AddWithValue("@ID", this.ID);
                     sqlComm.Parameters.AddWithValue("@LastModifiedBy", this.LastModifiedBy);
 
-                    sqlComm.CommandTimeout = 600;
+                    sqlComm.CommandTimeout = Database_Connection.GlobalTimeout;
                     sqlComm.CommandType = CommandType.StoredProcedure;
                     if (SQLConn.State == ConnectionState.Closed) SQLConn.Open();
                     this.ID = (Guid)sqlComm.ExecuteScalar();
@@ -466,7 +466,7 @@ namespace DalviTra
             {
                 SqlCommand SQLComm = new SqlCommand("rppsp_DESPATCH_POD_LAST_PODNUMBER_Select", SQLConn);
 
-                SQLComm.CommandTimeout = 600;
+                SQLComm.CommandTimeout = Database_Connection.GlobalTimeout;
                 SQLComm.CommandType = CommandType.StoredProcedure;
                 SQLConn.Open();
 

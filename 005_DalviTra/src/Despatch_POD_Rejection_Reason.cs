@@ -38,7 +38,7 @@ namespace DalviTra
             try
             {
                 SqlDataAdapter adapt = new SqlDataAdapter("rppsp_DESPATCH_POD_REJECTION_REASON_List_Select", Database_Connection.ConnectionString);
-                adapt.SelectCommand.CommandTimeout = 600;
+                adapt.SelectCommand.CommandTimeout = Database_Connection.GlobalTimeout;
                 adapt.SelectCommand.CommandType = CommandType.StoredProcedure;
 
                 adapt.Fill(tblReasons);
@@ -65,7 +65,7 @@ namespace DalviTra
                 SqlCommand SQLSavCmd = new SqlCommand("rppsp_DESPATCH_POD_REJECTION_REASON_Delete", SQLConn);
                 SQLSavCmd.Parameters.AddWithValue("@ID", this.ID);
 
-                SQLSavCmd.CommandTimeout = 600;
+                SQLSavCmd.CommandTimeout = Database_Connection.GlobalTimeout;
                 SQLSavCmd.CommandType = CommandType.StoredProcedure;
                 if (SQLConn.State == ConnectionState.Closed) SQLConn.Open();
                 SQLSavCmd.ExecuteNonQuery();
@@ -119,7 +119,7 @@ namespace DalviTra
                 sqlComm.Parameters.AddWithValue("@RejectionCode", this.RejectionCode);
                 sqlComm.Parameters.AddWithValue("@Description", this.Description);
 
-                sqlComm.CommandTimeout = 600;
+                sqlComm.CommandTimeout = Database_Connection.GlobalTimeout;
                 sqlComm.CommandType = CommandType.StoredProcedure;
                 if (SQLConn.State == ConnectionState.Closed) SQLConn.Open();
 
@@ -162,7 +162,7 @@ namespace DalviTra
             {
                 SqlCommand SQLComm = new SqlCommand("rppsp_DESPATCH_POD_REJECTION_REASON_Detail_Select", SQLConn);
                 SQLComm.Parameters.AddWithValue("@ID", this.ID);
-                SQLComm.CommandTimeout = 600;
+                SQLComm.CommandTimeout = Database_Connection.GlobalTimeout;
                 SQLComm.CommandType = CommandType.StoredProcedure;
                 SQLConn.Open();
                 SqlDataReader SQLReader = SQLComm.ExecuteReader();

@@ -81,7 +81,7 @@ namespace DalviTra
 				Connection.Open();
 
 				Command.CommandType = CommandType.StoredProcedure;
-				Command.CommandTimeout = 600;
+				Command.CommandTimeout = Database_Connection.GlobalTimeout;
 
 				this.ID = (Guid)Command.ExecuteScalar();
 
@@ -123,7 +123,7 @@ namespace DalviTra
             {
                 Data = new SqlDataAdapter("rppsp_DESPATCH_PALLET_List_Select", Database_Connection.ConnectionString);
 
-                Data.SelectCommand.CommandTimeout = 600;
+                Data.SelectCommand.CommandTimeout = Database_Connection.GlobalTimeout;
 
                 Data.SelectCommand.CommandType = CommandType.StoredProcedure;
                 // A null or empty filter is left out, so the procedure is not filtered on it.
@@ -157,7 +157,7 @@ namespace DalviTra
 				Command.Parameters.AddWithValue("@LineID", this.LineID);
 
 				Command.CommandType = CommandType.StoredProcedure;
-				Command.CommandTimeout = 600;
+				Command.CommandTimeout = Database_Connection.GlobalTimeout;
 
 				Connection.Open();
 				Reader = Command.ExecuteReader();
@@ -192,7 +192,7 @@ namespace DalviTra
 				Command.Parameters.AddWithValue("@Pallet", this.Pallet);
 
 				Command.CommandType = CommandType.StoredProcedure;
-				Command.CommandTimeout = 600;
+				Command.CommandTimeout = Database_Connection.GlobalTimeout;
 
 				Connection.Open();
 				Reader = Command.ExecuteReader();
@@ -247,7 +247,7 @@ namespace DalviTra
 
                 Connection.Open();
 
-                Command.CommandTimeout = 600;
+                Command.CommandTimeout = Database_Connection.GlobalTimeout;
 
                 Command.CommandType = CommandType.StoredProcedure;
                 Command.ExecuteNonQuery();

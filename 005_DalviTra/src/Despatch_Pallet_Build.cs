@@ -51,7 +51,7 @@ namespace DalviTra
                 Command.Parameters.AddWithValue("@ID", this.ID);
 
                 Command.CommandType = CommandType.StoredProcedure;
-                Command.CommandTimeout = 600;
+                Command.CommandTimeout = Database_Connection.GlobalTimeout;
 
                 Connection.Open();
                 SqlDataReader Reader = Command.ExecuteReader();
@@ -109,7 +109,7 @@ namespace DalviTra
                 Command.Parameters.AddWithValue("@AllergenPresent", this.AllergenPresent);
 
                 Command.CommandType = CommandType.StoredProcedure;
-                Command.CommandTimeout = 600;
+                Command.CommandTimeout = Database_Connection.GlobalTimeout;
 
                 Connection.Open();
 
@@ -150,7 +150,7 @@ namespace DalviTra
                 // on the procedure.
                 Command.Parameters.AddWithValue("@ID", this.ID);
                 Command.CommandType = CommandType.StoredProcedure;
-                Command.CommandTimeout = 600;
+                Command.CommandTimeout = Database_Connection.GlobalTimeout;
 
                 Connection.Open();
 
@@ -187,7 +187,7 @@ namespace DalviTra
                 Data.SelectCommand.Parameters.AddWithValue("@Despatch", Despatch.ID);
 
                 Data.SelectCommand.CommandType = CommandType.StoredProcedure;
-                Data.SelectCommand.CommandTimeout = 600;
+                Data.SelectCommand.CommandTimeout = Database_Connection.GlobalTimeout;
 
                 Data.Fill(Fill);
             }
@@ -213,7 +213,7 @@ namespace DalviTra
                 Data.SelectCommand.Parameters.AddWithValue("@Despatch", Despatch.ID);
 
                 Data.SelectCommand.CommandType = CommandType.StoredProcedure;
-                Data.SelectCommand.CommandTimeout = 600;
+                Data.SelectCommand.CommandTimeout = Database_Connection.GlobalTimeout;
 
                 Data.Fill(Fill);
             }

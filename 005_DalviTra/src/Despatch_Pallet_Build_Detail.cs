@@ -40,7 +40,7 @@ namespace DalviTra
                 SqlCommand SQLCmd = new SqlCommand("rppsp_DESPATCH_PALLET_BUILD_Detail_Select", SQLConn);
                 SQLCmd.Parameters.AddWithValue("@ID", ID);
                 SQLCmd.CommandType = CommandType.StoredProcedure;
-                SQLCmd.CommandTimeout = 600;
+                SQLCmd.CommandTimeout = Database_Connection.GlobalTimeout;
 
                 SQLConn.Open();
                 SqlDataReader SQLReader = SQLCmd.ExecuteReader();
@@ -98,7 +98,7 @@ namespace DalviTra
                     SQLSavCmd.Parameters.AddWithValue("@Quantity", this.Quantity);
 
                     SQLSavCmd.CommandType = CommandType.StoredProcedure;
-                    SQLSavCmd.CommandTimeout = 600;
+                    SQLSavCmd.CommandTimeout = Database_Connection.GlobalTimeout;
                     SQLConn.Open();
                     // Both procedures must return the row's Guid as the first column. Null or
                     // another type makes this cast throw, and ID is left unchanged.
@@ -143,7 +143,7 @@ namespace DalviTra
                 SQLSavCmd.Parameters.AddWithValue("@ID", this.ID);
 
                 SQLSavCmd.CommandType = CommandType.StoredProcedure;
-                SQLSavCmd.CommandTimeout = 600;
+                SQLSavCmd.CommandTimeout = Database_Connection.GlobalTimeout;
                 SQLConn.Open();
                 SQLSavCmd.ExecuteNonQuery();
                 return;
@@ -174,7 +174,7 @@ namespace DalviTra
 
                 SQLAdap.SelectCommand.Parameters.AddWithValue("@Header", Header.ID);
                 SQLAdap.SelectCommand.CommandType = CommandType.StoredProcedure;
-                SQLAdap.SelectCommand.CommandTimeout = 600;
+                SQLAdap.SelectCommand.CommandTimeout = Database_Connection.GlobalTimeout;
 
                 // Fill opens and closes its own connection from the connection string, so no close
                 // is needed here.

@@ -35,7 +35,7 @@ namespace DalviTra
             {
                 using (SqlDataAdapter adapter = new SqlDataAdapter("rppsp_DESPATCH_QUESTIONS_List_Select", Database_Connection.ConnectionString))
                 {
-                    adapter.SelectCommand.CommandTimeout = 600;
+                    adapter.SelectCommand.CommandTimeout = Database_Connection.GlobalTimeout;
                     adapter.SelectCommand.CommandType = CommandType.StoredProcedure;
                     adapter.SelectCommand.Parameters.AddWithValue("@Enabled", Enabled);
                     adapter.SelectCommand.Parameters.AddWithValue("@BeforePalletLoad", BeforePalletLoad.HasValue ? (object)BeforePalletLoad.Value : DBNull.Value);
@@ -58,7 +58,7 @@ namespace DalviTra
                 {
                     SqlCommand command = new SqlCommand("rppsp_DESPATCH_QUESTIONS_Detail_Select", connection);
                     command.Parameters.AddWithValue("@ID", ID);
-                    command.CommandTimeout = 600;
+                    command.CommandTimeout = Database_Connection.GlobalTimeout;
                     command.CommandType = CommandType.StoredProcedure;
 
                     connection.Open();
@@ -112,7 +112,7 @@ namespace DalviTra
                     command.Parameters.AddWithValue("@BeforePalletLoad", BeforePalletLoad);
 
                     connection.Open();
-                    command.CommandTimeout = 600;
+                    command.CommandTimeout = Database_Connection.GlobalTimeout;
                     command.CommandType = CommandType.StoredProcedure;
                     ID = new Guid(command.ExecuteScalar().ToString());
                 }

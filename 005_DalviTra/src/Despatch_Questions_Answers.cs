@@ -21,7 +21,7 @@ namespace DalviTra
             {
                 using (SqlDataAdapter adapter = new SqlDataAdapter("rppsp_DESPATCH_QUESTIONS_ANSWERS_List_Select", Database_Connection.ConnectionString))
                 {
-                    adapter.SelectCommand.CommandTimeout = 600;
+                    adapter.SelectCommand.CommandTimeout = Database_Connection.GlobalTimeout;
                     adapter.SelectCommand.CommandType = CommandType.StoredProcedure;
                     adapter.SelectCommand.Parameters.AddWithValue("@Manifest", Manifest);
                     adapter.Fill(result);

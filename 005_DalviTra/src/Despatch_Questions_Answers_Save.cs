@@ -34,7 +34,7 @@ namespace DalviTra
                     command.Parameters.AddWithValue("@Manifest", Manifest);
                     command.Parameters.AddWithValue("@User", User);
                     command.Parameters.AddWithValue("@Answer", (object)Answer ?? DBNull.Value);
-                    command.CommandTimeout = 600;
+                    command.CommandTimeout = Database_Connection.GlobalTimeout;
                     command.CommandType = CommandType.StoredProcedure;
 
                     connection.Open();

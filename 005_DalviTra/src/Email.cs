@@ -113,7 +113,7 @@ namespace DalviTra
                 SQLCmd.Parameters.AddWithValue("@Setting", Name);
                 SQLCmd.Parameters.AddWithValue("@EncryptionKey", Encryption.Key_Settings);
                 SQLCmd.Parameters.AddWithValue("@NeedsDecryption", NeedsDecryption);
-                SQLCmd.CommandTimeout = 600;
+                SQLCmd.CommandTimeout = Database_Connection.GlobalTimeout;
                 SQLCmd.CommandType = CommandType.StoredProcedure;
 
                 SQLConn.Open();

@@ -44,7 +44,7 @@ namespace DalviTra
                 }
 
                 // The timeout is 600 seconds, which is 10 minutes.
-                sda.SelectCommand.CommandTimeout = 600;
+                sda.SelectCommand.CommandTimeout = Database_Connection.GlobalTimeout;
                 sda.SelectCommand.CommandType = CommandType.StoredProcedure;
                 sda.Fill(dtFarms);
             }
@@ -90,7 +90,7 @@ namespace DalviTra
                     cmdSQL.Parameters.AddWithValue("@Supplier", this.Supplier);
                 }
 
-                cmdSQL.CommandTimeout = 600;
+                cmdSQL.CommandTimeout = Database_Connection.GlobalTimeout;
                 cmdSQL.CommandType = CommandType.StoredProcedure;
 
                 if (sqlConn.State == ConnectionState.Closed) { sqlConn.Open(); }
@@ -134,7 +134,7 @@ namespace DalviTra
                 sqlConn = Database_Connection.SQLConnection;
 
                 SqlCommand cmdSQL = new SqlCommand("rppsp_FARM_Select", sqlConn);
-                cmdSQL.CommandTimeout = 600;
+                cmdSQL.CommandTimeout = Database_Connection.GlobalTimeout;
                 cmdSQL.CommandType = CommandType.StoredProcedure;
 
                 cmdSQL.Parameters.AddWithValue("@ID", ID);

@@ -23,7 +23,7 @@ namespace DalviTra
             try
             {
                 SqlDataAdapter myAdapter = new SqlDataAdapter("rppsp_FIELD_List_Select", Database_Connection.ConnectionString);
-                myAdapter.SelectCommand.CommandTimeout = 600;
+                myAdapter.SelectCommand.CommandTimeout = Database_Connection.GlobalTimeout;
                 myAdapter.SelectCommand.CommandType = CommandType.StoredProcedure;
                 myAdapter.SelectCommand.Parameters.AddWithValue("@Enabled", Enabled);
 
@@ -61,7 +61,7 @@ namespace DalviTra
                 {
                     myCommand.Parameters.AddWithValue("@ExternalCode", this.ExternalCode);
                 }
-                myCommand.CommandTimeout = 600;
+                myCommand.CommandTimeout = Database_Connection.GlobalTimeout;
                 myCommand.CommandType = CommandType.StoredProcedure;
                 myConnection.Open();
 
@@ -120,7 +120,7 @@ namespace DalviTra
                 SqlCommand myCommand = new SqlCommand("rppsp_FIELD_Delete", myConnection);
                 myCommand.Parameters.AddWithValue("@ID", ID);
                 myConnection.Open();
-                myCommand.CommandTimeout = 600;
+                myCommand.CommandTimeout = Database_Connection.GlobalTimeout;
                 myCommand.CommandType = CommandType.StoredProcedure;
                 myCommand.ExecuteNonQuery();
             }
@@ -187,7 +187,7 @@ namespace DalviTra
                 }
 
                 myConnection.Open();
-                myCommand.CommandTimeout = 600;
+                myCommand.CommandTimeout = Database_Connection.GlobalTimeout;
                 myCommand.CommandType = CommandType.StoredProcedure;
                 // Both procedures must return the row's ID as the first column; after an insert
                 // this gives the new key, so a second Save updates instead of inserting again.

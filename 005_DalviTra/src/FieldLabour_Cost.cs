@@ -31,7 +31,7 @@ namespace DalviTra
                 var cmd = new System.Data.SqlClient.SqlCommand("consp_JOB_COST_Select", conn);
                 cmd.Parameters.AddWithValue("@ID", ID);
                 cmd.Parameters.AddWithValue("@Partner", Field_Labour_Header.Partner_Code());
-                cmd.CommandTimeout = 600;
+                cmd.CommandTimeout = Database_Connection.GlobalTimeout;
                 cmd.CommandType = CommandType.StoredProcedure;
 
                 conn.Open();
@@ -453,7 +453,7 @@ namespace DalviTra
             try
             {
                 var adp = new System.Data.SqlClient.SqlDataAdapter("consp_JOB_COST_List", Field_Labour_Header.Connection_String())
-                { SelectCommand = { CommandTimeout = 600, CommandType = CommandType.StoredProcedure } };
+                { SelectCommand = { CommandTimeout = Database_Connection.GlobalTimeout, CommandType = CommandType.StoredProcedure } };
                 adp.SelectCommand.Parameters.AddWithValue("@Partner", Field_Labour_Header.Partner_Code());
                 adp.SelectCommand.Parameters.AddWithValue("@JobDate_From", DateFrom.Date);
                 adp.SelectCommand.Parameters.AddWithValue("@JobDate_To", DateTo.Date);
@@ -476,7 +476,7 @@ namespace DalviTra
             try
             {
                 var adp = new System.Data.SqlClient.SqlDataAdapter("consp_JOB_COST_CROP_TASK_List", Field_Labour_Header.Connection_String());
-                adp.SelectCommand.CommandTimeout = 600;
+                adp.SelectCommand.CommandTimeout = Database_Connection.GlobalTimeout;
                 adp.SelectCommand.CommandType = CommandType.StoredProcedure;
                 adp.SelectCommand.Parameters.AddWithValue("@Partner", Field_Labour_Header.Partner_Code());
                 adp.SelectCommand.Parameters.AddWithValue("@JobDate_From", DateFrom.Date);
@@ -509,7 +509,7 @@ namespace DalviTra
             try
             {
                 var adp = new System.Data.SqlClient.SqlDataAdapter("consp_REPORTING_LABOUR_COST", Field_Labour_Header.Connection_String());
-                adp.SelectCommand.CommandTimeout = 600;
+                adp.SelectCommand.CommandTimeout = Database_Connection.GlobalTimeout;
                 adp.SelectCommand.CommandType = CommandType.StoredProcedure;
                 adp.SelectCommand.Parameters.AddWithValue("@Partner", Field_Labour_Header.Partner_Code());
                 adp.SelectCommand.Parameters.AddWithValue("@DateFrom", DateFrom.Date);
@@ -540,7 +540,7 @@ namespace DalviTra
             try
             {
                 var adp = new System.Data.SqlClient.SqlDataAdapter("consp_REPORTING_LABOUR_COST_NO_GANG", Field_Labour_Header.Connection_String());
-                adp.SelectCommand.CommandTimeout = 600;
+                adp.SelectCommand.CommandTimeout = Database_Connection.GlobalTimeout;
                 adp.SelectCommand.CommandType = CommandType.StoredProcedure;
                 adp.SelectCommand.Parameters.AddWithValue("@Partner", Field_Labour_Header.Partner_Code());
                 adp.SelectCommand.Parameters.AddWithValue("@DateFrom", DateFrom.Date);
@@ -592,7 +592,7 @@ namespace DalviTra
                 cmd.Parameters.AddWithValue("@Pay_Amount_Overtime", Pay_Amount_Overtime);
                 cmd.Parameters.AddWithValue("@Pay_Amount_Total", Pay_Amount_Total);
                 cmd.Parameters.AddWithValue("@Normal_Minutes_Before_Overtime", Normal_Minutes_Before_Overtime);
-                cmd.CommandTimeout = 600;
+                cmd.CommandTimeout = Database_Connection.GlobalTimeout;
                 cmd.CommandType = System.Data.CommandType.StoredProcedure;
                 if (conn.State == System.Data.ConnectionState.Closed) { conn.Open(); }
                 cmd.ExecuteScalar();
@@ -633,7 +633,7 @@ namespace DalviTra
                 cmd.Parameters.AddWithValue("@Person", Person);
                 cmd.Parameters.AddWithValue("@JobDate", Job_Date);
                 conn.Open();
-                cmd.CommandTimeout = 600;
+                cmd.CommandTimeout = Database_Connection.GlobalTimeout;
                 cmd.CommandType = CommandType.StoredProcedure;
                 cmd.ExecuteNonQuery();
             }

@@ -29,7 +29,7 @@ namespace DalviTra
             {
                 SqlCommand objCommand = new SqlCommand("rppsp_FIELDLABOUR_CROP_Select", objConnection);
                 objCommand.Parameters.AddWithValue("@ID", this.ID);
-                objCommand.CommandTimeout = System.Convert.ToInt32(600);
+                objCommand.CommandTimeout = Database_Connection.GlobalTimeout;
                 objCommand.CommandType = CommandType.StoredProcedure;
 
                 objConnection.Open();
@@ -86,7 +86,7 @@ namespace DalviTra
             try
             {
                 SqlDataAdapter objAdapter = new SqlDataAdapter("rppsp_FIELDLABOUR_CROP_List", Database_Connection.ConnectionString);
-                objAdapter.SelectCommand.CommandTimeout = 600;
+                objAdapter.SelectCommand.CommandTimeout = Database_Connection.GlobalTimeout;
                 objAdapter.SelectCommand.CommandType = CommandType.StoredProcedure;
 
                 objAdapter.Fill(objTable);
@@ -125,7 +125,7 @@ namespace DalviTra
                 objCommand.Parameters.AddWithValue("@ExternalCode", this.ExternalCode);
                 objCommand.Parameters.AddWithValue("@Enabled", this.Enabled);
 
-                objCommand.CommandTimeout = System.Convert.ToInt32(600);
+                objCommand.CommandTimeout = Database_Connection.GlobalTimeout;
                 objCommand.CommandType = CommandType.StoredProcedure;
 
                 if (objConnection.State == ConnectionState.Closed)

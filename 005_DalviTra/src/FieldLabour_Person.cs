@@ -31,7 +31,7 @@ namespace DalviTra
                 // partner returns no row and leaves the fields at their defaults.
                 objCommand.Parameters.AddWithValue("@Partner", Field_Labour_Header.Partner_Code());
 
-                objCommand.CommandTimeout = System.Convert.ToInt32(600);
+                objCommand.CommandTimeout = Database_Connection.GlobalTimeout;
                 objCommand.CommandType = CommandType.StoredProcedure;
 
                 objConnection.Open();
@@ -93,7 +93,7 @@ namespace DalviTra
             try
             {
                 SqlDataAdapter objAdapter = new SqlDataAdapter("consp_PEOPLE_List", Field_Labour_Header.Connection_String());
-                objAdapter.SelectCommand.CommandTimeout = 600;
+                objAdapter.SelectCommand.CommandTimeout = Database_Connection.GlobalTimeout;
                 objAdapter.SelectCommand.CommandType = CommandType.StoredProcedure;
                 objAdapter.SelectCommand.Parameters.AddWithValue("@Partner", Field_Labour_Header.Partner_Code());
                 objAdapter.SelectCommand.Parameters.AddWithValue("@Enabled", Enabled);

@@ -27,7 +27,7 @@ namespace DalviTra
             {
                 SqlCommand objCommand = new SqlCommand("rppsp_FIELDLABOUR_TASK_Select", objConnection);
                 objCommand.Parameters.AddWithValue("@ID", this.ID);
-                objCommand.CommandTimeout = System.Convert.ToInt32(600);
+                objCommand.CommandTimeout = Database_Connection.GlobalTimeout;
                 objCommand.CommandType = CommandType.StoredProcedure;
 
                 objConnection.Open();
@@ -79,7 +79,7 @@ namespace DalviTra
             try
             {
                 SqlDataAdapter objAdapter = new SqlDataAdapter("rppsp_FIELDLABOUR_TASK_List", Database_Connection.ConnectionString);
-                objAdapter.SelectCommand.CommandTimeout = 600;
+                objAdapter.SelectCommand.CommandTimeout = Database_Connection.GlobalTimeout;
                 objAdapter.SelectCommand.CommandType = CommandType.StoredProcedure;
 
                 objAdapter.Fill(objTable);
@@ -118,7 +118,7 @@ namespace DalviTra
                 objCommand.Parameters.AddWithValue("@Enabled", this.Enabled);
                 objCommand.Parameters.AddWithValue("@UsesRig", this.UsesRig);
 
-                objCommand.CommandTimeout = System.Convert.ToInt32(600);
+                objCommand.CommandTimeout = Database_Connection.GlobalTimeout;
                 objCommand.CommandType = CommandType.StoredProcedure;
 
                 if (objConnection.State == ConnectionState.Closed)

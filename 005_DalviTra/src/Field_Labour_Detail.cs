@@ -28,7 +28,7 @@ namespace DalviTra
                 objCommand.Parameters.AddWithValue("@ID", this.ID);
                 objCommand.Parameters.AddWithValue("@Partner", Field_Labour_Header.Partner_Code());
 
-                objCommand.CommandTimeout = System.Convert.ToInt32(600);
+                objCommand.CommandTimeout = Database_Connection.GlobalTimeout;
                 objCommand.CommandType = CommandType.StoredProcedure;
 
                 objConnection.Open();
@@ -93,7 +93,7 @@ namespace DalviTra
                     objCommand.Parameters.AddWithValue("@Exported", this.Exported);
                     objCommand.Parameters.AddWithValue("@BreakTime_Minutes", this.Break_Time_Minutes);
 
-                    objCommand.CommandTimeout = System.Convert.ToInt32(600);
+                    objCommand.CommandTimeout = Database_Connection.GlobalTimeout;
                     objCommand.CommandType = CommandType.StoredProcedure;
 
                     if (objConnection.State == ConnectionState.Closed)
@@ -143,7 +143,7 @@ namespace DalviTra
                 objCommand.Parameters.AddWithValue("@ID", this.ID);
                 objCommand.Parameters.AddWithValue("@Partner", Field_Labour_Header.Partner_Code());
 
-                objCommand.CommandTimeout = System.Convert.ToInt32(600);
+                objCommand.CommandTimeout = Database_Connection.GlobalTimeout;
                 objCommand.CommandType = CommandType.StoredProcedure;
 
                 objConnection.Open();

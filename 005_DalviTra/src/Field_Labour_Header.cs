@@ -43,7 +43,7 @@ namespace DalviTra
                 objCommand.Parameters.AddWithValue("@ID", this.ID);
                 objCommand.Parameters.AddWithValue("@Partner", Partner_Code());
 
-                objCommand.CommandTimeout = System.Convert.ToInt32(600);
+                objCommand.CommandTimeout = Database_Connection.GlobalTimeout;
                 objCommand.CommandType = CommandType.StoredProcedure;
 
                 objConnection.Open();
@@ -111,7 +111,7 @@ namespace DalviTra
             try
             {
                 SqlDataAdapter objAdapter = new SqlDataAdapter("consp_JOB_LABOUR_List", Connection_String());
-                objAdapter.SelectCommand.CommandTimeout = 600;
+                objAdapter.SelectCommand.CommandTimeout = Database_Connection.GlobalTimeout;
                 objAdapter.SelectCommand.CommandType = CommandType.StoredProcedure;
                 objAdapter.SelectCommand.Parameters.AddWithValue("@Partner", Partner_Code());
                 objAdapter.SelectCommand.Parameters.AddWithValue("@FromDate", FromDate);

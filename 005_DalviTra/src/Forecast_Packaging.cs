@@ -131,7 +131,7 @@ namespace DalviTra
                 }
 
                 // The timeout is in seconds, so 600 allows ten minutes.
-                objCommand.CommandTimeout = 600;
+                objCommand.CommandTimeout = Database_Connection.GlobalTimeout;
                 objCommand.CommandType = CommandType.StoredProcedure;
                 objConnection.Open();
                 SqlDataReader dReader = objCommand.ExecuteReader();
@@ -229,7 +229,7 @@ namespace DalviTra
                 objCommand.Parameters.AddWithValue("@Stock", this.Stock);
                 objCommand.Parameters.AddWithValue("@Comments", this.Comments);
                 objCommand.Parameters.AddWithValue("@LastModifiedBy", CurrentUser.ID);
-                objCommand.CommandTimeout = 600;
+                objCommand.CommandTimeout = Database_Connection.GlobalTimeout;
                 objCommand.CommandType = CommandType.StoredProcedure;
 
                 if (objConnection.State == ConnectionState.Closed)
@@ -264,7 +264,7 @@ namespace DalviTra
             {
                 SqlDataAdapter dAdapter = new SqlDataAdapter("rppsp_FORECAST_PACKAGING_Detail_List", Database_Connection.SQLConnection);
 
-                dAdapter.SelectCommand.CommandTimeout = 600;
+                dAdapter.SelectCommand.CommandTimeout = Database_Connection.GlobalTimeout;
                 dAdapter.SelectCommand.CommandType = CommandType.StoredProcedure;
                 dAdapter.SelectCommand.Parameters.AddWithValue("@Tray", objTray.ID);
                 dAdapter.SelectCommand.Parameters.AddWithValue("@DateFrom", DateFrom);
@@ -289,7 +289,7 @@ namespace DalviTra
             {
                 SqlDataAdapter dAdapter = new SqlDataAdapter("rppsp_FORECAST_PACKAGING_Detail_List", Database_Connection.SQLConnection);
 
-                dAdapter.SelectCommand.CommandTimeout = 600;
+                dAdapter.SelectCommand.CommandTimeout = Database_Connection.GlobalTimeout;
                 dAdapter.SelectCommand.CommandType = CommandType.StoredProcedure;
                 dAdapter.SelectCommand.Parameters.AddWithValue("@Pallet", objPallet.ID);
                 dAdapter.SelectCommand.Parameters.AddWithValue("@DateFrom", DateFrom);
@@ -314,7 +314,7 @@ namespace DalviTra
             {
                 SqlDataAdapter dAdapter = new SqlDataAdapter("rppsp_FORECAST_PACKAGING_Detail_List", Database_Connection.SQLConnection);
 
-                dAdapter.SelectCommand.CommandTimeout = 600;
+                dAdapter.SelectCommand.CommandTimeout = Database_Connection.GlobalTimeout;
                 dAdapter.SelectCommand.CommandType = CommandType.StoredProcedure;
                 dAdapter.SelectCommand.Parameters.AddWithValue("@Packaging", objPackaging.ID);
                 dAdapter.SelectCommand.Parameters.AddWithValue("@DateFrom", DateFrom);
@@ -343,7 +343,7 @@ namespace DalviTra
             {
                 SqlDataAdapter dAdapter = new SqlDataAdapter("rppsp_FORECAST_PACKAGING_Usage_Forecast_List", Database_Connection.SQLConnection);
 
-                dAdapter.SelectCommand.CommandTimeout = 600;
+                dAdapter.SelectCommand.CommandTimeout = Database_Connection.GlobalTimeout;
                 dAdapter.SelectCommand.CommandType = CommandType.StoredProcedure;
                 dAdapter.SelectCommand.Parameters.AddWithValue("@DateFrom", DateFrom);
                 dAdapter.SelectCommand.Parameters.AddWithValue("@Packaging", Packaing);
@@ -371,7 +371,7 @@ namespace DalviTra
             {
                 SqlDataAdapter dAdapter = new SqlDataAdapter("rppsp_FORECAST_PACKAGING_Usage_Actual_List", Database_Connection.SQLConnection);
 
-                dAdapter.SelectCommand.CommandTimeout = 600;
+                dAdapter.SelectCommand.CommandTimeout = Database_Connection.GlobalTimeout;
                 dAdapter.SelectCommand.CommandType = CommandType.StoredProcedure;
                 dAdapter.SelectCommand.Parameters.AddWithValue("@DateFrom", DateFrom);
                 dAdapter.SelectCommand.Parameters.AddWithValue("@Packaging", Packaing);
@@ -394,7 +394,7 @@ namespace DalviTra
             {
                 SqlDataAdapter dAdapter = new SqlDataAdapter("rppsp_FORECAST_PALLET_Usage_Actual_List", Database_Connection.SQLConnection);
 
-                dAdapter.SelectCommand.CommandTimeout = 600;
+                dAdapter.SelectCommand.CommandTimeout = Database_Connection.GlobalTimeout;
                 dAdapter.SelectCommand.CommandType = CommandType.StoredProcedure;
                 dAdapter.SelectCommand.Parameters.AddWithValue("@DateFrom", DateFrom);
                 dAdapter.SelectCommand.Parameters.AddWithValue("@PalletType", PalletType);
@@ -420,7 +420,7 @@ namespace DalviTra
             {
                 SqlDataAdapter dAdapter = new SqlDataAdapter("rppsp_FORECAST_PALLET_Usage_Forecast_List", Database_Connection.SQLConnection);
 
-                dAdapter.SelectCommand.CommandTimeout = 600;
+                dAdapter.SelectCommand.CommandTimeout = Database_Connection.GlobalTimeout;
                 dAdapter.SelectCommand.CommandType = CommandType.StoredProcedure;
                 dAdapter.SelectCommand.Parameters.AddWithValue("@DateFrom", DateFrom);
                 dAdapter.SelectCommand.Parameters.AddWithValue("@PalletType", PalletType);
@@ -446,7 +446,7 @@ namespace DalviTra
             {
                 SqlDataAdapter dAdapter = new SqlDataAdapter("rppsp_FORECAST_TRAY_Usage_Actual_List", Database_Connection.SQLConnection);
 
-                dAdapter.SelectCommand.CommandTimeout = 600;
+                dAdapter.SelectCommand.CommandTimeout = Database_Connection.GlobalTimeout;
                 dAdapter.SelectCommand.CommandType = CommandType.StoredProcedure;
                 dAdapter.SelectCommand.Parameters.AddWithValue("@DateFrom", DateFrom);
                 dAdapter.SelectCommand.Parameters.AddWithValue("@Tray", Tray);
@@ -472,7 +472,7 @@ namespace DalviTra
             {
                 SqlDataAdapter dAdapter = new SqlDataAdapter("rppsp_FORECAST_TRAY_Usage_Forecast_List", Database_Connection.SQLConnection);
 
-                dAdapter.SelectCommand.CommandTimeout = 600;
+                dAdapter.SelectCommand.CommandTimeout = Database_Connection.GlobalTimeout;
                 dAdapter.SelectCommand.CommandType = CommandType.StoredProcedure;
                 dAdapter.SelectCommand.Parameters.AddWithValue("@DateFrom", DateFrom);
                 dAdapter.SelectCommand.Parameters.AddWithValue("@Tray", Tray);

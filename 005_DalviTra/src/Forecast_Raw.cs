@@ -82,7 +82,7 @@ namespace DalviTra
                     objCommand.Parameters.AddWithValue("@ID", ID);
                 }
 
-                objCommand.CommandTimeout = 600;
+                objCommand.CommandTimeout = Database_Connection.GlobalTimeout;
                 objCommand.CommandType = CommandType.StoredProcedure;
                 objConnection.Open();
                 SqlDataReader dReader = objCommand.ExecuteReader();
@@ -151,7 +151,7 @@ namespace DalviTra
                 objCommand.Parameters.AddWithValue("@Harvest", this.Harvest);
                 objCommand.Parameters.AddWithValue("@Stock", this.Stock);
                 objCommand.Parameters.AddWithValue("@LastModifiedBy", CurrentUser.ID);
-                objCommand.CommandTimeout = 600;
+                objCommand.CommandTimeout = Database_Connection.GlobalTimeout;
                 objCommand.CommandType = CommandType.StoredProcedure;
 
                 if (objConnection.State == ConnectionState.Closed)
@@ -192,7 +192,7 @@ namespace DalviTra
             {
                 SqlDataAdapter dAdapter = new SqlDataAdapter("rppsp_FORECAST_RAW_Detail_List", Database_Connection.SQLConnection);
 
-                dAdapter.SelectCommand.CommandTimeout = 600;
+                dAdapter.SelectCommand.CommandTimeout = Database_Connection.GlobalTimeout;
                 dAdapter.SelectCommand.CommandType = CommandType.StoredProcedure;
                 dAdapter.SelectCommand.Parameters.AddWithValue("@ProductGroup", ProductGroup);
                 dAdapter.SelectCommand.Parameters.AddWithValue("@DateFrom", DateFrom);
@@ -221,7 +221,7 @@ namespace DalviTra
             {
                 SqlDataAdapter dAdapter = new SqlDataAdapter("", Database_Connection.SQLConnection);
 
-                dAdapter.SelectCommand.CommandTimeout = 600;
+                dAdapter.SelectCommand.CommandTimeout = Database_Connection.GlobalTimeout;
                 dAdapter.SelectCommand.CommandType = CommandType.StoredProcedure;
                 dAdapter.SelectCommand.Parameters.AddWithValue("@ProductGroup", ProductGroup);
                 dAdapter.SelectCommand.Parameters.AddWithValue("@DateFrom", DateFrom);

@@ -77,7 +77,7 @@ namespace DalviTra
                     objCommand.Parameters.AddWithValue("@ID", ID);
                 }
 
-                objCommand.CommandTimeout = 600;
+                objCommand.CommandTimeout = Database_Connection.GlobalTimeout;
                 objCommand.CommandType = CommandType.StoredProcedure;
                 objConnection.Open();
                 SqlDataReader dReader = objCommand.ExecuteReader();
@@ -147,7 +147,7 @@ namespace DalviTra
 
                 objCommand.Parameters.AddWithValue("@Value", this.Value);
                 objCommand.Parameters.AddWithValue("@LastModifiedBy", CurrentUser.ID);
-                objCommand.CommandTimeout = 600;
+                objCommand.CommandTimeout = Database_Connection.GlobalTimeout;
                 objCommand.CommandType = CommandType.StoredProcedure;
 
                 if (objConnection.State == ConnectionState.Closed)
@@ -183,7 +183,7 @@ namespace DalviTra
             {
                 SqlDataAdapter dAdapter = new SqlDataAdapter("rppsp_FORECAST_SALES_Detail_List", Database_Connection.SQLConnection);
 
-                dAdapter.SelectCommand.CommandTimeout = 600;
+                dAdapter.SelectCommand.CommandTimeout = Database_Connection.GlobalTimeout;
                 dAdapter.SelectCommand.CommandType = CommandType.StoredProcedure;
                 dAdapter.SelectCommand.Parameters.AddWithValue("@ProductGroup", ProductGroup);
                 dAdapter.SelectCommand.Parameters.AddWithValue("@DateFrom", DateFrom);
@@ -211,7 +211,7 @@ namespace DalviTra
             {
                 SqlDataAdapter dAdapter = new SqlDataAdapter("rppsp_FORECAST_SALES_ACTUAL_List", Database_Connection.SQLConnection);
 
-                dAdapter.SelectCommand.CommandTimeout = 600;
+                dAdapter.SelectCommand.CommandTimeout = Database_Connection.GlobalTimeout;
                 dAdapter.SelectCommand.CommandType = CommandType.StoredProcedure;
                 dAdapter.SelectCommand.Parameters.AddWithValue("@DateFrom", DateFrom);
                 dAdapter.SelectCommand.Parameters.AddWithValue("@ProductGroup", ProductGroup.ID);
@@ -238,7 +238,7 @@ namespace DalviTra
             {
                 SqlDataAdapter dAdapter = new SqlDataAdapter("rppsp_FORECAST_CONSIGNMENTS_ACTUAL_List", Database_Connection.SQLConnection);
 
-                dAdapter.SelectCommand.CommandTimeout = 600;
+                dAdapter.SelectCommand.CommandTimeout = Database_Connection.GlobalTimeout;
                 dAdapter.SelectCommand.CommandType = CommandType.StoredProcedure;
                 dAdapter.SelectCommand.Parameters.AddWithValue("@DateFrom", DateFrom);
                 dAdapter.SelectCommand.Parameters.AddWithValue("@ProductGroup", ProductGroup.ID);

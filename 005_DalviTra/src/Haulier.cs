@@ -40,7 +40,7 @@ namespace DalviTra
                 // connection.
                 SqlDataAdapter adapter = new SqlDataAdapter("rppsp_HAULIER_List_Select", Database_Connection.ConnectionString);
 
-                adapter.SelectCommand.CommandTimeout = 600;
+                adapter.SelectCommand.CommandTimeout = Database_Connection.GlobalTimeout;
                 adapter.SelectCommand.CommandType = CommandType.StoredProcedure;
                 adapter.Fill(dtHaulier);
             }
@@ -63,7 +63,7 @@ namespace DalviTra
 
                 objCommand.Parameters.AddWithValue("@ID", this.ID);
 
-                objCommand.CommandTimeout = 600;
+                objCommand.CommandTimeout = Database_Connection.GlobalTimeout;
                 objCommand.CommandType = CommandType.StoredProcedure;
                 objConnection.Open();
                 SqlDataReader reader = objCommand.ExecuteReader();

@@ -30,7 +30,7 @@ namespace DalviTra
                 System.Data.SqlClient.SqlDataAdapter da = new System.Data.SqlClient.SqlDataAdapter("rppsp_HAULIER_MANIFESTS_List_Select", Database_Connection.SQLConnection);
 
                 // 600 seconds is ten minutes. A slow list fails only after that long.
-                da.SelectCommand.CommandTimeout = 600;
+                da.SelectCommand.CommandTimeout = Database_Connection.GlobalTimeout;
                 da.SelectCommand.CommandType = CommandType.StoredProcedure;
 
                 if (Despatched.HasValue)
@@ -106,7 +106,7 @@ namespace DalviTra
                 if (Signature != null && Signature.Length > 0)
                     cmd.Parameters.AddWithValue("@Signature", Signature);
 
-                cmd.CommandTimeout = 600;
+                cmd.CommandTimeout = Database_Connection.GlobalTimeout;
                 cmd.CommandType = System.Data.CommandType.StoredProcedure;
 
                 if (dbConn.State == System.Data.ConnectionState.Closed)
@@ -166,7 +166,7 @@ namespace DalviTra
                 cmd.Parameters.AddWithValue("@LastModifiedBy", LastModifiedBy);
                 cmd.Parameters.AddWithValue("@Rate", Rate);
 
-                cmd.CommandTimeout = 600;
+                cmd.CommandTimeout = Database_Connection.GlobalTimeout;
                 cmd.CommandType = System.Data.CommandType.StoredProcedure;
 
                 if (dbConn.State == System.Data.ConnectionState.Closed)
@@ -204,7 +204,7 @@ namespace DalviTra
 
                 cmd.Parameters.AddWithValue("@ID", ID);
 
-                cmd.CommandTimeout = 600;
+                cmd.CommandTimeout = Database_Connection.GlobalTimeout;
                 cmd.CommandType = CommandType.StoredProcedure;
 
                 if (dbConn.State == System.Data.ConnectionState.Closed)
@@ -246,7 +246,7 @@ namespace DalviTra
             {
                 dbConn = Database_Connection.SQLConnection;
 
-                System.Data.SqlClient.SqlCommand cmd = new System.Data.SqlClient.SqlCommand("rppsp_HAULIER_MANIFEST_Detail_Select", dbConn) { CommandTimeout = 600, CommandType = CommandType.StoredProcedure };
+                System.Data.SqlClient.SqlCommand cmd = new System.Data.SqlClient.SqlCommand("rppsp_HAULIER_MANIFEST_Detail_Select", dbConn) { CommandTimeout = Database_Connection.GlobalTimeout, CommandType = CommandType.StoredProcedure };
 
                 cmd.Parameters.AddWithValue("@ID", ID);
 

@@ -29,7 +29,7 @@ namespace DalviTra
 
             try
             {
-                SqlCommand cmd = new SqlCommand("rppsp_Job_Roles_Select", conn) { CommandTimeout = 600 };
+                SqlCommand cmd = new SqlCommand("rppsp_Job_Roles_Select", conn) { CommandTimeout = Database_Connection.GlobalTimeout };
                 cmd.Parameters.AddWithValue("@ID", ID);
                 cmd.CommandType = CommandType.StoredProcedure;
 
@@ -83,7 +83,7 @@ namespace DalviTra
 
                 conn.Open();
 
-                cmd.CommandTimeout = 600;
+                cmd.CommandTimeout = Database_Connection.GlobalTimeout;
                 cmd.CommandType = CommandType.StoredProcedure;
 
                 // The procedure's first column is turned into a Guid through its string form, so a
@@ -120,7 +120,7 @@ namespace DalviTra
             {
                 da = new SqlDataAdapter("rppsp_Job_Roles_List", Database_Connection.ConnectionString)
                 {
-                    SelectCommand = { CommandTimeout = 600, CommandType = CommandType.StoredProcedure }
+                    SelectCommand = { CommandTimeout = Database_Connection.GlobalTimeout, CommandType = CommandType.StoredProcedure }
                 };
 
                 if (Enabled != null)

@@ -50,7 +50,7 @@ namespace DalviTra
                 cmdSelect.Parameters.AddWithValue("@ID", ID);
                 // Every queue command uses a 600-second timeout instead of the 30-second ADO.NET
                 // default.
-                cmdSelect.CommandTimeout = 600;
+                cmdSelect.CommandTimeout = Database_Connection.GlobalTimeout;
                 cmdSelect.CommandType = CommandType.StoredProcedure;
 
                 // Open the connection and execute the reader.
@@ -96,7 +96,7 @@ namespace DalviTra
             try
             {
                 SqlDataAdapter sda = new SqlDataAdapter("rppsp_Label_Print_Queue_List", Database_Connection.ConnectionString);
-                sda.SelectCommand.CommandTimeout = 600;
+                sda.SelectCommand.CommandTimeout = Database_Connection.GlobalTimeout;
                 sda.SelectCommand.CommandType = CommandType.StoredProcedure;
                 sda.Fill(dt);
             }
@@ -125,7 +125,7 @@ namespace DalviTra
 
                 SqlCommand cmdDelete = new SqlCommand("rppsp_Label_Print_Queue_Delete", conn);
                 cmdDelete.Parameters.AddWithValue("@ID", ID);
-                cmdDelete.CommandTimeout = 600;
+                cmdDelete.CommandTimeout = Database_Connection.GlobalTimeout;
                 cmdDelete.CommandType = CommandType.StoredProcedure;
 
                 // Open the connection and execute the query.
@@ -175,7 +175,7 @@ namespace DalviTra
 
                 cmdInsert.Parameters.AddWithValue("@Port", Port);
 
-                cmdInsert.CommandTimeout = 600;
+                cmdInsert.CommandTimeout = Database_Connection.GlobalTimeout;
                 cmdInsert.CommandType = CommandType.StoredProcedure;
 
                 // Open the connection and execute the query.

@@ -33,7 +33,7 @@ namespace DalviTra
 
                 System.Data.SqlClient.SqlCommand com = new System.Data.SqlClient.SqlCommand(sql, gcon);
                 // Each command allows up to 600 seconds before it times out.
-                com.CommandTimeout = 600;
+                com.CommandTimeout = Database_Connection.GlobalTimeout;
                 com.CommandType = System.Data.CommandType.StoredProcedure;
 
                 if (gcon.State == System.Data.ConnectionState.Closed)
@@ -151,7 +151,7 @@ namespace DalviTra
 
 
                 gcon.Open();
-                com.CommandTimeout = 600;
+                com.CommandTimeout = Database_Connection.GlobalTimeout;
                 com.CommandType = System.Data.CommandType.StoredProcedure;
 
                 // Both stored procedures must return the record's identifier as the first column
@@ -183,7 +183,7 @@ namespace DalviTra
             {
                 System.Data.SqlClient.SqlDataAdapter da = new System.Data.SqlClient.SqlDataAdapter("rppsp_Label_Room_Check_Additional_Rolls_List", Database_Connection.ConnectionString);
                 da.SelectCommand.Parameters.AddWithValue("@HeaderID", _HeaderID);
-                da.SelectCommand.CommandTimeout = 600;
+                da.SelectCommand.CommandTimeout = Database_Connection.GlobalTimeout;
                 da.SelectCommand.CommandType = System.Data.CommandType.StoredProcedure;
                 da.Fill(dt);
             }

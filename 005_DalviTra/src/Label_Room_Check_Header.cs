@@ -68,7 +68,7 @@ namespace DalviTra
          {
             SqlDataAdapter a = new SqlDataAdapter("rppsp_LABEL_ROOM_CHECK_HEADER_List_Select", Database_Connection.SQLConnection);
             // The timeout is in seconds, so 600 allows ten minutes before the query is abandoned.
-            a.SelectCommand.CommandTimeout = 600;
+            a.SelectCommand.CommandTimeout = Database_Connection.GlobalTimeout;
             a.SelectCommand.CommandType = System.Data.CommandType.StoredProcedure;
 
             a.SelectCommand.Parameters.AddWithValue("@Section1Date", Section1Date);
@@ -232,7 +232,7 @@ namespace DalviTra
            c.Parameters.AddWithValue("@Section1CompletedBy", this.Section1CompletedBy);
            c.Parameters.AddWithValue("@LabelType", this.LabelType);
            if (this.Label != Guid.Empty) c.Parameters.AddWithValue("@Label", this.Label);
-            c.CommandTimeout = 600;
+            c.CommandTimeout = Database_Connection.GlobalTimeout;
             c.CommandType = System.Data.CommandType.StoredProcedure;
 
             // The connection object may already be open, so it is opened only when closed.
@@ -292,7 +292,7 @@ namespace DalviTra
             cn = Database_Connection.SQLConnection;
 
             SqlCommand c = new SqlCommand("rppsp_LABEL_ROOM_CHECK_HEADER_Detail_Select", cn);
-            c.CommandTimeout = 600;
+            c.CommandTimeout = Database_Connection.GlobalTimeout;
             c.CommandType = System.Data.CommandType.StoredProcedure;
 
             // Only ID is used to look the record up. It must be set before this runs.

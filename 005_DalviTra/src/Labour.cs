@@ -684,7 +684,7 @@ namespace DalviTra
                 // included.
                 com.Parameters.AddWithValue("@DateTo", dateTo.Date.AddDays(1).AddSeconds(-1));
 
-                com.CommandTimeout = 600;
+                com.CommandTimeout = Database_Connection.GlobalTimeout;
                 com.CommandType = CommandType.StoredProcedure;
 
                 dataReader = com.ExecuteReader();
@@ -773,7 +773,7 @@ namespace DalviTra
                     com.Parameters.AddWithValue("@GrossPay", NormalTimePay + OvertimePay);
                     com.Parameters.AddWithValue("@LastUpdatedBy", CurrentUser.ID);
 
-                    com.CommandTimeout = 600;
+                    com.CommandTimeout = Database_Connection.GlobalTimeout;
                     com.CommandType = CommandType.StoredProcedure;
 
                     com.ExecuteNonQuery();
@@ -807,7 +807,7 @@ namespace DalviTra
                 // The full date and time is passed here, while the inserts use the date part only.
                 com.Parameters.AddWithValue("@WorkedDate", calculationDate);
 
-                com.CommandTimeout = 600;
+                com.CommandTimeout = Database_Connection.GlobalTimeout;
                 com.CommandType = CommandType.StoredProcedure;
 
                 com.ExecuteNonQuery();
@@ -832,7 +832,7 @@ namespace DalviTra
             try
             {
                 SqlDataAdapter da = new SqlDataAdapter("rppsp_REPORTING_People_Labour_Cost", Database_Connection.SQLConnection);
-                da.SelectCommand.CommandTimeout = 600;
+                da.SelectCommand.CommandTimeout = Database_Connection.GlobalTimeout;
                 da.SelectCommand.CommandType = CommandType.StoredProcedure;
                 da.SelectCommand.Parameters.AddWithValue("@PeopleEncryptionKey", Encryption.Key_People);
                 da.SelectCommand.Parameters.AddWithValue("@DateFrom", DateFrom);
@@ -863,7 +863,7 @@ namespace DalviTra
             try
             {
                 SqlDataAdapter da = new SqlDataAdapter("rppsp_REPORTING_People_Labour_Cost_Audit", Database_Connection.SQLConnection);
-                da.SelectCommand.CommandTimeout = 600;
+                da.SelectCommand.CommandTimeout = Database_Connection.GlobalTimeout;
                 da.SelectCommand.CommandType = CommandType.StoredProcedure;
                 da.SelectCommand.Parameters.AddWithValue("@PeopleEncryptionKey", Encryption.Key_People);
                 da.SelectCommand.Parameters.AddWithValue("@DateFrom", DateFrom);
@@ -892,7 +892,7 @@ namespace DalviTra
             try
             {
                 SqlDataAdapter da = new SqlDataAdapter("rppsp_REPORTING_Gang_Labour_Cost", Database_Connection.SQLConnection);
-                da.SelectCommand.CommandTimeout = 600;
+                da.SelectCommand.CommandTimeout = Database_Connection.GlobalTimeout;
                 da.SelectCommand.CommandType = CommandType.StoredProcedure;
                 da.SelectCommand.Parameters.AddWithValue("@PeopleEncryptionKey", Encryption.Key_People);
                 da.SelectCommand.Parameters.AddWithValue("@DateFrom", DateFrom);
@@ -932,7 +932,7 @@ namespace DalviTra
             try
             {
                 SqlDataAdapter da = new SqlDataAdapter("rppsp_REPORTING_Gang_Labour_Cost_By_Day", Database_Connection.SQLConnection);
-                da.SelectCommand.CommandTimeout = 600;
+                da.SelectCommand.CommandTimeout = Database_Connection.GlobalTimeout;
                 da.SelectCommand.CommandType = CommandType.StoredProcedure;
                 da.SelectCommand.Parameters.AddWithValue("@PeopleEncryptionKey", Encryption.Key_People);
                 da.SelectCommand.Parameters.AddWithValue("@DateFrom", DateFrom);
@@ -978,7 +978,7 @@ namespace DalviTra
             try
             {
                 SqlDataAdapter da = new SqlDataAdapter("rppsp_REPORTING_People_Gross_Pay", Database_Connection.SQLConnection);
-                da.SelectCommand.CommandTimeout = 600;
+                da.SelectCommand.CommandTimeout = Database_Connection.GlobalTimeout;
                 da.SelectCommand.CommandType = CommandType.StoredProcedure;
                 da.SelectCommand.Parameters.AddWithValue("@DateFrom", DateFrom);
                 da.SelectCommand.Parameters.AddWithValue("@DateTo", DateTo);
@@ -1007,7 +1007,7 @@ namespace DalviTra
             try
             {
                 SqlDataAdapter da = new SqlDataAdapter("rppsp_REPORTING_People_On_Indirect_Task", Database_Connection.SQLConnection);
-                da.SelectCommand.CommandTimeout = 600;
+                da.SelectCommand.CommandTimeout = Database_Connection.GlobalTimeout;
                 da.SelectCommand.CommandType = CommandType.StoredProcedure;
                 da.SelectCommand.Parameters.AddWithValue("@DateFrom", DateFrom);
                 da.SelectCommand.Parameters.AddWithValue("@DateTo", DateTo);

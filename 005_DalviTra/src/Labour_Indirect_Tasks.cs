@@ -64,7 +64,7 @@ namespace DalviTra
 				if (ID != Guid.Empty) { objComm.Parameters.AddWithValue("@ID", ID); }
 				if (Name != null && Name != string.Empty) { objComm.Parameters.AddWithValue("@Name", Name); }
 				if (AccountingCode != null && AccountingCode != string.Empty) { objComm.Parameters.AddWithValue("@AccountingCode", AccountingCode); }
-				objComm.CommandTimeout = 600;
+				objComm.CommandTimeout = Database_Connection.GlobalTimeout;
 				objComm.CommandType = CommandType.StoredProcedure;
 				objConn.Open();
 				objRs = objComm.ExecuteReader();
@@ -136,7 +136,7 @@ namespace DalviTra
 				objComm.Parameters.AddWithValue("@Export_Labour_ID", Export_Labour_ID);
 
 				objConn.Open();
-				objComm.CommandTimeout = 600;
+				objComm.CommandTimeout = Database_Connection.GlobalTimeout;
 				objComm.CommandType = CommandType.StoredProcedure;
 
 				// Both procedures return the row's ID as a scalar, which gives a new task its
@@ -168,7 +168,7 @@ namespace DalviTra
 			try
 			{
 				objAdapt = new SqlDataAdapter("rppsp_Labour_Indirect_Tasks_List", Database_Connection.ConnectionString);
-				objAdapt.SelectCommand.CommandTimeout = 600;
+				objAdapt.SelectCommand.CommandTimeout = Database_Connection.GlobalTimeout;
 				objAdapt.SelectCommand.CommandType = CommandType.StoredProcedure;
 				objAdapt.SelectCommand.Parameters.AddWithValue("@Enabled", Enabled);
 				objAdapt.SelectCommand.Parameters.AddWithValue("@EncryptionKey", Encryption.Key_Users);

@@ -35,7 +35,7 @@ namespace DalviTra
 				TmpCmd.Parameters.AddWithValue("@Message", ExceptionItem.Message);
 				TmpCmd.Parameters.AddWithValue("@Application", ExceptionItem.Source);
 				TmpCmd.Parameters.AddWithValue("@StackTrace", ExceptionItem.StackTrace);
-				TmpCmd.CommandTimeout = 600;
+				TmpCmd.CommandTimeout = Database_Connection.GlobalTimeout;
 				TmpCmd.CommandType = System.Data.CommandType.StoredProcedure;
 				TmpConn.Open();
 				TmpCmd.ExecuteNonQuery();
@@ -52,7 +52,7 @@ namespace DalviTra
 					TmpCmd.Parameters.AddWithValue("@Message", ExceptionItem.Message);
 					TmpCmd.Parameters.AddWithValue("@Application", ExceptionItem.Source);
 					TmpCmd.Parameters.AddWithValue("@StackTrace", ExceptionItem.StackTrace);
-					TmpCmd.CommandTimeout = 600;
+					TmpCmd.CommandTimeout = Database_Connection.GlobalTimeout;
 					TmpCmd.CommandType = System.Data.CommandType.StoredProcedure;
 					if (TmpConn.State != System.Data.ConnectionState.Open) { TmpConn.Open(); }
 					TmpCmd.ExecuteNonQuery();
@@ -128,7 +128,7 @@ namespace DalviTra
 				TmpCmd.Parameters.AddWithValue("@Machine", Machine);
 				TmpCmd.Parameters.AddWithValue("@Application", Application);
 				TmpCmd.Parameters.AddWithValue("@Version", Version);
-				TmpCmd.CommandTimeout = 600;
+				TmpCmd.CommandTimeout = Database_Connection.GlobalTimeout;
 				TmpCmd.CommandType = System.Data.CommandType.StoredProcedure;
 				TmpConn.Open();
 				TmpCmd.ExecuteNonQuery();
@@ -159,7 +159,7 @@ namespace DalviTra
 				TmpCmd.Parameters.AddWithValue("@Application", Application);
 				TmpCmd.Parameters.AddWithValue("@ShortMessage", ShortMessage);
 				TmpCmd.Parameters.AddWithValue("@Message", Message);
-				TmpCmd.CommandTimeout = 600;
+				TmpCmd.CommandTimeout = Database_Connection.GlobalTimeout;
 				TmpCmd.CommandType = System.Data.CommandType.StoredProcedure;
 				TmpConn.Open();
 				TmpCmd.ExecuteNonQuery();

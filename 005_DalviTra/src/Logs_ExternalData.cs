@@ -26,7 +26,7 @@ namespace DalviTra
 				TmpComm.Parameters.AddWithValue("@EnteredBy", EnteredBy);
 				TmpComm.Parameters.AddWithValue("@Application", Application);
 				TmpComm.Parameters.AddWithValue("@AdditionalInfo", AdditionalInfo);
-				TmpComm.CommandTimeout = 600;
+				TmpComm.CommandTimeout = Database_Connection.GlobalTimeout;
 				TmpComm.CommandType = System.Data.CommandType.StoredProcedure;
 				if (objConn.State == System.Data.ConnectionState.Closed) { objConn.Open(); }
 

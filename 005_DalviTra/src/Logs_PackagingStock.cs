@@ -45,7 +45,7 @@ namespace DalviTra
 
                 SqlCommand cmd = new SqlCommand("rppsp_LOGS_PackagingStock_Select", sqlconn);
                 cmd.Parameters.AddWithValue("@ID", this.ID);
-                cmd.CommandTimeout = 600;
+                cmd.CommandTimeout = Database_Connection.GlobalTimeout;
                 cmd.CommandType = CommandType.StoredProcedure;
 
                 sqlconn.Open();
@@ -109,7 +109,7 @@ namespace DalviTra
 
                 SqlDataAdapter da = new SqlDataAdapter("rppsp_LOGS_PackagingStock_List", Database_Connection.ConnectionString);
                 da.SelectCommand.Parameters.AddWithValue("@EncryptionKey", Encryption.Key_Users);
-                da.SelectCommand.CommandTimeout = 600;
+                da.SelectCommand.CommandTimeout = Database_Connection.GlobalTimeout;
                 da.SelectCommand.CommandType = CommandType.StoredProcedure;
                 da.SelectCommand.Parameters.AddWithValue("@BatchID", BatchID);
 
@@ -176,7 +176,7 @@ namespace DalviTra
                 }
                 conn.Open();
 
-                sqlcmd.CommandTimeout = 600;
+                sqlcmd.CommandTimeout = Database_Connection.GlobalTimeout;
                 sqlcmd.CommandType = CommandType.StoredProcedure;
 
                 // Reading the result through ToString means a null scalar fails here, and the
@@ -204,7 +204,7 @@ namespace DalviTra
             {
                 SqlDataAdapter sqlda = new SqlDataAdapter("rppsp_LOGS_PackagingStock_Find_Batches_By_Pallet", Database_Connection.ConnectionString);
 
-                sqlda.SelectCommand.CommandTimeout = 600;
+                sqlda.SelectCommand.CommandTimeout = Database_Connection.GlobalTimeout;
                 sqlda.SelectCommand.CommandType = CommandType.StoredProcedure;
                 sqlda.SelectCommand.Parameters.AddWithValue("@Pallet", Pallet);
                 sqlda.Fill(dt);
@@ -224,7 +224,7 @@ namespace DalviTra
             try
             {
                 SqlDataAdapter da = new SqlDataAdapter("rppsp_REPORTS_Packaging_Waste_Product", Database_Connection.ConnectionString);
-                da.SelectCommand.CommandTimeout = 600;
+                da.SelectCommand.CommandTimeout = Database_Connection.GlobalTimeout;
                 da.SelectCommand.CommandType = CommandType.StoredProcedure;
 
                 da.SelectCommand.Parameters.AddWithValue("@Product", PackagingProduct);
@@ -251,7 +251,7 @@ namespace DalviTra
             try
             {
                 SqlDataAdapter da = new SqlDataAdapter("rppsp_REPORTS_Packaging_Waste_Production_Line", Database_Connection.ConnectionString);
-                da.SelectCommand.CommandTimeout = 600;
+                da.SelectCommand.CommandTimeout = Database_Connection.GlobalTimeout;
                 da.SelectCommand.CommandType = CommandType.StoredProcedure;
 
                 da.SelectCommand.Parameters.AddWithValue("@ProductionLine", ProductionLine);
@@ -277,7 +277,7 @@ namespace DalviTra
             try
             {
                 SqlDataAdapter sqlda = new SqlDataAdapter("rppsp_REPORTS_Packaging_Waste_Production_Order", Database_Connection.ConnectionString);
-                sqlda.SelectCommand.CommandTimeout = 600;
+                sqlda.SelectCommand.CommandTimeout = Database_Connection.GlobalTimeout;
                 sqlda.SelectCommand.CommandType = CommandType.StoredProcedure;
 
                 sqlda.SelectCommand.Parameters.AddWithValue("@ProductionOrder", ProductionOrder);

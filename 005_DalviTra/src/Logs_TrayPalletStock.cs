@@ -41,7 +41,7 @@ namespace DalviTra
             {
                 SqlCommand cmd = new SqlCommand("rppsp_Logs_TrayPalletStock_Select", sqlconn);
                 cmd.Parameters.AddWithValue("@ID", ID);
-                cmd.CommandTimeout = 600;
+                cmd.CommandTimeout = Database_Connection.GlobalTimeout;
                 cmd.CommandType = CommandType.StoredProcedure;
 
                 sqlconn.Open();
@@ -111,7 +111,7 @@ namespace DalviTra
                 }
 
                 sqlconn.Open();
-                cmd.CommandTimeout = 600;
+                cmd.CommandTimeout = Database_Connection.GlobalTimeout;
                 cmd.CommandType = CommandType.StoredProcedure;
                 ID = new Guid(cmd.ExecuteScalar().ToString());
             }
@@ -137,7 +137,7 @@ namespace DalviTra
             try
             {
                 sqlda = new SqlDataAdapter("rppsp_Logs_TrayPalletStock_List", Database_Connection.ConnectionString);
-                sqlda.SelectCommand.CommandTimeout = 600;
+                sqlda.SelectCommand.CommandTimeout = Database_Connection.GlobalTimeout;
                 sqlda.SelectCommand.CommandType = CommandType.StoredProcedure;
                 sqlda.SelectCommand.Parameters.AddWithValue("@EncryptionKey", Encryption.Key_Users);
 

@@ -55,7 +55,7 @@ namespace DalviTra
                     //Update all check image blobs that are related to a roll
                     Dictionary<Guid, KeyValuePair<byte[], byte[]>> checkImages = new Dictionary<Guid, KeyValuePair<byte[], byte[]>>();
 
-                    using (SqlDataReader sqldr = new SqlCommand(String.Format("SELECT [ID], [Section2FirstImage], [Section2LastImage] FROM [dbo].[tblLabel_Room_Check_Header]"), connection) { CommandTimeout = 600 }.ExecuteReader())
+                    using (SqlDataReader sqldr = new SqlCommand(String.Format("SELECT [ID], [Section2FirstImage], [Section2LastImage] FROM [dbo].[tblLabel_Room_Check_Header]"), connection) { CommandTimeout = Database_Connection.GlobalTimeout }.ExecuteReader())
                     {
                         while (sqldr.Read())
                         {
@@ -79,14 +79,14 @@ namespace DalviTra
                         if (pair.Value.Key == null) { sqlcmd.Parameters.AddWithValue("@FirstImage", DBNull.Value); } else { sqlcmd.Parameters.AddWithValue("@FirstImage", pair.Value.Key); }
                         if (pair.Value.Value == null) { sqlcmd.Parameters.AddWithValue("@LastImage", DBNull.Value); } else { sqlcmd.Parameters.AddWithValue("@LastImage", pair.Value.Value); }
                         sqlcmd.Parameters.AddWithValue("@ID", pair.Key);
-                        sqlcmd.CommandTimeout = 600;
+                        sqlcmd.CommandTimeout = Database_Connection.GlobalTimeout;
                         sqlcmd.ExecuteNonQuery();
                     }
 
                     // Now also update the label check room rolls
                     Dictionary<Guid, KeyValuePair<byte[], byte[]>> rollImages = new Dictionary<Guid, KeyValuePair<byte[], byte[]>>();
 
-                    using (SqlDataReader sqldr = new SqlCommand(String.Format("SELECT [ID], [FirstImage], [LastImage] FROM [dbo].[tblLabel_Room_Check_Additional_Rolls]"), connection) { CommandTimeout = 600 }.ExecuteReader())
+                    using (SqlDataReader sqldr = new SqlCommand(String.Format("SELECT [ID], [FirstImage], [LastImage] FROM [dbo].[tblLabel_Room_Check_Additional_Rolls]"), connection) { CommandTimeout = Database_Connection.GlobalTimeout }.ExecuteReader())
                     {
 
                         while (sqldr.Read())
@@ -109,7 +109,7 @@ namespace DalviTra
                             if (pair.Value.Key == null) { sqlcmd.Parameters.AddWithValue("@FirstImage", DBNull.Value); } else { sqlcmd.Parameters.AddWithValue("@FirstImage", pair.Value.Key); }
                             if (pair.Value.Value == null) { sqlcmd.Parameters.AddWithValue("@LastImage", DBNull.Value); } else { sqlcmd.Parameters.AddWithValue("@LastImage", pair.Value.Value); }
                             sqlcmd.Parameters.AddWithValue("@ID", pair.Key);
-                            sqlcmd.CommandTimeout = 600;
+                            sqlcmd.CommandTimeout = Database_Connection.GlobalTimeout;
                             sqlcmd.ExecuteNonQuery();
                         }
                     }

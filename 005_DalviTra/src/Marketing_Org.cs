@@ -49,7 +49,7 @@ namespace DalviTra
                 // Database_Connection.SQLConnection rather than building one from the connection
                 // string.
                 SqlDataAdapter sqlda = new SqlDataAdapter("rppsp_MARKETING_ORG_List_Select", Database_Connection.SQLConnection);
-                sqlda.SelectCommand.CommandTimeout = 600;
+                sqlda.SelectCommand.CommandTimeout = Database_Connection.GlobalTimeout;
                 sqlda.SelectCommand.CommandType = CommandType.StoredProcedure;
                 sqlda.Fill(dt);
             }
@@ -87,7 +87,7 @@ namespace DalviTra
                 // The key is passed so the procedure can encrypt the stored fields; LoadDetails
                 // passes the same key so they can be read back.
                 sqlcmd.Parameters.AddWithValue("@EncryptionKey", Encryption.Key_MarketingOrg);
-                sqlcmd.CommandTimeout = 600;
+                sqlcmd.CommandTimeout = Database_Connection.GlobalTimeout;
                 sqlcmd.CommandType = CommandType.StoredProcedure;
                 if (sqlconn.State == ConnectionState.Closed) { sqlconn.Open(); }
                 // The cast expects the procedure to return a uniqueidentifier; a null or another
@@ -118,7 +118,7 @@ namespace DalviTra
 
                 SqlCommand sqlcmd = new SqlCommand("rppsp_MARKETING_ORG_Detail_Delete", sqlconn);
                 sqlcmd.Parameters.AddWithValue("@ID", ID);
-                sqlcmd.CommandTimeout = 600;
+                sqlcmd.CommandTimeout = Database_Connection.GlobalTimeout;
                 sqlcmd.CommandType = CommandType.StoredProcedure;
                 if (sqlconn.State == ConnectionState.Closed) { sqlconn.Open(); }
                 sqlcmd.ExecuteNonQuery();
@@ -149,7 +149,7 @@ namespace DalviTra
                 SqlCommand sqlcmd = new SqlCommand("rppsp_MARKETING_ORG_Details_Select", sqlconn);
                 sqlcmd.Parameters.AddWithValue("@ID", ID);
                 sqlcmd.Parameters.AddWithValue("@EncryptionKey", Encryption.Key_MarketingOrg);
-                sqlcmd.CommandTimeout = 600;
+                sqlcmd.CommandTimeout = Database_Connection.GlobalTimeout;
                 sqlcmd.CommandType = CommandType.StoredProcedure;
                 if (sqlconn.State == ConnectionState.Closed) { sqlconn.Open(); }
                 sqldr = sqlcmd.ExecuteReader();

@@ -75,7 +75,7 @@ namespace DalviTra
                 SqlDataAdapter da = new SqlDataAdapter("rppsp_MARKETING_ORG_CUSTOMER_List_Select", Database_Connection.SQLConnection);
                 da.SelectCommand.Parameters.AddWithValue("MarketingOrg", Marketing_Organisation);
                 // The timeout is in seconds, so 600 allows ten minutes.
-                da.SelectCommand.CommandTimeout = 600;
+                da.SelectCommand.CommandTimeout = Database_Connection.GlobalTimeout;
                 da.SelectCommand.CommandType = CommandType.StoredProcedure;
                 da.Fill(dt);
             } catch (Exception ex) {
@@ -103,7 +103,7 @@ namespace DalviTra
                 cmd.Parameters.AddWithValue("@Customer", Customer);
                 cmd.Parameters.AddWithValue("@MarketingOrg_Customer", MarketingOrg_Customer);
                 cmd.Parameters.AddWithValue("@LastModifiedBy", LastModifiedBy);
-                cmd.CommandTimeout = 600;
+                cmd.CommandTimeout = Database_Connection.GlobalTimeout;
                 cmd.CommandType = CommandType.StoredProcedure;
 
                 if (cnn.State == ConnectionState.Closed) {
@@ -137,7 +137,7 @@ namespace DalviTra
                 cnn = Database_Connection.SQLConnection;
                 SqlCommand cmd = new SqlCommand("rppsp_MARKETING_ORG_CUSTOMER_Detail_Delete", cnn);
                 cmd.Parameters.AddWithValue("@ID", ID);
-                cmd.CommandTimeout = 600;
+                cmd.CommandTimeout = Database_Connection.GlobalTimeout;
                 cmd.CommandType = CommandType.StoredProcedure;
 
                 if (cnn.State == ConnectionState.Closed) {
@@ -174,7 +174,7 @@ namespace DalviTra
                 cnn = Database_Connection.SQLConnection;
 
                 cmd = new SqlCommand("rppsp_MARKETING_ORG_CUSTOMER_Details_Select", cnn);
-                cmd.CommandTimeout = 600;
+                cmd.CommandTimeout = Database_Connection.GlobalTimeout;
                 cmd.CommandType = CommandType.StoredProcedure;
                 // An empty ID becomes DBNull so that the procedure falls back to the organisation
                 // plus customer or name lookup.

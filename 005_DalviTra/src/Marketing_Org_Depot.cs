@@ -77,7 +77,7 @@ namespace DalviTra
                 // Fill opens and closes the connection on its own.
                 SqlDataAdapter da = new SqlDataAdapter("rppsp_MARKETING_ORG_DEPOT_List_Select", Database_Connection.SQLConnection);
                 da.SelectCommand.Parameters.AddWithValue("MarketingOrg", Marketing_Organisation);
-                da.SelectCommand.CommandTimeout = 600;
+                da.SelectCommand.CommandTimeout = Database_Connection.GlobalTimeout;
                 da.SelectCommand.CommandType = CommandType.StoredProcedure;
                 da.Fill(dt);
             } catch (Exception ex) {
@@ -105,7 +105,7 @@ namespace DalviTra
                 cmd.Parameters.AddWithValue("@MarketingOrg_Depot", MarketingOrg_Depot);
                 cmd.Parameters.AddWithValue("@LastModifiedBy", LastModifiedBy);
                 cmd.Parameters.AddWithValue("@Customer", Customer);
-                cmd.CommandTimeout = 600;
+                cmd.CommandTimeout = Database_Connection.GlobalTimeout;
                 cmd.CommandType = CommandType.StoredProcedure;
 
                 if (cnn.State == ConnectionState.Closed) {
@@ -138,7 +138,7 @@ namespace DalviTra
                 cnn = Database_Connection.SQLConnection;
                 SqlCommand cmd = new SqlCommand("rppsp_MARKETING_ORG_DEPOT_Detail_Delete", cnn);
                 cmd.Parameters.AddWithValue("@ID", ID);
-                cmd.CommandTimeout = 600;
+                cmd.CommandTimeout = Database_Connection.GlobalTimeout;
                 cmd.CommandType = CommandType.StoredProcedure;
 
                 if (cnn.State == ConnectionState.Closed) {
@@ -177,7 +177,7 @@ namespace DalviTra
                 cnn = Database_Connection.SQLConnection;
 
                 cmd = new SqlCommand("rppsp_MARKETING_ORG_DEPOT_Details_Select", cnn);
-                cmd.CommandTimeout = 600;
+                cmd.CommandTimeout = Database_Connection.GlobalTimeout;
                 cmd.CommandType = CommandType.StoredProcedure;
                 // An empty ID is sent as DBNull so that the lookup uses the organisation, depot or
                 // name instead.

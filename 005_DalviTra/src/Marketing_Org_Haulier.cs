@@ -80,7 +80,7 @@ namespace DalviTra
                 SqlDataAdapter da = new SqlDataAdapter("rppsp_MARKETING_ORG_HAULIER_List_Select", Database_Connection.SQLConnection);
                 da.SelectCommand.Parameters.AddWithValue("MarketingOrg", Marketing_Organisation);
                 // The timeout is 600 seconds, which is ten minutes.
-                da.SelectCommand.CommandTimeout = 600;
+                da.SelectCommand.CommandTimeout = Database_Connection.GlobalTimeout;
                 da.SelectCommand.CommandType = CommandType.StoredProcedure;
                 da.Fill(dt);
             } catch (Exception ex) {
@@ -108,7 +108,7 @@ namespace DalviTra
                 cmd.Parameters.AddWithValue("@Haulier", Haulier);
                 cmd.Parameters.AddWithValue("@MarketingOrg_Haulier", MarketingOrg_Haulier);
                 cmd.Parameters.AddWithValue("@LastModifiedBy", LastModifiedBy);
-                cmd.CommandTimeout = 600;
+                cmd.CommandTimeout = Database_Connection.GlobalTimeout;
                 cmd.CommandType = CommandType.StoredProcedure;
 
                 if (cnn.State == ConnectionState.Closed) {
@@ -141,7 +141,7 @@ namespace DalviTra
                 cnn = Database_Connection.SQLConnection;
                 SqlCommand cmd = new SqlCommand("rppsp_MARKETING_ORG_HAULIER_Detail_Delete", cnn);
                 cmd.Parameters.AddWithValue("@ID", ID);
-                cmd.CommandTimeout = 600;
+                cmd.CommandTimeout = Database_Connection.GlobalTimeout;
                 cmd.CommandType = CommandType.StoredProcedure;
 
                 if (cnn.State == ConnectionState.Closed) {
@@ -178,7 +178,7 @@ namespace DalviTra
                 cnn = Database_Connection.SQLConnection;
 
                 cmd = new SqlCommand("rppsp_MARKETING_ORG_HAULIER_Details_Select", cnn);
-                cmd.CommandTimeout = 600;
+                cmd.CommandTimeout = Database_Connection.GlobalTimeout;
                 cmd.CommandType = CommandType.StoredProcedure;
                 // An empty ID goes out as DBNull so that the organisation plus haulier or name
                 // lookup is used instead.

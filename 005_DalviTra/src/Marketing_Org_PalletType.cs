@@ -63,7 +63,7 @@ namespace DalviTra
                 // a stored procedure before any parameter is added.
                 var da = new SqlDataAdapter("rppsp_MARKETING_ORG_PALLETTYPE_List_Select", Database_Connection.SQLConnection) {
                     SelectCommand = {
-                        CommandTimeout = 600,
+                        CommandTimeout = Database_Connection.GlobalTimeout,
                         CommandType = CommandType.StoredProcedure
                     }
                 };
@@ -83,7 +83,7 @@ namespace DalviTra
                 cnn = Database_Connection.SQLConnection;
                 var cmd = new SqlCommand("rppsp_MARKETING_ORG_PALLETTYPE_Detail_Delete", cnn);
                 cmd.Parameters.AddWithValue("@ID", ID);
-                cmd.CommandTimeout = 600;
+                cmd.CommandTimeout = Database_Connection.GlobalTimeout;
                 cmd.CommandType = CommandType.StoredProcedure;
 
                 if (cnn.State == ConnectionState.Closed) {
@@ -127,7 +127,7 @@ namespace DalviTra
                 cmd.Parameters.AddWithValue("@PalletType", PalletType);
                 cmd.Parameters.AddWithValue("@MarketingOrg_Pallet", MarketingOrg_Pallet);
                 cmd.Parameters.AddWithValue("@LastModifiedBy", LastModifiedBy);
-                cmd.CommandTimeout = 600;
+                cmd.CommandTimeout = Database_Connection.GlobalTimeout;
                 cmd.CommandType = CommandType.StoredProcedure;
 
                 if (cnn.State == ConnectionState.Closed) {
@@ -163,7 +163,7 @@ namespace DalviTra
                 cnn = Database_Connection.SQLConnection;
 
                 cmd = new SqlCommand("rppsp_MARKETING_ORG_PALLETTYPE_Details_Select", cnn);
-                cmd.CommandTimeout = 600;
+                cmd.CommandTimeout = Database_Connection.GlobalTimeout;
                 cmd.CommandType = CommandType.StoredProcedure;
 
                 // An empty ID is sent as DBNull so that the lookup falls back to the organisation,

@@ -133,7 +133,7 @@ namespace DalviTra
 				// itself if it is closed.
 				SqlDataAdapter da = new SqlDataAdapter("rppsp_MARKETING_ORG_PRODUCT_List_Select", Database_Connection.SQLConnection);
 				da.SelectCommand.Parameters.AddWithValue("MarketingOrg", Marketing_Organisation);
-				da.SelectCommand.CommandTimeout = 600; da.SelectCommand.CommandType = CommandType.StoredProcedure;
+				da.SelectCommand.CommandTimeout = Database_Connection.GlobalTimeout; da.SelectCommand.CommandType = CommandType.StoredProcedure;
 				da.Fill(dt);
 			}
 			catch (Exception ex)
@@ -161,7 +161,7 @@ namespace DalviTra
 				SQLConn = Database_Connection.SQLConnection;
 				SqlCommand SQLComm = new SqlCommand("rppsp_MARKETING_ORG_PRODUCT_Detail_Delete", SQLConn);
 				SQLComm.Parameters.AddWithValue("@ID", ID);
-				SQLComm.CommandTimeout = 600; SQLComm.CommandType = CommandType.StoredProcedure; if (SQLConn.State == ConnectionState.Closed) SQLConn.Open();
+				SQLComm.CommandTimeout = Database_Connection.GlobalTimeout; SQLComm.CommandType = CommandType.StoredProcedure; if (SQLConn.State == ConnectionState.Closed) SQLConn.Open();
 				SQLComm.ExecuteNonQuery();
 			}
 			catch (SqlException SQLExc)
@@ -211,7 +211,7 @@ namespace DalviTra
 				SQLComm.Parameters.AddWithValue("@LastModifiedBy", LastModifiedBy);
                 SQLComm.Parameters.AddWithValue("@ProductGroup", ProductGroup);
 
-                SQLComm.CommandTimeout = 600; SQLComm.CommandType = CommandType.StoredProcedure; if (SQLConn.State == ConnectionState.Closed) SQLConn.Open();
+                SQLComm.CommandTimeout = Database_Connection.GlobalTimeout; SQLComm.CommandType = CommandType.StoredProcedure; if (SQLConn.State == ConnectionState.Closed) SQLConn.Open();
 				// Both procedures must return the row ID as their first column; a null or non-Guid
 				// result makes the cast throw.
 				ID = (Guid)SQLComm.ExecuteScalar();
@@ -249,7 +249,7 @@ namespace DalviTra
 			{
 				SQLConn = Database_Connection.SQLConnection;
 				SQLComm = new SqlCommand("rppsp_MARKETING_ORG_PRODUCT_Details_Select", SQLConn);
-				SQLComm.CommandTimeout = 600; SQLComm.CommandType = CommandType.StoredProcedure;
+				SQLComm.CommandTimeout = Database_Connection.GlobalTimeout; SQLComm.CommandType = CommandType.StoredProcedure;
 				// An empty ID is sent as NULL so the procedure can match on the other keys
 				// instead.
 				if (ID == Guid.Empty) SQLComm.Parameters.AddWithValue("@ID", DBNull.Value);

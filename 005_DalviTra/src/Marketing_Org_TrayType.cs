@@ -126,7 +126,7 @@ namespace DalviTra
 			{
 				SqlDataAdapter da = new SqlDataAdapter("rppsp_MARKETING_ORG_TRAYTYPE_List_Select", Database_Connection.SQLConnection);
 				da.SelectCommand.Parameters.AddWithValue("MarketingOrg", Marketing_Organisation);
-				da.SelectCommand.CommandTimeout = 600; da.SelectCommand.CommandType = CommandType.StoredProcedure;
+				da.SelectCommand.CommandTimeout = Database_Connection.GlobalTimeout; da.SelectCommand.CommandType = CommandType.StoredProcedure;
 				da.Fill(dt);
 			}
 			catch (Exception ex)
@@ -151,7 +151,7 @@ namespace DalviTra
 				SQLConn = Database_Connection.SQLConnection;
 				SqlCommand SQLComm = new SqlCommand("rppsp_MARKETING_ORG_TRAYTYPE_Detail_Delete", SQLConn);
 				SQLComm.Parameters.AddWithValue("@ID", ID);
-				SQLComm.CommandTimeout = 600; SQLComm.CommandType = CommandType.StoredProcedure; if (SQLConn.State == ConnectionState.Closed) SQLConn.Open();
+				SQLComm.CommandTimeout = Database_Connection.GlobalTimeout; SQLComm.CommandType = CommandType.StoredProcedure; if (SQLConn.State == ConnectionState.Closed) SQLConn.Open();
 				SQLComm.ExecuteNonQuery();
 			}
 			catch (SqlException SQLExc)
@@ -200,7 +200,7 @@ namespace DalviTra
 				SQLComm.Parameters.AddWithValue("@MarketingOrg_Tray", MarketingOrg_Tray);
 				SQLComm.Parameters.AddWithValue("@LastModifiedBy", LastModifiedBy);
 
-				SQLComm.CommandTimeout = 600; SQLComm.CommandType = CommandType.StoredProcedure; if (SQLConn.State == ConnectionState.Closed) SQLConn.Open();
+				SQLComm.CommandTimeout = Database_Connection.GlobalTimeout; SQLComm.CommandType = CommandType.StoredProcedure; if (SQLConn.State == ConnectionState.Closed) SQLConn.Open();
 				// The procedure must return the row ID as a Guid in the first column, or the cast
 				// throws.
 				ID = (Guid)SQLComm.ExecuteScalar();
@@ -238,7 +238,7 @@ namespace DalviTra
 			{
 				SQLConn = Database_Connection.SQLConnection;
 				SQLComm = new SqlCommand("rppsp_MARKETING_ORG_TRAYTYPE_Details_Select", SQLConn);
-				SQLComm.CommandTimeout = 600; SQLComm.CommandType = CommandType.StoredProcedure;
+				SQLComm.CommandTimeout = Database_Connection.GlobalTimeout; SQLComm.CommandType = CommandType.StoredProcedure;
 				// An empty ID is sent as NULL so the other keys drive the match.
 				if (ID == Guid.Empty) SQLComm.Parameters.AddWithValue("@ID", DBNull.Value);
 				else SQLComm.Parameters.AddWithValue("@ID", ID);

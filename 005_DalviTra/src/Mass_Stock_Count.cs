@@ -67,7 +67,7 @@ namespace DalviTra
 			try
 			{
 				SqlCommand Comm = new SqlCommand("rppsp_MASS_STOCK_Counts_Select", Conn);
-				Comm.CommandTimeout = 600; Comm.CommandType = CommandType.StoredProcedure;
+				Comm.CommandTimeout = Database_Connection.GlobalTimeout; Comm.CommandType = CommandType.StoredProcedure;
 
 				if (Conn.State == ConnectionState.Closed)
 					Conn.Open();
@@ -168,7 +168,7 @@ namespace DalviTra
 				if (Commited != null)
 					DA.SelectCommand.Parameters.AddWithValue("@Commited", Commited);
 
-				DA.SelectCommand.CommandTimeout = 600; DA.SelectCommand.CommandType = CommandType.StoredProcedure;
+				DA.SelectCommand.CommandTimeout = Database_Connection.GlobalTimeout; DA.SelectCommand.CommandType = CommandType.StoredProcedure;
 				DA.Fill(dt);
 			}
 			catch (Exception ex)
@@ -229,7 +229,7 @@ namespace DalviTra
 
 				Comm.Parameters.AddWithValue("@ForecastQuantityUsed", ForecastQuantityUsed);
 
-				Comm.CommandTimeout = 600; Comm.CommandType = CommandType.StoredProcedure;
+				Comm.CommandTimeout = Database_Connection.GlobalTimeout; Comm.CommandType = CommandType.StoredProcedure;
 				if (Conn.State == ConnectionState.Closed)
 					Conn.Open();
 				// The procedure must return the row ID as a Guid in the first column.
@@ -296,7 +296,7 @@ namespace DalviTra
 				if (Date != null)
 					da.SelectCommand.Parameters.AddWithValue("@Date", Date.Value.Date);
 
-				da.SelectCommand.CommandTimeout = 600; da.SelectCommand.CommandType = CommandType.StoredProcedure;
+				da.SelectCommand.CommandTimeout = Database_Connection.GlobalTimeout; da.SelectCommand.CommandType = CommandType.StoredProcedure;
 				da.Fill(dt);
 			}
 			catch (Exception ex)
@@ -325,7 +325,7 @@ namespace DalviTra
 				Comm.Parameters.AddWithValue("@ID", ID);
 				if (Conn.State == ConnectionState.Closed)
 					Conn.Open();
-				Comm.CommandTimeout = 600; Comm.CommandType = CommandType.StoredProcedure;
+				Comm.CommandTimeout = Database_Connection.GlobalTimeout; Comm.CommandType = CommandType.StoredProcedure;
 				Comm.ExecuteNonQuery();
 			}
 			catch (SqlException ex)

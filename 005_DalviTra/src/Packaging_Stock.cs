@@ -62,7 +62,7 @@ namespace DalviTra
             {
                 SqlCommand Command = new SqlCommand("rppsp_PACKAGING_STOCK_Select", Connection);
                 // 600 seconds, or ten minutes, for the stored procedure to finish.
-                Command.CommandTimeout = 600;
+                Command.CommandTimeout = Database_Connection.GlobalTimeout;
                 Command.CommandType = CommandType.StoredProcedure;
 
                 // An empty ID is sent as NULL, so the lookup then goes by Number alone. This is
@@ -146,7 +146,7 @@ namespace DalviTra
                 // The adapter opens and closes its own connection from the connection string,
                 // apart from the shared one.
                 SqlDataAdapter DA = new SqlDataAdapter("rppsp_PACKAGING_STOCK_List", Database_Connection.ConnectionString);
-                DA.SelectCommand.CommandTimeout = 600;
+                DA.SelectCommand.CommandTimeout = Database_Connection.GlobalTimeout;
                 DA.SelectCommand.CommandType = CommandType.StoredProcedure;
 
                 DA.SelectCommand.Parameters.AddWithValue("@Valid", Valid);
@@ -245,7 +245,7 @@ namespace DalviTra
                 Command.Parameters.AddWithValue("@Price", Price);
                 Command.Parameters.AddWithValue("@Comments", Comments);
 
-                Command.CommandTimeout = 600;
+                Command.CommandTimeout = Database_Connection.GlobalTimeout;
                 Command.CommandType = CommandType.StoredProcedure;
 
                 ConnectionAlreadyOpen = (Connection.State == System.Data.ConnectionState.Open);
@@ -326,7 +326,7 @@ namespace DalviTra
                     DA.SelectCommand.Parameters.AddWithValue("@ProductGroup", ProductGroup);
                 }
 
-                DA.SelectCommand.CommandTimeout = 600;
+                DA.SelectCommand.CommandTimeout = Database_Connection.GlobalTimeout;
                 DA.SelectCommand.CommandType = CommandType.StoredProcedure;
 
                 DA.SelectCommand.Parameters.AddWithValue("@ValidOnly", ValidOnly);

@@ -76,7 +76,7 @@ namespace DalviTra
                     avCmd.Parameters.AddWithValue("@Number", this.Number);
                 }
 
-                avCmd.CommandTimeout = 600;
+                avCmd.CommandTimeout = Database_Connection.GlobalTimeout;
                 avCmd.CommandType = System.Data.CommandType.StoredProcedure;
                 avCon.Open();
                 rsData = avCmd.ExecuteReader();
@@ -558,7 +558,7 @@ namespace DalviTra
                 string JsonString = JsonConvert.SerializeObject(this);
 
                 avCon.Open();
-                avCmd.CommandTimeout = 600;
+                avCmd.CommandTimeout = Database_Connection.GlobalTimeout;
                 avCmd.CommandType = System.Data.CommandType.StoredProcedure;
 
                 SqlDataReader rsData = null;
@@ -623,7 +623,7 @@ namespace DalviTra
                 cmd.Parameters.AddWithValue("@DepotDate", DepotDate);
 
                 cmd.CommandType = System.Data.CommandType.StoredProcedure;
-                cmd.CommandTimeout = 600;
+                cmd.CommandTimeout = Database_Connection.GlobalTimeout;
                 avCon.Open();
 
                 SqlDataReader rsData = null;
@@ -698,7 +698,7 @@ namespace DalviTra
                 SqlDataAdapter da = new SqlDataAdapter("rppsp_PALLET_PRODUCTION_ORDER_List_Select", Database_Connection.ConnectionString);
 
                 da.SelectCommand.Parameters.AddWithValue("@Production", Production);
-                da.SelectCommand.CommandTimeout = 600;
+                da.SelectCommand.CommandTimeout = Database_Connection.GlobalTimeout;
                 da.SelectCommand.CommandType = System.Data.CommandType.StoredProcedure;
                 da.Fill(dt);
             }
@@ -785,7 +785,7 @@ namespace DalviTra
 
 
 
-                da.SelectCommand.CommandTimeout = 600;
+                da.SelectCommand.CommandTimeout = Database_Connection.GlobalTimeout;
                 da.SelectCommand.CommandType = System.Data.CommandType.StoredProcedure;
 
                 da.Fill(dt);
@@ -810,7 +810,7 @@ namespace DalviTra
                 SqlDataAdapter da = new SqlDataAdapter("rppsp_QA_PRODUCT_CHECK_PALLETS_List_Select", Database_Connection.ConnectionString);
 
                 da.SelectCommand.Parameters.AddWithValue("@QACheck", QACheck.ID);
-                da.SelectCommand.CommandTimeout = 600;
+                da.SelectCommand.CommandTimeout = Database_Connection.GlobalTimeout;
                 da.SelectCommand.CommandType = System.Data.CommandType.StoredProcedure;
                 da.Fill(dt);
             }
@@ -846,7 +846,7 @@ namespace DalviTra
                 avCmd.Parameters.AddWithValue("@LastModifiedBy", CurrentUser);
 
                 avCon.Open();
-                avCmd.CommandTimeout = 600;
+                avCmd.CommandTimeout = Database_Connection.GlobalTimeout;
                 avCmd.CommandType = System.Data.CommandType.StoredProcedure;
                 avCmd.ExecuteNonQuery();
 
@@ -922,7 +922,7 @@ namespace DalviTra
                     avCmd.Parameters.AddWithValue("@ProductionLine", ProductionLine);
                 }
 
-                avCmd.CommandTimeout = 600;
+                avCmd.CommandTimeout = Database_Connection.GlobalTimeout;
                 avCmd.CommandType = System.Data.CommandType.StoredProcedure;
 
                 avCon.Open();
@@ -953,7 +953,7 @@ namespace DalviTra
                 // The user encryption key is passed so the procedure can decrypt user details in
                 // the history rows.
                 da.SelectCommand.Parameters.AddWithValue("@EncryptionKey", Encryption.Key_Users);
-                da.SelectCommand.CommandTimeout = 600;
+                da.SelectCommand.CommandTimeout = Database_Connection.GlobalTimeout;
                 da.SelectCommand.CommandType = System.Data.CommandType.StoredProcedure;
                 da.Fill(dt);
             }
@@ -975,7 +975,7 @@ namespace DalviTra
                 avCmd.Parameters.AddWithValue("@ID", ID);
 
                 avCon.Open();
-                avCmd.CommandTimeout = 600;
+                avCmd.CommandTimeout = Database_Connection.GlobalTimeout;
                 avCmd.CommandType = System.Data.CommandType.StoredProcedure;
                 avCmd.ExecuteNonQuery();
 
@@ -1015,7 +1015,7 @@ namespace DalviTra
                 SqlDataAdapter da = new SqlDataAdapter("rppsp_PALLET_Children_List_Select", Database_Connection.ConnectionString);
 
                 da.SelectCommand.Parameters.AddWithValue("@ID", this.ID);
-                da.SelectCommand.CommandTimeout = 600;
+                da.SelectCommand.CommandTimeout = Database_Connection.GlobalTimeout;
                 da.SelectCommand.CommandType = System.Data.CommandType.StoredProcedure;
                 da.Fill(dt);
             }
@@ -1366,7 +1366,7 @@ namespace DalviTra
                 avCmd.Parameters.AddWithValue("@ID", this.ID);
 
                 avCon.Open();
-                avCmd.CommandTimeout = 600;
+                avCmd.CommandTimeout = Database_Connection.GlobalTimeout;
                 avCmd.CommandType = System.Data.CommandType.StoredProcedure;
 
                 SqlDataReader rsData = null;
@@ -1403,7 +1403,7 @@ namespace DalviTra
                 SqlDataAdapter da = new SqlDataAdapter("rppsp_PRODUCT_PALLETS_List_Select", Database_Connection.ConnectionString);
 
                 da.SelectCommand.Parameters.AddWithValue("@Product", Product);
-                da.SelectCommand.CommandTimeout = 600;
+                da.SelectCommand.CommandTimeout = Database_Connection.GlobalTimeout;
                 da.SelectCommand.CommandType = System.Data.CommandType.StoredProcedure;
                 da.Fill(dt);
             }
@@ -1435,7 +1435,7 @@ namespace DalviTra
             {
                 SqlCommand avCmd = new SqlCommand("SELECT * FROM [dbo].[rppfn_PalletEnvriomentalData](@Pallet, @SensorLocationOverride)", avCon);
 
-                avCmd.CommandTimeout = 600;
+                avCmd.CommandTimeout = Database_Connection.GlobalTimeout;
                 avCmd.CommandType = System.Data.CommandType.Text;
 
                 avCmd.Parameters.AddWithValue("@Pallet", ID);

@@ -47,7 +47,7 @@ namespace DalviTra
             {
                 var sqlDataAdapter = new SqlDataAdapter("rppsp_PALLET_TYPE_List_Select", Database_Connection.ConnectionString);
 
-                sqlDataAdapter.SelectCommand.CommandTimeout = 600;
+                sqlDataAdapter.SelectCommand.CommandTimeout = Database_Connection.GlobalTimeout;
                 sqlDataAdapter.SelectCommand.CommandType = CommandType.StoredProcedure;
 
                 sqlDataAdapter.Fill(tblPaletTypes);
@@ -71,7 +71,7 @@ namespace DalviTra
             {
                 var command = new SqlCommand("rppsp_PALLET_TYPE_Detail_Select", sqlConnection);
                 command.Parameters.AddWithValue("@ID", ID);
-                command.CommandTimeout = 600;
+                command.CommandTimeout = Database_Connection.GlobalTimeout;
                 command.CommandType = CommandType.StoredProcedure;
                 sqlConnection.Open();
 
@@ -115,7 +115,7 @@ namespace DalviTra
                 command.Parameters.AddWithValue("@ID", ID);
 
                 sqlConnection.Open();
-                command.CommandTimeout = 600;
+                command.CommandTimeout = Database_Connection.GlobalTimeout;
                 command.CommandType = CommandType.StoredProcedure;
 
                 command.ExecuteNonQuery();
@@ -175,7 +175,7 @@ namespace DalviTra
                 command.Parameters.AddWithValue("@Weight", Weight);
 
                 sqlConnection.Open();
-                command.CommandTimeout = 600;
+                command.CommandTimeout = Database_Connection.GlobalTimeout;
                 command.CommandType = CommandType.StoredProcedure;
                 // The scalar is read through ToString and parsed, so a NULL result throws
                 // NullReferenceException and the ID keeps its old value.

@@ -80,7 +80,7 @@ namespace DalviTra
                 if (PrimaryPallet != Guid.Empty)
                     command.Parameters.AddWithValue("@PrimaryPallet", PrimaryPallet);
 
-                command.CommandTimeout = 600;
+                command.CommandTimeout = Database_Connection.GlobalTimeout;
                 command.CommandType = CommandType.StoredProcedure;
                 sqlConnection.Open();
 
@@ -135,7 +135,7 @@ namespace DalviTra
                 AddedDate = DateTime.Now;
 
                 sqlConnection.Open();
-                command.CommandTimeout = 600;
+                command.CommandTimeout = Database_Connection.GlobalTimeout;
                 command.CommandType = CommandType.StoredProcedure;
 
                 // A direct Guid cast, so the procedure must return a uniqueidentifier; a NULL
@@ -172,7 +172,7 @@ namespace DalviTra
                 command.Parameters.AddWithValue("@ID", ID);
 
                 sqlConnection.Open();
-                command.CommandTimeout = 600;
+                command.CommandTimeout = Database_Connection.GlobalTimeout;
                 command.CommandType = CommandType.StoredProcedure;
                 command.ExecuteNonQuery();
             }
@@ -198,7 +198,7 @@ namespace DalviTra
             {
                 var sqlDataAdapter = new SqlDataAdapter("rppsp_PALLET_MIXED_PRIMARY_List_Select", Database_Connection.ConnectionString);
 
-                sqlDataAdapter.SelectCommand.CommandTimeout = 600;
+                sqlDataAdapter.SelectCommand.CommandTimeout = Database_Connection.GlobalTimeout;
                 sqlDataAdapter.SelectCommand.CommandType = CommandType.StoredProcedure;
 
                 sqlDataAdapter.Fill(tblPallets);
@@ -225,7 +225,7 @@ namespace DalviTra
                 sqlDataAdapter.SelectCommand.Parameters.AddWithValue("@Pallet", PrimaryPallet);
                 sqlDataAdapter.SelectCommand.Parameters.AddWithValue("@EncryptionKey", Encryption.Key_Users);
 
-                sqlDataAdapter.SelectCommand.CommandTimeout = 600;
+                sqlDataAdapter.SelectCommand.CommandTimeout = Database_Connection.GlobalTimeout;
                 sqlDataAdapter.SelectCommand.CommandType = CommandType.StoredProcedure;
 
                 sqlDataAdapter.Fill(tblPallets);
@@ -248,7 +248,7 @@ namespace DalviTra
                 sqlDataAdapter.SelectCommand.Parameters.AddWithValue("@DateFrom", DateFrom);
                 sqlDataAdapter.SelectCommand.Parameters.AddWithValue("@DateTo", DateTo);
 
-                sqlDataAdapter.SelectCommand.CommandTimeout = 600;
+                sqlDataAdapter.SelectCommand.CommandTimeout = Database_Connection.GlobalTimeout;
                 sqlDataAdapter.SelectCommand.CommandType = CommandType.StoredProcedure;
 
                 sqlDataAdapter.Fill(tblPallets);

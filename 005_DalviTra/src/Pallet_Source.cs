@@ -70,7 +70,7 @@ namespace DalviTra
                     command.Parameters.AddWithValue("@FinishedPallet", DBNull.Value);
                 }
 
-                command.CommandTimeout = 600;
+                command.CommandTimeout = Database_Connection.GlobalTimeout;
                 command.CommandType = CommandType.StoredProcedure;
                 sqlConnection.Open();
 
@@ -114,7 +114,7 @@ namespace DalviTra
 
                 sqlDataAdapter.SelectCommand.Parameters.AddWithValue("@Pallet", Pallet);
 
-                sqlDataAdapter.SelectCommand.CommandTimeout = 600;
+                sqlDataAdapter.SelectCommand.CommandTimeout = Database_Connection.GlobalTimeout;
                 sqlDataAdapter.SelectCommand.CommandType = CommandType.StoredProcedure;
 
                 sqlDataAdapter.Fill(tblSourcePallets);
@@ -160,7 +160,7 @@ namespace DalviTra
                 command.Parameters.AddWithValue("@Percentage", Percentage);
 
                 sqlConnection.Open();
-                command.CommandTimeout = 600;
+                command.CommandTimeout = Database_Connection.GlobalTimeout;
                 command.CommandType = CommandType.StoredProcedure;
 
                 SqlDataReader sqlReader = null;
@@ -262,7 +262,7 @@ namespace DalviTra
                 command.Parameters.AddWithValue("@Pallet", Pallet.ID);
 
                 sqlConnection.Open();
-                command.CommandTimeout = 600;
+                command.CommandTimeout = Database_Connection.GlobalTimeout;
                 command.CommandType = CommandType.StoredProcedure;
                 command.ExecuteNonQuery();
             }

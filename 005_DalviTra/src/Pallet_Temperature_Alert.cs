@@ -65,7 +65,7 @@ namespace DalviTra
                
 
                 sqlConnection.Open();
-                command.CommandTimeout = 600;
+                command.CommandTimeout = Database_Connection.GlobalTimeout;
                 command.CommandType = CommandType.StoredProcedure;
 
                 var reader = command.ExecuteReader();
@@ -105,7 +105,7 @@ namespace DalviTra
             {
                 var sqlDataAdapter = new SqlDataAdapter("rppsp_PALLET_TEMPERATURE_ALERTS_List_Select", Database_Connection.ConnectionString);
 
-                sqlDataAdapter.SelectCommand.CommandTimeout = 600;
+                sqlDataAdapter.SelectCommand.CommandTimeout = Database_Connection.GlobalTimeout;
                 sqlDataAdapter.SelectCommand.CommandType = CommandType.StoredProcedure;
 
                 sqlDataAdapter.Fill(tblPallet);
@@ -133,7 +133,7 @@ namespace DalviTra
                 if (Pallet != Guid.Empty)
                     command.Parameters.AddWithValue("@Pallet", Pallet);
 
-                command.CommandTimeout = 600;
+                command.CommandTimeout = Database_Connection.GlobalTimeout;
                 command.CommandType = CommandType.StoredProcedure;
                 sqlConnection.Open();
 
@@ -178,7 +178,7 @@ namespace DalviTra
 
                 command.Parameters.AddWithValue("@Pallet", Pallet);
 
-                command.CommandTimeout = 600;
+                command.CommandTimeout = Database_Connection.GlobalTimeout;
                 command.CommandType = CommandType.StoredProcedure;
                 sqlConnection.Open();
                 command.ExecuteNonQuery();

@@ -53,7 +53,7 @@ namespace DalviTra
                 conn = Database_Connection.SQLConnection;
                 SqlCommand cmd = new SqlCommand("rppsp_PALLET_TIME_MACHINE_Detail_Select", conn);
                 cmd.CommandType = CommandType.StoredProcedure;
-                cmd.CommandTimeout = 600;
+                cmd.CommandTimeout = Database_Connection.GlobalTimeout;
                 cmd.Parameters.AddWithValue("@Pallet", this.ID);                              
 
                 if (conn.State == System.Data.ConnectionState.Closed)
@@ -95,7 +95,7 @@ namespace DalviTra
             {
                 conn = Database_Connection.SQLConnection;
                 var cmd = new SqlCommand("rppsp_PALLET_TIME_MACHINE_Detail_Select2", conn);
-                cmd.CommandTimeout = 600;
+                cmd.CommandTimeout = Database_Connection.GlobalTimeout;
                 cmd.CommandType = CommandType.StoredProcedure;
                 cmd.Parameters.AddWithValue("@PalletNumber", this.PalletNumber);
 
@@ -145,7 +145,7 @@ namespace DalviTra
                 cmd.Parameters.AddWithValue("@Pallet", this.Pallet);
                 cmd.Parameters.AddWithValue("@BookInDate", this.BookedInDate);
 
-                cmd.CommandTimeout = 600;
+                cmd.CommandTimeout = Database_Connection.GlobalTimeout;
                 cmd.CommandType = CommandType.StoredProcedure;
 
                 if (conn.State == System.Data.ConnectionState.Closed)

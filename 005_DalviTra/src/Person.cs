@@ -62,7 +62,7 @@ namespace DalviTra
             try
             {
                 SqlDataAdapter da = new SqlDataAdapter("rppsp_PEOPLE_List_Select", Database_Connection.SQLConnection);
-                da.SelectCommand.CommandTimeout = 600;
+                da.SelectCommand.CommandTimeout = Database_Connection.GlobalTimeout;
                 da.SelectCommand.CommandType = CommandType.StoredProcedure;
                 da.SelectCommand.Parameters.AddWithValue("@Enabled", Enabled);
                 da.SelectCommand.Parameters.AddWithValue("@PeopleEncryptionKey", Encryption.Key_People);
@@ -214,7 +214,7 @@ namespace DalviTra
                     cmd.Parameters.AddWithValue("@FacialRecognition_PersonID", this.FacialRecognition_PersonID);
                 }
 
-                cmd.CommandTimeout = 600;
+                cmd.CommandTimeout = Database_Connection.GlobalTimeout;
                 cmd.CommandType = System.Data.CommandType.StoredProcedure;
 
                 if (conn.State == ConnectionState.Closed)
@@ -278,7 +278,7 @@ namespace DalviTra
             try
             {
                 SqlDataAdapter da = new SqlDataAdapter("rppsp_REPORTING_People_Not_On_Site", Database_Connection.SQLConnection);
-                da.SelectCommand.CommandTimeout = 600;
+                da.SelectCommand.CommandTimeout = Database_Connection.GlobalTimeout;
                 da.SelectCommand.CommandType = CommandType.StoredProcedure;
                 da.SelectCommand.Parameters.AddWithValue("@DateFrom", DateFrom);
                 da.SelectCommand.Parameters.AddWithValue("@DateTo", DateTo);
@@ -310,7 +310,7 @@ namespace DalviTra
 
                 SqlCommand cmd = new SqlCommand("rppsp_PEOPLE_Detail_Delete", conn);
                 cmd.Parameters.AddWithValue("@ID", this.ID);
-                cmd.CommandTimeout = 600;
+                cmd.CommandTimeout = Database_Connection.GlobalTimeout;
                 cmd.CommandType = System.Data.CommandType.StoredProcedure;
 
                 if (conn.State == ConnectionState.Closed)
@@ -355,7 +355,7 @@ namespace DalviTra
                 SqlCommand cmd = new SqlCommand("rppsp_PEOPLE_Detail_Select", conn);
                 cmd.Parameters.AddWithValue("@ID", this.ID);
                 cmd.Parameters.AddWithValue("@PeopleEncryptionKey", Encryption.Key_People);
-                cmd.CommandTimeout = 600;
+                cmd.CommandTimeout = Database_Connection.GlobalTimeout;
                 cmd.CommandType = System.Data.CommandType.StoredProcedure;
 
                 conn.Open();
@@ -484,7 +484,7 @@ namespace DalviTra
                 }
 
                 conn.Open();
-                cmd.CommandTimeout = 600;
+                cmd.CommandTimeout = Database_Connection.GlobalTimeout;
                 cmd.CommandType = System.Data.CommandType.Text;
                 object result = cmd.ExecuteScalar();
 
@@ -554,7 +554,7 @@ namespace DalviTra
                 }
 
                 conn.Open();
-                cmd.CommandTimeout = 600;
+                cmd.CommandTimeout = Database_Connection.GlobalTimeout;
                 cmd.CommandType = CommandType.StoredProcedure;
                 object result = cmd.ExecuteScalar();
                 // ExecuteScalar returns null when the procedure yields no rows, which counts as
@@ -587,7 +587,7 @@ namespace DalviTra
             try
             {
                 SqlDataAdapter da = new SqlDataAdapter("rppsp_REPORTING_People_On_Site", Database_Connection.SQLConnection);
-                da.SelectCommand.CommandTimeout = 600;
+                da.SelectCommand.CommandTimeout = Database_Connection.GlobalTimeout;
                 da.SelectCommand.CommandType = CommandType.StoredProcedure;
                 da.SelectCommand.Parameters.AddWithValue("@DateFrom", DateFrom);
                 da.SelectCommand.Parameters.AddWithValue("@DateTo", DateTo);
@@ -617,7 +617,7 @@ namespace DalviTra
             try
             {
                 SqlDataAdapter da = new SqlDataAdapter("rppsp_REPORTING_INDIRECT_EXCEPTION", Database_Connection.SQLConnection);
-                da.SelectCommand.CommandTimeout = 600;
+                da.SelectCommand.CommandTimeout = Database_Connection.GlobalTimeout;
                 da.SelectCommand.CommandType = CommandType.StoredProcedure;
                 da.SelectCommand.Parameters.AddWithValue("@DateFrom", DateFrom);
                 da.SelectCommand.Parameters.AddWithValue("@DateTo", DateTo);
@@ -653,7 +653,7 @@ namespace DalviTra
                 cmd.Parameters.AddWithValue("@FaceID", faceID);
 
                 conn.Open();
-                cmd.CommandTimeout = 600;
+                cmd.CommandTimeout = Database_Connection.GlobalTimeout;
                 cmd.CommandType = CommandType.StoredProcedure;
                 SqlDataReader rdr = cmd.ExecuteReader();
 

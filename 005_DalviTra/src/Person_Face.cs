@@ -49,7 +49,7 @@ namespace DalviTra
                 SQLCom.Parameters.AddWithValue("@Image", Image);
 
 
-                SQLCom.CommandTimeout = 600;
+                SQLCom.CommandTimeout = Database_Connection.GlobalTimeout;
 
                 SQLCom.CommandType = CommandType.StoredProcedure;
                 if (sqlConn.State != ConnectionState.Open)
@@ -157,7 +157,7 @@ namespace DalviTra
                 SQLCom = new SqlCommand("rppsp_PEOPLE_Face_Detail_Delete", sqlConn);
                 SQLCom.Parameters.AddWithValue("@Person", person.ID);
 
-                SQLCom.CommandTimeout = 600;
+                SQLCom.CommandTimeout = Database_Connection.GlobalTimeout;
 
                 SQLCom.CommandType = CommandType.StoredProcedure;
                 if (sqlConn.State != ConnectionState.Open)
@@ -198,7 +198,7 @@ namespace DalviTra
                 SQLCom.Parameters.AddWithValue("@Person", person.ID);
                 SQLCom.Parameters.AddWithValue("@FaceID", faceID);
 
-                SQLCom.CommandTimeout = 600;
+                SQLCom.CommandTimeout = Database_Connection.GlobalTimeout;
 
                 SQLCom.CommandType = CommandType.StoredProcedure;
                 if (sqlConn.State != ConnectionState.Open)

@@ -50,7 +50,7 @@ namespace DalviTra
                 SQLCom = new SqlCommand("rppsp_Person_Time_Of_Attendance_Indirect_Tasks_Select", SQLConn);
                 SQLCom.Parameters.AddWithValue("@ID", ID);
 
-                SQLCom.CommandTimeout = 600;
+                SQLCom.CommandTimeout = Database_Connection.GlobalTimeout;
 
                 SQLCom.CommandType = CommandType.StoredProcedure;
                 if (SQLConn.State == ConnectionState.Closed)
@@ -216,7 +216,7 @@ namespace DalviTra
 				if (this.ClockedIn != DateTime.MinValue)
 				{
 					SQLConn.Open();
-					SQLCom.CommandTimeout = 600;
+					SQLCom.CommandTimeout = Database_Connection.GlobalTimeout;
 					SQLCom.CommandType = CommandType.StoredProcedure;
 					// Both the insert and update procedures return the row ID; reading it sets ID
 					// on a new record.
@@ -252,7 +252,7 @@ namespace DalviTra
                 SQLCom = new SqlCommand("rppsp_Person_Time_Of_Attendance_Indirect_Tasks_Select", SQLConn);
                 SQLCom.Parameters.AddWithValue("@Person", Person.ID);
 
-                SQLCom.CommandTimeout = 600;
+                SQLCom.CommandTimeout = Database_Connection.GlobalTimeout;
 
                 SQLCom.CommandType = CommandType.StoredProcedure;
                 SQLConn.Open();
@@ -334,7 +334,7 @@ namespace DalviTra
                 }
 
 
-                SQLDa.SelectCommand.CommandTimeout = 600;
+                SQLDa.SelectCommand.CommandTimeout = Database_Connection.GlobalTimeout;
 
                 SQLDa.SelectCommand.CommandType = CommandType.StoredProcedure;
                 SQLDa.Fill(dataTable);
@@ -358,7 +358,7 @@ namespace DalviTra
                 SQLCom = new SqlCommand("rppsp_Person_Time_Of_Attendance_Indirect_Tasks_Delete", SQLConn);
                 SQLCom.Parameters.AddWithValue("@ID", ID);
 
-                SQLCom.CommandTimeout = 600;
+                SQLCom.CommandTimeout = Database_Connection.GlobalTimeout;
 
                 SQLCom.CommandType = CommandType.StoredProcedure;
                 SQLConn.Open();
@@ -410,7 +410,7 @@ namespace DalviTra
                     SQLDa.SelectCommand.Parameters.AddWithValue("@DateTo", ClockedOut.Value);
                 }
 
-                SQLDa.SelectCommand.CommandTimeout = 600;
+                SQLDa.SelectCommand.CommandTimeout = Database_Connection.GlobalTimeout;
 
                 SQLDa.SelectCommand.CommandType = CommandType.StoredProcedure;
                 SQLDa.Fill(dataTable);
@@ -452,7 +452,7 @@ namespace DalviTra
                 SQLCom = new SqlCommand("rppsp_Person_Time_Of_Attendance_Indirect_Tasks_Was_Onsite_Between", SQLConn);
                 SQLCom.Parameters.AddWithValue("@DateFrom", DateFrom);
                 SQLCom.Parameters.AddWithValue("@DateTo", DateTo);
-                SQLCom.CommandTimeout = 600;
+                SQLCom.CommandTimeout = Database_Connection.GlobalTimeout;
 
                 SQLCom.CommandType = CommandType.StoredProcedure;
                 SQLConn.Open();

@@ -45,7 +45,7 @@ namespace DalviTra
             try
             {
                 SqlDataAdapter sdaPlot = new SqlDataAdapter("rppsp_PLOT_List_Select", Database_Connection.ConnectionString);
-                sdaPlot.SelectCommand.CommandTimeout = 600;
+                sdaPlot.SelectCommand.CommandTimeout = Database_Connection.GlobalTimeout;
                 sdaPlot.SelectCommand.CommandType = System.Data.CommandType.StoredProcedure;
                 sdaPlot.SelectCommand.Parameters.AddWithValue("@FieldID", Field);
                 if (Enabled == true)
@@ -73,7 +73,7 @@ namespace DalviTra
             try
             {
                 SqlDataAdapter sdaPlot = new SqlDataAdapter("rppsp_PLOT_List_Select", Database_Connection.ConnectionString);
-                sdaPlot.SelectCommand.CommandTimeout = 600;
+                sdaPlot.SelectCommand.CommandTimeout = Database_Connection.GlobalTimeout;
                 sdaPlot.SelectCommand.CommandType = System.Data.CommandType.StoredProcedure;
                 if (Enabled.HasValue)
                 {
@@ -100,7 +100,7 @@ namespace DalviTra
             try
             {
                 SqlDataAdapter sdaPlot = new SqlDataAdapter("rppsp_PLOT_List_Select", Database_Connection.ConnectionString);
-                sdaPlot.SelectCommand.CommandTimeout = 600;
+                sdaPlot.SelectCommand.CommandTimeout = Database_Connection.GlobalTimeout;
                 sdaPlot.SelectCommand.CommandType = System.Data.CommandType.StoredProcedure;
                 sdaPlot.SelectCommand.Parameters.AddWithValue("@Enabled", Enabled);
                 sdaPlot.SelectCommand.Parameters.AddWithValue("@Supplier", Supplier.ID);
@@ -126,7 +126,7 @@ namespace DalviTra
             try
             {
                 SqlDataAdapter sdaPlot = new SqlDataAdapter("rppsp_PLOT_Field_List_Select", Database_Connection.ConnectionString);
-                sdaPlot.SelectCommand.CommandTimeout = 600;
+                sdaPlot.SelectCommand.CommandTimeout = Database_Connection.GlobalTimeout;
                 sdaPlot.SelectCommand.CommandType = System.Data.CommandType.StoredProcedure;
                 sdaPlot.SelectCommand.Parameters.AddWithValue("@Enabled", Enabled);
 
@@ -164,7 +164,7 @@ namespace DalviTra
             {
                 SqlCommand sqlPlotDetail = new SqlCommand("rppsp_PLOT_Detail_Select", sqlConnection);
                 sqlPlotDetail.Parameters.AddWithValue("@ID", ID);
-                sqlPlotDetail.CommandTimeout = 600;
+                sqlPlotDetail.CommandTimeout = Database_Connection.GlobalTimeout;
                 sqlPlotDetail.CommandType = System.Data.CommandType.StoredProcedure;
                 sqlConnection.Open();
 
@@ -229,7 +229,7 @@ namespace DalviTra
                 sqlPlotDelete.Parameters.AddWithValue("@ID", this.ID);
 
                 sqlConnection.Open();
-                sqlPlotDelete.CommandTimeout = 600;
+                sqlPlotDelete.CommandTimeout = Database_Connection.GlobalTimeout;
                 sqlPlotDelete.CommandType = System.Data.CommandType.StoredProcedure;
                 sqlPlotDelete.ExecuteNonQuery();
 
@@ -301,7 +301,7 @@ namespace DalviTra
                     sqlPlotSave.Parameters.AddWithValue("@Supplier", this.Supplier);
                 }
                 sqlConnection.Open();
-                sqlPlotSave.CommandTimeout = 600;
+                sqlPlotSave.CommandTimeout = Database_Connection.GlobalTimeout;
                 sqlPlotSave.CommandType = System.Data.CommandType.StoredProcedure;
 
                 // ExecuteScalar returning null throws here; the result is parsed from its string

@@ -35,7 +35,7 @@ namespace DalviTra
             try
             {
                 SqlDataAdapter sdaPlotReference = new SqlDataAdapter("rppsp_PLOT_REFERENCE_List_Select", Database_Connection.ConnectionString);
-                sdaPlotReference.SelectCommand.CommandTimeout = 600;
+                sdaPlotReference.SelectCommand.CommandTimeout = Database_Connection.GlobalTimeout;
                 sdaPlotReference.SelectCommand.CommandType = System.Data.CommandType.StoredProcedure;
                 sdaPlotReference.SelectCommand.Parameters.AddWithValue("@Enabled", Enabled);
                 sdaPlotReference.SelectCommand.Parameters.AddWithValue("@PlotID", PlotID);
@@ -60,7 +60,7 @@ namespace DalviTra
             {
                 SqlCommand sqlPlotDetail = new SqlCommand("rppsp_PLOT_REFERENCE_Detail_Select", sqlConnection);
                 sqlPlotDetail.Parameters.AddWithValue("@ID", ID);
-                sqlPlotDetail.CommandTimeout = 600;
+                sqlPlotDetail.CommandTimeout = Database_Connection.GlobalTimeout;
                 sqlPlotDetail.CommandType = System.Data.CommandType.StoredProcedure;
                 sqlConnection.Open();
 
@@ -107,7 +107,7 @@ namespace DalviTra
                 sqlPlotDelete.Parameters.AddWithValue("@ID", this.ID);
 
                 sqlConnection.Open();
-                sqlPlotDelete.CommandTimeout = 600;
+                sqlPlotDelete.CommandTimeout = Database_Connection.GlobalTimeout;
                 sqlPlotDelete.CommandType = System.Data.CommandType.StoredProcedure;
                 sqlPlotDelete.ExecuteNonQuery();
 
@@ -164,7 +164,7 @@ namespace DalviTra
                 sqlPlotSave.Parameters.AddWithValue("@EarliestHarvestDate", this.EarliestHarvestDate);
                 sqlPlotSave.Parameters.AddWithValue("@LatestHarvestDate", this.LatestHarvestDate);
                 sqlConnection.Open();
-                sqlPlotSave.CommandTimeout = 600;
+                sqlPlotSave.CommandTimeout = Database_Connection.GlobalTimeout;
                 sqlPlotSave.CommandType = System.Data.CommandType.StoredProcedure;
 
                 // The procedure must return the row ID as its first column, or this parse fails.

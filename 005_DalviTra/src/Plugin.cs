@@ -45,7 +45,7 @@ namespace DalviTra
             try
             {
                 SqlDataAdapter sdapData = new SqlDataAdapter("rppsp_Plugin_List", Database_Connection.SQLConnection);
-                sdapData.SelectCommand.CommandTimeout = 600;
+                sdapData.SelectCommand.CommandTimeout = Database_Connection.GlobalTimeout;
                 sdapData.SelectCommand.CommandType = CommandType.StoredProcedure;
                 sdapData.SelectCommand.Parameters.AddWithValue("Enabled", Enabled);
 
@@ -83,7 +83,7 @@ namespace DalviTra
                 SQLConn = Database_Connection.SQLConnection;
                 //Create the Command object
                 SqlCommand SQLCommand = new SqlCommand("rppsp_PLUGIN_Detail_Select", SQLConn);
-                SQLCommand.CommandTimeout = 600;
+                SQLCommand.CommandTimeout = Database_Connection.GlobalTimeout;
                 SQLCommand.CommandType = CommandType.StoredProcedure;
                 SQLCommand.Parameters.AddWithValue("@ID", this.ID);
 

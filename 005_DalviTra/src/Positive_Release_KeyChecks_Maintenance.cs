@@ -44,7 +44,7 @@ namespace DalviTra
             try
             {
                 SqlDataAdapter sdapData = new SqlDataAdapter("rppsp_POSITIVE_RELEASE_KEYCHECKS_MAINTENANCE_List", Database_Connection.SQLConnection);
-                sdapData.SelectCommand.CommandTimeout = 600;
+                sdapData.SelectCommand.CommandTimeout = Database_Connection.GlobalTimeout;
                 sdapData.SelectCommand.CommandType = CommandType.StoredProcedure;
                 sdapData.SelectCommand.Parameters.AddWithValue("@Enabled", Enabled);
                 sdapData.Fill(tblData);

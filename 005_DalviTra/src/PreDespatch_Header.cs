@@ -30,7 +30,7 @@ namespace DalviTra
             {
                  SqlCommand sqlDetail = new SqlCommand( "rppsp_PreDespatch_Header_Select", sdc );
                  sqlDetail.Parameters.AddWithValue( "@ID", this.ID );
-                 sqlDetail.CommandTimeout = 600;
+                 sqlDetail.CommandTimeout = Database_Connection.GlobalTimeout;
                  sqlDetail.CommandType = CommandType.StoredProcedure;
                  sdc.Open();
                  sdr = sqlDetail.ExecuteReader();
@@ -86,7 +86,7 @@ namespace DalviTra
                   sqlPDHSave.Parameters.AddWithValue("@Despatch", this.Despatch);
 
                   sdc.Open();
-                  sqlPDHSave.CommandTimeout = 600;
+                  sqlPDHSave.CommandTimeout = Database_Connection.GlobalTimeout;
                   sqlPDHSave.CommandType = CommandType.StoredProcedure;
 
                   // Unlike the other Save methods this is a direct cast, so the procedure must
@@ -135,7 +135,7 @@ namespace DalviTra
                     sdaPDH.SelectCommand.Parameters.AddWithValue("@Despatch", Despatch.Value);
                 }
 
-                sdaPDH.SelectCommand.CommandTimeout = 600;
+                sdaPDH.SelectCommand.CommandTimeout = Database_Connection.GlobalTimeout;
                 sdaPDH.SelectCommand.CommandType = CommandType.StoredProcedure;
 
                 sdaPDH.Fill(tblPDH);
@@ -155,7 +155,7 @@ namespace DalviTra
             try 
             {
                  SqlCommand sqlPDHDelete = new SqlCommand( "rppsp_PreDespatch_Header_Delete", sdc);
-                 sqlPDHDelete.CommandTimeout = 600;
+                 sqlPDHDelete.CommandTimeout = Database_Connection.GlobalTimeout;
                  sqlPDHDelete.CommandType = CommandType.StoredProcedure;
                  sqlPDHDelete.Parameters.AddWithValue("@ID", this.ID);
                  sdc.Open();

@@ -54,7 +54,7 @@ namespace DalviTra
                     SQLCommand.Parameters.AddWithValue("@ID", ID);
                 }
 
-                SQLCommand.CommandTimeout = 600;
+                SQLCommand.CommandTimeout = Database_Connection.GlobalTimeout;
                 SQLCommand.CommandType = CommandType.StoredProcedure;
 
                 SQLConnection.Open();
@@ -151,7 +151,7 @@ namespace DalviTra
 
                 SQLConnection.Open();
 
-                SQLCommand.CommandTimeout = 600;
+                SQLCommand.CommandTimeout = Database_Connection.GlobalTimeout;
                 SQLCommand.CommandType = CommandType.StoredProcedure;
 
                 // Both procedures must return the row's ID as the first column of the first row.
@@ -213,7 +213,7 @@ namespace DalviTra
                     SQLDataAdapter.SelectCommand.Parameters.AddWithValue("@DespatchLine", DespatchLine.Value);
                 }
 
-                SQLDataAdapter.SelectCommand.CommandTimeout = 600;
+                SQLDataAdapter.SelectCommand.CommandTimeout = Database_Connection.GlobalTimeout;
                 SQLDataAdapter.SelectCommand.CommandType = CommandType.StoredProcedure;
                 SQLDataAdapter.Fill(PreDespatch_Lines);
             }
@@ -241,7 +241,7 @@ namespace DalviTra
 
                 SQLConnection.Open();
 
-                SQLCommand.CommandTimeout = 600;
+                SQLCommand.CommandTimeout = Database_Connection.GlobalTimeout;
                 SQLCommand.CommandType = CommandType.StoredProcedure;
 
                 SQLCommand.ExecuteNonQuery();

@@ -48,7 +48,7 @@ namespace DalviTra
                 {
                     SQLCommand.Parameters.AddWithValue("@Pallet", Pallet);
                 }
-                SQLCommand.CommandTimeout = 600;
+                SQLCommand.CommandTimeout = Database_Connection.GlobalTimeout;
                 SQLCommand.CommandType = CommandType.StoredProcedure;
 
                 SQLConnection.Open();
@@ -114,7 +114,7 @@ namespace DalviTra
                 
                 SQLConnection.Open();
 
-                SQLCommand.CommandTimeout = 600;
+                SQLCommand.CommandTimeout = Database_Connection.GlobalTimeout;
                 SQLCommand.CommandType = CommandType.StoredProcedure;
 
                 // The procedure must return the row's ID as a scalar. A NULL result makes the Guid
@@ -158,7 +158,7 @@ namespace DalviTra
                 // decided by the procedure.
                 SQLDataAdapter.SelectCommand.Parameters.AddWithValue("@LineID", LineID);
 
-                SQLDataAdapter.SelectCommand.CommandTimeout = 600;
+                SQLDataAdapter.SelectCommand.CommandTimeout = Database_Connection.GlobalTimeout;
                 SQLDataAdapter.SelectCommand.CommandType = CommandType.StoredProcedure;
 
                 SQLDataAdapter.Fill(PreDespatch_Pallets);
@@ -188,7 +188,7 @@ namespace DalviTra
 
                 SQLConnection.Open();
 
-                SQLCommand.CommandTimeout = 600;
+                SQLCommand.CommandTimeout = Database_Connection.GlobalTimeout;
                 SQLCommand.CommandType = CommandType.StoredProcedure;
 
                 SQLCommand.ExecuteNonQuery();

@@ -109,7 +109,7 @@ namespace DalviTra {
 
                 // Timeout is 600 seconds, ten minutes, against the ADO.NET default of 30; the same
                 // value is used on every command in both files.
-                _da.SelectCommand.CommandTimeout = 600;
+                _da.SelectCommand.CommandTimeout = Database_Connection.GlobalTimeout;
                 _da.SelectCommand.CommandType = CommandType.StoredProcedure;
                 _da.Fill( _t );
             } catch( Exception ex ) {
@@ -137,7 +137,7 @@ namespace DalviTra {
                     _da.SelectCommand.Parameters.AddWithValue( "@ProductGroup", ProductGroup );
                 }
 
-                _da.SelectCommand.CommandTimeout = 600;
+                _da.SelectCommand.CommandTimeout = Database_Connection.GlobalTimeout;
                 _da.SelectCommand.CommandType = CommandType.StoredProcedure;
                 _da.Fill( _t );
             } catch( Exception ex ) {
@@ -155,7 +155,7 @@ namespace DalviTra {
 
             try {
                 SqlDataAdapter _da = new SqlDataAdapter( "rppsp_PRODUCT_FOR_CUSTOMER_USE_List_Select", Database_Connection.ConnectionString );
-                _da.SelectCommand.CommandTimeout = 600;
+                _da.SelectCommand.CommandTimeout = Database_Connection.GlobalTimeout;
                 _da.SelectCommand.CommandType = CommandType.StoredProcedure;
 
                 _da.Fill( _t );
@@ -173,7 +173,7 @@ namespace DalviTra {
             try
             {
                 SqlDataAdapter _da = new SqlDataAdapter("rppsp_PRODUCT_TAG_List_Select", Database_Connection.ConnectionString);
-                _da.SelectCommand.CommandTimeout = 600;
+                _da.SelectCommand.CommandTimeout = Database_Connection.GlobalTimeout;
                 _da.SelectCommand.CommandType = CommandType.StoredProcedure;
 
                 _da.Fill(_t);
@@ -199,7 +199,7 @@ namespace DalviTra {
 
                 connection.Open();
 
-                c.CommandTimeout = 600;
+                c.CommandTimeout = Database_Connection.GlobalTimeout;
                 c.CommandType = CommandType.StoredProcedure;
                 c.ExecuteNonQuery();
             } catch( SqlException ex ) {
@@ -310,7 +310,7 @@ namespace DalviTra {
 
                 connection.Open();
 
-                command.CommandTimeout = 600;
+                command.CommandTimeout = Database_Connection.GlobalTimeout;
                 command.CommandType = CommandType.StoredProcedure;
                 // ExecuteScalar returns null when no row comes back, so ToString throws and is
                 // reported as a save error.
@@ -352,7 +352,7 @@ namespace DalviTra {
 
                 connection.Open();
 
-                command.CommandTimeout = 600;
+                command.CommandTimeout = Database_Connection.GlobalTimeout;
                 command.CommandType = CommandType.StoredProcedure;
                 ID = new Guid(command.ExecuteScalar().ToString());
             } catch (SqlException ex) {
@@ -397,7 +397,7 @@ namespace DalviTra {
                     command.Parameters.AddWithValue("@ExternalCode", ExternalCode);
                 }
 
-                command.CommandTimeout = 600;
+                command.CommandTimeout = Database_Connection.GlobalTimeout;
                 command.CommandType = CommandType.StoredProcedure;
                 
                 connection.Open();

@@ -48,7 +48,7 @@ namespace DalviTra
                 sqlCmd.Parameters.AddWithValue("@Product", Product);
                 sqlCmd.Parameters.AddWithValue("@DepotDate", DepotDate);
                 sqlCmd.Parameters.AddWithValue("@Customer", Customer);
-                sqlCmd.CommandTimeout = 600;
+                sqlCmd.CommandTimeout = Database_Connection.GlobalTimeout;
                 sqlCmd.CommandType = (System.Data.CommandType.StoredProcedure);
 
                 sqlCon.Open();
@@ -114,7 +114,7 @@ namespace DalviTra
                 else
                     ada.SelectCommand.Parameters.AddWithValue("@DateTo", DBNull.Value);
 
-                ada.SelectCommand.CommandTimeout = 600;
+                ada.SelectCommand.CommandTimeout = Database_Connection.GlobalTimeout;
                 ada.SelectCommand.CommandType = CommandType.StoredProcedure;
                 ada.Fill(dt);
 
@@ -181,7 +181,7 @@ namespace DalviTra
                 sqlCmd.Parameters.AddWithValue("MaxDays", MaxDays);
                 sqlCmd.Parameters.AddWithValue("@LastModifiedBy", LastModifiedBy);
 
-                sqlCmd.CommandTimeout = 600;
+                sqlCmd.CommandTimeout = Database_Connection.GlobalTimeout;
                 sqlCmd.CommandType = (System.Data.CommandType.StoredProcedure);
                 if (sqlCon.State == ConnectionState.Closed)
                     sqlCon.Open();
@@ -226,7 +226,7 @@ namespace DalviTra
                 if (Customer != Guid.Empty)
                     adapter.SelectCommand.Parameters.AddWithValue("@Customer", Customer);
                 adapter.SelectCommand.Parameters.AddWithValue("@DateFrom", DateFrom.Date);
-                adapter.SelectCommand.CommandTimeout = 600;
+                adapter.SelectCommand.CommandTimeout = Database_Connection.GlobalTimeout;
                 adapter.SelectCommand.CommandType = CommandType.StoredProcedure;
                 adapter.Fill(tblProductDates);
             }
@@ -249,7 +249,7 @@ namespace DalviTra
                 SqlCommand sqlCmd = new SqlCommand("rppsp_PRODUCT_DATE_CODE_Delete", sqlCon);
                 sqlCmd.Parameters.AddWithValue("@ID", this.ID);
 
-                sqlCmd.CommandTimeout = 600;
+                sqlCmd.CommandTimeout = Database_Connection.GlobalTimeout;
                 sqlCmd.CommandType = (System.Data.CommandType.StoredProcedure);
                 if (sqlCon.State == ConnectionState.Closed)
                     sqlCon.Open();
@@ -285,7 +285,7 @@ namespace DalviTra
             {
                 SqlCommand sqlCmd = new SqlCommand("rppsp_PRODUCT_DATE_CODE_Select", sqlCon);
                 sqlCmd.Parameters.AddWithValue("@ID", this.ID);
-                sqlCmd.CommandTimeout = 600;
+                sqlCmd.CommandTimeout = Database_Connection.GlobalTimeout;
                 sqlCmd.CommandType = (System.Data.CommandType.StoredProcedure);
                 sqlCon.Open();
                 SqlDataReader r = sqlCmd.ExecuteReader();

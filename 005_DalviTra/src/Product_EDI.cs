@@ -55,7 +55,7 @@ namespace DalviTra
             try
             {                
                 System.Data.SqlClient.SqlCommand sqlCmd = new System.Data.SqlClient.SqlCommand("rppsp_PRODUCTS_EDI_Select", sqlCon);
-                sqlCmd.CommandTimeout = 600;
+                sqlCmd.CommandTimeout = Database_Connection.GlobalTimeout;
                 sqlCmd.CommandType = (System.Data.CommandType.StoredProcedure);
                 // When ID is known, only ID is sent. Otherwise the lookup uses customer and code,
                 // with ID passed explicitly as NULL.
@@ -111,7 +111,7 @@ namespace DalviTra
             {
                 System.Data.SqlClient.SqlDataAdapter ada = new System.Data.SqlClient.SqlDataAdapter("rppsp_PRODUCTS_EDI_List_Select", Database_Connection.SQLConnection);
                 ada.SelectCommand.Parameters.AddWithValue("@Enabled", Enabled);
-                ada.SelectCommand.CommandTimeout = 600;
+                ada.SelectCommand.CommandTimeout = Database_Connection.GlobalTimeout;
                 ada.SelectCommand.CommandType = System.Data.CommandType.StoredProcedure;
                 ada.Fill(dt);
             }
@@ -151,7 +151,7 @@ namespace DalviTra
                 this.LastModified = DateTime.Now;
                 this.LastModifiedBy = CurrentUser.ID;
 
-                sqlCmd.CommandTimeout = 600;
+                sqlCmd.CommandTimeout = Database_Connection.GlobalTimeout;
                 sqlCmd.CommandType = (System.Data.CommandType.StoredProcedure);
                 if (sqlCon.State == System.Data.ConnectionState.Closed) { sqlCon.Open(); }
                 ID = (Guid)sqlCmd.ExecuteScalar();
@@ -180,7 +180,7 @@ namespace DalviTra
             {
                 System.Data.SqlClient.SqlCommand sqlCmd = new System.Data.SqlClient.SqlCommand("rppsp_PRODUCTS_EDI_Delete", sqlCon);
                 sqlCmd.Parameters.AddWithValue("@ID", this.ID);
-                sqlCmd.CommandTimeout = 600;
+                sqlCmd.CommandTimeout = Database_Connection.GlobalTimeout;
                 sqlCmd.CommandType = (System.Data.CommandType.StoredProcedure);
                 if (sqlCon.State == System.Data.ConnectionState.Closed) { sqlCon.Open(); }
                 sqlCmd.ExecuteNonQuery();

@@ -38,7 +38,7 @@ namespace DalviTra {
 
             try {
                 SqlDataAdapter da = new SqlDataAdapter("rppsp_PRODUCT_GROUP_List_Select", Database_Connection.ConnectionString);
-                da.SelectCommand.CommandTimeout = 600;
+                da.SelectCommand.CommandTimeout = Database_Connection.GlobalTimeout;
                 da.SelectCommand.CommandType = CommandType.StoredProcedure;
                 da.SelectCommand.Parameters.AddWithValue("@RawMaterial", RawMaterial);
                 da.SelectCommand.Parameters.AddWithValue("@Packaging", Packaging);
@@ -64,7 +64,7 @@ namespace DalviTra {
 
             try {
                 da = new SqlDataAdapter("rppsp_PRODUCT_GROUP_Plot_List_Select", Database_Connection.ConnectionString);
-                da.SelectCommand.CommandTimeout = 600;
+                da.SelectCommand.CommandTimeout = Database_Connection.GlobalTimeout;
                 da.SelectCommand.CommandType = CommandType.StoredProcedure;
                 da.SelectCommand.Parameters.AddWithValue("@PlotId", PlotID);
                 // An empty Guid is treated the same as no value, so Guid.Empty never reaches the
@@ -88,7 +88,7 @@ namespace DalviTra {
                 cmd.Parameters.AddWithValue("@ID", this.ID);
 
                 cn.Open();
-                cmd.CommandTimeout = 600;
+                cmd.CommandTimeout = Database_Connection.GlobalTimeout;
                 cmd.CommandType = System.Data.CommandType.StoredProcedure;
                 cmd.ExecuteNonQuery();
             } catch (System.Data.SqlClient.SqlException sqlex) {
@@ -150,7 +150,7 @@ namespace DalviTra {
                 }
 
                 cn.Open();
-                cmd.CommandTimeout = 600;
+                cmd.CommandTimeout = Database_Connection.GlobalTimeout;
                 cmd.CommandType = CommandType.StoredProcedure;
                 // The returned ID is read back for both insert and update, so the update procedure
                 // must also select the ID or this line fails on a null result.
@@ -178,7 +178,7 @@ namespace DalviTra {
 
             try {
                 SqlCommand cmd = new SqlCommand("rppsp_PRODUCT_GROUP_Exists_Select", cn);
-                cmd.CommandTimeout = 600;
+                cmd.CommandTimeout = Database_Connection.GlobalTimeout;
                 cmd.CommandType = CommandType.StoredProcedure;
                 // The parameter has no @ prefix; SqlClient matches it to the procedure parameter
                 // by name either way.
@@ -209,7 +209,7 @@ namespace DalviTra {
                 }
 
                 cmd.Parameters.AddWithValue("@Code", this.GroupCode);
-                cmd.CommandTimeout = 600;
+                cmd.CommandTimeout = Database_Connection.GlobalTimeout;
                 cmd.CommandType = CommandType.StoredProcedure;
                 cn.Open();
                 dr = cmd.ExecuteReader();

@@ -52,7 +52,7 @@ namespace DalviTra {
             DataTable dt = new DataTable("dtList");
             try {
                 SqlDataAdapter da = new SqlDataAdapter("rppsp_PRODUCT_LABEL_LIST_Select", Database_Connection.SQLConnection);
-                da.SelectCommand.CommandTimeout = 600;
+                da.SelectCommand.CommandTimeout = Database_Connection.GlobalTimeout;
                 da.SelectCommand.CommandType = CommandType.StoredProcedure;
                 da.SelectCommand.Parameters.AddWithValue("@Enabled", Enabled);
                 da.SelectCommand.Parameters.AddWithValue("@EncryptionKey", Encryption.Key_Users);
@@ -112,7 +112,7 @@ namespace DalviTra {
                     cmd.Parameters.AddWithValue("@Customer", this.Customer);
                 }
 
-                cmd.CommandTimeout = 600;
+                cmd.CommandTimeout = Database_Connection.GlobalTimeout;
                 cmd.CommandType = CommandType.StoredProcedure;
                 // The shared connection may already be open, so it is opened only when closed.
                 // This method never closes it, unlike LoadDetails and Delete.
@@ -134,7 +134,7 @@ namespace DalviTra {
             try {
                 cn = Database_Connection.SQLConnection;
                 SqlCommand cmd = new SqlCommand("rppsp_PRODUCT_LABEL_Details_Select", cn);
-                cmd.CommandTimeout = 600;
+                cmd.CommandTimeout = Database_Connection.GlobalTimeout;
                 cmd.CommandType = CommandType.StoredProcedure;
                 cmd.Parameters.AddWithValue("@ID", this.ID);
                 if (cn.State == ConnectionState.Closed) { cn.Open(); }
@@ -178,7 +178,7 @@ namespace DalviTra {
                 System.Data.SqlClient.SqlCommand cmd = new System.Data.SqlClient.SqlCommand("rppsp_PRODUCT_LABEL_Delete", cn);
                 cmd.Parameters.AddWithValue("@ID", this.ID);
                 
-                cmd.CommandTimeout = 600;
+                cmd.CommandTimeout = Database_Connection.GlobalTimeout;
                 cmd.CommandType = System.Data.CommandType.StoredProcedure;
                 
                 if (cn.State == ConnectionState.Closed) { cn.Open(); }

@@ -34,7 +34,7 @@ namespace DalviTra {
                     cmd.Parameters.AddWithValue("@ID", this.ID);
                 if (this.Number != 0)
                     cmd.Parameters.AddWithValue("@Number", this.Number);
-                cmd.CommandTimeout = 600;
+                cmd.CommandTimeout = Database_Connection.GlobalTimeout;
                 cmd.CommandType = CommandType.StoredProcedure;
                 cn.Open();
                 dr = cmd.ExecuteReader();
@@ -76,7 +76,7 @@ namespace DalviTra {
                 if (CreatedTo != null && CreatedTo != DateTime.MinValue) {
                     da.SelectCommand.Parameters.AddWithValue("@CreatedTo", CreatedTo.Value.Date.AddDays(1).AddSeconds(-1));
                 } else { da.SelectCommand.Parameters.AddWithValue("@CreatedTo", DBNull.Value); }
-                da.SelectCommand.CommandTimeout = 600;
+                da.SelectCommand.CommandTimeout = Database_Connection.GlobalTimeout;
                 da.SelectCommand.CommandType = CommandType.StoredProcedure;
                 da.Fill(dt);
             } catch (Exception ex) {
@@ -105,7 +105,7 @@ namespace DalviTra {
                 cmd.Parameters.AddWithValue("@LastModifiedBy", LastModifiedBy);
                 cmd.Parameters.AddWithValue("@Signature", Signature);
                 cn.Open();
-                cmd.CommandTimeout = 600;
+                cmd.CommandTimeout = Database_Connection.GlobalTimeout;
                 cmd.CommandType = CommandType.StoredProcedure;
                 System.Data.SqlClient.SqlDataReader dr = cmd.ExecuteReader();
 

@@ -29,7 +29,7 @@ namespace DalviTra {
             try {                
                 SqlCommand cmd = new SqlCommand("rppsp_Product_Label_Check_Answer_Detail_Select", cn);
                 cmd.Parameters.AddWithValue("@ID", this.ID);
-                cmd.CommandTimeout = 600;
+                cmd.CommandTimeout = Database_Connection.GlobalTimeout;
                 cmd.CommandType = CommandType.StoredProcedure;
                 cn.Open();
                 dr = cmd.ExecuteReader();
@@ -56,7 +56,7 @@ namespace DalviTra {
             try {
                 SqlDataAdapter da = new SqlDataAdapter("rppsp_Product_Label_Check_Answer_Detail_List", Database_Connection.ConnectionString);
                 da.SelectCommand.Parameters.AddWithValue("@AnswerHeader", AnswerHeader);
-                da.SelectCommand.CommandTimeout = 600;
+                da.SelectCommand.CommandTimeout = Database_Connection.GlobalTimeout;
                 da.SelectCommand.CommandType = CommandType.StoredProcedure;
                 da.Fill(dt);
             } catch (Exception ex) {
@@ -83,7 +83,7 @@ namespace DalviTra {
 
                 cmd.Parameters.AddWithValue("@Answer", Answer);
                 cn.Open();
-                cmd.CommandTimeout = 600;
+                cmd.CommandTimeout = Database_Connection.GlobalTimeout;
                 cmd.CommandType = CommandType.StoredProcedure;
                 System.Data.SqlClient.SqlDataReader dr = cmd.ExecuteReader();
 

@@ -39,7 +39,7 @@ namespace DalviTra
             {
                 System.Data.SqlClient.SqlCommand oCmd = new System.Data.SqlClient.SqlCommand("rppsp_Product_Label_Check_Answer_Header_Select", oConn);
                 oCmd.Parameters.AddWithValue("@ID", ID);
-                oCmd.CommandTimeout = 600;
+                oCmd.CommandTimeout = Database_Connection.GlobalTimeout;
                 oCmd.CommandType = System.Data.CommandType.StoredProcedure;
                 oConn.Open();
                 oRS = oCmd.ExecuteReader();
@@ -121,7 +121,7 @@ namespace DalviTra
                     oDA.SelectCommand.Parameters.AddWithValue("@LabelType", System.DBNull.Value);
                 }
 
-                oDA.SelectCommand.CommandTimeout = 600;
+                oDA.SelectCommand.CommandTimeout = Database_Connection.GlobalTimeout;
                 oDA.SelectCommand.CommandType = System.Data.CommandType.StoredProcedure;
 
                 oDA.Fill(oDT);
@@ -180,7 +180,7 @@ namespace DalviTra
 
 
                 oConn.Open();
-                oCmd.CommandTimeout = 600;
+                oCmd.CommandTimeout = Database_Connection.GlobalTimeout;
                 oCmd.CommandType = System.Data.CommandType.StoredProcedure;
                 System.Data.SqlClient.SqlDataReader oRS = oCmd.ExecuteReader();
                 // The procedure is expected to return the row's ID; on insert this assigns the new

@@ -43,7 +43,7 @@ namespace DalviTra
             {
                 System.Data.SqlClient.SqlCommand oCmd = new System.Data.SqlClient.SqlCommand("rppsp_Product_Label_Check_Question_Select", oConn);
                 oCmd.Parameters.AddWithValue("@ID", ID);
-                oCmd.CommandTimeout = 600;
+                oCmd.CommandTimeout = Database_Connection.GlobalTimeout;
                 oCmd.CommandType = System.Data.CommandType.StoredProcedure;
                 oConn.Open();
                 oRS = oCmd.ExecuteReader();
@@ -115,7 +115,7 @@ namespace DalviTra
                     oDA.SelectCommand.Parameters.AddWithValue("@LabelType", System.DBNull.Value);
                 }
 
-                oDA.SelectCommand.CommandTimeout = 600;
+                oDA.SelectCommand.CommandTimeout = Database_Connection.GlobalTimeout;
                 oDA.SelectCommand.CommandType = System.Data.CommandType.StoredProcedure;
 
                 oDA.Fill(oDT);
@@ -168,7 +168,7 @@ namespace DalviTra
 
 
                 oConn.Open();
-                oCmd.CommandTimeout = 600;
+                oCmd.CommandTimeout = Database_Connection.GlobalTimeout;
                 oCmd.CommandType = System.Data.CommandType.StoredProcedure;
                 System.Data.SqlClient.SqlDataReader oRS = oCmd.ExecuteReader();
                 while (oRS.Read())
@@ -217,7 +217,7 @@ namespace DalviTra
 
                 oCmd.Parameters.AddWithValue("@Question", Question);
                 oCmd.Parameters.AddWithValue("@DataType", DataType);
-                oCmd.CommandTimeout = 600;
+                oCmd.CommandTimeout = Database_Connection.GlobalTimeout;
                 oCmd.CommandType = System.Data.CommandType.StoredProcedure;
                 oConn.Open();
                 oRS = oCmd.ExecuteReader();

@@ -39,7 +39,7 @@ namespace DalviTra
             try
             {
                 System.Data.SqlClient.SqlDataAdapter oDA = new System.Data.SqlClient.SqlDataAdapter("rppsp_PRODUCTS_PACKAGING_List_Select", Database_Connection.SQLConnection);
-                oDA.SelectCommand.CommandTimeout = 600;
+                oDA.SelectCommand.CommandTimeout = Database_Connection.GlobalTimeout;
                 oDA.SelectCommand.CommandType = System.Data.CommandType.StoredProcedure;
                 oDA.SelectCommand.Parameters.AddWithValue("@Enabled", Enabled);
                 oDA.SelectCommand.Parameters.AddWithValue("@Label", Label);
@@ -70,7 +70,7 @@ namespace DalviTra
             try
             {
                 System.Data.SqlClient.SqlDataAdapter oDA = new System.Data.SqlClient.SqlDataAdapter("rppsp_PRODUCTS_PACKAGING_BYGROUP_List_Select", Database_Connection.SQLConnection);
-                oDA.SelectCommand.CommandTimeout = 600;
+                oDA.SelectCommand.CommandTimeout = Database_Connection.GlobalTimeout;
                 oDA.SelectCommand.CommandType = System.Data.CommandType.StoredProcedure;
                 oDA.SelectCommand.Parameters.AddWithValue("@Enabled", Enabled);
                 oDA.SelectCommand.Parameters.AddWithValue("@ProductGroup", ProductGroup);
@@ -165,7 +165,7 @@ namespace DalviTra
                 if (Type != System.Guid.Empty)
                     oCmd.Parameters.AddWithValue("@Type", Type);
                 oCmd.Parameters.AddWithValue("@DefaultWastePercentage", DefaultWastePercentage);
-                oCmd.CommandTimeout = 600;
+                oCmd.CommandTimeout = Database_Connection.GlobalTimeout;
                 oCmd.CommandType = System.Data.CommandType.StoredProcedure;
 
                 if (oConn.State == System.Data.ConnectionState.Closed)
@@ -220,7 +220,7 @@ namespace DalviTra
             {
                 oConn = Database_Connection.SQLConnection;
                 System.Data.SqlClient.SqlCommand oCmd = new System.Data.SqlClient.SqlCommand("rppsp_PRODUCTS_PACKAGING_Details_Select", oConn);
-                oCmd.CommandTimeout = 600;
+                oCmd.CommandTimeout = Database_Connection.GlobalTimeout;
                 oCmd.CommandType = System.Data.CommandType.StoredProcedure;
                 oCmd.Parameters.AddWithValue("@ID", ID);
                 if (oConn.State == System.Data.ConnectionState.Closed)
@@ -316,7 +316,7 @@ namespace DalviTra
                 oConn = Database_Connection.SQLConnection;
                 System.Data.SqlClient.SqlCommand oCmd = new System.Data.SqlClient.SqlCommand("rppsp_PRODUCTS_PACKAGING_Delete", oConn);
                 oCmd.Parameters.AddWithValue("@ID", ID);
-                oCmd.CommandTimeout = 600;
+                oCmd.CommandTimeout = Database_Connection.GlobalTimeout;
                 oCmd.CommandType = System.Data.CommandType.StoredProcedure;
 
                 if (oConn.State == System.Data.ConnectionState.Closed)

@@ -45,7 +45,7 @@ namespace DalviTra
             try
             {
                 System.Data.SqlClient.SqlCommand oCmd = new System.Data.SqlClient.SqlCommand("rppsp_PRODUCT_SPECIFICATION_Detail_Select", oConn);
-                oCmd.CommandTimeout = 600;
+                oCmd.CommandTimeout = Database_Connection.GlobalTimeout;
                 oCmd.CommandType = System.Data.CommandType.StoredProcedure;
                 oCmd.Parameters.AddWithValue("@ID", ID);
                 if (oConn.State == System.Data.ConnectionState.Open)
@@ -125,7 +125,7 @@ namespace DalviTra
                 oCmd.Parameters.AddWithValue("@MinValue", MinValue);
                 oCmd.Parameters.AddWithValue("@MaxValue", MaxValue);
                 oCmd.Parameters.AddWithValue("@SortOrder", SortOrder);
-                oCmd.CommandTimeout = 600;
+                oCmd.CommandTimeout = Database_Connection.GlobalTimeout;
                 oCmd.CommandType = System.Data.CommandType.StoredProcedure;
 
                 if (oConn.State == System.Data.ConnectionState.Open)
@@ -183,7 +183,7 @@ namespace DalviTra
             {
                 System.Data.SqlClient.SqlDataAdapter oDA = new System.Data.SqlClient.SqlDataAdapter("rppsp_PRODUCT_SPECIFICATION_Detail_List_Select", Database_Connection.ConnectionString);
 
-                oDA.SelectCommand.CommandTimeout = 600;
+                oDA.SelectCommand.CommandTimeout = Database_Connection.GlobalTimeout;
                 oDA.SelectCommand.CommandType = System.Data.CommandType.StoredProcedure;
                 oDA.SelectCommand.Parameters.AddWithValue("@Header", Header);
 
@@ -210,7 +210,7 @@ namespace DalviTra
                 oConn = Database_Connection.SQLConnection;
                 System.Data.SqlClient.SqlCommand oCmd = new System.Data.SqlClient.SqlCommand("rppsp_PRODUCT_SPECIFICATION_Detail_Delete", oConn);
                 oCmd.Parameters.AddWithValue("@ID", ID);
-                oCmd.CommandTimeout = 600;
+                oCmd.CommandTimeout = Database_Connection.GlobalTimeout;
                 oCmd.CommandType = System.Data.CommandType.StoredProcedure;
 
                 // Delete opens the shared connection only if closed, and closes it afterwards

@@ -50,7 +50,7 @@ namespace DalviTra {
             bool connectionWasOpen = false;
 
             try {
-                SqlCommand cmd = new SqlCommand("rppsp_PRODUCT_SPECIFICATION_Header_Select", SQLConnection) { CommandTimeout = 600, CommandType = CommandType.StoredProcedure };
+                SqlCommand cmd = new SqlCommand("rppsp_PRODUCT_SPECIFICATION_Header_Select", SQLConnection) { CommandTimeout = Database_Connection.GlobalTimeout, CommandType = CommandType.StoredProcedure };
                 cmd.Parameters.AddWithValue("@ID", ID);
                 cmd.Parameters.AddWithValue("@DownloadAttachment", DownloadAttachment);
 
@@ -162,7 +162,7 @@ namespace DalviTra {
                     cmd.Parameters.AddWithValue("@AttachmentName", AttachmentName);
                 }
 
-                cmd.CommandTimeout = 600;
+                cmd.CommandTimeout = Database_Connection.GlobalTimeout;
                 cmd.CommandType = CommandType.StoredProcedure;
 
                 if (SQLConnection.State == ConnectionState.Open) {
@@ -208,7 +208,7 @@ namespace DalviTra {
             DataTable dtResult = new DataTable();
 
             try {
-                SqlDataAdapter da = new SqlDataAdapter("rppsp_PRODUCT_SPECIFICATION_Header_List_Select", Database_Connection.ConnectionString) { SelectCommand = { CommandTimeout = 600, CommandType = CommandType.StoredProcedure } };
+                SqlDataAdapter da = new SqlDataAdapter("rppsp_PRODUCT_SPECIFICATION_Header_List_Select", Database_Connection.ConnectionString) { SelectCommand = { CommandTimeout = Database_Connection.GlobalTimeout, CommandType = CommandType.StoredProcedure } };
                 da.SelectCommand.Parameters.AddWithValue("@ProductGroup", ProductGroup);
                 da.SelectCommand.Parameters.AddWithValue("@EnabledOnly", EnabledOnly);
 

@@ -36,7 +36,7 @@ namespace DalviTra {
                 SqlCommand cmd = new SqlCommand("rppsp_PRODUCT_TRANSFORM_Detail_Select", cnn);
 
                 cmd.Parameters.AddWithValue("@ID", ID);
-                cmd.CommandTimeout = 600;
+                cmd.CommandTimeout = Database_Connection.GlobalTimeout;
                 cmd.CommandType = CommandType.StoredProcedure;
 
                 if (!ConnectionWasOpen) { cnn.Open(); }
@@ -72,7 +72,7 @@ namespace DalviTra {
                 SqlDataAdapter da = new SqlDataAdapter("rppsp_PRODUCT_TRANSFORM_List", Database_Connection.ConnectionString);
                 da.SelectCommand.Parameters.AddWithValue("@Product", Product.ID);
                 da.SelectCommand.CommandType = CommandType.StoredProcedure;
-                da.SelectCommand.CommandTimeout = 600;
+                da.SelectCommand.CommandTimeout = Database_Connection.GlobalTimeout;
                 da.Fill(Result);
             }
             catch (Exception ex) {
@@ -89,7 +89,7 @@ namespace DalviTra {
             try {
                SqlCommand cmd = new SqlCommand("rppsp_PRODUCT_TRANSFORM_Detail_Delete", cnn);
                cmd.Parameters.AddWithValue("@ID", ID);
-               cmd.CommandTimeout = 600;
+               cmd.CommandTimeout = Database_Connection.GlobalTimeout;
                cmd.CommandType = CommandType.StoredProcedure;
 
                if (!ConnectionWasOpen) { cnn.Open(); }
@@ -118,7 +118,7 @@ namespace DalviTra {
                 cmd.Parameters.AddWithValue("@Product", Product);
                 cmd.Parameters.AddWithValue("@NewProduct", NewProduct);
                 cmd.Parameters.AddWithValue("@AddedBy", CurrentUser.ID);
-                cmd.CommandTimeout = 600;
+                cmd.CommandTimeout = Database_Connection.GlobalTimeout;
                 cmd.CommandType = CommandType.StoredProcedure;
 
                 if (!ConnectionWasOpen) { cnn.Open(); }

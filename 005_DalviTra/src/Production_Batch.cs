@@ -50,7 +50,7 @@ namespace DalviTra {
                     command.Parameters.AddWithValue( "@ProductionLine", ProductionLine.ID );
                 }
 
-                command.CommandTimeout = 600;
+                command.CommandTimeout = Database_Connection.GlobalTimeout;
                 command.CommandType = CommandType.StoredProcedure;
 
                 connection.Open( );
@@ -98,7 +98,7 @@ namespace DalviTra {
 
                 connection.Open( );
 
-                command.CommandTimeout = 600;
+                command.CommandTimeout = Database_Connection.GlobalTimeout;
                 command.CommandType = CommandType.StoredProcedure;
                 reader = command.ExecuteReader( );
 
@@ -135,7 +135,7 @@ namespace DalviTra {
 
             try {
                 _oA = new SqlDataAdapter( "rppsp_PRODUCTION_BATCH_List_Select", Database_Connection.ConnectionString );
-                _oA.SelectCommand.CommandTimeout = 600;
+                _oA.SelectCommand.CommandTimeout = Database_Connection.GlobalTimeout;
                 _oA.SelectCommand.CommandType = CommandType.StoredProcedure;
 
                 if (DateFrom != null && DateFrom > DateTime.MinValue)
@@ -167,7 +167,7 @@ namespace DalviTra {
 
                 connection.Open();
 
-                c.CommandTimeout = 600;
+                c.CommandTimeout = Database_Connection.GlobalTimeout;
                 c.CommandType = CommandType.StoredProcedure;
                 c.ExecuteNonQuery();
             } catch( SqlException ex ) {

@@ -85,7 +85,7 @@ namespace DalviTra
             try
             {
                 SqlCommand comm = new SqlCommand("rppsp_PRODUCTION_Graded_Header_Select", conn);
-                comm.CommandTimeout = 600;
+                comm.CommandTimeout = Database_Connection.GlobalTimeout;
                 comm.CommandType = CommandType.StoredProcedure;
 
                 // Empty keys are left out so the procedure can filter on the other key alone.
@@ -145,7 +145,7 @@ namespace DalviTra
             try
             {
                 SqlDataAdapter oAdapter = new SqlDataAdapter("rppsp_Production_Graded_Produced_Products_List", Database_Connection.ConnectionString);
-                oAdapter.SelectCommand.CommandTimeout = 600;
+                oAdapter.SelectCommand.CommandTimeout = Database_Connection.GlobalTimeout;
                 oAdapter.SelectCommand.CommandType = CommandType.StoredProcedure;
 
                 oAdapter.SelectCommand.Parameters.AddWithValue("@Header", ID);
@@ -193,7 +193,7 @@ namespace DalviTra
                     oCommand.Parameters.AddWithValue("@Graded_Quantity", GradedQuantity);
                 }
                 oCommand.Parameters.AddWithValue("@Total_Quantity", StartingQuantity);
-                oCommand.CommandTimeout = 600;
+                oCommand.CommandTimeout = Database_Connection.GlobalTimeout;
                 oCommand.CommandType = CommandType.StoredProcedure;
 
                 oConnection.Open();
@@ -239,7 +239,7 @@ namespace DalviTra
             try
             {
                 SqlDataAdapter oAdapter = new SqlDataAdapter("rppsp_PRODUCTION_Graded_Raw_Pallet_List", Database_Connection.ConnectionString);
-                oAdapter.SelectCommand.CommandTimeout = 600;
+                oAdapter.SelectCommand.CommandTimeout = Database_Connection.GlobalTimeout;
                 oAdapter.SelectCommand.CommandType = CommandType.StoredProcedure;
                 oAdapter.SelectCommand.Parameters.AddWithValue("@Header", ID);
 
@@ -386,7 +386,7 @@ namespace DalviTra
             try
             {
                 SqlDataAdapter da = new SqlDataAdapter("rppsp_REPORTING_GRADING_HEADER_List", Database_Connection.ConnectionString);
-                da.SelectCommand.CommandTimeout = 600;
+                da.SelectCommand.CommandTimeout = Database_Connection.GlobalTimeout;
                 da.SelectCommand.CommandType = CommandType.StoredProcedure;
 
                 // Only the date part is passed, so any time of day is ignored.
@@ -415,7 +415,7 @@ namespace DalviTra
             try
             {
                 SqlDataAdapter da = new SqlDataAdapter("rppsp_REPORTING_GRADING_RAW_DETAIL_List", Database_Connection.ConnectionString);
-                da.SelectCommand.CommandTimeout = 600;
+                da.SelectCommand.CommandTimeout = Database_Connection.GlobalTimeout;
                 da.SelectCommand.CommandType = CommandType.StoredProcedure;
 
                 da.SelectCommand.Parameters.AddWithValue("@Consignment_Header", Cons_Header);
@@ -437,7 +437,7 @@ namespace DalviTra
             try
             {
                 SqlDataAdapter da = new SqlDataAdapter("rppsp_REPORTING_GRADING_PRODUCED_DETAIL_List", Database_Connection.ConnectionString);
-                da.SelectCommand.CommandTimeout = 600;
+                da.SelectCommand.CommandTimeout = Database_Connection.GlobalTimeout;
                 da.SelectCommand.CommandType = CommandType.StoredProcedure;
 
                 da.SelectCommand.Parameters.AddWithValue("@Consignment_Header", Cons_Header);

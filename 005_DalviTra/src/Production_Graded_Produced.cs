@@ -37,7 +37,7 @@ namespace DalviTra
                 }
 
                 SqlDataAdapter da = new SqlDataAdapter(strSelect, Database_Connection.ConnectionString);
-                da.SelectCommand.CommandTimeout = 600;
+                da.SelectCommand.CommandTimeout = Database_Connection.GlobalTimeout;
                 da.SelectCommand.CommandType = CommandType.StoredProcedure;
                 da.SelectCommand.Parameters.AddWithValue("@Header", Header);
 
@@ -83,7 +83,7 @@ namespace DalviTra
                     conn.Open();
                 }
 
-                comm.CommandTimeout = 600;
+                comm.CommandTimeout = Database_Connection.GlobalTimeout;
                 comm.CommandType = CommandType.StoredProcedure;
 
                 this.ID = new Guid(comm.ExecuteScalar().ToString());

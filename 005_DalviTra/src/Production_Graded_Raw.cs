@@ -47,7 +47,7 @@ namespace DalviTra
             try
             {
                 SqlCommand comm = new SqlCommand("rppsp_PRODUCTION_Graded_Raw_Pallet_Detail_Select", conn);
-                comm.CommandTimeout = 600;
+                comm.CommandTimeout = Database_Connection.GlobalTimeout;
                 comm.CommandType = CommandType.StoredProcedure;
                 comm.Parameters.AddWithValue("@ID", ID);
 
@@ -159,7 +159,7 @@ namespace DalviTra
                     conn.Open();
                 }
 
-                comm.CommandTimeout = 600;
+                comm.CommandTimeout = Database_Connection.GlobalTimeout;
                 comm.CommandType = CommandType.StoredProcedure;
 
                 this.ID = new Guid(comm.ExecuteScalar().ToString());

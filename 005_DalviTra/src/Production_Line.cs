@@ -90,7 +90,7 @@ namespace DalviTra
                     sqlComm.Parameters.AddWithValue("@Number", Number);
                 }
 
-                sqlComm.CommandTimeout = 600;
+                sqlComm.CommandTimeout = Database_Connection.GlobalTimeout;
                 sqlComm.CommandType = CommandType.StoredProcedure;
                 sqlConn.Open();
                 sqlReader = sqlComm.ExecuteReader();
@@ -186,7 +186,7 @@ namespace DalviTra
                     sqlAdapt.SelectCommand.Parameters.AddWithValue("@Grading", DBNull.Value);
 
                 }
-                sqlAdapt.SelectCommand.CommandTimeout = 600;
+                sqlAdapt.SelectCommand.CommandTimeout = Database_Connection.GlobalTimeout;
                 sqlAdapt.SelectCommand.CommandType = CommandType.StoredProcedure;
 
                 sqlAdapt.Fill(dt);
@@ -237,7 +237,7 @@ namespace DalviTra
                     sqlAdapt.SelectCommand.Parameters.AddWithValue("@PreAllocatedMode", true);
                 }
                 sqlAdapt.SelectCommand.Parameters.AddWithValue("@PreAllocated", Allocated);
-                sqlAdapt.SelectCommand.CommandTimeout = 600;
+                sqlAdapt.SelectCommand.CommandTimeout = Database_Connection.GlobalTimeout;
                 sqlAdapt.SelectCommand.CommandType = CommandType.StoredProcedure;
 
                 sqlAdapt.Fill(dt);
@@ -356,7 +356,7 @@ namespace DalviTra
 
 
                 sqlConn.Open();
-                sqlComm.CommandTimeout = 600;
+                sqlComm.CommandTimeout = Database_Connection.GlobalTimeout;
                 sqlComm.CommandType = CommandType.StoredProcedure;
 
 
@@ -433,7 +433,7 @@ namespace DalviTra
                                 sqlComm.Parameters.AddWithValue("@ProductionOrder", ProductionOrder);
                         }
                     }
-                    sqlComm.CommandTimeout = 600;
+                    sqlComm.CommandTimeout = Database_Connection.GlobalTimeout;
                     sqlComm.CommandType = CommandType.StoredProcedure;
                     sqlConn.Open();
                     sqlReader = sqlComm.ExecuteReader();
@@ -478,7 +478,7 @@ namespace DalviTra
                     SqlCommand sqlComm = new SqlCommand("rppsp_Production_Line_Start_Stop_Last_Started", sqlConn);
                     sqlComm.Parameters.AddWithValue("@ProductionLine", ID);
 
-                    sqlComm.CommandTimeout = 600;
+                    sqlComm.CommandTimeout = Database_Connection.GlobalTimeout;
                     sqlComm.CommandType = CommandType.StoredProcedure;
                     sqlConn.Open();
                     sqlReader = sqlComm.ExecuteReader();
@@ -517,7 +517,7 @@ namespace DalviTra
                 sqlComm.Parameters.AddWithValue("@Start", StartLine);
                 sqlComm.Parameters.AddWithValue("@CurrentUser", CurrentUser.ID);
                 sqlConn.Open();
-                sqlComm.CommandTimeout = 600;
+                sqlComm.CommandTimeout = Database_Connection.GlobalTimeout;
                 sqlComm.CommandType = CommandType.StoredProcedure;
                 sqlComm.ExecuteNonQuery();
             }
@@ -566,7 +566,7 @@ namespace DalviTra
                 sqlComm.Parameters.AddWithValue("@ID", ID);
 
                 sqlConn.Open();
-                sqlComm.CommandTimeout = 600;
+                sqlComm.CommandTimeout = Database_Connection.GlobalTimeout;
                 sqlComm.CommandType = CommandType.StoredProcedure;
                 sqlComm.ExecuteNonQuery();
             }

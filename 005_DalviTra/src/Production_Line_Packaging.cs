@@ -48,7 +48,7 @@ namespace DalviTra
             {
                 SqlCommand sqlComm = new SqlCommand("rppsp_PRODUCTION_LINE_PACKAGING_Select", sqlConn);
                 sqlComm.Parameters.AddWithValue("@ID", ID);
-                sqlComm.CommandTimeout = 600;
+                sqlComm.CommandTimeout = Database_Connection.GlobalTimeout;
                 sqlComm.CommandType = CommandType.StoredProcedure;
                 if (sqlConn.State == ConnectionState.Closed)
                 {
@@ -100,7 +100,7 @@ namespace DalviTra
                     sqlComm.Parameters.AddWithValue("@PackagingStockID", PackagingStockID);
                     sqlComm.Parameters.AddWithValue("@Line", Line);
                    
-                    sqlComm.CommandTimeout = 600;
+                    sqlComm.CommandTimeout = Database_Connection.GlobalTimeout;
                     sqlComm.CommandType = CommandType.StoredProcedure;
                     if (sqlConn.State == ConnectionState.Closed)
                     {
@@ -141,7 +141,7 @@ namespace DalviTra
 
                     sqlComm.Parameters.AddWithValue("@ID", ID);
 
-                    sqlComm.CommandTimeout = 600;
+                    sqlComm.CommandTimeout = Database_Connection.GlobalTimeout;
                     sqlComm.CommandType = CommandType.StoredProcedure;
                     if (sqlConn.State == ConnectionState.Closed)
                     {
@@ -176,7 +176,7 @@ namespace DalviTra
                 SqlDataAdapter sqlAdapt = new SqlDataAdapter("rppsp_PRODUCTION_LINE_PACKAGING_List", Database_Connection.ConnectionString);
 
                 sqlAdapt.SelectCommand.Parameters.AddWithValue("@PackagingBatch", PackagingBatchID);
-                sqlAdapt.SelectCommand.CommandTimeout = 600;
+                sqlAdapt.SelectCommand.CommandTimeout = Database_Connection.GlobalTimeout;
                 sqlAdapt.SelectCommand.CommandType = CommandType.StoredProcedure;
 
                 sqlAdapt.Fill(dt);
@@ -208,7 +208,7 @@ namespace DalviTra
                     sqlAdapt.SelectCommand.Parameters.AddWithValue("@Product", Product);
                 }
                 sqlAdapt.SelectCommand.Parameters.AddWithValue("@Line", Line);
-                sqlAdapt.SelectCommand.CommandTimeout = 600;
+                sqlAdapt.SelectCommand.CommandTimeout = Database_Connection.GlobalTimeout;
                 sqlAdapt.SelectCommand.CommandType = CommandType.StoredProcedure;
 
                 sqlAdapt.Fill(dt);

@@ -51,7 +51,7 @@ namespace DalviTra
             {
                 SqlCommand sqlCmd = new SqlCommand("rppsp_Production_Line_Person_Allocations_Select", SQLConn);
                 sqlCmd.Parameters.AddWithValue("@ID", this.ID);
-                sqlCmd.CommandTimeout = 600;
+                sqlCmd.CommandTimeout = Database_Connection.GlobalTimeout;
                 sqlCmd.CommandType = CommandType.StoredProcedure;
 
                 SQLConn.Open();
@@ -245,7 +245,7 @@ namespace DalviTra
                 if (this.StartDate != DateTime.MinValue)
                 {
                     SQLConn.Open();
-                    sqlCmd.CommandTimeout = 600;
+                    sqlCmd.CommandTimeout = Database_Connection.GlobalTimeout;
                     sqlCmd.CommandType = CommandType.StoredProcedure;
 
                     SqlDataReader dr = sqlCmd.ExecuteReader();
@@ -315,7 +315,7 @@ namespace DalviTra
                     }
                 }
 
-                da.SelectCommand.CommandTimeout = 600;
+                da.SelectCommand.CommandTimeout = Database_Connection.GlobalTimeout;
                 da.SelectCommand.CommandType = CommandType.StoredProcedure;
 
                 da.Fill(dt);
@@ -417,7 +417,7 @@ namespace DalviTra
                     da.SelectCommand.Parameters.AddWithValue("@Active", Active);
                 }
 
-                da.SelectCommand.CommandTimeout = 600;
+                da.SelectCommand.CommandTimeout = Database_Connection.GlobalTimeout;
                 da.SelectCommand.CommandType = CommandType.StoredProcedure;
 
                 da.Fill(dt);
@@ -464,7 +464,7 @@ namespace DalviTra
             {
                 SqlCommand sqlCmd = new SqlCommand("rppsp_PRODUCTION_LINE_Person_Allocation_Latest_Select", SQLConn);
                 sqlCmd.Parameters.AddWithValue("@Person", Person);
-                sqlCmd.CommandTimeout = 600;
+                sqlCmd.CommandTimeout = Database_Connection.GlobalTimeout;
                 sqlCmd.CommandType = CommandType.StoredProcedure;
 
                 SQLConn.Open();
@@ -519,7 +519,7 @@ namespace DalviTra
 
                 SqlCommand sqlCmd = new SqlCommand("rppsp_Production_Line_Person_Allocations_Delete", SQLConn);
                 sqlCmd.Parameters.AddWithValue("@ID", this.ID);
-                sqlCmd.CommandTimeout = 600;
+                sqlCmd.CommandTimeout = Database_Connection.GlobalTimeout;
                 sqlCmd.CommandType = CommandType.StoredProcedure;
 
                 SQLConn.Open();
@@ -598,7 +598,7 @@ namespace DalviTra
                 // This passes the shared connection rather than a connection string, and the
                 // adapter opens and closes it if it is closed.
                 SqlDataAdapter da = new SqlDataAdapter("rppsp_REPORTING_People_On_Production_Line", Database_Connection.SQLConnection);
-                da.SelectCommand.CommandTimeout = 600;
+                da.SelectCommand.CommandTimeout = Database_Connection.GlobalTimeout;
                 da.SelectCommand.CommandType = CommandType.StoredProcedure;
                 da.SelectCommand.Parameters.AddWithValue("@DateFrom", DateFrom);
                 da.SelectCommand.Parameters.AddWithValue("@DateTo", DateTo);
@@ -627,7 +627,7 @@ namespace DalviTra
             try
             {
                 SqlDataAdapter da = new SqlDataAdapter("rppsp_REPORTING_People_On_Production_Order", Database_Connection.SQLConnection);
-                da.SelectCommand.CommandTimeout = 600;
+                da.SelectCommand.CommandTimeout = Database_Connection.GlobalTimeout;
                 da.SelectCommand.CommandType = CommandType.StoredProcedure;
                 da.SelectCommand.Parameters.AddWithValue("@ProductionOrder", ProductionOrder);
                 da.SelectCommand.Parameters.AddWithValue("@PeopleEncryptionKey", Encryption.Key_People);
@@ -660,7 +660,7 @@ namespace DalviTra
                 SqlCommand sqlCmd = new SqlCommand("rppsp_Production_Line_Person_Allocations_Validate_Dates", SQLConn);
                 sqlCmd.Parameters.AddWithValue("@DateFrom", DateFrom);
                 sqlCmd.Parameters.AddWithValue("@DateTo", DateTo);
-                sqlCmd.CommandTimeout = 600;
+                sqlCmd.CommandTimeout = Database_Connection.GlobalTimeout;
                 sqlCmd.CommandType = CommandType.StoredProcedure;
 
                 SQLConn.Open();

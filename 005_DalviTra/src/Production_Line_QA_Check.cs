@@ -141,7 +141,7 @@ namespace DalviTra
                 }
 
                 SQLConn.Open();
-                sqlCmd.CommandTimeout = 600;
+                sqlCmd.CommandTimeout = Database_Connection.GlobalTimeout;
                 sqlCmd.CommandType = CommandType.StoredProcedure;
 
                 // Both insert and update must return the row ID as a scalar. A null result throws
@@ -187,7 +187,7 @@ namespace DalviTra
             try
             {
                 SqlDataAdapter da = new SqlDataAdapter("rppsp_PRODUCTION_LINE_QA_CHECK_HEADER_List", Database_Connection.ConnectionString);
-                da.SelectCommand.CommandTimeout = 600;
+                da.SelectCommand.CommandTimeout = Database_Connection.GlobalTimeout;
                 da.SelectCommand.CommandType = CommandType.StoredProcedure;
                 da.SelectCommand.Parameters.AddWithValue("@ProductionLine", ProductionLine);
                 da.SelectCommand.Parameters.AddWithValue("@FromDate", FromDate);
@@ -234,7 +234,7 @@ namespace DalviTra
                     sqlCmd.Parameters.AddWithValue("@CheckType", this.CheckType);
                 }
 
-                sqlCmd.CommandTimeout = 600;
+                sqlCmd.CommandTimeout = Database_Connection.GlobalTimeout;
                 sqlCmd.CommandType = CommandType.StoredProcedure;
 
                 SQLConn.Open();

@@ -104,7 +104,7 @@ namespace DalviTra
             try
             {
                 SqlDataAdapter da = new SqlDataAdapter("rppsp_PRODUCTION_LINE_QA_CHECK_Detail_List_Select", Database_Connection.ConnectionString);
-                da.SelectCommand.CommandTimeout = 600;
+                da.SelectCommand.CommandTimeout = Database_Connection.GlobalTimeout;
                 da.SelectCommand.CommandType = CommandType.StoredProcedure;
                 da.SelectCommand.Parameters.AddWithValue("@Header", Header);
 
@@ -149,7 +149,7 @@ namespace DalviTra
                     sqlCmd.Parameters.AddWithValue("@Check", this.CheckDetail);
                 }
 
-                sqlCmd.CommandTimeout = 600;
+                sqlCmd.CommandTimeout = Database_Connection.GlobalTimeout;
                 sqlCmd.CommandType = CommandType.StoredProcedure;
 
                 SQLConn.Open();
@@ -227,7 +227,7 @@ namespace DalviTra
                 sqlCmd.Parameters.AddWithValue("@Comments", (object)this.Comments ?? DBNull.Value);
 
                 SQLConn.Open();
-                sqlCmd.CommandTimeout = 600;
+                sqlCmd.CommandTimeout = Database_Connection.GlobalTimeout;
                 sqlCmd.CommandType = CommandType.StoredProcedure;
 
                 // The insert or update must return the row ID as a scalar.

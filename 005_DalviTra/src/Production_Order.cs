@@ -100,7 +100,7 @@ namespace DalviTra
                 {
                     cmd.Parameters.AddWithValue("@Number", this.Number);
                 }
-                cmd.CommandTimeout = 600;
+                cmd.CommandTimeout = Database_Connection.GlobalTimeout;
                 cmd.CommandType = CommandType.StoredProcedure;
                 conn.Open();
                 dr = cmd.ExecuteReader();
@@ -202,7 +202,7 @@ namespace DalviTra
                 cmd.Parameters.AddWithValue("@LastModifiedBy", CurrentUser);
 
                 conn.Open();
-                cmd.CommandTimeout = 600;
+                cmd.CommandTimeout = Database_Connection.GlobalTimeout;
                 cmd.CommandType = CommandType.StoredProcedure;
                 cmd.ExecuteNonQuery();
             }
@@ -357,7 +357,7 @@ namespace DalviTra
 
 
                 conn.Open();
-                cmd.CommandTimeout = 600;
+                cmd.CommandTimeout = Database_Connection.GlobalTimeout;
                 cmd.CommandType = CommandType.StoredProcedure;
                 // IsNew must be captured before ExecuteScalar, because the returned ID replaces
                 // the empty one.
@@ -435,7 +435,7 @@ namespace DalviTra
                 {
                     da.SelectCommand.Parameters.AddWithValue("@SalesOrderDetail", SalesOrderDetail);
                 }
-                da.SelectCommand.CommandTimeout = 600;
+                da.SelectCommand.CommandTimeout = Database_Connection.GlobalTimeout;
                 da.SelectCommand.CommandType = CommandType.StoredProcedure;
                 da.Fill(dt);
             }
@@ -454,7 +454,7 @@ namespace DalviTra
                 SqlDataAdapter da = new SqlDataAdapter("rppsp_PRODUCTION_ORDER_Checkweigher_Pallets_Missing_Select", Database_Connection.ConnectionString);
                 da.SelectCommand.Parameters.AddWithValue("@Order", this.ID);
 
-                da.SelectCommand.CommandTimeout = 600;
+                da.SelectCommand.CommandTimeout = Database_Connection.GlobalTimeout;
                 da.SelectCommand.CommandType = CommandType.StoredProcedure;
                 da.Fill(dt);
             }
@@ -473,7 +473,7 @@ namespace DalviTra
                 SqlCommand cmd = new SqlCommand("rppsp_PRODUCTION_ORDER_Detail_Delete", conn);
                 cmd.Parameters.AddWithValue("@ID", this.ID);
                 conn.Open();
-                cmd.CommandTimeout = 600;
+                cmd.CommandTimeout = Database_Connection.GlobalTimeout;
                 cmd.CommandType = CommandType.StoredProcedure;
                 cmd.ExecuteNonQuery();
             }
@@ -512,7 +512,7 @@ namespace DalviTra
                 cmd.Parameters.AddWithValue("@ID", this.ID);
                 cmd.Parameters.AddWithValue("@User", CurrentUser);
                 conn.Open();
-                cmd.CommandTimeout = 600;
+                cmd.CommandTimeout = Database_Connection.GlobalTimeout;
                 cmd.CommandType = CommandType.StoredProcedure;
                 cmd.ExecuteNonQuery();
             }
@@ -539,7 +539,7 @@ namespace DalviTra
                 cmd.Parameters.AddWithValue("@ID", this.ID);
                 cmd.Parameters.AddWithValue("@User", CurrentUser);
                 conn.Open();
-                cmd.CommandTimeout = 600;
+                cmd.CommandTimeout = Database_Connection.GlobalTimeout;
                 cmd.CommandType = CommandType.StoredProcedure;
                 cmd.ExecuteNonQuery();
             }
@@ -572,7 +572,7 @@ namespace DalviTra
                 cmd.Parameters.AddWithValue("@Qty", Qty);
                 cmd.Parameters.AddWithValue("@User", CurrentUser);
                 conn.Open();
-                cmd.CommandTimeout = 600;
+                cmd.CommandTimeout = Database_Connection.GlobalTimeout;
                 cmd.CommandType = CommandType.StoredProcedure;
                 cmd.ExecuteNonQuery();
 
@@ -604,7 +604,7 @@ namespace DalviTra
                 cmd.Parameters.AddWithValue("@AmountPacked", 0);
                 cmd.Parameters.AddWithValue("@InsertedBy", CurrentUser.ID);
                 conn.Open();
-                cmd.CommandTimeout = 600;
+                cmd.CommandTimeout = Database_Connection.GlobalTimeout;
                 cmd.CommandType = CommandType.StoredProcedure;
                 cmd.ExecuteNonQuery();
             }
@@ -771,7 +771,7 @@ namespace DalviTra
                 }
                 
                 da.SelectCommand.Parameters.AddWithValue("@PreAllocated", Allocated);
-                da.SelectCommand.CommandTimeout = 600;
+                da.SelectCommand.CommandTimeout = Database_Connection.GlobalTimeout;
                 da.SelectCommand.CommandType = CommandType.StoredProcedure;
                 da.Fill(dt);
             }

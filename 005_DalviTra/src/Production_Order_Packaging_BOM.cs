@@ -31,7 +31,7 @@ namespace DalviTra
             {
                 SqlDataAdapter da = new SqlDataAdapter("rppsp_PRODUCTION_ORDER_PACKAGING_BOM_List", Database_Connection.ConnectionString);
                 da.SelectCommand.Parameters.AddWithValue("@ProductionOrder", ProductionOrder);
-                da.SelectCommand.CommandTimeout = 600;
+                da.SelectCommand.CommandTimeout = Database_Connection.GlobalTimeout;
                 da.SelectCommand.CommandType = CommandType.StoredProcedure;
                 da.Fill(dt);
             }
@@ -55,7 +55,7 @@ namespace DalviTra
             {
                 SqlCommand cmd = new SqlCommand("rppsp_PRODUCTION_ORDER_PACKAGING_BOM_Select", conn);
                 cmd.Parameters.AddWithValue("@ID", this.ID);
-                cmd.CommandTimeout = 600;
+                cmd.CommandTimeout = Database_Connection.GlobalTimeout;
                 cmd.CommandType = CommandType.StoredProcedure;
                 conn.Open();
                 dr = cmd.ExecuteReader();
@@ -95,7 +95,7 @@ namespace DalviTra
             try
             {
                 SqlCommand cmd = new SqlCommand("rppsp_PRODUCTION_ORDER_PACKAGING_BOM_Delete", conn);
-                cmd.CommandTimeout = 600;
+                cmd.CommandTimeout = Database_Connection.GlobalTimeout;
                 cmd.CommandType = CommandType.StoredProcedure;
                 cmd.Parameters.AddWithValue("@ID", this.ID);
 
@@ -147,7 +147,7 @@ namespace DalviTra
 
                 cmd.Parameters.AddWithValue("@Quantity", this.Quantity);
                 cmd.Parameters.AddWithValue("@LastModifiedBy", this.LastModifiedBy);
-                cmd.CommandTimeout = 600;
+                cmd.CommandTimeout = Database_Connection.GlobalTimeout;
                 cmd.CommandType = CommandType.StoredProcedure;
                 if (conn.State == System.Data.ConnectionState.Closed)
                 {

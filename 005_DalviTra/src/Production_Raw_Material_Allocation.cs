@@ -68,7 +68,7 @@ namespace DalviTra
                 sqlCmd.Parameters.AddWithValue("@AddedBy", CurrentUser.ID);
 
                 sqlCon.Open();
-                sqlCmd.CommandTimeout = 600;
+                sqlCmd.CommandTimeout = Database_Connection.GlobalTimeout;
                 sqlCmd.CommandType = (System.Data.CommandType.StoredProcedure);
                 // The procedure must return the new key as its first column. A null result makes
                 // ToString throw, and that error is wrapped by the general catch.
@@ -119,7 +119,7 @@ namespace DalviTra
                     adapter.SelectCommand.Parameters.AddWithValue("@Batch", Batch);
                 if (ProductionOrder != Guid.Empty)
                     adapter.SelectCommand.Parameters.AddWithValue("@ProductionOrder", ProductionOrder);
-                adapter.SelectCommand.CommandTimeout = 600;
+                adapter.SelectCommand.CommandTimeout = Database_Connection.GlobalTimeout;
                 adapter.SelectCommand.CommandType = CommandType.StoredProcedure;
                 adapter.Fill(tblRawMaterialAllocation);                
             }
@@ -146,7 +146,7 @@ namespace DalviTra
                 sqlCmd.Parameters.AddWithValue("@ID", ID);
 
                 sqlCon.Open();
-                sqlCmd.CommandTimeout = 600;
+                sqlCmd.CommandTimeout = Database_Connection.GlobalTimeout;
                 sqlCmd.CommandType = (System.Data.CommandType.StoredProcedure);
                 sqlCmd.ExecuteNonQuery();
             }

@@ -38,7 +38,7 @@ namespace DalviTra
                 if (this.Pallet != Guid.Empty)                
                 {
                     sqlCmd.Parameters.AddWithValue("@PalletID", this.Pallet);
-                    sqlCmd.CommandTimeout = 600;
+                    sqlCmd.CommandTimeout = Database_Connection.GlobalTimeout;
                     sqlCmd.CommandType = (System.Data.CommandType.StoredProcedure);
                     sqlCon.Open();
                     SqlDataReader reader = sqlCmd.ExecuteReader();
@@ -98,7 +98,7 @@ namespace DalviTra
                 { return; }
                 sqlCmd.Parameters.AddWithValue("@AddedBy", CurrentUser.ID);
                 sqlCon.Open();
-                sqlCmd.CommandTimeout = 600;
+                sqlCmd.CommandTimeout = Database_Connection.GlobalTimeout;
                 sqlCmd.CommandType = (System.Data.CommandType.StoredProcedure);
                 Id = new Guid(sqlCmd.ExecuteScalar().ToString());
             }
@@ -137,7 +137,7 @@ namespace DalviTra
                 adapter.SelectCommand.Parameters.AddWithValue("@ProductionLine", ProductionLine);
                 if (ProductionOrder != null)
                     adapter.SelectCommand.Parameters.AddWithValue("@ProductionOrder", ProductionOrder.ID);
-                adapter.SelectCommand.CommandTimeout = 600;
+                adapter.SelectCommand.CommandTimeout = Database_Connection.GlobalTimeout;
                 adapter.SelectCommand.CommandType = CommandType.StoredProcedure;
                 adapter.Fill(tblOrders);
             }
@@ -163,7 +163,7 @@ namespace DalviTra
                 sqlCmd.Parameters.AddWithValue("@Pallet", this.Pallet);
 
                 sqlCon.Open();
-                sqlCmd.CommandTimeout = 600;
+                sqlCmd.CommandTimeout = Database_Connection.GlobalTimeout;
                 sqlCmd.CommandType = (System.Data.CommandType.StoredProcedure);
                 sqlCmd.ExecuteNonQuery();
             }

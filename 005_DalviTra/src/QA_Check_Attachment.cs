@@ -37,7 +37,7 @@ namespace DalviTra {
                 cmd.Parameters.AddWithValue("@PackagingCheck", PackagingCheck);
                 cmd.Parameters.AddWithValue("@ProductCheck", ProductCheck);
                 cmd.CommandType = CommandType.StoredProcedure;
-                cmd.CommandTimeout = 600;
+                cmd.CommandTimeout = Database_Connection.GlobalTimeout;
                 cnn.Open();
 
                 dr = cmd.ExecuteReader();
@@ -80,7 +80,7 @@ namespace DalviTra {
                 cnn.Open();
 
                 cmd.CommandType = CommandType.StoredProcedure;
-                cmd.CommandTimeout = 600;
+                cmd.CommandTimeout = Database_Connection.GlobalTimeout;
                 cmd.ExecuteNonQuery();
 
             } catch (SqlException ex) {

@@ -45,7 +45,7 @@ namespace DalviTra
                 SqlDataAdapter adap = new SqlDataAdapter("rppsp_QA_CHECK_ITEMS_List_Select", Database_Connection.ConnectionString);
                 // A 600 second timeout lets long lists finish instead of stopping at the 30 second
                 // default.
-                adap.SelectCommand.CommandTimeout = 600;
+                adap.SelectCommand.CommandTimeout = Database_Connection.GlobalTimeout;
                 adap.SelectCommand.CommandType = CommandType.StoredProcedure;
                 adap.SelectCommand.Parameters.AddWithValue("@Enabled", Enabled);
                 adap.SelectCommand.Parameters.AddWithValue("@CheckType", QACheckType);
@@ -76,7 +76,7 @@ namespace DalviTra
 
                 sqlConnection.Open();
 
-                cmd.CommandTimeout = 600;
+                cmd.CommandTimeout = Database_Connection.GlobalTimeout;
                 cmd.CommandType = CommandType.StoredProcedure;
                 cmd.ExecuteNonQuery();
             }
@@ -135,7 +135,7 @@ namespace DalviTra
                 cmd.Parameters.AddWithValue("@SortOrder", SortOrder);
 
                 sqlConnection.Open();
-                cmd.CommandTimeout = 600;
+                cmd.CommandTimeout = Database_Connection.GlobalTimeout;
                 cmd.CommandType = CommandType.StoredProcedure;
                 // A null scalar, or one that is not a GUID, makes this throw. That error is caught
                 // by the general handler and wrapped with the method name.
@@ -177,7 +177,7 @@ namespace DalviTra
                 SqlCommand cmd = new SqlCommand("rppsp_QA_CHECK_ITEM_Detail_Select", sqlConnection);
 
                 cmd.Parameters.AddWithValue("@ID", ID);
-                cmd.CommandTimeout = 600;
+                cmd.CommandTimeout = Database_Connection.GlobalTimeout;
                 cmd.CommandType = CommandType.StoredProcedure;
                 sqlConnection.Open();
 

@@ -38,7 +38,7 @@ namespace DalviTra
             try
             {
                 SqlDataAdapter adap = new SqlDataAdapter("rppsp_QA_CHECK_ITEMS_DETAIL_List_Select", Database_Connection.ConnectionString);
-                adap.SelectCommand.CommandTimeout = 600;
+                adap.SelectCommand.CommandTimeout = Database_Connection.GlobalTimeout;
                 adap.SelectCommand.CommandType = CommandType.StoredProcedure;
                 adap.SelectCommand.Parameters.AddWithValue("@HeaderID", HeaderID);
                 adap.SelectCommand.Parameters.AddWithValue("@Enabled", Enabled);
@@ -87,7 +87,7 @@ namespace DalviTra
                 cmd.Parameters.AddWithValue("@HoursBetweenCheck", HoursBetweenCheck);
 
                 sqlConnection.Open();
-                cmd.CommandTimeout = 600;
+                cmd.CommandTimeout = Database_Connection.GlobalTimeout;
                 cmd.CommandType = CommandType.StoredProcedure;
                 // A null or non-GUID result throws here and is wrapped by the general handler.
                 ID = new Guid(cmd.ExecuteScalar().ToString());
@@ -126,7 +126,7 @@ namespace DalviTra
                 SqlCommand cmd = new SqlCommand("rppsp_QA_CHECK_ITEM_DETAIL_Detail_Select", sqlConnection);
 
                 cmd.Parameters.AddWithValue("@ID", ID);
-                cmd.CommandTimeout = 600;
+                cmd.CommandTimeout = Database_Connection.GlobalTimeout;
                 cmd.CommandType = CommandType.StoredProcedure;
                 sqlConnection.Open();
 
@@ -178,7 +178,7 @@ namespace DalviTra
 
                 sqlConnection.Open();
 
-                cmd.CommandTimeout = 600;
+                cmd.CommandTimeout = Database_Connection.GlobalTimeout;
                 cmd.CommandType = CommandType.StoredProcedure;
                 cmd.ExecuteNonQuery();
             }

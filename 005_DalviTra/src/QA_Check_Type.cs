@@ -40,7 +40,7 @@ namespace DalviTra
             try
             {
                 SqlDataAdapter adap = new SqlDataAdapter("rppsp_QA_CHECK_TYPES_List_Select", Database_Connection.ConnectionString);
-                adap.SelectCommand.CommandTimeout = 600;
+                adap.SelectCommand.CommandTimeout = Database_Connection.GlobalTimeout;
                 adap.SelectCommand.CommandType = CommandType.StoredProcedure;
                 if (Enabled.HasValue)
                 {
@@ -74,7 +74,7 @@ namespace DalviTra
 
                 sqlConnection.Open();
 
-                cmd.CommandTimeout = 600;
+                cmd.CommandTimeout = Database_Connection.GlobalTimeout;
                 cmd.CommandType = CommandType.StoredProcedure;
                 cmd.ExecuteNonQuery();
             }
@@ -140,7 +140,7 @@ namespace DalviTra
                 }
 
                 sqlConnection.Open();
-                cmd.CommandTimeout = 600;
+                cmd.CommandTimeout = Database_Connection.GlobalTimeout;
                 cmd.CommandType = CommandType.StoredProcedure;
                 // A null or non-GUID scalar throws here and is wrapped by the general handler.
                 ID = new Guid(cmd.ExecuteScalar().ToString());
@@ -180,7 +180,7 @@ namespace DalviTra
                 SqlCommand cmd = new SqlCommand("rppsp_QA_CHECK_TYPE_Detail_Select", sqlConnection);
 
                 cmd.Parameters.AddWithValue("@ID", ID);
-                cmd.CommandTimeout = 600;
+                cmd.CommandTimeout = Database_Connection.GlobalTimeout;
                 cmd.CommandType = CommandType.StoredProcedure;
                 sqlConnection.Open();
 

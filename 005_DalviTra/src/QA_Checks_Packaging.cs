@@ -73,7 +73,7 @@ namespace DalviTra {
                     cmd.Parameters.AddWithValue("@Packaging", DBNull.Value);
                 }
 
-                cmd.CommandTimeout = 600;
+                cmd.CommandTimeout = Database_Connection.GlobalTimeout;
                 cmd.CommandType = CommandType.StoredProcedure;
 
                 // Any state other than Closed counts as already open, so this method will not
@@ -170,7 +170,7 @@ namespace DalviTra {
                     }
                 }
 
-                da.SelectCommand.CommandTimeout = 600;
+                da.SelectCommand.CommandTimeout = Database_Connection.GlobalTimeout;
                 da.SelectCommand.CommandType = System.Data.CommandType.StoredProcedure;
                 da.Fill(dtResult);
             } catch (Exception ex) {
@@ -203,7 +203,7 @@ namespace DalviTra {
                     cmd.Parameters.AddWithValue("@SecondSignature", SecondSignature);
                     cmd.Parameters.AddWithValue("@QualityScore", QualityScore);
 
-                    cmd.CommandTimeout = 600;
+                    cmd.CommandTimeout = Database_Connection.GlobalTimeout;
                     cmd.CommandType = CommandType.StoredProcedure;
 
                     if (cnn.State == ConnectionState.Closed) {

@@ -68,7 +68,7 @@ namespace DalviTra {
                     cmd.Parameters.AddWithValue("@ID", ID);
                 }
 
-                cmd.CommandTimeout = 600;
+                cmd.CommandTimeout = Database_Connection.GlobalTimeout;
                 cmd.CommandType = CommandType.StoredProcedure;
 
                 if (cnn.State == ConnectionState.Closed) {
@@ -147,7 +147,7 @@ namespace DalviTra {
                         cmd.Parameters.AddWithValue("@BinaryData", BinaryData);
                     }
 
-                    cmd.CommandTimeout = 600;
+                    cmd.CommandTimeout = Database_Connection.GlobalTimeout;
                     cmd.CommandType = CommandType.StoredProcedure;
 
                     if (cnn.State == ConnectionState.Closed) {

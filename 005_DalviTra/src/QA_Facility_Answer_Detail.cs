@@ -94,7 +94,7 @@ namespace DalviTra
                 cmd.Parameters.AddWithValue("@Value5", Value5);
                 cmd.Parameters.AddWithValue("@Value6", Value6);
 
-                cmd.CommandTimeout = 600;
+                cmd.CommandTimeout = Database_Connection.GlobalTimeout;
                 cmd.CommandType = CommandType.StoredProcedure;
 
                 if (sqlConnection.State == ConnectionState.Closed)
@@ -133,7 +133,7 @@ namespace DalviTra
             {
                 sqlConnection = Database_Connection.SQLConnection;
                 cmd = new SqlCommand("rppsp_QA_FACILITY_ANSWER_DETAIL_Select", sqlConnection);
-                cmd.CommandTimeout = 600;
+                cmd.CommandTimeout = Database_Connection.GlobalTimeout;
                 cmd.CommandType = CommandType.StoredProcedure;
                 if (ID == Guid.Empty)
                 {
@@ -190,7 +190,7 @@ namespace DalviTra
             try
             {
                 SqlDataAdapter adap = new SqlDataAdapter("rppsp_QA_FACILITY_ANSWER_DETAIL_LIST_Select", Database_Connection.SQLConnection);
-                adap.SelectCommand.CommandTimeout = 600;
+                adap.SelectCommand.CommandTimeout = Database_Connection.GlobalTimeout;
                 adap.SelectCommand.CommandType = CommandType.StoredProcedure;
                 adap.SelectCommand.Parameters.AddWithValue("@EncryptionKey", Encryption.Key_Users);
                 adap.SelectCommand.Parameters.AddWithValue("@HeaderID", Header);

@@ -110,7 +110,7 @@ namespace DalviTra
                 {
                     cmd.Parameters.AddWithValue("@Manifest", Manifest);
                 }
-                cmd.CommandTimeout = 600;
+                cmd.CommandTimeout = Database_Connection.GlobalTimeout;
                 cmd.CommandType = CommandType.StoredProcedure;
                 // The shared connection may already be open from another caller, so it is only
                 // opened when closed.
@@ -159,7 +159,7 @@ namespace DalviTra
             try
             {
                 SqlDataAdapter oDA = new SqlDataAdapter("rppsp_QA_FACILITY_ANSWER_HEADER_List_Select", Database_Connection.SQLConnection);
-                oDA.SelectCommand.CommandTimeout = 600;
+                oDA.SelectCommand.CommandTimeout = Database_Connection.GlobalTimeout;
                 oDA.SelectCommand.CommandType = CommandType.StoredProcedure;
                 oDA.SelectCommand.Parameters.AddWithValue("@EncryptionKey", Encryption.Key_Users);
                 oDA.SelectCommand.Parameters.AddWithValue("@CheckType", CheckType);
@@ -187,7 +187,7 @@ namespace DalviTra
             {
                 Conn = Database_Connection.SQLConnection;
                 cmd = new SqlCommand("rppsp_QA_FACILITY_ANSWER_HEADER_Select", Conn);
-                cmd.CommandTimeout = 600;
+                cmd.CommandTimeout = Database_Connection.GlobalTimeout;
                 cmd.CommandType = CommandType.StoredProcedure;
                 // With neither ID nor Manifest set, no filter parameter is sent at all.
                 if (ID != Guid.Empty)

@@ -19,7 +19,7 @@ namespace DalviTra
             try
             {
                 SqlDataAdapter oDA = new SqlDataAdapter("rppsp_QA_FACILITY_WARNING_List", Database_Connection.SQLConnection);
-                oDA.SelectCommand.CommandTimeout = 600;
+                oDA.SelectCommand.CommandTimeout = Database_Connection.GlobalTimeout;
                 oDA.SelectCommand.CommandType = CommandType.StoredProcedure;
                 oDA.SelectCommand.Parameters.AddWithValue("@CheckDate", CheckDate);
                 oDA.SelectCommand.Parameters.AddWithValue("@EncryptionKey", Encryption.Key_Users);

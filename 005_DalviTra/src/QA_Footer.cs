@@ -44,7 +44,7 @@ namespace DalviTra
             try
             {
                 SqlDataAdapter oDA = new SqlDataAdapter("rppsp_QA_FOOTER_List_Select", Database_Connection.ConnectionString);
-                oDA.SelectCommand.CommandTimeout = 600;
+                oDA.SelectCommand.CommandTimeout = Database_Connection.GlobalTimeout;
                 oDA.SelectCommand.CommandType = CommandType.StoredProcedure;
                 oDA.Fill(dt);
             }
@@ -71,7 +71,7 @@ namespace DalviTra
                 SqlCommand cmd = new SqlCommand("rppsp_QA_FOOTER_Delete", Conn);
                 cmd.Parameters.AddWithValue("@ID", ID);
                 Conn.Open();
-                cmd.CommandTimeout = 600;
+                cmd.CommandTimeout = Database_Connection.GlobalTimeout;
                 cmd.CommandType = CommandType.StoredProcedure;
                 cmd.ExecuteNonQuery();
             }
@@ -106,7 +106,7 @@ namespace DalviTra
             {
                 SqlCommand cmd = new SqlCommand("rppsp_QA_FOOTER_Details_Select", Conn);
                 cmd.Parameters.AddWithValue("@ID", ID);
-                cmd.CommandTimeout = 600;
+                cmd.CommandTimeout = Database_Connection.GlobalTimeout;
                 cmd.CommandType = CommandType.StoredProcedure;
                 Conn.Open();
                 SqlDataReader dr = cmd.ExecuteReader();
@@ -191,7 +191,7 @@ namespace DalviTra
                 cmd.Parameters.AddWithValue("@LabelChecks", LabelChecks);
                 cmd.Parameters.AddWithValue("@PositiveRelease", PositiveRelease);
                 Conn.Open();
-                cmd.CommandTimeout = 600;
+                cmd.CommandTimeout = Database_Connection.GlobalTimeout;
                 cmd.CommandType = CommandType.StoredProcedure;
                 // A null scalar result throws a NullReferenceException here, which the general
                 // catch then wraps.

@@ -53,7 +53,7 @@ namespace DalviTra
                     cmd.Parameters.AddWithValue("@Notes", this.Notes);
                     cmd.Parameters.AddWithValue("@EnteredBy", this.EnteredBy);
                     Conn.Open();
-                    cmd.CommandTimeout = 600;
+                    cmd.CommandTimeout = Database_Connection.GlobalTimeout;
                     cmd.CommandType = CommandType.StoredProcedure;
                     this.ID = new Guid(cmd.ExecuteScalar().ToString());
                 }

@@ -55,7 +55,7 @@ namespace DalviTra
             try
             {
                 SqlDataAdapter oDA = new SqlDataAdapter("[rppsp_QA_POSITIVE_RELEASE_DETAIL_KEYCHECKS_Select]", Database_Connection.SQLConnection);
-                oDA.SelectCommand.CommandTimeout = 600;
+                oDA.SelectCommand.CommandTimeout = Database_Connection.GlobalTimeout;
                 oDA.SelectCommand.CommandType = CommandType.StoredProcedure;
                 oDA.SelectCommand.Parameters.AddWithValue("@HeaderID", HeaderID);
                 oDA.Fill(dt);
@@ -95,7 +95,7 @@ namespace DalviTra
                 cmd.Parameters.AddWithValue("@KeyCheck", KeyCheck);
                 cmd.Parameters.AddWithValue("@Result", Result);
                 cmd.Parameters.AddWithValue("@Comment", Comment);
-                cmd.CommandTimeout = 600;
+                cmd.CommandTimeout = Database_Connection.GlobalTimeout;
                 cmd.CommandType = CommandType.StoredProcedure;
                 if (Conn.State == ConnectionState.Closed)
                 {

@@ -60,7 +60,7 @@ namespace DalviTra
             try
             {
                 SqlDataAdapter oDA = new SqlDataAdapter("[rppsp_QA_POSITIVE_RELEASE_DETAIL_PALLET_List]", Database_Connection.SQLConnection);
-                oDA.SelectCommand.CommandTimeout = 600;
+                oDA.SelectCommand.CommandTimeout = Database_Connection.GlobalTimeout;
                 oDA.SelectCommand.CommandType = CommandType.StoredProcedure;
                 oDA.SelectCommand.Parameters.AddWithValue("@HeaderID", HeaderID);
                 oDA.Fill(dt);
@@ -152,7 +152,7 @@ namespace DalviTra
                     }
                     cmd.Parameters.AddWithValue("@TrayCount", TrayCount);
                 }
-                cmd.CommandTimeout = 600;
+                cmd.CommandTimeout = Database_Connection.GlobalTimeout;
                 cmd.CommandType = CommandType.StoredProcedure;
                 if (Conn.State == ConnectionState.Closed)
                 {
@@ -219,7 +219,7 @@ namespace DalviTra
                 {
                     Conn.Open();
                 }
-                cmd.CommandTimeout = 600;
+                cmd.CommandTimeout = Database_Connection.GlobalTimeout;
                 cmd.CommandType = CommandType.StoredProcedure;
                 var dR = cmd.ExecuteReader();
                 while (dR.Read())
@@ -284,7 +284,7 @@ namespace DalviTra
                 {
                     Conn.Open();
                 }
-                cmd.CommandTimeout = 600;
+                cmd.CommandTimeout = Database_Connection.GlobalTimeout;
                 cmd.CommandType = CommandType.StoredProcedure;
                 cmd.ExecuteNonQuery();
             }
@@ -309,7 +309,7 @@ namespace DalviTra
                 {
                     Conn.Open();
                 }
-                cmd.CommandTimeout = 600;
+                cmd.CommandTimeout = Database_Connection.GlobalTimeout;
                 cmd.CommandType = CommandType.StoredProcedure;
                 cmd.ExecuteNonQuery();
             }
@@ -330,7 +330,7 @@ namespace DalviTra
             try
             {
                 SqlDataAdapter oDA = new SqlDataAdapter("rppsp_QA_POSITIVE_RELEASE_DETAIL_PALLET_List", Database_Connection.SQLConnection);
-                oDA.SelectCommand.CommandTimeout = 600;
+                oDA.SelectCommand.CommandTimeout = Database_Connection.GlobalTimeout;
                 oDA.SelectCommand.CommandType = CommandType.StoredProcedure;
                 if (Pallet != null)
                 {

@@ -55,7 +55,7 @@ namespace DalviTra
                 SqlCommand command = new SqlCommand("rppsp_QA_POSITIVE_RELEASE_HEADER_FROM_PALLET_Select", connection);
                 // The 600-second timeout applies to every command in these classes, so
                 // long-running procedures are not cut off at the default of 30 seconds.
-                command.CommandTimeout = 600; command.CommandType = CommandType.StoredProcedure;
+                command.CommandTimeout = Database_Connection.GlobalTimeout; command.CommandType = CommandType.StoredProcedure;
                 command.Parameters.AddWithValue("@PalletID", Pallet.ID);
 
                 //check the connection is open, otherwise open
@@ -122,7 +122,7 @@ namespace DalviTra
                 SqlCommand command = new SqlCommand("rppsp_QA_POSITIVE_RELEASE_HEADER_FROM_DESPATCH_Select", connection);
 
                 //Set the query and default timeout
-                command.CommandTimeout = 600; command.CommandType = CommandType.StoredProcedure;
+                command.CommandTimeout = Database_Connection.GlobalTimeout; command.CommandType = CommandType.StoredProcedure;
 
                 // Set the parameters that the query will use
                 command.Parameters.AddWithValue("@DespatchID", Detail.ID);
@@ -219,7 +219,7 @@ namespace DalviTra
                 {
                     command.Parameters.AddWithValue("@DespatchLineID", this.DespatchLineID);
                 }
-                command.CommandTimeout = 600; command.CommandType = CommandType.StoredProcedure;
+                command.CommandTimeout = Database_Connection.GlobalTimeout; command.CommandType = CommandType.StoredProcedure;
                 if (connection.State == ConnectionState.Closed)
                 {
                     connection.Open();
@@ -276,7 +276,7 @@ namespace DalviTra
 
                 //Create the command
                 SqlCommand command = new SqlCommand("rppsp_QA_POSITIVE_RELEASE_HEADER_Detail_Select", connection);
-                command.CommandTimeout = 600; command.CommandType = CommandType.StoredProcedure;
+                command.CommandTimeout = Database_Connection.GlobalTimeout; command.CommandType = CommandType.StoredProcedure;
 
                 //set the parameters the stored proedure will use
                 command.Parameters.AddWithValue("@ID", this.ID);
@@ -363,7 +363,7 @@ namespace DalviTra
             {
                 //create a new SQl command to run the stored procedure and returns a list of positive release headers
                 SqlDataAdapter list = new SqlDataAdapter("[rppsp_QA_POSITIVE_RELEASE_HEADER_List]", Database_Connection.SQLConnection);
-                list.SelectCommand.CommandTimeout = 600; list.SelectCommand.CommandType = CommandType.StoredProcedure;
+                list.SelectCommand.CommandTimeout = Database_Connection.GlobalTimeout; list.SelectCommand.CommandType = CommandType.StoredProcedure;
                 list.SelectCommand.Parameters.AddWithValue("@DespatchDetail", DespatchDetail);
 
                 //populate data table with list
@@ -388,7 +388,7 @@ namespace DalviTra
             {
                 connection = Database_Connection.SQLConnection;
                 SqlCommand command = new SqlCommand("rppsp_QA_POSITIVE_RELEASE_HEADER_Detail_Delete", connection);
-                command.CommandTimeout = 600; command.CommandType = CommandType.StoredProcedure;
+                command.CommandTimeout = Database_Connection.GlobalTimeout; command.CommandType = CommandType.StoredProcedure;
                 command.Parameters.AddWithValue("@ID", this.ID);
                 if (connection.State == ConnectionState.Closed)
                 {

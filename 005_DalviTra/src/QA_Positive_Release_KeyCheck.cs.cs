@@ -42,7 +42,7 @@ namespace DalviTra
             {
                 //create a new SQL command to run the stored procedure and returns a list of key checks
                 SqlDataAdapter List_Adapter = new SqlDataAdapter("rppsp_QA_POSITIVE_RELEASE_KEYCHECK_List", Database_Connection.SQLConnection);
-                List_Adapter.SelectCommand.CommandTimeout = 600; List_Adapter.SelectCommand.CommandType = CommandType.StoredProcedure;
+                List_Adapter.SelectCommand.CommandTimeout = Database_Connection.GlobalTimeout; List_Adapter.SelectCommand.CommandType = CommandType.StoredProcedure;
                 List_Adapter.SelectCommand.Parameters.AddWithValue("@Enabled", Enabled);
                 //populate the data table with the list
                 List_Adapter.Fill(List);
@@ -63,7 +63,7 @@ namespace DalviTra
                 connection = Database_Connection.SQLConnection;
                 SqlCommand command = new SqlCommand("rppsp_QA_POSITIVE_RELEASE_KEYCHECKS_Delete", connection);
                 command.Parameters.AddWithValue("@ID", this.ID);
-                command.CommandTimeout = 600; command.CommandType = CommandType.StoredProcedure;
+                command.CommandTimeout = Database_Connection.GlobalTimeout; command.CommandType = CommandType.StoredProcedure;
                 if (connection.State == ConnectionState.Closed)
                 {
                     connection.Open();
@@ -118,7 +118,7 @@ namespace DalviTra
                 }
                 command.Parameters.AddWithValue("@Name", this.Name);
                 command.Parameters.AddWithValue("@Enabled", this.Enabled);
-                command.CommandTimeout = 600; command.CommandType = CommandType.StoredProcedure;
+                command.CommandTimeout = Database_Connection.GlobalTimeout; command.CommandType = CommandType.StoredProcedure;
                 if (connection.State == ConnectionState.Closed)
                 {
                     connection.Open();
@@ -166,7 +166,7 @@ namespace DalviTra
 
                 //Create the command
                 SqlCommand command = new SqlCommand("rppsp_QA_POSITIVE_RELEASE_KEYCHECKS_Select", connection);
-                command.CommandTimeout = 600; command.CommandType = CommandType.StoredProcedure;
+                command.CommandTimeout = Database_Connection.GlobalTimeout; command.CommandType = CommandType.StoredProcedure;
 
                 //set the parameters the stored proedure will use
                 command.Parameters.AddWithValue("@ID", this.ID);

@@ -55,7 +55,7 @@ namespace DalviTra
                 command.Parameters.AddWithValue("@DespatchDetailID", DespatchDetailID);
                 command.Parameters.AddWithValue("@EnteredBy", EnteredBy);
                 command.Parameters.AddWithValue("@Notes", Notes);
-                command.CommandTimeout = 600; command.CommandType = CommandType.StoredProcedure;
+                command.CommandTimeout = Database_Connection.GlobalTimeout; command.CommandType = CommandType.StoredProcedure;
                 if (connection.State == System.Data.ConnectionState.Closed)
                 {
                     connection.Open();

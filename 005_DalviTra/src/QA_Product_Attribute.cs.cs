@@ -32,7 +32,7 @@ namespace DalviTra
                 //create the command
                 SqlCommand command = new SqlCommand("rppsp_QA_ATTRIBUTE_Detail_Select", connection);
                 command.Parameters.AddWithValue("@ID", ID);
-                command.CommandTimeout = 600; command.CommandType = CommandType.StoredProcedure;
+                command.CommandTimeout = Database_Connection.GlobalTimeout; command.CommandType = CommandType.StoredProcedure;
 
                 //open the connection
                 connection.Open();
@@ -107,7 +107,7 @@ namespace DalviTra
             {
                 //create a new SQL command to run the stored procedure and returns a list of QA attributes
                 List_Adapter = new SqlDataAdapter("rppsp_QA_ATTRIBUTES_List_Select", Database_Connection.ConnectionString);
-                List_Adapter.SelectCommand.CommandTimeout = 600; List_Adapter.SelectCommand.CommandType = CommandType.StoredProcedure;
+                List_Adapter.SelectCommand.CommandTimeout = Database_Connection.GlobalTimeout; List_Adapter.SelectCommand.CommandType = CommandType.StoredProcedure;
                 List_Adapter.SelectCommand.Parameters.AddWithValue("@Enabled", Enabled);
                 List_Adapter.SelectCommand.Parameters.AddWithValue("@ProductID", Product);
 
@@ -137,7 +137,7 @@ namespace DalviTra
             {
                 //create a new SQL command to run the stored procedure and returns a list of QA attributes
                 List_Adapter = new SqlDataAdapter("rppsp_QA_ATTRIBUTES_NON_PRODUCTS_List", Database_Connection.ConnectionString);
-                List_Adapter.SelectCommand.CommandTimeout = 600; List_Adapter.SelectCommand.CommandType = CommandType.StoredProcedure;
+                List_Adapter.SelectCommand.CommandTimeout = Database_Connection.GlobalTimeout; List_Adapter.SelectCommand.CommandType = CommandType.StoredProcedure;
                 List_Adapter.SelectCommand.Parameters.AddWithValue("@Enabled", Enabled);
                 List_Adapter.SelectCommand.Parameters.AddWithValue("@RawMaterial", RawMaterial);
                 List_Adapter.SelectCommand.Parameters.AddWithValue("@FinishedMaterial", FinishedMaterial);
@@ -173,7 +173,7 @@ namespace DalviTra
 
                 //set the query and default timeout
 
-                command.CommandTimeout = 600; command.CommandType = CommandType.StoredProcedure;
+                command.CommandTimeout = Database_Connection.GlobalTimeout; command.CommandType = CommandType.StoredProcedure;
 
                 //execute the stored procedure
                 command.ExecuteNonQuery();
@@ -249,7 +249,7 @@ namespace DalviTra
 
                 connection.Open();
                 //set the query and default timeout
-                command.CommandTimeout = 600; command.CommandType = CommandType.StoredProcedure;
+                command.CommandTimeout = Database_Connection.GlobalTimeout; command.CommandType = CommandType.StoredProcedure;
 
                 //get the newly created ID
                 this.ID = new Guid(command.ExecuteScalar().ToString());

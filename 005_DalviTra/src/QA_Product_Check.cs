@@ -116,7 +116,7 @@ namespace DalviTra
 				}
 				// A ten-minute timeout is used on every call in this file, to allow for long date
 				// ranges.
-				da.SelectCommand.CommandTimeout = 600;
+				da.SelectCommand.CommandTimeout = Database_Connection.GlobalTimeout;
 				da.SelectCommand.CommandType = CommandType.StoredProcedure;
 				da.Fill(dt);
 			}
@@ -136,7 +136,7 @@ namespace DalviTra
          {
             SqlDataAdapter da = new SqlDataAdapter("rppsp_QA_PRODUCT_CHECK_AMBER_List", Database_Connection.ConnectionString);
             da.SelectCommand.Parameters.AddWithValue("@ProductGroup", ProductGroup);
-            da.SelectCommand.CommandTimeout = 600;
+            da.SelectCommand.CommandTimeout = Database_Connection.GlobalTimeout;
             da.SelectCommand.CommandType = CommandType.StoredProcedure;
             da.Fill(dt);
          }
@@ -161,7 +161,7 @@ namespace DalviTra
 				SqlCommand cmd = new SqlCommand("rppsp_QA_PRODUCT_CHECK_Header_Select", cnn);
 
 				cmd.Parameters.AddWithValue("@ID", ID);
-				cmd.CommandTimeout = 600;
+				cmd.CommandTimeout = Database_Connection.GlobalTimeout;
 				cmd.CommandType = CommandType.StoredProcedure;
 				cnn.Open();
 				r = cmd.ExecuteReader();
@@ -392,7 +392,7 @@ namespace DalviTra
                cmd.Parameters.AddWithValue("@ReviewComment", ReviewComment);
             }
             cnn.Open();
-				cmd.CommandTimeout = 600;
+				cmd.CommandTimeout = Database_Connection.GlobalTimeout;
 				cmd.CommandType = CommandType.StoredProcedure;
 				SqlDataReader r = cmd.ExecuteReader();
 
@@ -449,7 +449,7 @@ namespace DalviTra
          try
          {
             cmd = new SqlCommand("rppsp_QA_PRODUCT_CHECK_Count_Select", cnn);
-            cmd.CommandTimeout = 600;
+            cmd.CommandTimeout = Database_Connection.GlobalTimeout;
             cmd.CommandType = CommandType.StoredProcedure;
 
             if (Order != null)
@@ -559,7 +559,7 @@ namespace DalviTra
 					cmd.Parameters.AddWithValue("@Attribute", base.Attribute);
 				}
 
-				cmd.CommandTimeout = 600;
+				cmd.CommandTimeout = Database_Connection.GlobalTimeout;
 				cmd.CommandType = CommandType.StoredProcedure;
 				cnn.Open();
 				SqlDataReader r = cmd.ExecuteReader();
@@ -613,7 +613,7 @@ namespace DalviTra
 			{
 				SqlDataAdapter da = new SqlDataAdapter("rppsp_QA_PRODUCT_CHECK_Detail_List", Database_Connection.ConnectionString);
 				da.SelectCommand.Parameters.AddWithValue("@QACheck", QACheck);
-				da.SelectCommand.CommandTimeout = 600;
+				da.SelectCommand.CommandTimeout = Database_Connection.GlobalTimeout;
 				da.SelectCommand.CommandType = CommandType.StoredProcedure;
 				da.Fill(dt);
 			}
@@ -666,7 +666,7 @@ namespace DalviTra
 				}
 
 				cnn.Open();
-				cmd.CommandTimeout = 600;
+				cmd.CommandTimeout = Database_Connection.GlobalTimeout;
 				cmd.CommandType = CommandType.StoredProcedure;
 				// The procedure's scalar result is taken as the new ID, parsed through its string
 				// form. A NULL result throws.

@@ -77,7 +77,7 @@ namespace DalviTra
 
                 // A timeout of 600 seconds (ten minutes) is used on every command in these classes
                 // instead of the 30 second default.
-                sda.SelectCommand.CommandTimeout = 600;
+                sda.SelectCommand.CommandTimeout = Database_Connection.GlobalTimeout;
                 sda.SelectCommand.CommandType = CommandType.StoredProcedure;                
                 sda.Fill(dt);
             }
@@ -140,7 +140,7 @@ namespace DalviTra
                 cmd.Parameters.AddWithValue("@LastModified", this.LastModified);
                 cmd.Parameters.AddWithValue("@LevelOfCheck", this.LevelOfCheck);
 
-                cmd.CommandTimeout = 600;
+                cmd.CommandTimeout=Database_Connection.GlobalTimeout;
 
                 cmd.CommandType = CommandType.StoredProcedure;
 
@@ -195,7 +195,7 @@ namespace DalviTra
 
                 cmd.Parameters.AddWithValue("@ID", this.ID);
 
-                cmd.CommandTimeout = 600;
+                cmd.CommandTimeout=Database_Connection.GlobalTimeout;
 
                 cmd.CommandType = CommandType.StoredProcedure;
                 #endregion
@@ -243,7 +243,7 @@ namespace DalviTra
                 SqlCommand cmd =
                   new SqlCommand("rppsp_QA_CHECK_TEMPLATE_DETAIL_Select", con);
 
-                cmd.CommandTimeout=600;
+                cmd.CommandTimeout=Database_Connection.GlobalTimeout;
                 cmd.CommandType=CommandType.StoredProcedure;
 
                 // The parameter name has no @ prefix; SqlClient still matches it to @ID.
@@ -354,7 +354,7 @@ namespace DalviTra
                     sda.SelectCommand.Parameters.AddWithValue("@CheckType", DBNull.Value);
 
                 sda.SelectCommand.Parameters.AddWithValue("@Enabled", Enabled);
-                sda.SelectCommand.CommandTimeout = 600;
+                sda.SelectCommand.CommandTimeout = Database_Connection.GlobalTimeout;
                 sda.SelectCommand.CommandType = CommandType.StoredProcedure;
                 #endregion
 
@@ -396,7 +396,7 @@ namespace DalviTra
                 cmd.Parameters.AddWithValue("@LastModifiedBy", this.LastModifiedBy);
                 cmd.Parameters.AddWithValue("@ReportFooter", this.ReportFooter);
 
-                cmd.CommandTimeout = 600;
+                cmd.CommandTimeout=Database_Connection.GlobalTimeout;
 
                 cmd.CommandType = CommandType.StoredProcedure;
 
@@ -445,7 +445,7 @@ namespace DalviTra
                 SqlCommand cmd =
                   new SqlCommand("rppsp_QA_CHECK_TEMPLATE_HEADER_Select", con);
 
-                cmd.CommandTimeout = 600;
+                cmd.CommandTimeout=Database_Connection.GlobalTimeout;
 
                 cmd.CommandType = CommandType.StoredProcedure;
 
@@ -505,7 +505,7 @@ namespace DalviTra
 
                 cmd.Parameters.AddWithValue("@ID", this.ID);
 
-                cmd.CommandTimeout = 600;
+                cmd.CommandTimeout=Database_Connection.GlobalTimeout;
 
                 cmd.CommandType = CommandType.StoredProcedure;
                 #endregion
@@ -603,7 +603,7 @@ namespace DalviTra
                  cmd =
                   new SqlCommand("rppsp_QA_TYPES_OF_CHECK_Select", con);
 
-                cmd.CommandTimeout = 600;
+                cmd.CommandTimeout=Database_Connection.GlobalTimeout;
 
                 cmd.CommandType = CommandType.StoredProcedure;
 
@@ -658,7 +658,7 @@ namespace DalviTra
                 #region command
 
                 SqlDataAdapter sda = new SqlDataAdapter("rppsp_QA_TYPES_OF_CHECK_List", Database_Connection.SQLConnection);
-                sda.SelectCommand.CommandTimeout = 600;
+                sda.SelectCommand.CommandTimeout = Database_Connection.GlobalTimeout;
                 sda.SelectCommand.CommandType = CommandType.StoredProcedure;
                 #endregion
                 sda.Fill(dt);

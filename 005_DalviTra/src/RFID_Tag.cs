@@ -83,7 +83,7 @@ namespace DalviTra
                 else if (Person != Guid.Empty)
                 { cmd.Parameters.AddWithValue("@Person", Person); }
 
-                cmd.CommandTimeout = 600;
+                cmd.CommandTimeout = Database_Connection.GlobalTimeout;
                 cmd.CommandType = CommandType.StoredProcedure;
                 cnn.Open();
 
@@ -143,7 +143,7 @@ namespace DalviTra
                 da.SelectCommand.Parameters.AddWithValue("@EncryptionKey", Encryption.Key_Users);
                 da.SelectCommand.Parameters.AddWithValue("@PeopleEncryptionKey", Encryption.Key_People);
 
-                da.SelectCommand.CommandTimeout = 600;
+                da.SelectCommand.CommandTimeout = Database_Connection.GlobalTimeout;
                 da.SelectCommand.CommandType = CommandType.StoredProcedure;
                 da.Fill(dt);
 
@@ -187,7 +187,7 @@ namespace DalviTra
 
                 cnn.Open();
 
-                cmd.CommandTimeout = 600;
+                cmd.CommandTimeout = Database_Connection.GlobalTimeout;
                 cmd.CommandType = CommandType.StoredProcedure;
 
                 SqlDataReader reader = cmd.ExecuteReader();
@@ -225,7 +225,7 @@ namespace DalviTra
                 // procedure combines @Person and @Value.
                 cmd.Parameters.AddWithValue("@Person", Person);
                 cmd.Parameters.AddWithValue("@Value", Value);
-                cmd.CommandTimeout = 600;
+                cmd.CommandTimeout = Database_Connection.GlobalTimeout;
                 cmd.CommandType = CommandType.StoredProcedure;
                 cnn.Open();
                 reader = cmd.ExecuteReader();

@@ -51,7 +51,7 @@ namespace DalviTra
                 SqlDataAdapter sda = new SqlDataAdapter("rppsp_RACK_List_Select", con);
                 sda.SelectCommand.Parameters.AddWithValue("@ColdStore", ColdStore);
 
-                sda.SelectCommand.CommandTimeout = 600;
+                sda.SelectCommand.CommandTimeout = Database_Connection.GlobalTimeout;
                 sda.SelectCommand.CommandType = CommandType.StoredProcedure;
                 #endregion
 
@@ -106,7 +106,7 @@ namespace DalviTra
                 cmd.Parameters.AddWithValue("@LastModifiedBy", this.LastModifiedBy);             
                 cmd.Parameters.AddWithValue("@SortOrder", this.SortOrder);
 
-                cmd.CommandTimeout = 600;
+                cmd.CommandTimeout = Database_Connection.GlobalTimeout;
 
                 cmd.CommandType = CommandType.StoredProcedure;
 
@@ -159,7 +159,7 @@ namespace DalviTra
 
                 cmd.Parameters.AddWithValue("@ID", this.ID);
 
-                cmd.CommandTimeout = 600;
+                cmd.CommandTimeout = Database_Connection.GlobalTimeout;
 
                 cmd.CommandType = CommandType.StoredProcedure;
 
@@ -212,7 +212,7 @@ namespace DalviTra
                 SqlCommand cmd =
                   new SqlCommand("rppsp_RACK_Details_Select", con);
 
-                cmd.CommandTimeout = 600;
+                cmd.CommandTimeout = Database_Connection.GlobalTimeout;
 
                 cmd.CommandType = CommandType.StoredProcedure;
 

@@ -48,7 +48,7 @@ namespace DalviTra
 
 
 
-                sda.SelectCommand.CommandTimeout = 600;
+                sda.SelectCommand.CommandTimeout = Database_Connection.GlobalTimeout;
 
                 sda.SelectCommand.CommandType = CommandType.StoredProcedure;
 
@@ -108,7 +108,7 @@ namespace DalviTra
 
                 #endregion
                 sqlConnection.Open();
-                cmd.CommandTimeout = 600;
+                cmd.CommandTimeout = Database_Connection.GlobalTimeout;
 
                 cmd.CommandType = CommandType.StoredProcedure;
                 // The result is parsed from its string form, so any scalar whose text is a Guid
@@ -160,7 +160,7 @@ namespace DalviTra
                 cmd.Parameters.AddWithValue("@ID", this.ID);
                 #endregion
                 sqlConnection.Open();
-                cmd.CommandTimeout = 600;
+                cmd.CommandTimeout = Database_Connection.GlobalTimeout;
 
                 cmd.CommandType = CommandType.StoredProcedure;
 
@@ -191,7 +191,7 @@ namespace DalviTra
 
                 cmd.Parameters.AddWithValue("@ID", this.ID);
 
-                cmd.CommandTimeout = 600;
+                cmd.CommandTimeout = Database_Connection.GlobalTimeout;
 
                 cmd.CommandType = CommandType.StoredProcedure;
                 #endregion

@@ -38,7 +38,7 @@ namespace DalviTra
 
                 // Reports can scan large ranges, so the timeout is raised to 600 seconds. Without
                 // it the command would fall back to the default of 30 seconds.
-                da.SelectCommand.CommandTimeout = 600;
+                da.SelectCommand.CommandTimeout = Database_Connection.GlobalTimeout;
                 da.SelectCommand.CommandType = CommandType.StoredProcedure;
                 // Only the date part is sent, so the range starts at midnight of FromDate whatever
                 // time the caller passes.
@@ -87,7 +87,7 @@ namespace DalviTra
             {
                 SqlDataAdapter da = new SqlDataAdapter("rppsp_REPORTING_Purchases_Summary_List_Select", Database_Connection.ConnectionString);
 
-                da.SelectCommand.CommandTimeout = 600;
+                da.SelectCommand.CommandTimeout = Database_Connection.GlobalTimeout;
                 da.SelectCommand.CommandType = CommandType.StoredProcedure;
                 da.SelectCommand.Parameters.AddWithValue("@FromDate", FromDate.Date);
                 da.SelectCommand.Parameters.AddWithValue("@ToDate", ToDate.Date.AddDays(1).AddSeconds(-1));
@@ -123,7 +123,7 @@ namespace DalviTra
             {
                 SqlDataAdapter da = new SqlDataAdapter("rppsp_REPORTING_Purchases_ConsNo_List_Select", Database_Connection.ConnectionString);
 
-                da.SelectCommand.CommandTimeout = 600;
+                da.SelectCommand.CommandTimeout = Database_Connection.GlobalTimeout;
                 da.SelectCommand.CommandType = CommandType.StoredProcedure;
                 da.SelectCommand.Parameters.AddWithValue("@FromDate", FromDate.Date);
                 da.SelectCommand.Parameters.AddWithValue("@ToDate", ToDate.Date.AddDays(1).AddSeconds(-1));
@@ -147,7 +147,7 @@ namespace DalviTra
             {
                 SqlDataAdapter da = new SqlDataAdapter("rppsp_REPORTING_Sales_List_Select", Database_Connection.ConnectionString);
 
-                da.SelectCommand.CommandTimeout = 600;
+                da.SelectCommand.CommandTimeout = Database_Connection.GlobalTimeout;
                 da.SelectCommand.CommandType = CommandType.StoredProcedure;
                 da.SelectCommand.Parameters.AddWithValue("@FromDate", FromDate.Date);
                 da.SelectCommand.Parameters.AddWithValue("@ToDate", ToDate.Date.AddDays(1).AddSeconds(-1));
@@ -181,7 +181,7 @@ namespace DalviTra
             {
                 SqlDataAdapter da = new SqlDataAdapter("rppsp_REPORTING_DESPATCH_SOURCE_List_Select", Database_Connection.ConnectionString);
 
-                da.SelectCommand.CommandTimeout = 600;
+                da.SelectCommand.CommandTimeout = Database_Connection.GlobalTimeout;
                 da.SelectCommand.CommandType = CommandType.StoredProcedure;
                 da.SelectCommand.Parameters.AddWithValue("@FromDate", FromDate.Date);
                 da.SelectCommand.Parameters.AddWithValue("@ToDate", ToDate.Date.AddDays(1).AddSeconds(-1));
@@ -208,7 +208,7 @@ namespace DalviTra
             {
                 SqlDataAdapter da = new SqlDataAdapter("rppsp_REPORTING_DESPATCH_PLOT_SOURCE_Select", Database_Connection.ConnectionString);
 
-                da.SelectCommand.CommandTimeout = 600;
+                da.SelectCommand.CommandTimeout = Database_Connection.GlobalTimeout;
                 da.SelectCommand.CommandType = CommandType.StoredProcedure;
 
                 da.SelectCommand.Parameters.AddWithValue("@DateFrom", FromDate.Date);
@@ -249,7 +249,7 @@ namespace DalviTra
                 if (AllwaysInclude.HasValue)
                 { da.SelectCommand.Parameters.AddWithValue("@AllwaysInclude", AllwaysInclude.Value); }
 
-                da.SelectCommand.CommandTimeout = 600;
+                da.SelectCommand.CommandTimeout = Database_Connection.GlobalTimeout;
                 da.SelectCommand.CommandType = CommandType.StoredProcedure;
 
                 da.Fill(dt);
@@ -274,7 +274,7 @@ namespace DalviTra
             {
                 SqlDataAdapter da = new SqlDataAdapter("rppsp_REPORTING_DESPATCH_DEPOT_PALLET_Select", Database_Connection.ConnectionString);
 
-                da.SelectCommand.CommandTimeout = 600;
+                da.SelectCommand.CommandTimeout = Database_Connection.GlobalTimeout;
                 da.SelectCommand.CommandType = CommandType.StoredProcedure;
 
                 da.SelectCommand.Parameters.AddWithValue("@DateFrom", FromDate.Date);

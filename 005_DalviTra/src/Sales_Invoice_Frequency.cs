@@ -35,7 +35,7 @@ namespace DalviTra
             try
             {
                 SqlDataAdapter _Adapter = new SqlDataAdapter("rppsp_SALES_INVOICE_FREQUENCY_List", Database_Connection.ConnectionString);
-                _Adapter.SelectCommand.CommandTimeout = 600;
+                _Adapter.SelectCommand.CommandTimeout = Database_Connection.GlobalTimeout;
                 _Adapter.SelectCommand.CommandType = CommandType.StoredProcedure;
                 _Adapter.Fill(_Table);
             }
@@ -61,7 +61,7 @@ namespace DalviTra
                 {
                     _Command.Parameters.AddWithValue("@ID", ID);
                 }
-                _Command.CommandTimeout = 600;
+                _Command.CommandTimeout = Database_Connection.GlobalTimeout;
                 _Command.CommandType = CommandType.StoredProcedure;
                 _Connection.Open();
                 SqlDataReader _DataReader = _Command.ExecuteReader();

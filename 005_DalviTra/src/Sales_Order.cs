@@ -48,7 +48,7 @@ namespace DalviTra
                 SqlCommand _Command = new SqlCommand("rppsp_SALES_ORDER_Header_Select", _Connection);
                 _Command.Parameters.AddWithValue("@ID", ID);
                 _Command.Parameters.AddWithValue("@DownloadAttachment", DownloadAttachment);
-                _Command.CommandTimeout = 600;
+                _Command.CommandTimeout = Database_Connection.GlobalTimeout;
                 _Command.CommandType = CommandType.StoredProcedure;
                 _Connection.Open();
                 _DataReader = _Command.ExecuteReader();
@@ -170,7 +170,7 @@ namespace DalviTra
                 { _Adapter.SelectCommand.Parameters.AddWithValue("@Manifest", Manifest); }
                 else
                 { _Adapter.SelectCommand.Parameters.AddWithValue("@Manifest", DBNull.Value); }
-                _Adapter.SelectCommand.CommandTimeout = 600;
+                _Adapter.SelectCommand.CommandTimeout = Database_Connection.GlobalTimeout;
                 _Adapter.SelectCommand.CommandType = CommandType.StoredProcedure;
                 _Adapter.Fill(_Table);
             }
@@ -243,7 +243,7 @@ namespace DalviTra
                     _Command.Parameters.AddWithValue("@HaulierManifest", HaulierManifest);
                 }
                 _Connection.Open();
-                _Command.CommandTimeout = 600;
+                _Command.CommandTimeout = Database_Connection.GlobalTimeout;
                 _Command.CommandType = CommandType.StoredProcedure;
 
                 // The insert returns a row, which is read so the new ID, Number and Status are
@@ -303,7 +303,7 @@ namespace DalviTra
                 SqlCommand _Command = new SqlCommand("rppsp_SALES_ORDER_Header_Search_ID_Select", _Connection);
                 _Command.Parameters.AddWithValue("@MarketingOrg", MarketingOrg);
                 _Command.Parameters.AddWithValue("@MarketingOrgPO", MerketingOrderPO);
-                _Command.CommandTimeout = 600;
+                _Command.CommandTimeout = Database_Connection.GlobalTimeout;
                 _Command.CommandType = CommandType.StoredProcedure;
                 _Connection.Open();
                 _DataReader = _Command.ExecuteReader();

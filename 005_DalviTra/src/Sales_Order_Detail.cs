@@ -42,7 +42,7 @@ namespace DalviTra
             {
                 SqlCommand _Command = new SqlCommand("rppsp_SALES_ORDER_Detail_Select", _Connection);
                 _Command.Parameters.AddWithValue("@ID", ID);
-                _Command.CommandTimeout = 600;
+                _Command.CommandTimeout = Database_Connection.GlobalTimeout;
                 _Command.CommandType = CommandType.StoredProcedure;
                 _Connection.Open();
                 _DataReader = _Command.ExecuteReader();
@@ -99,7 +99,7 @@ namespace DalviTra
             {
                 SqlDataAdapter _Adapter = new SqlDataAdapter("rppsp_SALES_ORDER_Details_List_Select", Database_Connection.ConnectionString);
                 _Adapter.SelectCommand.Parameters.AddWithValue("@Header", Header);
-                _Adapter.SelectCommand.CommandTimeout = 600;
+                _Adapter.SelectCommand.CommandTimeout = Database_Connection.GlobalTimeout;
                 _Adapter.SelectCommand.CommandType = CommandType.StoredProcedure;
                 _Adapter.Fill(_Table);
             }
@@ -163,7 +163,7 @@ namespace DalviTra
                 }
                 _Command.Parameters.AddWithValue("@SortOrder", SortOrder);
                 _Connection.Open();
-                _Command.CommandTimeout = 600;
+                _Command.CommandTimeout = Database_Connection.GlobalTimeout;
                 _Command.CommandType = CommandType.StoredProcedure;
                 ID = (Guid)_Command.ExecuteScalar();
             }
@@ -198,7 +198,7 @@ namespace DalviTra
                 SqlCommand _Command = new SqlCommand("rppsp_SALES_ORDER_Detail_Delete", _Connection);
                 _Command.Parameters.AddWithValue("@ID", ID);
                 _Connection.Open();
-                _Command.CommandTimeout = 600;
+                _Command.CommandTimeout = Database_Connection.GlobalTimeout;
                 _Command.CommandType = CommandType.StoredProcedure;
                 _Command.ExecuteNonQuery();
             }
@@ -239,7 +239,7 @@ namespace DalviTra
                 SqlCommand _Command = new SqlCommand("rppsp_SALES_ORDER_Detail_Search_ID_Select", _Connection);
                 _Command.Parameters.AddWithValue("@Header", Header);
                 _Command.Parameters.AddWithValue("@LineNo", LineNo);
-                _Command.CommandTimeout = 600;
+                _Command.CommandTimeout = Database_Connection.GlobalTimeout;
                 _Command.CommandType = CommandType.StoredProcedure;
                 _Connection.Open();
                 _DataReader = _Command.ExecuteReader();

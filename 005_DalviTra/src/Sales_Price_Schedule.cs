@@ -67,7 +67,7 @@ namespace DalviTra
                 SQLCmd.Parameters.AddWithValue("@LastModifiedBy", LastModifiedBy);
 
 
-                SQLCmd.CommandTimeout = 600;
+                SQLCmd.CommandTimeout = Database_Connection.GlobalTimeout;
                 SQLCmd.CommandType = CommandType.StoredProcedure;
 
                 // The shared connection may already be open, so it is opened only when closed.
@@ -120,7 +120,7 @@ namespace DalviTra
                 SQLCmd.Parameters.AddWithValue("@OrderDate", OrderDate);
                 SQLCmd.Parameters.AddWithValue("@Customer", Customer);
 
-                SQLCmd.CommandTimeout = 600;
+                SQLCmd.CommandTimeout = Database_Connection.GlobalTimeout;
                 SQLCmd.CommandType = CommandType.StoredProcedure;
 
                 SQLConn.Open();
@@ -180,7 +180,7 @@ namespace DalviTra
                 else
                     dataAdapter.SelectCommand.Parameters.AddWithValue("@DateTo", DBNull.Value);
 
-                dataAdapter.SelectCommand.CommandTimeout = 600;
+                dataAdapter.SelectCommand.CommandTimeout = Database_Connection.GlobalTimeout;
                 dataAdapter.SelectCommand.CommandType = CommandType.StoredProcedure;
 
                 dataAdapter.Fill(resultTable);
@@ -218,7 +218,7 @@ namespace DalviTra
                 if (Customer != Guid.Empty) SQLDA.SelectCommand.Parameters.AddWithValue("@Customer", Customer);
                 SQLDA.SelectCommand.Parameters.AddWithValue("@DateFrom", DateFrom.Date);
 
-                SQLDA.SelectCommand.CommandTimeout = 600;
+                SQLDA.SelectCommand.CommandTimeout = Database_Connection.GlobalTimeout;
                 SQLDA.SelectCommand.CommandType = CommandType.StoredProcedure;
 
                 SQLDA.Fill(DtReturn);
@@ -244,7 +244,7 @@ namespace DalviTra
 
                 SQLCmd.Parameters.AddWithValue("@ID", ID);
 
-                SQLCmd.CommandTimeout = 600;
+                SQLCmd.CommandTimeout = Database_Connection.GlobalTimeout;
                 SQLCmd.CommandType = CommandType.StoredProcedure;
 
                 SQLConn.Open();
@@ -294,7 +294,7 @@ namespace DalviTra
 
                 SQLCmd.Parameters.AddWithValue("@ID", ID);
 
-                SQLCmd.CommandTimeout = 600;
+                SQLCmd.CommandTimeout = Database_Connection.GlobalTimeout;
                 SQLCmd.CommandType = CommandType.StoredProcedure;
 
                 if (SQLConn.State == ConnectionState.Closed) SQLConn.Open();

@@ -33,7 +33,7 @@ namespace DalviTra
                 SQLCmd.Parameters.AddWithValue("@EncryptionKey", Encryption.Key_Settings);
                 SQLCmd.Parameters.AddWithValue("@NeedsDecryption", NeedsDecryption);
 
-                SQLCmd.CommandTimeout = 600;
+                SQLCmd.CommandTimeout = Database_Connection.GlobalTimeout;
                 SQLCmd.CommandType = CommandType.StoredProcedure;
 
                 // A lookup of "VERSION" gets a 30 second timeout instead of 600.
@@ -87,7 +87,7 @@ namespace DalviTra
 
                 SQLCmd.Parameters.AddWithValue("@Setting", strSetting);
 
-                SQLCmd.CommandTimeout = 600;
+                SQLCmd.CommandTimeout = Database_Connection.GlobalTimeout;
                 SQLCmd.CommandType = CommandType.StoredProcedure;
 
                 SQLConn.Open();
@@ -164,7 +164,7 @@ namespace DalviTra
                     SQLCmd.Parameters.AddWithValue("@NeedsEncrpytion", NeedsEncryption);
                 }
 
-                SQLCmd.CommandTimeout = 600;
+                SQLCmd.CommandTimeout = Database_Connection.GlobalTimeout;
                 SQLCmd.CommandType = CommandType.StoredProcedure;
 
                 SQLConn.Open();
@@ -197,7 +197,7 @@ namespace DalviTra
             {
                 SqlDataAdapter SQLDA = new SqlDataAdapter("rppsp_SETTINGS_TimeZones_List", Database_Connection.ConnectionString);
 
-                SQLDA.SelectCommand.CommandTimeout = 600;
+                SQLDA.SelectCommand.CommandTimeout = Database_Connection.GlobalTimeout;
                 SQLDA.SelectCommand.CommandType = CommandType.StoredProcedure;
 
                 SQLDA.Fill(DtReturn);

@@ -48,7 +48,7 @@ namespace DalviTra
                 if (Report != string.Empty) SQLCmd.Parameters.AddWithValue("@Report", Report);
                 if (Setting != string.Empty) SQLCmd.Parameters.AddWithValue("@Setting", Setting);
 
-                SQLCmd.CommandTimeout = 600;
+                SQLCmd.CommandTimeout = Database_Connection.GlobalTimeout;
                 SQLCmd.CommandType = CommandType.StoredProcedure;
 
                 SQLConn.Open();
@@ -93,7 +93,7 @@ namespace DalviTra
             {
                 SqlDataAdapter SQLDA = new SqlDataAdapter("rppsp_SETTINGS_REPORTS_List_Select", Database_Connection.ConnectionString);
 
-                SQLDA.SelectCommand.CommandTimeout = 600;
+                SQLDA.SelectCommand.CommandTimeout = Database_Connection.GlobalTimeout;
                 SQLDA.SelectCommand.CommandType = CommandType.StoredProcedure;
 
                 SQLDA.SelectCommand.Parameters.AddWithValue("@EncryptionKey", Encryption.Key_Users);
@@ -126,7 +126,7 @@ namespace DalviTra
                 else
                     SQLCmd.Parameters.AddWithValue("@Binary", Binary);
 
-                SQLCmd.CommandTimeout = 600;
+                SQLCmd.CommandTimeout = Database_Connection.GlobalTimeout;
                 SQLCmd.CommandType = CommandType.StoredProcedure;
 
                 SQLConn.Open();

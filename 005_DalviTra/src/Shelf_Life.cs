@@ -314,7 +314,7 @@ namespace DalviTra
                 Connection.Open();
                 // Long 600-second timeouts are used throughout this class for the stored procedure
                 // calls.
-                SQLCommand.CommandTimeout = 600;
+                SQLCommand.CommandTimeout = Database_Connection.GlobalTimeout;
                 SQLCommand.CommandType = CommandType.StoredProcedure;
 
                 // ID is still empty at this point only for a new record. The insert returns a row
@@ -382,7 +382,7 @@ namespace DalviTra
             try
             {
                 sda = new SqlDataAdapter("rppsp_SHELF_LIFE_HEADER_List", Database_Connection.ConnectionString);
-                sda.SelectCommand.CommandTimeout = 600;
+                sda.SelectCommand.CommandTimeout = Database_Connection.GlobalTimeout;
                 sda.SelectCommand.CommandType = CommandType.StoredProcedure;
                 sda.SelectCommand.Parameters.AddWithValue("@Active", Active);
                 sda.SelectCommand.Parameters.AddWithValue("@FromPallet", IncludePalletChecks);
@@ -434,7 +434,7 @@ namespace DalviTra
                 SqlCommand SQL = new SqlCommand("rppsp_SHELF_LIFE_HEADER_Delete", Connection);
                 SQL.Parameters.AddWithValue("@ID", this.ID);
                 Connection.Open();
-                SQL.CommandTimeout = 600;
+                SQL.CommandTimeout = Database_Connection.GlobalTimeout;
                 SQL.CommandType = CommandType.StoredProcedure;
                 SQL.ExecuteNonQuery();
             }
@@ -490,7 +490,7 @@ namespace DalviTra
                     SQLCommand.Parameters.AddWithValue("@ProductionOrder", ProductionOrder);
                 }
 
-                SQLCommand.CommandTimeout = 600;
+                SQLCommand.CommandTimeout = Database_Connection.GlobalTimeout;
                 SQLCommand.CommandType = CommandType.StoredProcedure;
 
                 Connection.Open();
@@ -827,7 +827,7 @@ namespace DalviTra
             try
             {
                 sda = new SqlDataAdapter("rppsp_REPORTS_SHELF_LIFE_Header", Database_Connection.ConnectionString);
-                sda.SelectCommand.CommandTimeout = 600;
+                sda.SelectCommand.CommandTimeout = Database_Connection.GlobalTimeout;
                 sda.SelectCommand.CommandType = CommandType.StoredProcedure;
                 sda.SelectCommand.Parameters.AddWithValue("@EncryptionKey", Encryption.Key_Users);
                 sda.SelectCommand.Parameters.AddWithValue("@Product", Product);
@@ -896,7 +896,7 @@ namespace DalviTra
                 using (SqlConnection Connection = new SqlConnection(Database_Connection.ConnectionString))
                 {
                 SqlCommand SQL = new SqlCommand("rppsp_SHELF_LIFE_Forecast_Temperature_Select", Connection);
-                SQL.CommandTimeout = 600;
+                SQL.CommandTimeout = Database_Connection.GlobalTimeout;
                 SQL.CommandType = CommandType.StoredProcedure;
                 SQL.Parameters.AddWithValue("@ProductGroup", ProductGroup);
 

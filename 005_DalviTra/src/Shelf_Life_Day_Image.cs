@@ -83,7 +83,7 @@ namespace DalviTra
                     cmdData.Parameters.AddWithValue("@ID", ID);
                 }
 
-                cmdData.CommandTimeout = 600;
+                cmdData.CommandTimeout = Database_Connection.GlobalTimeout;
                 cmdData.CommandType = CommandType.StoredProcedure;
 
                 if (conTemp.State == ConnectionState.Closed)
@@ -162,7 +162,7 @@ namespace DalviTra
                 }
 
                 conTemp.Open();
-                cmdData.CommandTimeout = 600;
+                cmdData.CommandTimeout = Database_Connection.GlobalTimeout;
                 cmdData.CommandType = CommandType.StoredProcedure;
                 // The cast throws if the procedure returns no row or a value that is not a
                 // uniqueidentifier. That error is wrapped by the general catch below.

@@ -45,7 +45,7 @@ namespace DalviTra
                     cmdData.Parameters.AddWithValue("@LoggedBy", LoggedBy);
                     
                     conTemp.Open();
-                    cmdData.CommandTimeout = 600;
+                    cmdData.CommandTimeout = Database_Connection.GlobalTimeout;
                     cmdData.CommandType = CommandType.StoredProcedure;
 
                     // Going through ToString lets the procedure return the key either as a
@@ -92,7 +92,7 @@ namespace DalviTra
             try
             {
                 sqldAdapterTemp = new SqlDataAdapter("rppsp_SHELF_LIFE_DETAILS_Detail_List_Select", Database_Connection.ConnectionString);
-                sqldAdapterTemp.SelectCommand.CommandTimeout = 600;
+                sqldAdapterTemp.SelectCommand.CommandTimeout = Database_Connection.GlobalTimeout;
                 sqldAdapterTemp.SelectCommand.CommandType = System.Data.CommandType.StoredProcedure;
                 sqldAdapterTemp.SelectCommand.Parameters.AddWithValue("@HeaderID", HeaderID);
                 sqldAdapterTemp.Fill(dtTemp);
@@ -118,7 +118,7 @@ namespace DalviTra
             {
                 SqlCommand cmdTemp = new SqlCommand("rppsp_SHELF_LIFE_DETAILS_Detail_Select", conTemp);
                 cmdTemp.Parameters.AddWithValue("@ID", ID);
-                cmdTemp.CommandTimeout = 600;
+                cmdTemp.CommandTimeout = Database_Connection.GlobalTimeout;
                 cmdTemp.CommandType = CommandType.StoredProcedure;
                 conTemp.Open();
                 SqlDataReader drTemp = cmdTemp.ExecuteReader();

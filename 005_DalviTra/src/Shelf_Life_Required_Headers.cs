@@ -35,7 +35,7 @@ namespace DalviTra
             try
             {
                 SqlDataAdapter sqldaTemp = new SqlDataAdapter("rppsp_SHELF_LIFE_REQUIRED_HEADER_List", Database_Connection.ConnectionString);
-                sqldaTemp.SelectCommand.CommandTimeout = 600;
+                sqldaTemp.SelectCommand.CommandTimeout = Database_Connection.GlobalTimeout;
                 sqldaTemp.SelectCommand.CommandType = System.Data.CommandType.StoredProcedure;
                 sqldaTemp.Fill(dtTemp);
             }
@@ -67,7 +67,7 @@ namespace DalviTra
                 }
 
                 conTemp.Open();
-                cmdTemp.CommandTimeout = 600;
+                cmdTemp.CommandTimeout = Database_Connection.GlobalTimeout;
                 cmdTemp.CommandType = CommandType.StoredProcedure;
                 cmdTemp.ExecuteNonQuery();
             }

@@ -79,7 +79,7 @@ namespace DalviTra
                     cmdTemp.Parameters.AddWithValue("@HeaderID", ShelfLifeHeader);
                 }
 
-                cmdTemp.CommandTimeout = 600;
+                cmdTemp.CommandTimeout = Database_Connection.GlobalTimeout;
                 cmdTemp.CommandType = CommandType.StoredProcedure;
                 conTemp.Open();
                 drTemp = cmdTemp.ExecuteReader();
@@ -141,7 +141,7 @@ namespace DalviTra
                 cmdTemp.Parameters.AddWithValue("@Weight", this.Weight);
 
                 conTemp.Open();
-                cmdTemp.CommandTimeout = 600;
+                cmdTemp.CommandTimeout = Database_Connection.GlobalTimeout;
                 cmdTemp.CommandType = System.Data.CommandType.StoredProcedure;
 
                 // On insert, the new key is read from the "ID" column of the result. If the
@@ -200,7 +200,7 @@ namespace DalviTra
                 SqlDataAdapter sqldaTemp = new SqlDataAdapter("rppsp_SHELF_LIFE_SAMPLES_List", Database_Connection.ConnectionString);
                 sqldaTemp.SelectCommand.Parameters.AddWithValue("@WeightType", _WeightType);
                 sqldaTemp.SelectCommand.Parameters.AddWithValue("@HeaderID",_HeaderID);
-                sqldaTemp.SelectCommand.CommandTimeout = 600;
+                sqldaTemp.SelectCommand.CommandTimeout = Database_Connection.GlobalTimeout;
                 sqldaTemp.SelectCommand.CommandType = CommandType.StoredProcedure;
                 sqldaTemp.Fill(dtTemp);
             }
@@ -225,7 +225,7 @@ namespace DalviTra
                 cmdTemp.Parameters.AddWithValue("@ID",ID);
             
                 conTemp.Open();
-                cmdTemp.CommandTimeout = 600;
+                cmdTemp.CommandTimeout = Database_Connection.GlobalTimeout;
                 cmdTemp.CommandType = CommandType.StoredProcedure;
                 cmdTemp.ExecuteNonQuery();
             }
@@ -274,7 +274,7 @@ namespace DalviTra
                 cmdTemp.Parameters.AddWithValue("@WeightType", _WeightType);
 
                 conTemp.Open();
-                cmdTemp.CommandTimeout = 600;
+                cmdTemp.CommandTimeout = Database_Connection.GlobalTimeout;
                 cmdTemp.CommandType = CommandType.StoredProcedure;
                 SqlDataReader drTemp = null;
                 drTemp = cmdTemp.ExecuteReader();
@@ -324,7 +324,7 @@ namespace DalviTra
                 cmdTemp.Parameters.AddWithValue("@WeightType", _WeightType);
 
                 conTemp.Open();
-                cmdTemp.CommandTimeout = 600;
+                cmdTemp.CommandTimeout = Database_Connection.GlobalTimeout;
                 cmdTemp.CommandType = CommandType.StoredProcedure;
 
                 SqlDataReader drTemp = null;

@@ -46,7 +46,7 @@ namespace DalviTra
             {
                 SqlDataAdapter sqldaTemp = new SqlDataAdapter("rppsp_SITE_List_Select", conTemp);
                 
-                sqldaTemp.SelectCommand.CommandTimeout = 600;
+                sqldaTemp.SelectCommand.CommandTimeout = Database_Connection.GlobalTimeout;
                 sqldaTemp.SelectCommand.CommandType = System.Data.CommandType.StoredProcedure;
                 
                 sqldaTemp.Fill(dtTemp);
@@ -77,7 +77,7 @@ namespace DalviTra
                 
                 SqlCommand cmdTemp = new SqlCommand("rppsp_SITE_Detail_Delete", conTemp);
                 cmdTemp.Parameters.AddWithValue("@ID", ID);
-                cmdTemp.CommandTimeout = 600;
+                cmdTemp.CommandTimeout = Database_Connection.GlobalTimeout;
                 cmdTemp.CommandType = CommandType.StoredProcedure;
                 
                 if (conTemp.State == ConnectionState.Closed)
@@ -146,7 +146,7 @@ namespace DalviTra
                 // procedure's own default applies.
                 if (MassStockLastComplete != DateTime.MinValue) { cmdTemp.Parameters.AddWithValue("@MassStockLastComplete", MassStockLastComplete); }
                 
-                cmdTemp.CommandTimeout = 600;
+                cmdTemp.CommandTimeout = Database_Connection.GlobalTimeout;
                 cmdTemp.CommandType = CommandType.StoredProcedure;
 
                 if (conTemp.State == ConnectionState.Closed)
@@ -198,7 +198,7 @@ namespace DalviTra
 
                 SqlCommand cmdTemp = new SqlCommand("rppsp_SITE_Details_Select", conTemp);
                 cmdTemp.Parameters.AddWithValue("@ID", ID);
-                cmdTemp.CommandTimeout = 600;
+                cmdTemp.CommandTimeout = Database_Connection.GlobalTimeout;
                 cmdTemp.CommandType = CommandType.StoredProcedure;
 
                 if (conTemp.State != ConnectionState.Open)

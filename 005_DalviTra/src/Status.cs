@@ -76,7 +76,7 @@ namespace DalviTra
                     cmdTemp.Parameters.AddWithValue("@Type", Type);
                 }
 
-                cmdTemp.CommandTimeout = 600;
+                cmdTemp.CommandTimeout = Database_Connection.GlobalTimeout;
                 cmdTemp.CommandType = CommandType.StoredProcedure;
                 conTemp.Open();
                 drTemp = cmdTemp.ExecuteReader();
@@ -116,7 +116,7 @@ namespace DalviTra
             {
                 SqlDataAdapter sqldaTemp = new SqlDataAdapter("rppsp_STATUS_List_Select", Database_Connection.ConnectionString);
                 sqldaTemp.SelectCommand.Parameters.AddWithValue("@Type", StatusType);
-                sqldaTemp.SelectCommand.CommandTimeout = 600;
+                sqldaTemp.SelectCommand.CommandTimeout = Database_Connection.GlobalTimeout;
                 sqldaTemp.SelectCommand.CommandType = CommandType.StoredProcedure;
                 sqldaTemp.Fill(dtTemp);
             }
@@ -144,7 +144,7 @@ namespace DalviTra
                 cmdTemp.Parameters.AddWithValue("@Display", Display);
                 cmdTemp.Parameters.AddWithValue("@SortOrder", SortOrder);
                 conTemp.Open();
-                cmdTemp.CommandTimeout = 600;
+                cmdTemp.CommandTimeout = Database_Connection.GlobalTimeout;
                 cmdTemp.CommandType = CommandType.StoredProcedure;
                 cmdTemp.ExecuteNonQuery();
             }

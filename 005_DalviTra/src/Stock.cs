@@ -100,7 +100,7 @@ namespace DalviTra
 
                 // Ten minute timeout because these stock reports can run long; the same value is
                 // used throughout this layer.
-                Result.SelectCommand.CommandTimeout = 600;
+                Result.SelectCommand.CommandTimeout = Database_Connection.GlobalTimeout;
                 Result.SelectCommand.CommandType = CommandType.StoredProcedure;
 
                 DataTable a = new DataTable("tblStock");
@@ -133,7 +133,7 @@ namespace DalviTra
                 {
                     Result = new SqlDataAdapter("rppsp_STOCK_PACKAGING_SUMMARY_List_Select", Database_Connection.ConnectionString);
                 }
-                Result.SelectCommand.CommandTimeout = 600;
+                Result.SelectCommand.CommandTimeout = Database_Connection.GlobalTimeout;
                 Result.SelectCommand.CommandType = CommandType.StoredProcedure;
 
                 DataTable a = new DataTable("tblPackaging");
@@ -184,7 +184,7 @@ namespace DalviTra
             {
                 SqlDataAdapter Result = new SqlDataAdapter("rppsp_STOCK_ALLOCATION_SHIFT_List_Select", Database_Connection.ConnectionString);
                 {
-                    Result.SelectCommand.CommandTimeout = 600;
+                    Result.SelectCommand.CommandTimeout = Database_Connection.GlobalTimeout;
                     Result.SelectCommand.CommandType = CommandType.StoredProcedure;
                 }
 
@@ -221,7 +221,7 @@ namespace DalviTra
                 Result.SelectCommand.Parameters.AddWithValue("@EnteredStoreDateFrom", EnteredStoreDateFrom);
                 Result.SelectCommand.Parameters.AddWithValue("@EnteredStoreDateTo", EnteredStoreDateTo);
 
-                Result.SelectCommand.CommandTimeout = 600;
+                Result.SelectCommand.CommandTimeout = Database_Connection.GlobalTimeout;
                 Result.SelectCommand.CommandType = CommandType.StoredProcedure;
 
                 DataTable a = new DataTable("tblAllocation");

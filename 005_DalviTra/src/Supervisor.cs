@@ -22,7 +22,7 @@ namespace DalviTra
                 a.Parameters.AddWithValue("@Event", EventName);
                 a.Parameters.AddWithValue("@Reason", Reason);
 
-                a.CommandTimeout = 600;
+                a.CommandTimeout = Database_Connection.GlobalTimeout;
                 a.CommandType = CommandType.StoredProcedure;
 
                 Con.Open();

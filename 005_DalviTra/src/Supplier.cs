@@ -61,7 +61,7 @@ namespace DalviTra
                 }
                 // The procedure needs the supplier key to return the encrypted columns.
                 da.SelectCommand.Parameters.AddWithValue("@EncryptionKey", Encryption.Key_Suppliers);
-                da.SelectCommand.CommandTimeout = 600;
+                da.SelectCommand.CommandTimeout = Database_Connection.GlobalTimeout;
                 da.SelectCommand.CommandType = CommandType.StoredProcedure;
                 da.Fill(Result);
             }
@@ -82,7 +82,7 @@ namespace DalviTra
                 a.Parameters.AddWithValue("@ID", this.ID);
                 a.Parameters.AddWithValue("@EncryptionKey", Encryption.Key_Suppliers);
 
-                a.CommandTimeout = 600;
+                a.CommandTimeout = Database_Connection.GlobalTimeout;
                 a.CommandType = CommandType.StoredProcedure;
 
                 Con.Open();
@@ -167,7 +167,7 @@ namespace DalviTra
 
                 Con.Open();
 
-                a.CommandTimeout = 600; a.CommandType = CommandType.StoredProcedure;
+                a.CommandTimeout = Database_Connection.GlobalTimeout; a.CommandType = CommandType.StoredProcedure;
 
                 a.ExecuteNonQuery();
             }
@@ -252,7 +252,7 @@ namespace DalviTra
 
                 Con.Open();
 
-                a.CommandTimeout = 600;
+                a.CommandTimeout = Database_Connection.GlobalTimeout;
                 a.CommandType = CommandType.StoredProcedure;
 
                 // Both procedures must return the row's Guid as a scalar; after an insert this

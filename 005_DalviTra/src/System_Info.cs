@@ -20,7 +20,7 @@ namespace DalviTra
                 // @@version returns several lines of text; only the part before the first tab is
                 // kept.
                 SqlCommand a = new SqlCommand("SELECT @@version", Con);
-                a.CommandTimeout = 600;
+                a.CommandTimeout = Database_Connection.GlobalTimeout;
                 Con.Open();
 
                 R = a.ExecuteReader();
@@ -59,7 +59,7 @@ namespace DalviTra
                 SqlCommand a = new SqlCommand("SELECT SERVERPROPERTY(@Property)", Con);
                 a.Parameters.AddWithValue("@Property", Setting);
                 {
-                    a.CommandTimeout = 600;
+                    a.CommandTimeout = Database_Connection.GlobalTimeout;
                     Con.Open();
                 }
 
@@ -94,7 +94,7 @@ namespace DalviTra
                 // CommandType stays Text, so the procedure name runs as a batch with no arguments
                 // and reports the current database.
                 SqlCommand a = new SqlCommand("sp_spaceused", Con);
-                a.CommandTimeout = 600; Con.Open();
+                a.CommandTimeout = Database_Connection.GlobalTimeout; Con.Open();
 
                 R = a.ExecuteReader();
 

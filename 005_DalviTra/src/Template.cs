@@ -48,7 +48,7 @@ namespace DalviTra
                 SqlCommand a = new SqlCommand("rppsp_TEMPLATE_Detail_ByName_Select", Con);
                 a.Parameters.AddWithValue("@Template", TemplateName);
 
-                a.CommandTimeout = 600;
+                a.CommandTimeout = Database_Connection.GlobalTimeout;
                 a.CommandType = CommandType.StoredProcedure;
 
                 Con.Open();
@@ -98,7 +98,7 @@ namespace DalviTra
                 }
                 a.Parameters.AddWithValue("@Name", this.Name);
 
-                a.CommandTimeout = 600;
+                a.CommandTimeout = Database_Connection.GlobalTimeout;
                 a.CommandType = CommandType.StoredProcedure;
 
                 Con.Open();
@@ -158,7 +158,7 @@ namespace DalviTra
                 }
                 a.Parameters.AddWithValue("@Value", Value);
 
-                a.CommandTimeout = 600;
+                a.CommandTimeout = Database_Connection.GlobalTimeout;
                 a.CommandType = CommandType.StoredProcedure;
 
                 Con.Open();
@@ -189,7 +189,7 @@ namespace DalviTra
                 {
                     SqlDataAdapter da = new SqlDataAdapter("rppsp_TEMPLATE_List_Select", Database_Connection.ConnectionString);
                     {
-                        da.SelectCommand.CommandTimeout = 600;
+                        da.SelectCommand.CommandTimeout = Database_Connection.GlobalTimeout;
                         da.SelectCommand.CommandType = CommandType.StoredProcedure;
                     }
 

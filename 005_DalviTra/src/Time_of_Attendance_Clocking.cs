@@ -74,7 +74,7 @@ namespace DalviTra
                     dcmd.Parameters.AddWithValue("@Person", Person);
                 }
                 dcon.Open();
-                dcmd.CommandTimeout = 600;
+                dcmd.CommandTimeout = Database_Connection.GlobalTimeout;
                 dcmd.CommandType = CommandType.StoredProcedure;
                 SqlDataReader dr = dcmd.ExecuteReader();
                 while (dr.Read())
@@ -174,7 +174,7 @@ namespace DalviTra
                 dcmd.Parameters.AddWithValue("@LastUpdatedBy", this.LastUpdatedBy);
                 dcmd.Parameters.AddWithValue("@Site", this.Site);
                 dcon.Open();
-                dcmd.CommandTimeout = 600;
+                dcmd.CommandTimeout = Database_Connection.GlobalTimeout;
                 dcmd.CommandType = CommandType.StoredProcedure;
                 this.ID = (Guid)dcmd.ExecuteScalar();
             }
@@ -209,7 +209,7 @@ namespace DalviTra
                 {
                     sda.SelectCommand.Parameters.AddWithValue("@DateTo", DateTo);
                 }
-                sda.SelectCommand.CommandTimeout = 600;
+                sda.SelectCommand.CommandTimeout = Database_Connection.GlobalTimeout;
                 sda.SelectCommand.CommandType = CommandType.StoredProcedure;
                 sda.Fill(dt);
                 foreach (DataRow drSysPols in dt.Rows)
@@ -243,7 +243,7 @@ namespace DalviTra
                 SqlCommand dcmd = new SqlCommand("rppsp_Person_Time_Of_Attendance_Site_Detail_Delete", dcon);
                 dcmd.Parameters.AddWithValue("@ID", this.ID);
                 dcon.Open();
-                dcmd.CommandTimeout = 600;
+                dcmd.CommandTimeout = Database_Connection.GlobalTimeout;
                 dcmd.CommandType = CommandType.StoredProcedure;
                 dcmd.ExecuteNonQuery();
             }
@@ -292,7 +292,7 @@ namespace DalviTra
                 {
                     sda.SelectCommand.Parameters.AddWithValue("@DateTo", DateTo);
                 }
-                sda.SelectCommand.CommandTimeout = 600;
+                sda.SelectCommand.CommandTimeout = Database_Connection.GlobalTimeout;
                 sda.SelectCommand.CommandType = CommandType.StoredProcedure;
                 sda.Fill(dt);
                 return dt;
@@ -313,7 +313,7 @@ namespace DalviTra
             try
             {
                 SqlDataAdapter sda = new SqlDataAdapter("rppsp_Person_Time_Of_Attendance_Site_Bulk_Edit_List", Database_Connection.SQLConnection);
-                sda.SelectCommand.CommandTimeout = 600;
+                sda.SelectCommand.CommandTimeout = Database_Connection.GlobalTimeout;
                 sda.SelectCommand.CommandType = CommandType.StoredProcedure;
                 sda.SelectCommand.Parameters.AddWithValue("@PeopleEncryptionKey", Encryption.Key_People);
                 sda.SelectCommand.Parameters.AddWithValue("@DateFrom", DateFrom);
@@ -348,7 +348,7 @@ namespace DalviTra
             {
                 dcmd = new SqlCommand("rppsp_Person_Time_Of_Attendance_Site_Bulk_Edit_Update", dcon);
                 dcmd.CommandType = CommandType.StoredProcedure;
-                dcmd.CommandTimeout = 600;
+                dcmd.CommandTimeout = Database_Connection.GlobalTimeout;
                 dcmd.Parameters.AddWithValue("@ID", this.ID);
                 dcmd.Parameters.AddWithValue("@ClockedIn", this.Clocked_In);
                 dcmd.Parameters.AddWithValue("@ClockedOut", this.Clocked_Out);

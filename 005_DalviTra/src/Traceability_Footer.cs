@@ -31,7 +31,7 @@ namespace DalviTra
             try
             {
                 SqlDataAdapter sda = new SqlDataAdapter("rppsp_TRACEABILITY_FOOTER_List_Select", Database_Connection.ConnectionString);
-                sda.SelectCommand.CommandTimeout = 600;
+                sda.SelectCommand.CommandTimeout = Database_Connection.GlobalTimeout;
                 sda.SelectCommand.CommandType = CommandType.StoredProcedure;
                 if (DateFrom.HasValue)
                 {
@@ -77,7 +77,7 @@ namespace DalviTra
                 dcmd.Parameters.AddWithValue("@DateFrom", this.DateFrom);
                 dcmd.Parameters.AddWithValue("@DateTo", this.DateTo);
                 dcon.Open();
-                dcmd.CommandTimeout = 600;
+                dcmd.CommandTimeout = Database_Connection.GlobalTimeout;
                 dcmd.CommandType = CommandType.StoredProcedure;
                 this.ID = new Guid(dcmd.ExecuteScalar().ToString());
             }
@@ -115,7 +115,7 @@ namespace DalviTra
                 SqlCommand dcmd = new SqlCommand("rppsp_TRACEABILITY_FOOTER_Delete", dcon);
                 dcmd.Parameters.AddWithValue("@ID", this.ID);
                 dcon.Open();
-                dcmd.CommandTimeout = 600;
+                dcmd.CommandTimeout = Database_Connection.GlobalTimeout;
                 dcmd.CommandType = CommandType.StoredProcedure;
                 dcmd.ExecuteNonQuery();
             }
@@ -153,7 +153,7 @@ namespace DalviTra
             {
                 SqlCommand dcmd = new SqlCommand("rppsp_TRACEABILITY_FOOTER_Details_Select", dcon);
                 dcmd.Parameters.AddWithValue("@ID", this.ID);
-                dcmd.CommandTimeout = 600;
+                dcmd.CommandTimeout = Database_Connection.GlobalTimeout;
                 dcmd.CommandType = CommandType.StoredProcedure;
                 dcon.Open();
                 SqlDataReader dr = dcmd.ExecuteReader();

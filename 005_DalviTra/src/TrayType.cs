@@ -33,7 +33,7 @@ namespace DalviTra
                 SqlDataAdapter sda = new SqlDataAdapter("rppsp_TRAY_TYPE_List_Select", Database_Connection.ConnectionString);
                 sda.SelectCommand.Parameters.AddWithValue("@Active", Active);
                 sda.SelectCommand.Parameters.AddWithValue("@AlwaysInclude", AlwaysInclude);
-                sda.SelectCommand.CommandTimeout = 600;
+                sda.SelectCommand.CommandTimeout = Database_Connection.GlobalTimeout;
                 sda.SelectCommand.CommandType = CommandType.StoredProcedure;
                 sda.Fill(dt);
             }
@@ -59,7 +59,7 @@ namespace DalviTra
             {
                 SqlCommand dcmd = new SqlCommand("rppsp_TRAY_TYPE_Detail_Select", dcon);
                 dcmd.Parameters.AddWithValue("@ID", this.ID);
-                dcmd.CommandTimeout = 600;
+                dcmd.CommandTimeout = Database_Connection.GlobalTimeout;
                 dcmd.CommandType = CommandType.StoredProcedure;
                 dcon.Open();
                 dr = dcmd.ExecuteReader();
@@ -100,7 +100,7 @@ namespace DalviTra
                 SqlCommand dcmd = new SqlCommand("rppsp_TRAY_TYPE_Detail_Delete", dcon);
                 dcmd.Parameters.AddWithValue("@ID", this.ID);
                 dcon.Open();
-                dcmd.CommandTimeout = 600;
+                dcmd.CommandTimeout = Database_Connection.GlobalTimeout;
                 dcmd.CommandType = CommandType.StoredProcedure;
                 dcmd.ExecuteNonQuery();
             }
@@ -150,7 +150,7 @@ namespace DalviTra
                 dcmd.Parameters.AddWithValue("@Weight", this.Weight);
                 dcmd.Parameters.AddWithValue("@Active", this.Active);
                 dcon.Open();
-                dcmd.CommandTimeout = 600;
+                dcmd.CommandTimeout = Database_Connection.GlobalTimeout;
                 dcmd.CommandType = CommandType.StoredProcedure;
                 this.ID = (Guid)dcmd.ExecuteScalar();
             }

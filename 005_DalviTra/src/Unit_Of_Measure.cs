@@ -32,7 +32,7 @@ namespace DalviTra
             {
                 SqlDataAdapter sda = new SqlDataAdapter("rppsp_PRODUCT_UOM_List_Select", Database_Connection.ConnectionString);
                 sda.SelectCommand.Parameters.AddWithValue("@Type", Type);
-                sda.SelectCommand.CommandTimeout = 600;
+                sda.SelectCommand.CommandTimeout = Database_Connection.GlobalTimeout;
                 sda.SelectCommand.CommandType = CommandType.StoredProcedure;
                 sda.Fill(dt);
             }
@@ -55,7 +55,7 @@ namespace DalviTra
             {
                 SqlCommand dcmd = new SqlCommand("rppsp_PRODUCT_UOM_Detail_Select", dcon);
                 dcmd.Parameters.AddWithValue("@ID", this.ID);
-                dcmd.CommandTimeout = 600;
+                dcmd.CommandTimeout = Database_Connection.GlobalTimeout;
                 dcmd.CommandType = CommandType.StoredProcedure;
                 dcon.Open();
                 SqlDataReader dr = dcmd.ExecuteReader();

@@ -60,7 +60,7 @@ namespace DalviTra
                 }
 
 
-                command.CommandTimeout = 600;
+                command.CommandTimeout = Database_Connection.GlobalTimeout;
                 command.CommandType = CommandType.StoredProcedure;
                 connection.Open();
 
@@ -142,7 +142,7 @@ namespace DalviTra
                 command.Parameters.AddWithValue("@Username", Username);
 
                 connection.Open();
-                command.CommandTimeout = 600;
+                command.CommandTimeout = Database_Connection.GlobalTimeout;
                 command.CommandType = System.Data.CommandType.StoredProcedure;
 
                 SqlDataReader reader = command.ExecuteReader();
@@ -295,7 +295,7 @@ namespace DalviTra
                 command.Parameters.AddWithValue("@Field_User", Field_User);
 
                 SQLConn.Open();
-                command.CommandTimeout = 600;
+                command.CommandTimeout = Database_Connection.GlobalTimeout;
                 command.CommandType = System.Data.CommandType.StoredProcedure;
                 ID = (Guid)command.ExecuteScalar();
                 if (NewUser)
@@ -393,7 +393,7 @@ namespace DalviTra
                     adapter.SelectCommand.Parameters.AddWithValue("@EncryptionKey", Encryption.Key_Users);
                 }
 
-                adapter.SelectCommand.CommandTimeout = 600;
+                adapter.SelectCommand.CommandTimeout = Database_Connection.GlobalTimeout;
                 adapter.SelectCommand.CommandType = System.Data.CommandType.StoredProcedure;
                 adapter.Fill(table);
             }
@@ -422,7 +422,7 @@ namespace DalviTra
 
                 Pos = 3;
                 SQLConn.Open();
-                command.CommandTimeout = 600;
+                command.CommandTimeout = Database_Connection.GlobalTimeout;
                 command.CommandType = System.Data.CommandType.StoredProcedure;
                 Convert.ToBoolean(command.ExecuteScalar());
 
@@ -452,7 +452,7 @@ namespace DalviTra
                     command.Parameters.AddWithValue("@ID", ID);
 
                     SQLConn.Open();
-                    command.CommandTimeout = 600;
+                    command.CommandTimeout = Database_Connection.GlobalTimeout;
                     command.CommandType = System.Data.CommandType.StoredProcedure;
                     command.ExecuteNonQuery();
 
@@ -528,7 +528,7 @@ namespace DalviTra
             {
                 adapter = new SqlDataAdapter("rppsp_USER_Log_List", Database_Connection.ConnectionString);
 
-                adapter.SelectCommand.CommandTimeout = 600;
+                adapter.SelectCommand.CommandTimeout = Database_Connection.GlobalTimeout;
                 adapter.SelectCommand.CommandType = System.Data.CommandType.StoredProcedure;
                 adapter.Fill(table);
             }
@@ -560,7 +560,7 @@ namespace DalviTra
             {
                 SqlCommand command = new SqlCommand("rppsp_USER_Roles_Detail_Select", connection);
                 command.Parameters.AddWithValue("@ID", ID);
-                command.CommandTimeout = 600;
+                command.CommandTimeout = Database_Connection.GlobalTimeout;
                 command.CommandType = System.Data.CommandType.StoredProcedure;
                 connection.Open();
 
@@ -607,7 +607,7 @@ namespace DalviTra
 
                 adapter.SelectCommand.Parameters.AddWithValue("@User", User);
                 adapter.SelectCommand.Parameters.AddWithValue("@AdminOnly", AdminRole);
-                adapter.SelectCommand.CommandTimeout = 600;
+                adapter.SelectCommand.CommandTimeout = Database_Connection.GlobalTimeout;
                 adapter.SelectCommand.CommandType = System.Data.CommandType.StoredProcedure;
                 adapter.Fill(table);
             }
@@ -650,7 +650,7 @@ namespace DalviTra
                 command.Parameters.AddWithValue("@Admin", Admin);
 
                 SQLConn.Open();
-                command.CommandTimeout = 600;
+                command.CommandTimeout = Database_Connection.GlobalTimeout;
                 command.CommandType = System.Data.CommandType.StoredProcedure;
                 ID = (Guid)command.ExecuteScalar();
             }
@@ -686,7 +686,7 @@ namespace DalviTra
                 command.Parameters.AddWithValue("@ID", ID);
 
                 SQLConn.Open();
-                command.CommandTimeout = 600;
+                command.CommandTimeout = Database_Connection.GlobalTimeout;
                 command.CommandType = System.Data.CommandType.StoredProcedure;
                 command.ExecuteNonQuery();
             }

@@ -35,7 +35,7 @@ namespace DalviTra
             try
             {
                 SqlDataAdapter adapter = new SqlDataAdapter("rppsp_VARIETY_List_Select", Database_Connection.ConnectionString);
-                adapter.SelectCommand.CommandTimeout = 600;
+                adapter.SelectCommand.CommandTimeout = Database_Connection.GlobalTimeout;
                 adapter.SelectCommand.CommandType = System.Data.CommandType.StoredProcedure;
                 adapter.SelectCommand.Parameters.AddWithValue("@Enabled", Enabled);
                 adapter.SelectCommand.Parameters.AddWithValue("@ProductGroup", ProductGroup);
@@ -63,7 +63,7 @@ namespace DalviTra
                 command.Parameters.AddWithValue("@ID", ID);
 
                 SQLConn.Open();
-                command.CommandTimeout = 600;
+                command.CommandTimeout = Database_Connection.GlobalTimeout;
                 command.CommandType = System.Data.CommandType.StoredProcedure;
                 command.ExecuteNonQuery();
             }
@@ -118,7 +118,7 @@ namespace DalviTra
                 command.Parameters.AddWithValue("@ExternalCode", ExternalCode);
 
                 SQLConn.Open();
-                command.CommandTimeout = 600;
+                command.CommandTimeout = Database_Connection.GlobalTimeout;
                 command.CommandType = System.Data.CommandType.StoredProcedure;
                 this.ID = new Guid(command.ExecuteScalar().ToString());
             }
@@ -167,7 +167,7 @@ namespace DalviTra
                     command.Parameters.AddWithValue("@ID", ID);
                 }
 
-                command.CommandTimeout = 600;
+                command.CommandTimeout = Database_Connection.GlobalTimeout;
                 command.CommandType = System.Data.CommandType.StoredProcedure;
 
                 SQLConn.Open();

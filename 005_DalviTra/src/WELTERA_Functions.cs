@@ -197,7 +197,7 @@ namespace DalviTra
             {
                 cnn.Open();
 
-                cmd.CommandTimeout = 600;
+                cmd.CommandTimeout = Database_Connection.GlobalTimeout;
                 cmd.CommandType = CommandType.Text;
 
                 Result = (DateTime)cmd.ExecuteScalar();
