@@ -12,9 +12,7 @@ Imports System.Windows.Forms
 ''' </summary>
 Public Class Forecasts
     ''' <summary>
-    ''' Number of forecast days. The column loop in ProcessForecast counts to 13 literally, and
-    ''' CalculateForecastProductStock and CalculateForecastWaste use 14 literally, so those must
-    ''' change with it.
+    ''' Number of forecast days.
     ''' </summary>
     Public Const intForecastDays As Integer = 14
     ''' <summary>
@@ -397,7 +395,7 @@ Public Class Forecasts
             Dim c As Integer = 0
             ' Fourteen day groups at offsets 0 to 13; later loops address the same dates by name
             ' through intForecastDays.
-            Do While c <= 13
+            Do While c <= intForecastDays - 1
                 Dim curDate As Date = Now.AddDays(c)
                 ' Holds the stored record ID; null means the day has no stored record, which the
                 ' carry-forward step below uses to find days to fill.
@@ -1456,7 +1454,7 @@ NextHarvestDate:
                 'Set once the product stock of a date in this row has been entered explicitly
                 Dim ProductStockSourceExplicitlySet As Boolean = False
                 Dim ValueDate As Date = Today.Date
-                Dim LastDayOfForecast As Date = Today.AddDays(14)
+                Dim LastDayOfForecast As Date = Today.AddDays(intForecastDays)
                 Dim Product As Guid = Guid.Empty : Guid.TryParse(Row("Product").ToString, Product)
                 Dim Customer As Guid = Guid.Empty : Guid.TryParse(Row("Customer").ToString, Customer)
 
@@ -1767,7 +1765,7 @@ NextProdStockDate:
             If Row IsNot Nothing AndAlso dtValue.Columns IsNot Nothing AndAlso dtValue.Columns.Count > 0 Then
                 Dim ProductStockAlreadySetToManualEntry As Boolean = False
                 Dim ValueDate As Date : ValueDate = Today.Date
-                Dim LastDayOfForecast As Date : LastDayOfForecast = Today.AddDays(14)
+                Dim LastDayOfForecast As Date : LastDayOfForecast = Today.AddDays(intForecastDays)
 
                 Dim ProductGuid As Guid = Guid.Empty : Guid.TryParse(Row("Product").ToString, ProductGuid)
                 Dim CustomerGuid As Guid = Guid.Empty : Guid.TryParse(Row("Customer").ToString, CustomerGuid)
