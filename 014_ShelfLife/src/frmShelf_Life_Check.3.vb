@@ -55,7 +55,7 @@ Partial Public Class frmShelf_Life_Check
                     Case 14 : pnlDay14.BackColor = cRed
                 End Select
                 '
-                If objShelf_Life IsNot Nothing AndAlso CType(objShelf_Life, PritaRia.Shelf_Life).DayOfShelfLifeFail > 0 Then
+                If objShelf_Life IsNot Nothing AndAlso objShelf_Life.DayOfShelfLifeFail > 0 Then
                     ' When day 1 is labelled as day 0, the date offset is one day less. This runs
                     ' after the panel highlight, so the panel keeps the unadjusted day.
                     If lbl02_Day1.Text = My.Resources.Strings.Day0 Then
@@ -307,8 +307,8 @@ Partial Public Class frmShelf_Life_Check
                 intDay = Guid.Empty
                 booNew_Status = True
             Else
-                intDay = CType(objShelf_Life, PritaRia.Shelf_Life).ID
-                booNew_Status = CType(objShelf_Life, PritaRia.Shelf_Life).Active
+                intDay = objShelf_Life.ID
+                booNew_Status = objShelf_Life.Active
             End If
 
             Dim objShelfLife_Day_Image As Shelf_Life_Day_Image
@@ -435,15 +435,15 @@ Partial Public Class frmShelf_Life_Check
                 End If
             Else
                 ' Figures are recalculated from stored samples only for an active header record.
-                If CType(objShelf_Life, PritaRia.Shelf_Life).Active Then
-                    Dim decTotalValue As Decimal = DalviTra.Shelf_Life_Samples.GetTotalWeightByHeader(CType(objShelf_Life, PritaRia.Shelf_Life).ID, guiStartID)
-                    Dim decAverageValue As Decimal = DalviTra.Shelf_Life_Samples.GetAverageValueByHeader(CType(objShelf_Life, PritaRia.Shelf_Life).ID, guiStartID)
-                    Dim decEndValue As Decimal = DalviTra.Shelf_Life_Samples.GetAverageValueByHeader(CType(objShelf_Life, PritaRia.Shelf_Life).ID, guiEndID)
+                If objShelf_Life.Active Then
+                    Dim decTotalValue As Decimal = DalviTra.Shelf_Life_Samples.GetTotalWeightByHeader(objShelf_Life.ID, guiStartID)
+                    Dim decAverageValue As Decimal = DalviTra.Shelf_Life_Samples.GetAverageValueByHeader(objShelf_Life.ID, guiStartID)
+                    Dim decEndValue As Decimal = DalviTra.Shelf_Life_Samples.GetAverageValueByHeader(objShelf_Life.ID, guiEndID)
                     ' End total is the start total minus the entered weight loss, spread over the
                     ' start sample count.
                     Dim decEndAverage As Decimal = decTotalValue - numResults_WeightLossEndOfBB.Value
                     Dim intSampleQuantity As Integer = 1
-                    Dim dtbSamples As DataTable = DalviTra.Shelf_Life_Samples.List(CType(objShelf_Life, PritaRia.Shelf_Life).ID, guiStartID)
+                    Dim dtbSamples As DataTable = DalviTra.Shelf_Life_Samples.List(objShelf_Life.ID, guiStartID)
                     If dtbSamples IsNot Nothing AndAlso dtbSamples.Rows.Count > 0 Then
                         intSampleQuantity = dtbSamples.Rows.Count
                     End If
@@ -487,10 +487,10 @@ Partial Public Class frmShelf_Life_Check
                     EndWeights = frmWeights.SampleList
                 End If
             Else
-                If CType(objShelf_Life, PritaRia.Shelf_Life).Active Then
-                    Dim decTotalStartValue As Decimal = DalviTra.Shelf_Life_Samples.GetTotalWeightByHeader(CType(objShelf_Life, PritaRia.Shelf_Life).ID, guiStartID)
-                    Dim decAverageStartValue As Decimal = DalviTra.Shelf_Life_Samples.GetAverageValueByHeader(CType(objShelf_Life, PritaRia.Shelf_Life).ID, guiStartID)
-                    Dim decAverageEndValue As Decimal = DalviTra.Shelf_Life_Samples.GetAverageValueByHeader(CType(objShelf_Life, PritaRia.Shelf_Life).ID, guiEndID)
+                If objShelf_Life.Active Then
+                    Dim decTotalStartValue As Decimal = DalviTra.Shelf_Life_Samples.GetTotalWeightByHeader(objShelf_Life.ID, guiStartID)
+                    Dim decAverageStartValue As Decimal = DalviTra.Shelf_Life_Samples.GetAverageValueByHeader(objShelf_Life.ID, guiStartID)
+                    Dim decAverageEndValue As Decimal = DalviTra.Shelf_Life_Samples.GetAverageValueByHeader(objShelf_Life.ID, guiEndID)
                     ' The calculation uses the averages only, so 200 start and 180 end give 10.
                     ' The same guards as for start weights force 0.
                     If decAverageStartValue > 0 AndAlso decAverageStartValue >= decAverageEndValue Then
@@ -515,16 +515,16 @@ Partial Public Class frmShelf_Life_Check
     Private Sub numResults_WeightLossEndOfBB_ValueChanged(sender As Object, e As EventArgs) Handles numResults_WeightLossEndOfBB.ValueChanged, numResults_WeightEndOfBB.ValueChanged
         Try
             'just calculate the Formula here
-            If objShelf_Life IsNot Nothing AndAlso CType(objShelf_Life, PritaRia.Shelf_Life).Active Then
+            If objShelf_Life IsNot Nothing AndAlso objShelf_Life.Active Then
                 Dim guiStartID As Guid = (New DalviTra.Control_Data("Shelf_Life_Samples_Type", "START")).ID
                 Dim guiEndID As Guid = (New DalviTra.Control_Data("Shelf_Life_Samples_Type", "END")).ID
-                Dim decTotalValue As Decimal = DalviTra.Shelf_Life_Samples.GetTotalWeightByHeader(CType(objShelf_Life, PritaRia.Shelf_Life).ID, guiStartID)
-                Dim decAverageValue As Decimal = DalviTra.Shelf_Life_Samples.GetAverageValueByHeader(CType(objShelf_Life, PritaRia.Shelf_Life).ID, guiStartID)
+                Dim decTotalValue As Decimal = DalviTra.Shelf_Life_Samples.GetTotalWeightByHeader(objShelf_Life.ID, guiStartID)
+                Dim decAverageValue As Decimal = DalviTra.Shelf_Life_Samples.GetAverageValueByHeader(objShelf_Life.ID, guiStartID)
                 Dim decEndAverage As Decimal = decTotalValue - numResults_WeightEndOfBB.Value
                 ' The sample count defaults to 1 so the per-sample division never divides by zero
                 ' when no start samples are listed.
                 Dim intSampleQuantity As Integer = 1
-                Dim dtbSamples As DataTable = DalviTra.Shelf_Life_Samples.List(CType(objShelf_Life, PritaRia.Shelf_Life).ID, guiStartID)
+                Dim dtbSamples As DataTable = DalviTra.Shelf_Life_Samples.List(objShelf_Life.ID, guiStartID)
                 If dtbSamples IsNot Nothing AndAlso dtbSamples.Rows.Count > 0 Then
                     intSampleQuantity = dtbSamples.Rows.Count
                 End If
@@ -644,7 +644,7 @@ Partial Public Class frmShelf_Life_Check
 
     ''' <summary> Puts the check being worked on into the controls. </summary>
     Private Sub ShowCheck()
-        Dim objCheck As PritaRia.Shelf_Life = CType(objShelf_Life, PritaRia.Shelf_Life)
+        Dim objCheck As PritaRia.Shelf_Life = objShelf_Life
         lblCheck_Number.Text = objCheck.Number.ToString
         lblCheck_LoggedBy.Text = New DalviTra.User(objCheck.LoggedBy).Name
         chkCheck_Active.Checked = objCheck.Active
@@ -817,14 +817,14 @@ Partial Public Class frmShelf_Life_Check
                     objShelf_Life = New DalviTra.Shelf_Life(ProductionOrder)
                 End If
                 ' The pallet or production order already has a check.
-                If CType(objShelf_Life, PritaRia.Shelf_Life).ID <> Guid.Empty Then
+                If objShelf_Life.ID <> Guid.Empty Then
                     objShelf_Life = Nothing
                     MessageBox.Show(My.Resources.Strings.ShelfLifeCheckExists, My.Resources.Strings.ShelfLifeCheckExists_Title, MessageBoxButtons.OK, MessageBoxIcon.Error)
                     Exit Sub
                 End If
             End If
 
-            Dim objCheck As PritaRia.Shelf_Life = CType(objShelf_Life, PritaRia.Shelf_Life)
+            Dim objCheck As PritaRia.Shelf_Life = objShelf_Life
             objCheck.Active = chkCheck_Active.Checked
             objCheck.StartDate = dtpCheck_StartDate.Value.Date
             objCheck.PerformChecksUntil = dtpCheck_CheckUntil.Value.Date
