@@ -34,7 +34,7 @@ Public Class frmTray_Pallet_Stock_Maintenance
         Try
             ' Only a setting equal to "true", in any letter case, lets the screen open. A missing
             ' value falls back to False.
-            If Not CBool(IIf(Settings.Setting("EnableTrayPalletStock", False).ToUpper = "TRUE", True, False)) Then
+            If Settings.Setting("EnableTrayPalletStock", False).ToUpper <> "TRUE" Then
                 MessageBox.Show(My.Resources.Strings.ProgramNotEnabled, My.Resources.Strings._Error, MessageBoxButtons.OK, MessageBoxIcon.Error)
                 ' Close inside Load does not stop the handler, so the Return is needed to skip
                 ' loading.

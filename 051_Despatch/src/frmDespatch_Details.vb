@@ -724,7 +724,7 @@ Public Class frmDespatch_Details
             Dim TrayPalletStockEnabled As Boolean = IIf(Settings.Setting("EnableTrayPalletStock", False).ToUpper = "TRUE", True, False)
             ' Stock is deducted here unless DeductTrayPalletDuringProduction is TRUE, in which
             ' case it was already taken during production.
-            Dim DeduceOnDespatch As Boolean = Not CBool(IIf(Settings.Setting("DeductTrayPalletDuringProduction", False).ToUpper = "TRUE", True, False))
+            Dim DeduceOnDespatch As Boolean = Settings.Setting("DeductTrayPalletDuringProduction", False).ToUpper <> "TRUE"
             If TrayPalletStockEnabled Then
                 If DeduceOnDespatch Then
                     For Each DataRow1 As DataRow In DalviTra.Despatch_Detail.List(Despatch.ID).Rows

@@ -16,8 +16,8 @@ Partial Public Class frmLabel_Room_Checks_Header_Detail
 
             ' Both settings count as true only when their text reads TRUE in any letter case.
             ' Anything else, including the False default, counts as false.
-            Dim SkipSection2TimesEdit As Boolean = CBool(IIf(Settings.Setting("QALabelRoomSection2TimesAllowEditing", False).ToString.ToUpper = "TRUE", True, False))
-            Dim UnrestrictedSection2LastImageEdit As Boolean = CBool(IIf(Settings.Setting("QA_UnrestrictedSection2LastImageEdit", False).ToString.ToUpper = "TRUE", True, False))
+            Dim SkipSection2TimesEdit As Boolean = Settings.Setting("QALabelRoomSection2TimesAllowEditing", False).ToString.ToUpper = "TRUE"
+            Dim UnrestrictedSection2LastImageEdit As Boolean = Settings.Setting("QA_UnrestrictedSection2LastImageEdit", False).ToString.ToUpper = "TRUE"
 
             '----------------------------------------
             'Section 3
