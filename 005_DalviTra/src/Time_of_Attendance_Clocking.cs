@@ -212,12 +212,12 @@ namespace DalviTra
                 sda.SelectCommand.CommandTimeout = Database_Connection.GlobalTimeout;
                 sda.SelectCommand.CommandType = CommandType.StoredProcedure;
                 sda.Fill(dt);
-                foreach (DataRow drSysPols in dt.Rows)
+                foreach (DataRow drClocking in dt.Rows)
                 {
-                    Guid LocatedSysPol = System.Guid.Empty;
-                    if (System.Guid.TryParse(drSysPols["ID"].ToString(), out LocatedSysPol))
+                    Guid ClockingID = System.Guid.Empty;
+                    if (System.Guid.TryParse(drClocking["ID"].ToString(), out ClockingID))
                     {
-                        if(LocatedSysPol != ID && LocatedSysPol != System.Guid.Empty)
+                        if(ClockingID != ID && ClockingID != System.Guid.Empty)
                         {
                             pass = false;
                         } 
