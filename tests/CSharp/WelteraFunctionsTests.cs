@@ -4,7 +4,7 @@ using Xunit;
 
 namespace Tests.CSharp
 {
-    public class WeltraFunctionsTests
+    public class WelteraFunctionsTests
     {
         private static DataView Pallets()
         {
