@@ -35,7 +35,7 @@ namespace QuateRa
         /// </summary>
         public struct PeopleCandidates
         {
-            public string petsonID;
+            public string personID;
             public float confidence;
         }
 
@@ -98,7 +98,7 @@ namespace QuateRa
                 else
                 {
                     // The first candidate is taken in the order the service returned them.
-                    personID = candidates[0].petsonID;
+                    personID = candidates[0].personID;
                 }
 
                 if (!(Callback is null))
@@ -449,7 +449,7 @@ namespace QuateRa
                 foreach (JObject candidate in peopleCandidates)
                 {
                     PeopleCandidates personCandidate = new PeopleCandidates();
-                    personCandidate.petsonID = candidate["personId"].ToString();
+                    personCandidate.personID = candidate["personId"].ToString();
                     personCandidate.confidence = (float)candidate["confidence"];
                     candidates.Add(personCandidate);
                 }

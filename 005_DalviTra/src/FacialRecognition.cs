@@ -22,7 +22,7 @@ namespace DalviTra
 
         public struct PeopleCandidates
         {
-            public string petsonID;
+            public string personID;
             public float confidence;
         }
 
@@ -93,7 +93,7 @@ namespace DalviTra
                 {
                     // Only the first candidate is used. The request asks for up to 5 candidates
                     // with a confidence threshold of 0.5.
-                    ReturnValue = PeopleCandidates[0].petsonID;
+                    ReturnValue = PeopleCandidates[0].personID;
                 }
 
                 if (Callback != null)
@@ -594,7 +594,7 @@ namespace DalviTra
                     JObject jo = (JObject)jt;
 
                     PeopleCandidates pc;
-                    pc.petsonID = jo["personId"].ToString();
+                    pc.personID = jo["personId"].ToString();
                     // Confidence is read as a float, in the range 0 to 1 from the service, for
                     // example 0.87.
                     pc.confidence = (float)jo["confidence"];
