@@ -28,7 +28,7 @@ namespace QuateRa
         /// IdentifyPerson returns this value, and also passes it to the callback, when a face was
         /// found but no person matched.
         /// </summary>
-        public const string constPeronNotRecognised = "PERSON_NOT_RECOGNISED";
+        public const string constPersonNotRecognised = "PERSON_NOT_RECOGNISED";
         /// <summary>
         /// This holds one identify result: the matched person id and the service's confidence for
         /// that match.
@@ -93,7 +93,7 @@ namespace QuateRa
                     // When no face was detected, personID stays empty, so the caller gets an empty
                     // string rather than the not-recognised constant.
                     if (faceID != string.Empty)
-                        personID = constPeronNotRecognised;
+                        personID = constPersonNotRecognised;
                 }
                 else
                 {

@@ -41,7 +41,7 @@ namespace DalviTra
             if (!string.IsNullOrEmpty(Setting)) { return Setting; }
             return string.Format("{0}{1}{2}", uriBase_Protocol, uriBase_Datacentre, uriBase_Address);
         }
-        public const string constPeronNotRecognised = "PERSON_NOT_RECOGNISED";
+        public const string constPersonNotRecognised = "PERSON_NOT_RECOGNISED";
 
         #region " Setter "
         public static string setSubscriptionKey { set => subscriptionKey = value; }
@@ -85,8 +85,8 @@ namespace DalviTra
                     //If there are no faces associated with this ID then Not Recognised
                     if (faceID != string.Empty && Callback != null)
                     {
-                        Callback(constPeronNotRecognised);
-                        return constPeronNotRecognised;
+                        Callback(constPersonNotRecognised);
+                        return constPersonNotRecognised;
                     }
                 }
                 else

@@ -370,7 +370,7 @@ Public Class PeopleMaintenanceTests
         Assert.Equal(1L, CLng(Sql("SELECT count(*) FROM tblPEOPLE_FACE WHERE Person = @p0", Person.ID)))
         Assert.Equal({Saved.FacialRecognition_PersonID}, Same)
         Assert.Equal(Person.ID, New DalviTra.Person(Same.Single(), DalviTra.Person.IDType.Face).ID)
-        Assert.Equal({DalviTra.FacialRecognition.constPeronNotRecognised}, Other.Distinct())
+        Assert.Equal({DalviTra.FacialRecognition.constPersonNotRecognised}, Other.Distinct())
     End Function
 
     <Fact>

@@ -60,7 +60,7 @@ namespace TimeOfAttendance.Windows
                 string faceKey = string.Empty;
                 await DalviTra.Person_Face.Identify(picture, (found) => faceKey = found);
 
-                if (faceKey == string.Empty || faceKey == DalviTra.FacialRecognition.constPeronNotRecognised)
+                if (faceKey == string.Empty || faceKey == DalviTra.FacialRecognition.constPersonNotRecognised)
                 {
                     ReturnValue = "NOT_FOUND";
                 }
