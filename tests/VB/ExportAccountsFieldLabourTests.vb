@@ -370,18 +370,15 @@ Public Class ExportAccountsFieldLabourTests
         End Sub
     End Class
 
-    <Fact>
-    Public Async Function ProcessingAWeekCostsTheWorkersTheServiceKnowsAtTheirRates() As Task
-        StartFieldLabourService()
-        Dim J As New Job(Me, Monday.AddDays(1))
-        Dim Ann As Guid = NewPerson("Ann", "A1"), Bob As Guid = NewPerson("Bob", "B1")
-        Dim AnnsEntry As Guid = J.Entry(Ann), BobsEntry As Guid = J.Entry(Bob)
-        ' Ann is pushed to the service as the people screen (019) pushes a field worker; Bob is not.
-        Await New Eldadex.Field.Labour.Common.Data.API.Field_Person With {
+    ''' <summary>Ann pushed to the service as the people screen (019) pushes a field worker, at 12.00 an hour for 8 hours a week.</summary>
+    Private Function SaveAnnToTheService(Ann As Guid) As Task
+        Return New Eldadex.Field.Labour.Common.Data.API.Field_Person With {
             .ID = Ann, .Partner = Partner, .ExternalNumber = "A1", .FirstName = "Ann", .Surname = "Field", .Enabled = True,
             .HourlyPayRate = 12, .OvertimePayRate = 18, .HoursBeforeOvertime_Weekly = 8}.Save()
-        Dim Dialogs As New ScreenDialogs()
+    End Function
 
+    ''' <summary>PROCESS pressed on the review screen, waiting for its message.</summary>
+    Private Sub PressProcess(Dialogs As ScreenDialogs)
         OpenReview(Dialogs, Sub(Window)
                                 Threading.SynchronizationContext.SetSynchronizationContext(New ScreenContext(Window))
                                 ModalDialogs.Press(Window, "cmdProcess")
@@ -391,6 +388,19 @@ Public Class ExportAccountsFieldLabourTests
                                     Threading.Thread.Sleep(20)
                                 End While
                             End Sub)
+    End Sub
+
+    <Fact>
+    Public Async Function ProcessingAWeekCostsTheWorkersTheServiceKnowsAtTheirRates() As Task
+        StartFieldLabourService()
+        Dim J As New Job(Me, Monday.AddDays(1))
+        Dim Ann As Guid = NewPerson("Ann", "A1"), Bob As Guid = NewPerson("Bob", "B1")
+        Dim AnnsEntry As Guid = J.Entry(Ann), BobsEntry As Guid = J.Entry(Bob)
+        ' Ann is pushed to the service as the people screen (019) pushes a field worker; Bob is not.
+        Await SaveAnnToTheService(Ann)
+        Dim Dialogs As New ScreenDialogs()
+
+        PressProcess(Dialogs)
 
         Assert.Equal({Message("Field_Labour_Process_Saved")}, Dialogs.Dialogs)
         ' 07:00 to 16:30 less a 30 minute break: 540 minutes, of which 8 hours at 12.00 and 60 at 18.00.
@@ -409,20 +419,10 @@ Public Class ExportAccountsFieldLabourTests
         Dim Ann As Guid = NewPerson("Ann", "A1")
         J.Entry(Ann)
         NextMonday.Cost(Ann, "Ann Field")
-        Await New Eldadex.Field.Labour.Common.Data.API.Field_Person With {
-            .ID = Ann, .Partner = Partner, .ExternalNumber = "A1", .FirstName = "Ann", .Surname = "Field", .Enabled = True,
-            .HourlyPayRate = 12, .OvertimePayRate = 18, .HoursBeforeOvertime_Weekly = 8}.Save()
+        Await SaveAnnToTheService(Ann)
         Dim Dialogs As New ScreenDialogs()
 
-        OpenReview(Dialogs, Sub(Window)
-                                Threading.SynchronizationContext.SetSynchronizationContext(New ScreenContext(Window))
-                                ModalDialogs.Press(Window, "cmdProcess")
-                                Dim Until As Date = Now.AddSeconds(30)
-                                While Dialogs.Dialogs.Count = 0 AndAlso Now < Until
-                                    Application.DoEvents()
-                                    Threading.Thread.Sleep(20)
-                                End While
-                            End Sub)
+        PressProcess(Dialogs)
 
         Assert.Equal({Message("Field_Labour_Process_Saved")}, Dialogs.Dialogs)
         ' The next week's stored 540 minutes of normal time are not taken into this week's 8 hours and made overtime.
