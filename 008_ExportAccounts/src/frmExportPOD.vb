@@ -530,17 +530,17 @@ Public Class frmExportPOD
     End Sub
 
     ''' <summary>
-    ''' Nothing or a non-positive length gives an empty string. A source shorter than MaxLength
-    ''' comes back whole; otherwise only the first MaxLength - 1 characters are kept. With 9, a
-    ''' 12-character code becomes its first 8.
+    ''' Nothing or a non-positive length gives an empty string. A source no longer than MaxLength
+    ''' comes back whole; otherwise only the first MaxLength characters are kept. With 9, a
+    ''' 12-character code becomes its first 9.
     ''' </summary>
     Private Function TrimString(ByVal source As String, ByVal MaxLength As Integer) As String
         If source Is Nothing Then Return String.Empty
         If MaxLength <= 0 Then Return String.Empty
-        If source.Length < MaxLength Then
+        If source.Length <= MaxLength Then
             Return source
         Else
-            Return source.Substring(0, MaxLength - 1)
+            Return source.Substring(0, MaxLength)
         End If
     End Function
 

@@ -342,6 +342,25 @@ Public Class ExportAccountsTests
     End Sub
 
     <Fact>
+    Public Sub ALandmarkExportKeepsCodesThatFitAndCutsLongerOnesToTheirField()
+        DalviTra.Settings.Setting("Invoicing_FirstDayOfWeek", "Monday", False)
+        DalviTra.Settings.Setting("3rdPartyAccounting", "Landmark", False)
+        Dim L As New Load(CustomerCode:="CUSTOMER9")
+        Dim Vat As Guid = CType(Sql("INSERT INTO tblVAT (Code, Description, Rate, ExternalAccountingCode) VALUES (@p0, 'Standard', 20, 'T1') RETURNING ID", "V" & L.Code), Guid)
+        Sql("UPDATE tblPRODUCT SET NominalCode = 'N40001', ShortName = 'Short', DefaultVatCode = @p1 WHERE ID = @p0", L.Product, Vat)
+        Sql("UPDATE tblPRODUCT_GROUP SET ExternalAccountingCode = 'ENT1234' WHERE ID = (SELECT ProductGroup FROM tblPRODUCT WHERE ID = @p0)", L.Product)
+        L.POD(7005)
+
+        OpenPODExport(New ScreenDialogs(), Sub(Window)
+                                               Tick(Window, "dgPOD", "Delivery Note", L.Number.ToString)
+                                               ModalDialogs.Press(Window, "cmdExportPOD")
+                                           End Sub)
+
+        Dim Fields As String() = Assert.Single(File.ReadAllLines(Assert.Single(CsvFiles())).Skip(1)).Split(","c)
+        Assert.Equal({"CUSTOMER9", "P" & L.Code, "N40001", "ENT123"}, Fields.Skip(3).Take(4))
+    End Sub
+
+    <Fact>
     Public Sub ALandmarkExportRefusesAProductWithoutANominalCode()
         DalviTra.Settings.Setting("Invoicing_FirstDayOfWeek", "Monday", False)
         DalviTra.Settings.Setting("3rdPartyAccounting", "Landmark", False)
