@@ -19,6 +19,7 @@ Public Class frmFieldLabour_Crops_Detail
 
     Public Overloads Sub Show(ByVal User As DalviTra.User)
         Me.CurrentUser = User
+        Me.FieldLabour_Crop = New DalviTra.FieldLabour_Crop
         MyBase.Show()
     End Sub
 
@@ -28,7 +29,7 @@ Public Class frmFieldLabour_Crops_Detail
 
         Try
 
-            ' FieldLabour_Crop must be set before the form loads. Show(User) does not set it.
+            ' FieldLabour_Crop must be set before the form loads. Show(User) sets it to a new crop.
             If Me.FieldLabour_Crop.ID = Guid.Empty Then
                 Me.lblCrop.Text = My.Resources.Strings.Field_Labour_Crop_New
 
