@@ -264,6 +264,7 @@ Public Class frmFieldLabour_Export
 
             If chkNoGang.Checked Then
                 NoGang = True
+                Gang_ID = Nothing
             End If
 
             Dim export As New List(Of KeyValuePair(Of String, DataTable))
@@ -385,6 +386,8 @@ Public Class frmFieldLabour_Export
 
     Private Sub cmdPrint_Click(sender As Object, e As EventArgs) Handles cmdPrint.Click
 
+        Dim rptDocument As ReportDocument = Nothing
+
 
         Try
 
@@ -415,7 +418,7 @@ Public Class frmFieldLabour_Export
 
             If System.IO.File.Exists(reportpath) Then
 
-                Dim rptDocument As New ReportDocument()
+                rptDocument = New ReportDocument()
 
                 Dim Report_Data As DataTable
                 rptDocument.Load(reportpath)
@@ -475,6 +478,10 @@ Public Class frmFieldLabour_Export
                                           "Reporting.External.Export_Accounts.frmFieldLabour_Export.cmdPrint_Click"))
         Finally
             Cursor = Cursors.Arrow
+            If rptDocument IsNot Nothing Then
+                rptDocument.Close()
+                rptDocument.Dispose()
+            End If
         End Try
 
     End Sub

@@ -24,6 +24,9 @@ namespace CrystalDecisions.CrystalReports.Engine
         // The template file is not opened: only its path is kept.
         public void Load(string filename) => FileName = filename;
 
+        // Closing lets go of the data source that the report was given.
+        public void Close() => Database.Tables.Clear();
+
         public void SetParameterValue(string name, object val)
         {
             var field = DataDefinition.ParameterFields.Find(p => string.Equals(p.Name, name, StringComparison.OrdinalIgnoreCase));
