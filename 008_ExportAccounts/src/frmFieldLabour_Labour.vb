@@ -23,9 +23,11 @@ Public Class frmFieldLabour_Labour
       ElseIf CurrentUser Is Nothing Then
         MessageBox.Show(My.Resources.Strings.Security_Startup_Body, My.Resources.Strings.Security_Startup_Caption, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
         Me.Close()
+        Exit Sub
       ElseIf Not (CurrentUser.IsInRole("Admin") Or CurrentUser.IsInRole("HR")) Then
         MessageBox.Show(My.Resources.Strings.Security_Check_Body, My.Resources.Strings.Security_Check_Caption, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
         Me.Close()
+        Exit Sub
       End If
 
       'Setup from date to the week starting in the past...
@@ -230,7 +232,7 @@ Public Class frmFieldLabour_Labour
 
   Private Sub dgLabour_CellClick(sender As Object, e As DataGridViewCellEventArgs) Handles dgLabour.CellClick
     Try
-      If dgLabour.RowCount > 0 Then
+      If dgLabour.RowCount > 0 AndAlso e.RowIndex >= 0 Then
         ' The button column is matched by name, case-insensitively.
         If dgLabour.Columns(e.ColumnIndex).Name.ToUpper = "DELETE" Then
           Dim dtl As DalviTra.Field_Labour_Detail
@@ -280,12 +282,14 @@ Public Class frmFieldLabour_Labour
         End If
         If dt IsNot Nothing Then
           ' The whole loaded table is processed, regardless of any search filter.
+          cmdProcess.Enabled = False
           Await DalviTra.FieldLabour_Cost.Process_Costs(dt)
           MessageBox.Show(My.Resources.Strings.Field_Labour_Process_Saved_Body, My.Resources.Strings.Field_Labour_Process_Saved_Caption, MessageBoxButtons.OK, MessageBoxIcon.Information)
           LoadData()
         End If
       End If
     Catch ex As Exception
+      cmdProcess.Enabled = True
       MessageBox.Show(ex.Message, "External.Export_Accounts.frmFieldLabour_Labour_Detail.cmdProcess_Click", MessageBoxButtons.OK, MessageBoxIcon.Error)
       DalviTra.Log.Exception(CurrentUser, ex)
     End Try

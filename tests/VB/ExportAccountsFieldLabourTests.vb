@@ -281,6 +281,22 @@ Public Class ExportAccountsFieldLabourTests
     End Sub
 
     <Fact>
+    Public Sub AClickOnTheDeleteHeaderDeletesNothing()
+        Dim J As New Job(Me, Monday.AddDays(3))
+        Dim E As Guid = J.Entry(NewPerson("Ann", "A1"))
+        Dim Dialogs As New ScreenDialogs()
+
+        OpenReview(Dialogs, Sub(Window)
+                                Dim Cell As DataGridViewCell = SelectEntry(Window, E, "Delete")
+                                Window.GetType.GetMethod("dgLabour_CellClick", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic) _
+                                    .Invoke(Window, {Cell.DataGridView, New DataGridViewCellEventArgs(Cell.ColumnIndex, -1)})
+                            End Sub)
+
+        Assert.Empty(Dialogs.Dialogs)
+        Assert.NotNull(Entry(E, "ID"))
+    End Sub
+
+    <Fact>
     Public Sub AnExportedEntryCanBeNeitherChangedNorDeleted()
         Dim J As New Job(Me, Monday.AddDays(1))
         Dim Ann As Guid = NewPerson("Ann", "A1")
@@ -454,9 +470,7 @@ Public Class ExportAccountsFieldLabourTests
         Assert.False(Open(Export, Function() New frmFieldLabour_Export(), Sub(Window)
                                                                              End Sub, Sales))
 
-        ' The review's Load goes on after it closes itself: under Mono its closed grid then also
-        ' reports an error, after the refusal.
-        Assert.Equal(Message("Security_Check"), Review.Dialogs.First())
+        Assert.Equal({Message("Security_Check")}, Review.Dialogs)
         Assert.Equal({Message("Security_Check")}, Export.Dialogs)
     End Sub
 
