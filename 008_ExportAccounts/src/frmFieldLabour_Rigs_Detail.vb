@@ -5,6 +5,8 @@ Public Class frmFieldLabour_Rigs_Detail
 
     Public Property CurrentUser As User
     Protected Property FieldLabour_Rig As FieldLabour_Rig
+    Private isSaving As Boolean
+    Private pendingCloudCreate As Boolean
 
     '------------------------------------------------------------------------------------------------------
     Public Overloads Function ShowDialog(ByVal User As User, ByVal FieldLabour_Rig_ As FieldLabour_Rig) As DialogResult
@@ -100,6 +102,8 @@ Public Class frmFieldLabour_Rigs_Detail
     End Sub
     '------------------------------------------------------------------------------------------------------
     Private Async Sub cmdSave_Click(sender As Object, e As EventArgs) Handles cmdSave.Click
+        If isSaving Then Exit Sub
+        isSaving = True
         Try
 
             ' An empty number or name ignores the click silently; the red markers are the only
@@ -109,7 +113,7 @@ Public Class frmFieldLabour_Rigs_Detail
 
             ' Taken before the local Save so the flag reflects whether the dialog opened on a new
             ' rig, whatever Save does to the ID.
-            Dim isNewRig As Boolean = (FieldLabour_Rig.ID = Guid.Empty)
+            Dim isNewRig As Boolean = (FieldLabour_Rig.ID = Guid.Empty) OrElse pendingCloudCreate
 
             FieldLabour_Rig.RigNumber = txtRigNumber.Text
             FieldLabour_Rig.Name = txtRigName.Text
@@ -119,6 +123,7 @@ Public Class frmFieldLabour_Rigs_Detail
 
             ' Save field rig to eldadex database
             FieldLabour_Rig.Save()
+            pendingCloudCreate = isNewRig
 
             ' Save Global Hierarchy
             Dim ExternalPartner As String = Settings.Setting("FieldLabourPartner", False)
@@ -141,6 +146,7 @@ Public Class frmFieldLabour_Rigs_Detail
                 ' Awaited inside the Try, so a failed online save lands in the Catch and the
                 ' dialog is not closed with OK.
                 Await CloudRig.Save()
+                pendingCloudCreate = False
 
 
             End If
@@ -152,6 +158,8 @@ Public Class frmFieldLabour_Rigs_Detail
         Catch ex As Exception
             MessageBox.Show(ex.Message, "External.Export_Accounts.frmFieldLabour_Rigs_Detail.cmdSave_Click", MessageBoxButtons.OK, MessageBoxIcon.Error)
             Log.Exception(CurrentUser, ex)
+        Finally
+            isSaving = False
         End Try
     End Sub
     '------------------------------------------------------------------------------------------------------
