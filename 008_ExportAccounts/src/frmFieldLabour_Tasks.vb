@@ -71,8 +71,8 @@ Public Class frmFieldLabour_Tasks
     End Sub
     Public Sub AddFormatColumns()
         Try
-            ' With no rows the spacer keeps its default header and sizing.
-            If dgFieldLabourTasks.Rows.Count > 0 Then
+            ' The spacer gets an empty header and fills the remaining width, with or without rows.
+            If dgFieldLabourTasks.Columns.Contains("Spacer") Then
                 dgFieldLabourTasks.Columns("Spacer").AutoSizeMode = DataGridViewAutoSizeColumnMode.Fill
                 dgFieldLabourTasks.Columns("Spacer").HeaderText = String.Empty
             End If
@@ -178,8 +178,8 @@ Public Class frmFieldLabour_Tasks
 
     Private Sub dgFieldLabourTasks_CellDoubleClick(sender As Object, e As DataGridViewCellEventArgs) Handles dgFieldLabourTasks.CellDoubleClick
         Try
-            ' The event arguments are not checked, so a double-click on a header cell also opens
-            ' the current row.
+            ' A double-click on a header cell has a negative row index and opens nothing.
+            If e.RowIndex < 0 Then Exit Sub
             cmdEdit_Click(Me, e)
 
             Exit Sub
