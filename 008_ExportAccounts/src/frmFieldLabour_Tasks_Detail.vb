@@ -5,6 +5,8 @@ Public Class frmFieldLabour_Tasks_Detail
 
     Protected Property FieldLabour_Task As FieldLabour_Task
 
+    Private Opened_As_New As Boolean
+
     ''' <summary>
     ''' The task must not be Nothing, because Load reads its ID. An ID of Guid.Empty marks a new
     ''' task.
@@ -22,6 +24,7 @@ Public Class frmFieldLabour_Tasks_Detail
 
     Private Sub frmFieldLabour_Tasks_Detail_Load(sender As System.Object, e As System.EventArgs) Handles MyBase.Load
         Try
+            Opened_As_New = FieldLabour_Task.ID = Guid.Empty
             If FieldLabour_Task.ID = Guid.Empty Then
                 Me.lblTask.Text = My.Resources.Strings.Field_Labour_Task_New
             Else
@@ -67,9 +70,9 @@ Public Class frmFieldLabour_Tasks_Detail
             ' accepted.
             If Me.txtTaskName.Text.Length = 0 Then Exit Sub
 
-            ' Taken before the local Save so the service is told whether the task had no ID when
+            ' Taken when the dialog loaded so the service is told whether the task had no ID when
             ' the dialog opened.
-            Dim New_Record As Boolean = FieldLabour_Task.ID = Guid.Empty
+            Dim New_Record As Boolean = Opened_As_New
 
             Me.FieldLabour_Task.Name = Me.txtTaskName.Text
             Me.FieldLabour_Task.ExternalCode = Me.txtExternalCode.Text
