@@ -34,10 +34,11 @@ Public Class frmMenu
 
         Try
 
-            ' With a debugger attached and no user passed in, Load falls back to the Admin.Strator
-            ' account instead of refusing.
+            ' With a debugger attached and no user passed in, Load refuses just as it does
+            ' without a debugger.
             If System.Diagnostics.Debugger.IsAttached And CurrentUser Is Nothing Then
-                CurrentUser = New DalviTra.User(DalviTra.User.UserIDFromUsername("Admin.Strator"))
+                MessageBox.Show(My.Resources.Strings.Security_Startup_Body, My.Resources.Strings.Security_Startup_Caption, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
+                Me.Close()
             ElseIf CurrentUser Is Nothing Then
                 MessageBox.Show(My.Resources.Strings.Security_Startup_Body, My.Resources.Strings.Security_Startup_Caption, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
                 Me.Close()
