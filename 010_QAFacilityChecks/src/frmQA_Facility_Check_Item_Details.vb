@@ -254,7 +254,10 @@ GetNew:
                         Dim NextCheck As Date
                         NextCheck = CType(r.Cells("Last Check").Value, Date).AddHours(hrs)
                         If NextCheck > Now() Then
+                            Dim cm As CurrencyManager = CType(BindingContext(dgFacilityCheckItemChecks.DataSource), CurrencyManager)
+                            cm.SuspendBinding()
                             r.Visible = False
+                            cm.ResumeBinding()
                         End If
                     End If
                 Next
@@ -416,6 +419,7 @@ GetNew:
                         If Me.imgImageCheck.Enabled Then
                             g.FillEllipse(bgBrush, ImagePosition.X, ImagePosition.Y, Size.Width, Size.Height)
                         End If
+                        g.Dispose()
 
                         imgImageCheck.Refresh()
 
