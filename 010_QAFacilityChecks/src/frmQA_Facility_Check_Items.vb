@@ -326,6 +326,8 @@ Public Class frmQA_Facility_Check_Items
                     ' SendFaliureEmail also checks booEmailSent, so a True Email alone does not
                     ' send.
                     If Email Then SendFaliureEmail(Report)
+                    Report.Close()
+                    Report.Dispose()
 
 
                 End If
@@ -364,6 +366,7 @@ Public Class frmQA_Facility_Check_Items
 
 
                     btmImage.Save(objStream, System.Drawing.Imaging.ImageFormat.Jpeg)
+                    btmImage.Dispose()
                     QA_Facility_Answer_Header.Signature = objStream.ToArray
                     QA_Facility_Answer_Header.Save()
 
@@ -396,6 +399,7 @@ Public Class frmQA_Facility_Check_Items
 
 
                 btmImage.Save(objStream, System.Drawing.Imaging.ImageFormat.Jpeg)
+                btmImage.Dispose()
                 QA_Facility_Answer_Header.SupervisorSignature = objStream.ToArray
                 QA_Facility_Answer_Header.Save()
 
@@ -416,12 +420,13 @@ Public Class frmQA_Facility_Check_Items
                 booSignatureComplete = True
                 Dim pic As PictureBox = CType(Me.Controls.Find("imgSignatureBox", True)(0), PictureBox)
                 Dim Br As Brush = Brushes.Black
-                Dim G As Graphics = Graphics.FromImage(pic.Image)
+                Using G As Graphics = Graphics.FromImage(pic.Image)
                 If pic.Enabled Then
                     ' Each move event stamps a 10x10 dot at the cursor, so fast strokes leave gaps
                     ' between dots.
                     G.FillEllipse(Br, e.X, e.Y, 10, 10)
                 End If
+                End Using
 
                 pic.Refresh()
             End If
@@ -442,10 +447,11 @@ Public Class frmQA_Facility_Check_Items
                 ' the clear button Tag.
                 Dim pic As PictureBox = CType(Me.Controls.Find("imgSupervisorSignatureBox", True)(0), PictureBox)
                 Dim Br As Brush = Brushes.Black
-                Dim G As Graphics = Graphics.FromImage(pic.Image)
+                Using G As Graphics = Graphics.FromImage(pic.Image)
                 If pic.Enabled Then
                     G.FillEllipse(Br, e.X, e.Y, 10, 10)
                 End If
+                End Using
                 pic.Refresh()
             End If
 
