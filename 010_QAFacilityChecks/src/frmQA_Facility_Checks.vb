@@ -37,9 +37,11 @@ Public Class frmQA_Facility_Checks
             ElseIf CurrentUser Is Nothing Then
                 MessageBox.Show(DalviTra.Template.TemplateValue("Application_Invalid_StartUp"), "Invalid start up", MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
                 Me.Close()
+                Return
             ElseIf Not (CurrentUser.IsInRole("Admin") Or CurrentUser.IsInRole("Production") Or CurrentUser.IsInRole("QA")) Then
                 MessageBox.Show(DalviTra.Template.TemplateValue("Application_Access_Denied"), "Access Denied", MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
                 Me.Close()
+                Return
             End If
 
             If Not PritaRia.Licensed_Modules.FacilityChecks Then
