@@ -125,14 +125,14 @@ Public Class frmQA_Facility_History
     ' Print Button Clicked
     '
     Private Sub cmdPrint_Click(sender As Object, e As EventArgs) Handles cmdPrint.Click
-
+        Dim MyReport As ReportDocument = Nothing
         Try
             Cursor = Cursors.WaitCursor
             Dim ReportName As String = "QA_Facility_Checks.rpt"
             Dim fullpath As String = String.Concat(My.Application.Info.DirectoryPath, "\Reports\", ReportName)
 
             If IO.File.Exists(fullpath) = True Then
-                Dim MyReport As ReportDocument = New ReportDocument()
+                MyReport = New ReportDocument()
 
                 MyReport.Load(fullpath)
                 ' The returned report replaces MyReport, so the connection must be applied after
@@ -173,6 +173,10 @@ Public Class frmQA_Facility_History
             DalviTra.Log.Exception(frmQA_Facility_Checks.CurrentUser, ex)
         Finally
             Cursor = Cursors.Arrow
+            If MyReport IsNot Nothing Then
+                MyReport.Close()
+                MyReport.Dispose()
+            End If
         End Try
 
     End Sub
