@@ -26,9 +26,11 @@ Public Class frmStandard_Costs_Maintenance
             If CurrentUser Is Nothing Then
                 MessageBox.Show(My.Resources.Strings.Security_Startup_Body, My.Resources.Strings.Security_Startup_Caption, MessageBoxButtons.OK, MessageBoxIcon.Warning)
                 Me.Close()
+                Exit Sub
             ElseIf Not CurrentUser.IsInRole("Admin") AndAlso Not CurrentUser.IsInRole("Costings") Then
                 MessageBox.Show(My.Resources.Strings.Security_Check_Body, My.Resources.Strings.Security_Startup_Caption, MessageBoxButtons.OK, MessageBoxIcon.Warning)
                 Me.Close()
+                Exit Sub
             End If
 
             Dim dtblPG = Product_Group.ProductGroups(Nothing, Nothing, Nothing, True)             'Product Group List and Value Member
