@@ -52,10 +52,12 @@ Public Class frmVarieties
                 MessageBox.Show(My.Resources.Strings.Security_Startup_Body,
                                 My.Resources.Strings.Security_Startup_Caption, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
                 Me.Close()
+                Exit Sub
             ElseIf Not (CurrentUser.IsInRole("Admin") Or CurrentUser.IsInRole("Farming")) Then
                 MessageBox.Show(My.Resources.Strings.Security_Check_Body,
                                 My.Resources.Strings.Security_Check_Caption, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
                 Me.Close()
+                Exit Sub
             End If
 
             ' The first load goes through the checkbox handler, so the grid starts from the
