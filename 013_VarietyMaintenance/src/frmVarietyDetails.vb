@@ -67,8 +67,7 @@ Public Class frmVarietyDetails
             cboProductGroup.DisplayColumns = "Name"
 
             ' An empty connection setting means there is no link, and the external code is typed.
-            ' The combo's Visible flag then tells LoadData and cmdSave_Click which control holds
-            ' the code.
+            ' The combo's Visible flag then tells cmdSave_Click which control holds the code.
             If Settings.Setting("WoodStarConnection", False) = String.Empty Then
                 cboExternalCode.Visible = False
             Else
@@ -101,7 +100,7 @@ Public Class frmVarietyDetails
             txtVarietyCode.Text = Variety.Code
             txtVarietyName.Text = Variety.Name
             chkEnabled.Checked = Variety.Enabled
-            If cboExternalCode.Visible Then
+            If Settings.Setting("WoodStarConnection", False) <> String.Empty Then
                 cboExternalCode.SelectedValue = Variety.ExternalCode
             Else
                 txtExternalCode.Text = Variety.ExternalCode
@@ -154,9 +153,9 @@ Public Class frmVarietyDetails
             ' open.
             If cboProductGroup.SelectedValue Is Nothing Then
                 Exit Sub
-            ElseIf txtVarietyCode.Text.Length = 0 Then
+            ElseIf txtVarietyCode.Text.Trim().Length = 0 Then
                 Exit Sub
-            ElseIf txtVarietyName.Text.Length = 0 Then
+            ElseIf txtVarietyName.Text.Trim().Length = 0 Then
                 Exit Sub
             End If
 
