@@ -61,9 +61,11 @@ Public Class frmShelf_Life
             ElseIf CurrentUser Is Nothing Then
                 MessageBox.Show(Template.TemplateValue("Application_Invalid_StartUp"), "Invalid start up", MessageBoxButtons.OK, MessageBoxIcon.Warning)
                 Me.Close()
+                Exit Sub
             ElseIf Not (CurrentUser.IsInRole("Admin") Or CurrentUser.IsInRole("QA")) Then
                 MessageBox.Show(Template.TemplateValue("Application_Access_Denied"), "Access Denied", MessageBoxButtons.OK, MessageBoxIcon.Warning)
                 Me.Close()
+                Exit Sub
             End If
             Me.Cursor = Cursors.WaitCursor
             ' Without the ShelfLife licence the form closes and returns before any data is loaded.
@@ -283,7 +285,7 @@ Public Class frmShelf_Life
                             strShelfLifesToBeExported += dr.Item("ID").ToString & ","
                         Next
                         If strShelfLifesToBeExported.Length > 0 Then
-                            strShelfLifesToBeExported.Substring(strShelfLifesToBeExported.Length - 1, 1)
+                            strShelfLifesToBeExported = strShelfLifesToBeExported.Substring(0, strShelfLifesToBeExported.Length - 1)
                         End If
                         ' This must match the flag mapping in LoadData so the export covers the
                         ' same pallet or production types as the grid.
@@ -514,10 +516,10 @@ Public Class frmShelf_Life
     End Sub
 
     Private Sub cmdPrint_Click(sender As Object, e As EventArgs) Handles cmdPrint.Click
+        Dim ReportDocument As ReportDocument = Nothing
         Try
             Me.Cursor = Cursors.WaitCursor
             Dim CheckChosen As DalviTra.Shelf_Life
-            Dim ReportDocument As ReportDocument
             Dim ReportName As String = "Shelf_Life.rpt"
             ' The template is read from a Reports folder beside the executable. If it is missing,
             ' a message shows the full path and nothing prints.
@@ -605,6 +607,10 @@ Public Class frmShelf_Life
             MessageBox.Show(ex.Message, "Shelf_Life.frmShelf_Life.cmdPrint_Click.cmdPrint_Click", MessageBoxButtons.OK, MessageBoxIcon.Error)
             Log.Exception(CurrentUser, ex)
         Finally
+            If ReportDocument IsNot Nothing Then
+                ReportDocument.Close()
+                ReportDocument.Dispose()
+            End If
             Me.Cursor = Cursors.Arrow
         End Try
     End Sub
