@@ -69,13 +69,17 @@ Partial Public Class frmShelf_Life_Check
         End Try
     End Function
     ''' <summary>
-    ''' The pallet is always loaded from the check's Pallet key, and there is no production-order
-    ''' branch as in the Guid overload.
+    ''' The pallet is loaded from the check's Pallet key, or the production order when that key is
+    ''' empty, as in the Guid overload.
     ''' </summary>
     Public Overloads Function ShowDialog(ByVal Owner As Form, ByVal User_ As DalviTra.User, ByVal ShelfLifeCheck As DalviTra.Shelf_Life) As DialogResult
         Try
             objShelf_Life = ShelfLifeCheck
-            objPallet = New DalviTra.Pallet(objShelf_Life.Pallet)
+            If objShelf_Life.Pallet <> Guid.Empty Then
+                objPallet = New DalviTra.Pallet(objShelf_Life.Pallet)
+            Else
+                ProductionOrder = New DalviTra.Production_Order(objShelf_Life.ProductionOrder)
+            End If
             CurrentUser = User_
             Me.Owner = Owner
             Me.FormBorderStyle = Me.Owner.FormBorderStyle
