@@ -87,6 +87,8 @@ Partial Public Class frmShelf_Life_Check
                             btnExpiryDateAlert.TitleText = dtmExpiryDate.ToShortDateString
                         End If
                         btnExpiryDateAlert.Visible = True
+                    Else
+                        btnExpiryDateAlert.Visible = False
                     End If
                 End If
                 '
@@ -241,13 +243,14 @@ Partial Public Class frmShelf_Life_Check
                     Dim drawBrush As Brush = Brushes.Black
                     ' Graphics.FromImage needs a non-null image in the picture box, otherwise the
                     ' error is reported below.
-                    Dim gSign As Graphics = Graphics.FromImage(imgSignature.Image)
+                    Using gSign As Graphics = Graphics.FromImage(imgSignature.Image)
                     If imgSignature.Enabled Then
                         gSign.FillEllipse(drawBrush, e.X, e.Y, 5, 5)
                         ' Dots are drawn and booSigned is set only while the picture box is
                         ' enabled. The refresh still happens when it is disabled.
                         booSigned = True
                     End If
+                    End Using
                     imgSignature.Refresh()
                 Else
                     MessageBox.Show(My.Resources.Strings.SignatureNotValidTillComplete, My.Resources.Strings.SignatureNotValidTillComplete_Title, MessageBoxButtons.OK, MessageBoxIcon.Information)

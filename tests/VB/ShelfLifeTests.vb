@@ -219,6 +219,58 @@ Public Class ShelfLifeTests
     End Sub
 
     <Fact>
+    Public Sub ASampleAddedAfterAGapInTheNumbersGetsANewNumber()
+        Dim Stock As New Stock()
+        OnCheck(New ShelfLifeDialogs(), ForPallet(Stock.Pallet),
+                Sub(Window)
+                    ScoreAFail(Window)
+                    ModalDialogs.Press(Window, "cmdSave")
+                End Sub)
+        Dim ID As Guid = CType(CheckOf(Stock.Pallet)("ID"), Guid)
+        Dim Dialogs As New ShelfLifeDialogs()
+        ' Three samples, the second left without a weight (not saved), then one more added.
+        For Each Weights As Decimal?() In {New Decimal?() {250D, Nothing, 240D}, New Decimal?() {230D}}
+            Dim Given As Decimal?() = Weights
+            Dialogs.Answers.Enqueue(
+                Sub(Window)
+                    Dim Table As DataTable = CType(Find(Of DataGridView)(Window, "dgvWeights").DataSource, DataView).Table
+                    For Each Weight As Decimal? In Given
+                        ModalDialogs.Press(Window, "cmdAdd")
+                        If Weight.HasValue Then Table.Rows(Table.Rows.Count - 1)("Weight") = Weight.Value
+                    Next
+                    ModalDialogs.Press(Window, "cmdSave")
+                End Sub)
+        Next
+        OnCheck(Dialogs, Function(Window, Owner) Window.ShowDialog(Owner, Admin(), ID),
+                Sub(Window)
+                    ModalDialogs.Press(Window, "cmdWeights")
+                    ModalDialogs.Press(Window, "cmdWeights")
+                End Sub)
+
+        Dim Samples As DataTable = Query("SELECT SampleNumber FROM tblSHELF_LIFE_SAMPLES WHERE ShelfLifeHeader = @p0 ORDER BY SampleNumber", ID)
+        Assert.Equal({1, 3, 4}, Samples.Rows.Cast(Of DataRow).Select(Function(Row) CInt(Row(0))))
+    End Sub
+
+    <Fact>
+    Public Sub SavedCheckWithPreShelfLifeDaysOpensWithoutAnError()
+        Dim Stock As New Stock()
+        OnCheck(New ShelfLifeDialogs(), ForPallet(Stock.Pallet),
+                Sub(Window)
+                    ScoreAFail(Window)
+                    ModalDialogs.Press(Window, "cmdSave")
+                End Sub)
+        Dim ID As Guid = CType(CheckOf(Stock.Pallet)("ID"), Guid)
+        Query("UPDATE tblSHELF_LIFE_HEADER SET PreShelfLifeDays = 2 WHERE ID = @p0", ID)
+        Dim Total As String = Nothing
+        Dim Dialogs As New ShelfLifeDialogs()
+        OnCheck(Dialogs, Function(Window, Owner) Window.ShowDialog(Owner, Admin(), ID),
+                Sub(Window) Total = Find(Of Label)(Window, "lblCheck_TotalDays").Text)
+
+        Assert.Empty(Dialogs.Dialogs)
+        Assert.Equal("4", Total)
+    End Sub
+
+    <Fact>
     Public Sub DayPhotoIsSavedWithANewCheck()
         Dim Stock As New Stock()
         Dim File As String = IO.Path.Combine(IO.Path.GetTempPath(), "shelf_life_" & Stock.Code & ".png")
