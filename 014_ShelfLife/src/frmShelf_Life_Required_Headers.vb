@@ -25,6 +25,7 @@ Public Class frmShelf_Life_Required_Headers
             If Not CurrentUser.IsInRole("Supervisor") AndAlso Not CurrentUser.IsInRole("Admin") Then
                 MessageBox.Show(My.Resources.Strings.NotInRole_Body, My.Resources.Strings.NotInRole_Caption, MessageBoxButtons.OK, MessageBoxIcon.Error)
                 Me.Close()
+                Exit Sub
             End If
 
             LoadData()
