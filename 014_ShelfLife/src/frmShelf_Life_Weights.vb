@@ -181,10 +181,15 @@ Public Class frmShelf_Life_Weights
                 dr("ShelfLifeHeader") = Guid.Empty
             End If
             dr("WeightType") = WeightType
-            ' The new number is one past the row count. This only gives a unique number while
-            ' samples are numbered 1..n with no gaps, which the remove handler keeps. For example,
-            ' with 3 rows the new sample gets 4.
-            dr("SampleNumber") = dtSamples.Rows.Count + 1
+            ' The new number is one past the highest number in the table, so it stays unique even
+            ' when the numbers have gaps. For example, with samples 1, 2 and 4 the new sample gets 5.
+            Dim NextNumber As Integer = 1
+            For Each row As DataRow In dtSamples.Rows
+                If row.RowState <> DataRowState.Deleted AndAlso CInt(row("SampleNumber").ToString) >= NextNumber Then
+                    NextNumber = CInt(row("SampleNumber").ToString) + 1
+                End If
+            Next
+            dr("SampleNumber") = NextNumber
 
             dtSamples.Rows.Add(dr)
             LoadData()
@@ -274,8 +279,7 @@ Public Class frmShelf_Life_Weights
                 dtSamples.AcceptChanges()
 
                 ' Close the gap left by the removed sample. For example, removing sample 2 of 4
-                ' turns samples 3 and 4 into 2 and 3. This keeps numbers running 1..n, which
-                ' cmdAdd_Click depends on.
+                ' turns samples 3 and 4 into 2 and 3. This keeps numbers running 1..n.
                 For Each dr As DataRow In dtSamples.Rows
                     If CType(dr("SampleNumber").ToString, Integer) > SampleNumber Then
                         dr("SampleNumber") = (CType(dr("SampleNumber").ToString, Integer)) - 1
