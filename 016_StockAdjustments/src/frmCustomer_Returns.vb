@@ -231,7 +231,7 @@ Public Class frmCustomer_Returns
 
                 ' Rows never ticked hold DBNull in Select and don't match, so only ticked rows are
                 ' returned.
-                For Each rowSelect As DataRow In Tbl.Select("[Select]=1")
+                For Each rowSelect As DataRow In dvPallets.Table.Select("[Select]=1", "", DataViewRowState.Added Or DataViewRowState.ModifiedCurrent)
 
                     ' The pallet ID is read as text from the hidden Pallet column.
                     Pallet = New Pallet(New Guid(rowSelect("Pallet").ToString))
@@ -298,10 +298,9 @@ Public Class frmCustomer_Returns
 
                                 If despDetail.PalletType <> Guid.Empty Then
 
-                                    ' The pallet type count rises by the number of pallets scanned
-                                    ' on the despatch line, not by Return Qty. A line with 3
-                                    ' scanned pallets adds 3 for each ticked row from that line.
-                                    Dim intScannedItems As Integer = DalviTra.Despatch_Pallet.List(despDetail.ID).Rows.Count
+                                    ' The pallet type count rises by one for each returned pallet,
+                                    ' not by Return Qty. Ticking 2 of a line's 3 pallets adds 2.
+                                    Dim intScannedItems As Integer = 1
 
                                     Dim ptNew As New PalletType(despDetail.PalletType)
                                     ptNew.Quantity += intScannedItems
@@ -318,9 +317,10 @@ Public Class frmCustomer_Returns
                             End If
                         End If
                     End If
+                    rowSelect.AcceptChanges()
                 Next
-                ' If an exception is raised part way, earlier pallets stay saved and this line is
-                ' not reached.
+                ' If an exception is raised part way, earlier pallets stay saved and their rows are
+                ' already accepted, so pressing Return again does not return them twice.
                 dvPallets.Table.AcceptChanges()
                 Me.Close()
             End If

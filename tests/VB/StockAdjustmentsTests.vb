@@ -258,6 +258,32 @@ Public Class StockAdjustmentsTests
     End Sub
 
     <Fact>
+    Public Sub TwoPalletsOfOneLineReturnedTogetherPutTwoPalletsBackOnStock()
+        Setting("EnableTrayPalletStock", "True")
+        Setting("DeductTrayPalletDuringProduction", "False")
+        Dim Sent As New Despatched(40D)
+        Dim Second As Pallet = AddPallet(Sent.Pallet.Product, 40D)
+        Second.Status = New Status("OFFSTOCK", "Pallet").ID
+        Second.Save(Admin())
+        NewID("INSERT INTO tblDESPATCH_PALLET (LineID, Pallet, AllocatedBy) SELECT LineID, @p0, AllocatedBy FROM tblDESPATCH_PALLET WHERE Pallet = @p1", Second.ID, Sent.Pallet.ID)
+        Dim Run As New StockDialogs()
+        Run.Run(Function() New frmCustomer_Returns(), Sub(Window) Window.Show(Admin()),
+                Sub(Window)
+                    Find(Of ComboBox)(Window, "cboCustomer").SelectedValue = Sent.Customer
+                    Find(Of ComboBox)(Window, "cboDeliveryNote").SelectedValue = Sent.Note
+                    Tick(Window, "dgPallets", "Pallet Number", Sent.Pallet.Number)
+                    Tick(Window, "dgPallets", "Pallet Number", Second.Number)
+                    LeaveGrid(Window, "dgPallets")
+                    ModalDialogs.Press(Window, "cmdReturnStock")
+                    If Not Window.IsDisposed Then Window.Close()
+                End Sub)
+
+        Assert.Empty(Run.Dialogs)
+        Assert.Equal("ONSTOCK", StatusOf(Second))
+        Assert.Equal(12, Sent.Quantity("tblPALLET_TYPE"))
+    End Sub
+
+    <Fact>
     Public Sub ReturnQuantityLeftEmptyOrAboveWhatWasDespatchedIsRefused()
         Dim Sent As New Despatched(40D)
         Dim Listed As List(Of Integer) = Nothing
