@@ -163,7 +163,7 @@ Public Class frmUserList
 
   Private Sub cmdUserLog_Click(sender As Object, e As EventArgs) Handles cmdUserLog.Click
     Dim dtUserLog As DataTable = User.Log
-    dgUsers.DataSource = dtUserLog
+    dgUsers.DataSource = New DataView(dtUserLog)
   End Sub
 
 End Class
