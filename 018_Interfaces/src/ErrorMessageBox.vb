@@ -7,7 +7,7 @@ Public Class ErrorMessageBox
     ''' </summary>
     Public Shared Function Show(Exception As Exception, Optional ByVal Location As String = "", Optional ByVal Title As String = "") As Boolean
         Try
-            Dim ErrorWindow As New ErrorMessageBox()
+            Using ErrorWindow As New ErrorMessageBox()
 
             ErrorWindow.txtErrorMessage.Text = Exception.Message
             ErrorWindow.txtStackTrace.Text = Exception.StackTrace
@@ -34,6 +34,7 @@ Public Class ErrorMessageBox
             ErrorWindow.ShowDialog()
             ' A form shown with ShowDialog is not disposed when it closes, so it is disposed here.
             ErrorWindow.Dispose()
+            End Using
 
             Return True
         Catch ex As Exception
