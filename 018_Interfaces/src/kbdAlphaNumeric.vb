@@ -89,7 +89,7 @@ Public Class kbdAlphaNumeric
                 Me.txtValue.Text = Me.Value.ToString()
                 ' Shift is one-shot. After one character is typed with Shift on, the keys revert
                 ' to lower case. Caps lock leaves Shift False, so it stays upper case.
-                If Me.Shift = True Then
+                If Me.Shift = True And TextValue.Length > 0 Then
                     Me.ConvertKeysToLower()
                 End If
             End If
