@@ -62,7 +62,7 @@ Public Class kbdNumberPad
 
     Private Sub cmdEnter_Click(sender As Object, e As EventArgs) Handles cmdEnter.Click
         Try
-            If IsNumeric(txtValue.Text) Then
+            If txtValue.Text = String.Empty OrElse IsNumeric(txtValue.Text) Then
                 If txtValue.Text = String.Empty Then
                     Value = 0
                 Else
@@ -74,6 +74,9 @@ Public Class kbdNumberPad
                 ' Text typed that is not numeric ends the dialog as Cancel with Value reset to 0.
                 cmdCancel_Click(Me, e)
             End If
+        Catch ex As OverflowException
+            ' Text outside the Integer range ends the dialog as Cancel, like text that is not numeric.
+            cmdCancel_Click(Me, e)
         Catch ex As Exception
             Throw New Exception(String.Format("{0}||{1}", ex.Message, "System.Inerfaces.NumPad.cmdEnter_Click"))
         End Try

@@ -29,6 +29,18 @@ Public Class InterfacesTests
     End Sub
 
     <Fact>
+    Public Sub NumberPadReturnsZeroWhenEnterIsPressedOnTheEmptyBox()
+        Dim Result As DialogResult
+        Dim Dialogs As New ModalDialogs()
+        Dialogs.Run(Function() New Interfaces.kbdNumberPad(),
+                    Sub(Pad) ModalDialogs.Press(Pad, "cmdEnter"),
+                    Sub(Pad) Result = Pad.ShowDialog("Quantity", 0))
+
+        Assert.Empty(Dialogs.Dialogs)
+        Assert.Equal(DialogResult.OK, Result)
+    End Sub
+
+    <Fact>
     Public Sub TouchMessageBoxAsksAQuestionAndReturnsTheAnswer()
         Dim Result As DialogResult
         Dim Dialogs As New ModalDialogs()
