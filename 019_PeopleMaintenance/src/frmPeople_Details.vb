@@ -547,6 +547,7 @@ Public Class frmPeople_Details
                                                 ' UpdatePersonWithFacialRecognitionID receives the
                                                 ' new ID, saves it and uploads the photo.
                                                 Person.CreateFacialRecognitionPerson(New Action(Of String)(AddressOf UpdatePersonWithFacialRecognitionID))
+                                                Return
                                             Else
                                                 'Else, just add the new image to the existing person detection
                                                 AddImageToFaceDetection()
