@@ -482,6 +482,7 @@ Public Class frmStock_Report
             grpRAG.Visible = False
             grpConsignmentFilters.Visible = False
             grpCategory.Enabled = True
+            grpFilters.Visible = optProduce.Checked
 
             If booIsFormLoaded Then
 
@@ -959,6 +960,9 @@ Public Class frmStock_Report
             End If
 
         Catch ex As Exception
+            lblCurrentQuantity.Text = String.Empty
+            lblCommonDenominatorUnits.Text = String.Empty
+            Log.Exception(CurrentUser, ex)
         End Try
 
     End Sub
@@ -1093,6 +1097,8 @@ Public Class frmStock_Report
 
     Private Sub cmdPrint_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles cmdPrint.Click
 
+        Dim _Report As CrystalDecisions.CrystalReports.Engine.ReportDocument = Nothing
+
         Try
 
             Dim strReportFileName As String = String.Empty
@@ -1144,7 +1150,7 @@ Public Class frmStock_Report
 
             If IO.File.Exists(strFullPathToReportFile) Then
 
-                Dim _Report As New CrystalDecisions.CrystalReports.Engine.ReportDocument
+                _Report = New CrystalDecisions.CrystalReports.Engine.ReportDocument
                 _Report.Load(strFullPathToReportFile)
 
                 ' The connection call returns the report, so the result must be assigned back.
@@ -1259,7 +1265,7 @@ Public Class frmStock_Report
                                 _Report.SetParameterValue("@PreferedCustomer", DBNull.Value)
                             End If
 
-                            If Not cboLot.SelectedValue.ToString = Guid.Empty.ToString Then
+                            If cboLot.SelectedValue IsNot Nothing AndAlso Not cboLot.SelectedValue.ToString = Guid.Empty.ToString Then
                                 _Report.SetParameterValue("@Lot", String.Format("{0}{1}{2}", "{", cboLot.SelectedValue.ToString, "}"))
                             Else
                                 _Report.SetParameterValue("@Lot", DBNull.Value)
@@ -1417,6 +1423,10 @@ Public Class frmStock_Report
             MessageBox.Show(String.Format("{0}{1}({2})", ex.Message, vbNewLine, "Stock_Reports.frmStock_Report.cmdPrint_Click"))
             Log.Exception(CurrentUser, ex)
         Finally
+            If _Report IsNot Nothing Then
+                _Report.Close()
+                _Report.Dispose()
+            End If
             Cursor = Cursors.Arrow
         End Try
 
@@ -1534,8 +1544,9 @@ Public Class frmStock_Report
 
                     End If
 
-                    ' Each check adds this handler and each uncheck under Produce removes it. Keep
-                    ' the two in step, or a lot change will reload the grid more than once.
+                    ' Each check removes any earlier copy of this handler before adding it, so a
+                    ' lot change reloads the grid only once.
+                    RemoveHandler cboLot.SelectedValueChanged, AddressOf LoadData
                     AddHandler cboLot.SelectedValueChanged, AddressOf LoadData
 
                     lblLot.Visible = True
@@ -1693,6 +1704,8 @@ Public Class frmStock_Report
                 chkIncludeChildPallets.Visible = False
             End If
 
+            LoadData(sender, e)
+
 
         Catch ex As Exception
             MessageBox.Show(String.Format("{0}{1}({2})", ex.Message, Environment.NewLine, "Stock_Reports.frmStock_Report.optConsigmentStock_CheckedChanged"))
@@ -1733,7 +1746,11 @@ Public Class frmStock_Report
 
                 If optProduce.Checked Then
                     'only produce also has export stock true
-                    dvStock.RowFilter = "(" & DirectCast(dvStock, DataView).RowFilter & " AND ExportStock = 1)"
+                    If String.IsNullOrWhiteSpace(dvStock.RowFilter) Then
+                        dvStock.RowFilter = "ExportStock = 1"
+                    Else
+                        dvStock.RowFilter = "(" & DirectCast(dvStock, DataView).RowFilter & " AND ExportStock = 1)"
+                    End If
                     ' The view is narrowed to ExportStock = 1 on top of the current search and
                     ' filters, then copied out.
                     Dim produce_export_list As DataTable = dvStock.ToTable()

@@ -306,6 +306,24 @@ Public Class StockReportsTests
         Assert.Contains("(@Supplier = ) Tj", Written)
         Assert.Contains("@Finished = True", Written)
     End Sub
+    <Fact>
+    Public Sub DetailChosenUnderPackagingIsPrintedOnceBackUnderProduce()
+        Dim P As New Produce()
+        P.Pallet(P.Leeks, 30)
+        Dim Pdf As String = IO.Path.Combine(IO.Path.GetTempPath(), "Stock " & P.Code & ".pdf")
+        Dim Dialogs As New ScreenDialogs()
+        SaveAs(Dialogs, Pdf, New List(Of String))
+        Report(Dialogs, Sub(Window)
+                            Check(Window, "optPackaging")
+                            Check(Window, "optPallet")
+                            Check(Window, "optProduce")
+                            ModalDialogs.Press(Window, "cmdPrint")
+                        End Sub)
+
+        Assert.Empty(Dialogs.Dialogs)
+        Assert.Contains("Stock_Pallet2.rpt", IO.File.ReadAllText(Pdf))
+        IO.File.Delete(Pdf)
+    End Sub
 #End Region
 
 #Region "4. Export to Excel"
@@ -331,6 +349,24 @@ Public Class StockReportsTests
         IO.File.Delete(Book)
         Assert.Contains("Leeks " & P.Code, Cells)
         Assert.DoesNotContain("Onions " & P.Code, Cells)
+    End Sub
+    <Fact>
+    Public Sub ASecondExportWritesTheExportStockRowsAgain()
+        Dim P As New Produce()
+        P.Pallet(P.Leeks, 30)
+        Dim Book As String = IO.Path.Combine(IO.Path.GetTempPath(), "Stock " & P.Code & ".xlsx")
+        Dim Dialogs As New ScreenDialogs()
+        SaveAs(Dialogs, Book, New List(Of String))
+        Report(Dialogs, Sub(Window)
+                            ModalDialogs.Press(Window, "btnExport")
+                            IO.File.Delete(Book)
+                            ModalDialogs.Press(Window, "btnExport")
+                        End Sub)
+
+        Using Workbook As New ClosedXML.Excel.XLWorkbook(Book)
+            Assert.Contains("Leeks " & P.Code, Workbook.Worksheets.First().CellsUsed().Select(Function(Cell) Cell.GetString()))
+        End Using
+        IO.File.Delete(Book)
     End Sub
 #End Region
 
