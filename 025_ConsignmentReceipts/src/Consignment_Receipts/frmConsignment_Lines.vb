@@ -46,6 +46,7 @@ Public Class frmConsignment_Lines
             lblConsignment.Text = "CONSIGNMENT NO " & Consignment_Header.ConsNo
 
             ' Add keyup event for navigating the grid
+            RemoveHandler dgConsignmentLines.KeyUp, AddressOf Common_Tasks.DataGridView.DataGrid_KeyUp
             AddHandler dgConsignmentLines.KeyUp, AddressOf Common_Tasks.DataGridView.DataGrid_KeyUp
         Catch ex As Exception
             MessageBox.Show(ex.Message, "Consignments_Receipts.frmConsignment_Lines.frmConsignment_Lines_Load", MessageBoxButtons.OK, MessageBoxIcon.Error)
