@@ -507,6 +507,26 @@ Public Class ConsignmentReceiptsTests
     End Sub
 
     <Fact>
+    Public Sub TickedPalletsAreNotSavedOnceTheDatesNoLongerListTheirConsignment()
+        Dim S As New Setup()
+        Dim Header As DalviTra.Consignment = S.Consignment()
+        Dim Pallet As Guid = ReceivedPallet(S, S.Line(Header), "ONSTOCK")
+        Dim Dialogs As New ScreenDialogs()
+
+        OpenDetailsChange(Dialogs, Admin(),
+            Sub(Window)
+                Pick(Window, "cboConsignment", Header.ID)
+                CType(Find(Of DataGridView)(Window, "dgPallets").Rows(0).DataBoundItem, DataRowView).Row("Select") = True
+                Pick(Window, "cboVariety", S.OtherVariety)
+                Find(Of DateTimePicker)(Window, "dtpDateTo").Value = New Date(2001, 1, 2)
+                ModalDialogs.Press(Window, "cmdSave")
+            End Sub)
+
+        Assert.Equal({Text("No_Pallets_In_List_Caption") & " | " & Text("No_Pallets_In_List_Body")}, Dialogs.Dialogs)
+        Assert.Equal(S.Variety, New DalviTra.Pallet(Pallet).Variety)
+    End Sub
+
+    <Fact>
     Public Sub VarietyOfAnotherGroupIsRefusedAndNothingIsSavedWithoutPallets()
         Dim S As New Setup()
         Dim Header As DalviTra.Consignment = S.Consignment()

@@ -73,6 +73,7 @@ Public Class frmPallet_Details_Change
 			' The old pallets are cleared because the new date range may not include their
 			' consignment.
 			dgPallets.DataSource = Nothing
+			dvPallets = Nothing
 			cboConsignment.DataSource = DalviTra.Consignment.List(Nothing, dtpDateFrom.Value.Date, dtpDateTo.Value.Date, Nothing, Nothing)
 			cboConsignment.ValueMember = "ID"
 			cboConsignment.DisplayMember = "Cons No"
@@ -138,8 +139,6 @@ Public Class frmPallet_Details_Change
 						Dim PR As New DalviTra.Product(PLT.Product)
 						' Log entries are written before Save, so they stay whether or not the
 						' save succeeds.
-						If CType(cboCountry.SelectedValue, Guid) <> PLT.Country Then PLT.Log(CurrentUser, "Country of Origin Changed", "Pallet Changed", "")
-						If CType(cboRegion.SelectedValue, Guid) <> PLT.Region Then PLT.Log(CurrentUser, "Region of Origin Changed", "Pallet Changed", "")
 						If Not VT.ID = PLT.Variety Then
 							' A variety from another product group skips the whole pallet, so its
 							' country and region are not saved either.
@@ -150,6 +149,8 @@ Public Class frmPallet_Details_Change
 								PLT.Log(CurrentUser, "Variety Changed", "Pallet Changed", "")
 							End If
 						End If
+						If CType(cboCountry.SelectedValue, Guid) <> PLT.Country Then PLT.Log(CurrentUser, "Country of Origin Changed", "Pallet Changed", "")
+						If CType(cboRegion.SelectedValue, Guid) <> PLT.Region Then PLT.Log(CurrentUser, "Region of Origin Changed", "Pallet Changed", "")
 						PLT.Variety = VT.ID
 						PLT.Country = CType(cboCountry.SelectedValue, Guid)
 						PLT.Region = CType(cboRegion.SelectedValue, Guid)
