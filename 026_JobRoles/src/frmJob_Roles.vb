@@ -35,11 +35,13 @@ Public Class frmJob_Roles
             If CurrentUser Is Nothing Then
                 MessageBox.Show(My.Resources.Strings.Security_Startup_Body, My.Resources.Strings.Security_Startup_Caption, MessageBoxButtons.OK, MessageBoxIcon.Warning)
                 Me.Close()
+                Exit Sub
             Else
                 ' Either role is enough; a user holding neither is warned and the form is closed.
                 If Not CurrentUser.IsInRole("Admin") AndAlso Not CurrentUser.IsInRole("HR") Then
                     MessageBox.Show(My.Resources.Strings.Security_Check_Body, My.Resources.Strings.Security_Check_Caption, MessageBoxButtons.OK, MessageBoxIcon.Warning)
                     Me.Close()
+                    Exit Sub
                 End If
             End If
 
@@ -99,7 +101,7 @@ Public Class frmJob_Roles
         Try
             Dim obj_Job_Roles As New DalviTra.Job_Roles()
             Dim Detail As New frmJobRoles_Detail()
-            frmJobRoles_Detail.ShowDialog(CurrentUser, obj_Job_Roles)
+            Detail.ShowDialog(CurrentUser, obj_Job_Roles)
             LoadData()
         Catch ex As Exception
             MessageBox.Show($"{ex.Message}{Environment.NewLine}({NameOf(frmJob_Roles_Load)}.{NameOf(cmdNew_Click)})")
