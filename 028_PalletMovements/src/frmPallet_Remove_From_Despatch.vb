@@ -53,7 +53,7 @@ Public Class frmPallet_Remove_From_Despatch
             ' Empty or non-numeric input does nothing and shows no message.
             If txtPallet.Text.Length > 0 Then
                 ' If Pallet.
-                If IsNumeric(txtPallet.Text) Then
+                If IsNumeric(txtPallet.Text) AndAlso CDbl(txtPallet.Text) = Fix(CDbl(txtPallet.Text)) Then
                     ' A number outside the Integer range throws here and is reported by the Catch
                     ' block.
                     Dim Pallet_ As New Pallet(CInt(txtPallet.Text))

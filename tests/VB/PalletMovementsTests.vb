@@ -503,6 +503,23 @@ Public Class PalletMovementsTests
     End Sub
 
     <Fact>
+    Public Sub APalletNumberWithAFractionRemovesNoPallet()
+        Dim S As New Order(8)
+        Dim Pallet As DalviTra.Pallet = NewPallet(S.Product, 8)
+        Dim Loaded As New DalviTra.Despatch_Pallet With {.LineID = S.Line().ID, .Pallet = Pallet.ID}
+        Loaded.Save(Admin())
+
+        Dim Dialogs = Run(Function() New Pallet_Movements.frmPallet_Remove_From_Despatch(), Admin(),
+                          Sub(Window)
+                              ModalDialogs.Type(Window, "txtPallet", Pallet.Number & ".4")
+                              ModalDialogs.Press(Window, "cmdSearch")
+                          End Sub)
+
+        Assert.Empty(Dialogs)
+        Assert.Single(DalviTra.Despatch_Pallet.List(Nothing, Pallet.ID).Rows)
+    End Sub
+
+    <Fact>
     Public Sub APalletNotOnADespatchCannotBeRemoved()
         Dim Dialogs = Remove(NewPallet(NewProduct(), 4))
 
