@@ -60,11 +60,13 @@ Public Class frmPallets
                 'Make the user select the user
                 MessageBox.Show(Template.TemplateValue("Application_Invalid_StartUp"), "Invalid start up", MessageBoxButtons.OK, MessageBoxIcon.Warning)
                 Me.Close()
+                Exit Sub
 
             ElseIf Not (CurrentUser.IsInRole("Admin") Or CurrentUser.IsInRole("Despatch")) Then
                 'Do not have access
                 MessageBox.Show(Template.TemplateValue("Application_Access_Denied"), "Access Denied", MessageBoxButtons.OK, MessageBoxIcon.Warning)
                 Me.Close()
+                Exit Sub
 
             End If
 
