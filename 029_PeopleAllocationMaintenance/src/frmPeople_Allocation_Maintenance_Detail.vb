@@ -90,6 +90,7 @@ Public Class frmPeople_Allocation_Maintenance_Detail
                             MessageBoxIcon.Error)
 
             Log.Exception(Me.CurrentUser, ex)
+            RetVal = False
         End Try
 
         Return RetVal
