@@ -215,7 +215,7 @@ Public Class frmPeople_Allocation_Maintenance_Detail_BulkEdit
             Dim personId As Guid
 
             If e.RowIndex >= 0 Then
-                If dgPeople.Columns(e.ColumnIndex).Name.ToUpper = "DELETE" Then
+                If e.ColumnIndex >= 0 AndAlso dgPeople.Columns(e.ColumnIndex).Name.ToUpper = "DELETE" Then
                     ' A clocking with no Clocked Out is still open and can't be deleted.
                     If dgPeople.Rows(e.RowIndex).Cells("Clocked Out").Value Is DBNull.Value Then
                         MessageBox.Show(My.Resources.Strings.CantDeleteOpenClockings)
@@ -460,7 +460,7 @@ Public Class frmPeople_Allocation_Maintenance_Detail_BulkEdit
                         ' Same rule as the indirect tasks above, using Start and End. An
                         ' allocation with no End counts as overlapping once its Start is before
                         ' the new end.
-                        strSelect = String.Format("[Person] = '{0}' AND ([Start] <= '{1}' OR [End] >= '{2}')", PersonID, StartDate, EndDate)
+                        strSelect = String.Format("[Person] = '{0}' AND ([Start] <= '{1}' OR ([End] >= '{2}') OR [End] IS NULL)", PersonID, StartDate, EndDate)
                     End If
 
                     PAList = PADataTable.Select(strSelect).ToList

@@ -559,6 +559,33 @@ Public Class PeopleAllocationMaintenanceTests
     End Sub
 
     <Fact>
+    Public Sub BulkEditReportsAnOpenLineAllocationStartingAfterTheNewEnd()
+        Dim Person As Guid = NewPerson()
+        Dim Worked As Date = Day(15)
+        Dim OnSite As Guid = Clocking(Person, NewSite(), Worked.AddHours(7), Worked.AddHours(17))
+        Dim Line As Guid = NewLine()
+        Allocation(Person, Line, Worked.AddHours(16.5), Nothing)
+        Dim Conflicts As New List(Of String)
+        Dim Dialogs As New AllocationDialogs()
+        Dialogs.Answers.Enqueue(Sub(Errors)
+                                    For Each Row As DataRow In DirectCast(Find(Of DataGridView)(Errors, "dgErrors").DataSource, DataTable).Rows
+                                        Conflicts.Add(Row("Task").ToString)
+                                    Next
+                                    Errors.Close()
+                                End Sub)
+        BulkEdit(Dialogs, Worked, Person,
+            Sub(Window)
+                TickAll(Window)
+                Find(Of CheckBox)(Window, "chkEndTime").Checked = True
+                ModalDialogs.Press(Window, "cmdSave")
+                Window.Close()
+            End Sub)
+
+        Assert.Equal({CStr(Sql("SELECT Name FROM tblPRODUCTION_LINE WHERE ID = @p0", Line))}, Conflicts)
+        Assert.Equal(Worked.AddHours(17), New DalviTra.Time_of_Attendance_Clocking(OnSite).Clocked_Out)
+    End Sub
+
+    <Fact>
     Public Sub LabourRecalculationPaysTheChangedDay()
         Dim Person As Guid = NewPerson()
         Dim Worked As Date = Day(15)
