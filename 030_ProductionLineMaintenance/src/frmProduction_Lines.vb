@@ -50,11 +50,8 @@ Public Class frmProduction_Lines
 				Dim EncryptionKey = New Encryption(New Guid("00000000-0000-0000-0000-000000000000"))
 			End If
 
-			' Under a debugger with no user passed in, a user is looked up by username and the
-			' role checks below are skipped.
-			If Debugger.IsAttached And CurrentUser Is Nothing Then
-				CurrentUser = New DalviTra.User(DalviTra.User.UserIDFromUsername("Admin.Strator"))
-			ElseIf CurrentUser Is Nothing Then
+			' With no user passed in, a warning is shown and the form is closed.
+			If CurrentUser Is Nothing Then
 				MessageBox.Show(My.Resources.Strings.Security_Startup_Body, My.Resources.Strings.Security_Startup_Caption, MessageBoxButtons.OK, MessageBoxIcon.Warning)
 				' Close does not leave this handler, so LoadData and the key handler below
 				' still run after the warning.
