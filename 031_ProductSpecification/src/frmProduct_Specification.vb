@@ -54,6 +54,7 @@ Public Class frmProduct_Specification
             ' rest from being removed.
             For Each tmp As String In tmpFileCleanup
                 Try
+                    File.SetAttributes(tmp, FileAttributes.Normal)
                     File.Delete(tmp)
                 Catch ex As Exception
 
@@ -180,7 +181,7 @@ Public Class frmProduct_Specification
         Catch ex As Exception
             ' The method name is added to the message, and the exception is rethrown to the
             ' caller's handler.
-            Throw New Exception($"{ex.Message} | Product_Specification.frmProduct_Specification.LoadDetails", ex.InnerException)
+            Throw New Exception($"{ex.Message} | Product_Specification.frmProduct_Specification.LoadDetails", ex)
         End Try
     End Sub
 
@@ -314,7 +315,9 @@ Public Class frmProduct_Specification
 
             If ofd.ShowDialog = DialogResult.OK Then
                 If File.Exists(ofd.FileName) Then
-                    Me.imgImage.Image = Image.FromFile(ofd.FileName)
+                    Dim oldImage As Image = Me.imgImage.Image
+                    Me.imgImage.Image = Image.FromStream(New MemoryStream(File.ReadAllBytes(ofd.FileName)))
+                    If oldImage IsNot Nothing Then oldImage.Dispose()
                     ' Browsing resets the cleared flag, so a new picture chosen after Clear is
                     ' saved.
                     booImagesCleared = False
