@@ -142,8 +142,8 @@ Public Class frmSpecifications
 
         Catch ex As Exception
             ' Callers display this message, so the method name is appended to it. The inner
-            ' exception passed on is ex.InnerException, not ex.
-            Throw New Exception(String.Format("{0} | {1}", ex.Message, "Product_Specification.frmSpecifications.LoadDetails"), ex.InnerException)
+            ' exception passed on is ex itself.
+            Throw New Exception(String.Format("{0} | {1}", ex.Message, "Product_Specification.frmSpecifications.LoadDetails"), ex)
         End Try
     End Sub
 
