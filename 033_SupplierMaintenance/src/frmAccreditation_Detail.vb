@@ -106,8 +106,6 @@ Public Class frmAccreditation_Detail
                     Dim msStream As New MemoryStream(Me.Accreditation.Logo)
                     Me.picLogo.Image = Image.FromStream(msStream)
                 End If
-            Else
-                Me.picLogo.Image = Nothing
             End If
             If Not Me.Accreditation.Logo Is Nothing Then
                 Me.cmdClearLogo.Enabled = True
@@ -133,8 +131,6 @@ Public Class frmAccreditation_Detail
                     Me.Accreditation.CertificateFileName = CertificateFile.SafeFileName
                     Me.Accreditation.Certificate = File.ReadAllBytes(CertificateFile.FileName)
                 End If
-            Else
-                Me.Accreditation.Certificate = Nothing
             End If
             If Not Me.Accreditation.Certificate Is Nothing Then
                 Me.cmdViewCertificate.Enabled = True
