@@ -3,6 +3,7 @@ Public Class frmSupplierDetails
     Protected Supplier As DalviTra.Supplier
     Protected booIsFormLoaded As Boolean = False
     Protected CurrentUser As DalviTra.User
+    Private booIsSaved As Boolean = False
 
     '======================================================================
     'Function: Shows of the form
@@ -203,6 +204,7 @@ Public Class frmSupplierDetails
         Try
 
             'Validating the data
+            Me.booIsSaved = False
             If Me.txtName.Text.Length = 0 Then Exit Sub
             If Me.txtSupplierCode.Text.Length = 0 Then Exit Sub
 
@@ -275,6 +277,7 @@ Public Class frmSupplierDetails
 
             'Save it
             Me.Supplier.Save()
+            Me.booIsSaved = True
 
             ' Setting DialogResult on a modal form closes it. The Accreditations and Fields
             ' buttons also call this handler, with their own button as sender, so in that case the
@@ -336,6 +339,7 @@ Public Class frmSupplierDetails
         Try
             ' The supplier is saved first so the child form receives it with the current edits.
             Me.cmdSave_Click(sender, e)
+            If Not Me.booIsSaved Then Exit Sub
             frmAccreditations.ShowDialog(CurrentUser, Me.Supplier)
         Catch ex As Exception
             MessageBox.Show(ex.Message, "Supplier_Maintenance.frmSuppliersDetails.cmdNew_Accreditation_Click", MessageBoxButtons.OK, MessageBoxIcon.Error)
@@ -354,6 +358,7 @@ Public Class frmSupplierDetails
 
         Try
             Me.cmdSave_Click(sender, e)
+            If Not Me.booIsSaved Then Exit Sub
             ' A new Fields form is created on each click, while accreditations use the shared
             ' default instance.
             Call New Field_Maintenance.frmFields().ShowDialog(Me.CurrentUser, Me.Supplier)

@@ -346,6 +346,30 @@ Public Class SupplierMaintenanceTests
     End Sub
 
     <Fact>
+    Public Sub AccreditationsDoNotOpenForASupplierThatWasNotSaved()
+        Dim User As DalviTra.User = Admin()
+        Dim Opened As Boolean = False
+        Dim Run As New Screens()
+        Run.Drivers("frmSuppliers") = Sub(Window)
+                                          ModalDialogs.Press(Window, "cmdNew")
+                                          Window.Close()
+                                      End Sub
+        Run.Drivers("frmSupplierDetails") = Sub(Details)
+                                                ModalDialogs.Type(Details, "txtSupplierCode", Unique("NA"))
+                                                ModalDialogs.Press(Details, "cmdAccreditations")
+                                                ModalDialogs.Press(Details, "cmdCancel")
+                                            End Sub
+        Run.Drivers("frmAccreditations") = Sub(List)
+                                               Opened = True
+                                               List.Close()
+                                           End Sub
+        Run.Run(Sub() Call New Supplier_Maintenance.frmSuppliers().ShowDialog(User))
+
+        Assert.Empty(Run.Dialogs)
+        Assert.False(Opened)
+    End Sub
+
+    <Fact>
     Public Sub ASecondSupplierWithTheSameCodeIsRefused()
         Dim User As DalviTra.User = Admin()
         Dim First As DalviTra.Supplier = NewSupplier(Unique("First Grower"))
