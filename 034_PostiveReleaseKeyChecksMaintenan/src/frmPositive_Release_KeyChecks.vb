@@ -55,9 +55,11 @@ Public Class frmPositive_Release_KeyChecks
             ElseIf CurrentUser Is Nothing Then
                 MessageBox.Show(Template.TemplateValue("Application_Invalid_StartUp"), "Invalid Start Up", MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
                 Close()
+                Exit Sub
             ElseIf Not CurrentUser.IsInRole("Admin") And Not CurrentUser.IsInRole("QA") Then
                 MessageBox.Show(DalviTra.Template.TemplateValue("Application_Access_Denied"), "Access Denied", MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
                 Close()
+                Exit Sub
             End If
             ' Exit Sub skips the first load and the grid key handler when the QA module is not
             ' licensed.
