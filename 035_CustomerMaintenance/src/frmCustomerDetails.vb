@@ -88,6 +88,7 @@ Public Class frmCustomerDetails
 
         Catch ex As Exception
             MessageBox.Show(ex.Message, "frmCustomerDetails.frmCustomerDetails_Load")
+            Me.cmdSave.Enabled = False
             Log.Exception(frmCustomers.CurrentUser, ex)
         End Try
     End Sub
@@ -168,7 +169,7 @@ Public Class frmCustomerDetails
 
                 End If
 
-                If Me.txtDepotCode.Text = String.Empty Then
+                If Me.txtDepotCode.Text.Trim.Length = 0 Then
                     MessageBox.Show(
                         My.Resources.Strings.CustomerCodeRequiredBody,
                         My.Resources.Strings.CustomerCodeRequiredCaption,
