@@ -62,6 +62,7 @@ Public Class frmCustomers
                     MessageBox.Show(Template.TemplateValue("Application_Invalid_StartUp"), "Invalid start up", MessageBoxButtons.OK, MessageBoxIcon.Warning)
 
                     Close()
+                    Exit Sub
 
                 Else
 
@@ -70,6 +71,7 @@ Public Class frmCustomers
                         MessageBox.Show(Template.TemplateValue("Application_Access_Denied"), "Access Denied", MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
 
                         Close()
+                        Exit Sub
 
                     End If
 
@@ -226,7 +228,7 @@ Public Class frmCustomers
 
             ' A DBNull ID would fail the Guid parse, so such rows are skipped before the user is
             ' asked.
-            If dgCustomers.RowCount > 0 AndAlso Not IsDBNull(dgCustomers.CurrentRow.Cells("ID").Value) Then
+            If dgCustomers.RowCount > 0 AndAlso dgCustomers.CurrentRow IsNot Nothing AndAlso Not IsDBNull(dgCustomers.CurrentRow.Cells("ID").Value) Then
 
                 If MessageBox.Show("Delete Customer " & CStr(dgCustomers.CurrentRow.Cells("Name").Value), "Confirm?",
                                    MessageBoxButtons.YesNo, MessageBoxIcon.Question) = DialogResult.Yes Then
