@@ -42,8 +42,8 @@ Public Class frmDepotDetails
     Private Sub cmdSave_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdSave.Click
         Try
             'validation
-            If Me.txtDepotCode.Text.Length > 0 Then
-                If Me.txtName.Text.Length > 0 Then
+            If Me.txtDepotCode.Text.Trim.Length > 0 Then
+                If Me.txtName.Text.Trim.Length > 0 Then
                     ' The duplicate-code check runs only for a new depot and only against this
                     ' customer's depots. An existing depot is saved without it.
                     If Me.DepotID = Guid.Empty AndAlso Me.Depot.DepotCodeExists(Me.txtDepotCode.Text, Me.CustomerID) Then
