@@ -290,13 +290,14 @@ Partial Public Class frmPositive_Release
         Try
             If e.Button = Windows.Forms.MouseButtons.Left Then
                 Dim markerBrush As Brush = Brushes.Black
-                Dim g As System.Drawing.Graphics = Graphics.FromImage(imgSignature.Image)
+                Using g As System.Drawing.Graphics = Graphics.FromImage(imgSignature.Image)
                 ' When the box is disabled, nothing is drawn and booSigned stays as it was. The
                 ' box is still refreshed.
                 If imgSignature.Enabled = True Then
                     g.FillEllipse(markerBrush, e.X, e.Y, 5, 5)
                     booSigned = True
                 End If
+                End Using
                 imgSignature.Refresh()
             End If
         Catch ex As Exception
@@ -432,6 +433,7 @@ Partial Public Class frmPositive_Release
         Catch ex As Exception
             MessageBox.Show(String.Format("{0}{1}({2})", ex.Message, vbCrLf, "QA.Positive_Release.CheckDespatchPalletsQAStatus"))
             DalviTra.Log.Exception(CurrentUser, ex)
+            blnBlankIsOk = False
         End Try
         '
         Return blnBlankIsOk
