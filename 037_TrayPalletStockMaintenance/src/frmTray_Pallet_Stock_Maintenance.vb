@@ -124,7 +124,7 @@ Public Class frmTray_Pallet_Stock_Maintenance
     End Sub
     Private Sub cmdReport_Click(sender As Object, e As EventArgs) Handles cmdReport.Click
         Try
-            Dim frm As New frmTray_Pallet_Stock_Report
+            Using frm As New frmTray_Pallet_Stock_Report
             If dgTrayPalletStock.CurrentRow IsNot Nothing Then
                 ' The ID cell must hold text that parses as a Guid. A blank value makes New Guid
                 ' throw, and the catch below handles it.
@@ -132,6 +132,7 @@ Public Class frmTray_Pallet_Stock_Maintenance
             ElseIf dgTrayPalletStock.Rows(0) IsNot Nothing Then
                 frm.ShowDialog(CurrentUser, optPallet.Checked, New Guid(dgTrayPalletStock.Rows(0).Cells("ID").Value.ToString))
             End If
+            End Using
         Catch ex As Exception
             MessageBox.Show(ex.Message, "frmTray_Pallet_Stock_Maintenance.cmdReport_Click")
             Log.Exception(CurrentUser, ex)
@@ -139,9 +140,10 @@ Public Class frmTray_Pallet_Stock_Maintenance
     End Sub
     Private Sub cmdRequisition_Click(sender As Object, e As EventArgs) Handles cmdRequisition.Click
         Try
-            Dim frm As New frmTray_Pallet_Stock_Requisition
+            Using frm As New frmTray_Pallet_Stock_Requisition
             ' Only an OK result reloads the stock figures.
             If frm.ShowDialog(CurrentUser) = DialogResult.OK Then LoadDetails()
+            End Using
         Catch ex As Exception
             MessageBox.Show(ex.Message, "frmTray_Pallet_Stock_Maintenance.cmdRequisition_Click")
             Log.Exception(CurrentUser, ex)
@@ -149,19 +151,21 @@ Public Class frmTray_Pallet_Stock_Maintenance
     End Sub
     Private Sub cmdAdjustment_Click(sender As Object, e As EventArgs) Handles cmdAdjustment.Click
         Try
-            Dim frm As New frmTray_Pallet_Stock_Adjustments
+            Using frm As New frmTray_Pallet_Stock_Adjustments
             If dgTrayPalletStock.CurrentRow IsNot Nothing Then
                 ' This form takes the ID before the pallet flag, the reverse of the report form.
                 If frm.ShowDialog(CurrentUser, New Guid(dgTrayPalletStock.CurrentRow.Cells("ID").Value.ToString), optPallet.Checked) = DialogResult.OK Then LoadDetails()
             ElseIf dgTrayPalletStock.Rows(0) IsNot Nothing Then
                 If frm.ShowDialog(CurrentUser, New Guid(dgTrayPalletStock.Rows(0).Cells("ID").Value.ToString), optPallet.Checked) = DialogResult.OK Then LoadDetails()
             End If
+            End Using
         Catch ex As Exception
             MessageBox.Show(ex.Message, "frmTray_Pallet_Stock_Maintenance.cmdAdjustment_Click")
             Log.Exception(CurrentUser, ex)
         End Try
     End Sub
     Private Sub cmdSummaryReport_Click(sender As Object, e As EventArgs) Handles cmdSummaryReport.Click
+        Dim rpt As ReportDocument = Nothing
         Try
             'Get the report location
             Dim reportFile As String = "TrayPallet_Stock_Summary.rpt"
@@ -171,7 +175,7 @@ Public Class frmTray_Pallet_Stock_Maintenance
             Dim reportLocation As String = My.Application.Info.DirectoryPath & "\Reports\" & reportFile
             If IO.File.Exists(reportLocation) Then
                 'Load the report into the report object and connect to the database using in built connection strings
-                Dim rpt As New ReportDocument()
+                rpt = New ReportDocument()
                 rpt.Load(reportLocation)
                 ' CrystalConnectionString returns the report, so the result is assigned back to
                 ' rpt.
@@ -207,6 +211,10 @@ Public Class frmTray_Pallet_Stock_Maintenance
             Log.Exception(CurrentUser, ex)
         Finally
             Cursor = Cursors.Arrow
+            If rpt IsNot Nothing Then
+                rpt.Close()
+                rpt.Dispose()
+            End If
         End Try
     End Sub
     Private Sub cmdSearch_Click(sender As Object, e As EventArgs) Handles cmdSearch.Click
