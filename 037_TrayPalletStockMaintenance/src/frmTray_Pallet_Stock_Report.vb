@@ -72,9 +72,9 @@ Public Class frmTray_Pallet_Stock_Report
             If PalletMode Then
                 ' The end bound is pushed forward by one day less one second so that records
                 ' entered on the "to" day are included.
-                dt = Logs_TrayPalletStock.List(Me.PalletType.ID, Nothing, dtpDateFrom.Value, dtpDateTo.Value.AddDays(1).AddSeconds(-1))
+                dt = Logs_TrayPalletStock.List(Me.PalletType.ID, Nothing, dtpDateFrom.Value.Date, dtpDateTo.Value.Date.AddDays(1).AddSeconds(-1))
             Else
-                dt = Logs_TrayPalletStock.List(Nothing, Me.TrayType.ID, dtpDateFrom.Value, dtpDateTo.Value.AddDays(1).AddSeconds(-1))
+                dt = Logs_TrayPalletStock.List(Nothing, Me.TrayType.ID, dtpDateFrom.Value.Date, dtpDateTo.Value.Date.AddDays(1).AddSeconds(-1))
             End If
             Me.dvContent = dt.DefaultView
             dgTrayPalletStock.DataSource = Me.dvContent
@@ -134,6 +134,7 @@ Public Class frmTray_Pallet_Stock_Report
             Dim ReportPath As String = My.Application.Info.DirectoryPath & "\Reports\" & ReportName
             If System.IO.File.Exists(ReportPath) Then
                 Dim rpt As New ReportDocument
+                Try
                 rpt.Load(ReportPath)
 
                 rpt = Reports.Connections.CrystalConnectionString(rpt)
@@ -173,6 +174,10 @@ Public Class frmTray_Pallet_Stock_Report
                         rpt.ExportToDisk(ExportFormatType.PortableDocFormat, dlg.FileName)
                     End If
                 End If
+                Finally
+                    rpt.Close()
+                    rpt.Dispose()
+                End Try
             Else
                 MessageBox.Show($"The report template cannot be found: {vbCr}{ReportPath}", "404 File not found", MessageBoxButtons.OK, MessageBoxIcon.Error)
             End If

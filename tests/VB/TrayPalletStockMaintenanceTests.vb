@@ -389,6 +389,27 @@ Public Class TrayPalletStockMaintenanceTests
     End Sub
 
     <Fact>
+    Public Sub AuditReportListsTheFirstDaysEarlyMovements()
+        Dim S As New Stock(40, 12)
+        Query("INSERT INTO tblLOGS_TRAYPALLETSTOCK (Tray, Message, Quantity, EnteredBy, EnteredDate) VALUES (@p0, 'Early', 5, @p1, @p2)", S.Tray, Admin().ID, Today.AddMonths(-1).AddMinutes(1))
+        Dim Listed As String() = Nothing
+        Dim Screens As New Screens()
+        Screens.Drive(Of frmTray_Pallet_Stock_Report)(
+            Sub(Report)
+                Listed = Rows(Report, "Message")
+                Report.Close()
+            End Sub)
+
+        Screens.Open(Admin(), Sub(Window)
+                                  Find(Of RadioButton)(Window, "optTray").Checked = True
+                                  SelectRow(Window, S.Tray)
+                                  ModalDialogs.Press(Window, "cmdReport")
+                              End Sub)
+
+        Assert.Equal({"Message=Early"}, Listed)
+    End Sub
+
+    <Fact>
     Public Sub AuditReportIsExportedToPdfForTheChosenPalletType()
         Dim S As New Stock(40, 12)
         Dim Pdf As String = IO.Path.Combine(IO.Path.GetTempPath(), "Pallet audit " & S.PalletName & ".pdf")
