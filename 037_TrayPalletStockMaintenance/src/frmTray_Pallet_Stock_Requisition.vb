@@ -87,6 +87,9 @@ Public Class frmTray_Pallet_Stock_Requisition
                 ' validation has already ruled out zero.
                 Dim requisitionQuantity As Integer = numQuantity.Value
 
+                ' Resolved before any stock change is saved.
+                Dim supplierName As String = New DalviTra.Supplier(New Guid(cboSupplier.SelectedValue.ToString)).Name
+
                 If optPallet.Checked Then
                     palletType = New DalviTra.PalletType(New Guid(cboType.SelectedValue.ToString))
                     palletType.Quantity += requisitionQuantity
@@ -105,7 +108,7 @@ Public Class frmTray_Pallet_Stock_Requisition
                 log.Message = My.Resources.Strings.Requisition
                 ' The arguments must match the resource string's placeholder order: quantity,
                 ' supplier name, batch number, notes.
-                log.Message_Additional = String.Format(My.Resources.Strings.Requisition_FullMessage, requisitionQuantity.ToString, New DalviTra.Supplier(New Guid(cboSupplier.SelectedValue.ToString)).Name, txtBatchNo.Text, txtNotes.Text)
+                log.Message_Additional = String.Format(My.Resources.Strings.Requisition_FullMessage, requisitionQuantity.ToString, supplierName, txtBatchNo.Text, txtNotes.Text)
 
                 If optPallet.Checked Then
                     log.Pallet = palletType.ID
