@@ -190,18 +190,17 @@ Public Class frmProduct_Label_Details
                 End If
             End If
             If chkUseTempPPlus.Checked Then
-                ' This compares full values including time of day, unlike the .Date check above.
-                ' So a From picked on the same day as Use From can still fail if its time is
-                ' earlier.
-                If dtpTempPPlusFrom.Value < dtpUseFrom.Value Then
+                ' This compares dates only, like the .Date check above, so the time of day is
+                ' ignored.
+                If dtpTempPPlusFrom.Value.Date < dtpUseFrom.Value.Date Then
                     MessageBox.Show("The Temp P+ From Date must not be before the label Use From Date", "Invalid Date Range", MessageBoxButtons.OK, MessageBoxIcon.Error)
                     Exit Sub
                 End If
             End If
 
             If chkUseTempPPlus.Checked Then
-                ' This also compares time of day, so equal dates can still fail on the time part.
-                If dtpTempPPlusTo.Value > dtpUseTo.Value Then
+                ' This also compares dates only, so equal dates pass whatever the time part.
+                If dtpTempPPlusTo.Value.Date > dtpUseTo.Value.Date Then
                     MessageBox.Show("The Temp P+ To Date must not be after the label Use To Date", "Invalid Date Range", MessageBoxButtons.OK, MessageBoxIcon.Error)
                     Exit Sub
                 End If
@@ -275,7 +274,9 @@ Public Class frmProduct_Label_Details
             If OFD.ShowDialog() = DialogResult.OK Then
                 If IO.File.Exists(OFD.FileName) Then
                     ' Image.FromFile keeps the file locked while the image is held by imgLabel.
+                    Dim OldImage As Image = imgLabel.Image
                     imgLabel.Image = Image.FromFile(OFD.FileName)
+                    If OldImage IsNot Nothing Then OldImage.Dispose()
                 End If
             End If
         Catch ex As Exception
@@ -286,7 +287,9 @@ Public Class frmProduct_Label_Details
 
     Private Sub cmdClear_Click(sender As Object, e As EventArgs) Handles cmdClear.Click
         Try
+            Dim OldImage As Image = imgLabel.Image
             imgLabel.Image = Nothing
+            If OldImage IsNot Nothing Then OldImage.Dispose()
         Catch ex As Exception
             MessageBox.Show(ex.Message, "Product_Labels.frmProduct_Label_Details.cmdClear_Click", MessageBoxButtons.OK, MessageBoxIcon.Error)
             Log.Exception(frmProduct_Labels.CurrentUser, ex)

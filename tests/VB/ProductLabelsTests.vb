@@ -248,6 +248,26 @@ Public Class ProductLabelsTests
     End Sub
 
     <Fact>
+    Public Sub TempPPlusOnTheFirstAndLastUseDaysIsSavedWhateverTheTimeOfDay()
+        Dim GroupProduct = AddProduct()
+        Dim Label As Guid = AddLabel()
+        Dim Dialogs As New LabelDialogs()
+        RunDetails(Dialogs, New DalviTra.Product_Label(),
+                   Sub(Window)
+                       Choose(Window, Label, Guid.Empty, GroupProduct)
+                       Find(Of DateTimePicker)(Window, "dtpUseFrom").Value = New Date(2026, 6, 1, 10, 0, 0)
+                       Find(Of DateTimePicker)(Window, "dtpUseTo").Value = New Date(2026, 6, 30, 8, 0, 0)
+                       Find(Of CheckBox)(Window, "chkUseTempPPlus").Checked = True
+                       Find(Of DateTimePicker)(Window, "dtpTempPPlusFrom").Value = New Date(2026, 6, 1, 9, 0, 0)
+                       Find(Of DateTimePicker)(Window, "dtpTempPPlusTo").Value = New Date(2026, 6, 30, 17, 0, 0)
+                       Find(Of NumericUpDown)(Window, "numTempPPlus").Value = 5
+                   End Sub)
+
+        Assert.Empty(Dialogs.Dialogs)
+        Assert.Equal(5, CInt(Stored(Label).Rows.Cast(Of DataRow).Single()("temppplus")))
+    End Sub
+
+    <Fact>
     Public Sub TempPPlusOfZeroIsRefused()
         Dim GroupProduct = AddProduct()
         Dim Label As Guid = AddLabel()
