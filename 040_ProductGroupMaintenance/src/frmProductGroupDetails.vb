@@ -106,6 +106,8 @@ Partial Public Class frmProductGroupDetails
 
             End If
 
+            Me.chkTemperatureProtection_Override_CheckedChanged(Me, e)
+
         Catch ex As Exception
 
             'Display error
@@ -324,6 +326,8 @@ Partial Public Class frmProductGroupDetails
             Dim isReadOnly As Boolean = Not Me.chkTemperatureProtection_Override.Checked
             Me.numTemperatureProtection_Max.ReadOnly = isReadOnly
             Me.numTemperatureProtection_Min.ReadOnly = isReadOnly
+            Me.numTemperatureProtection_Max.Enabled = Not isReadOnly
+            Me.numTemperatureProtection_Min.Enabled = Not isReadOnly
 
         Catch ex As Exception
 
