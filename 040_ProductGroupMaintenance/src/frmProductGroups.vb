@@ -52,9 +52,11 @@ Public Class frmProductGroups
             ElseIf CurrentUser Is Nothing Then
                 MessageBox.Show(Template.TemplateValue("Application_Invalid_StartUp"), "Invalid start up", MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
                 Me.Close()
+                Exit Sub
             ElseIf Not CurrentUser.IsInRole("Admin") And Not CurrentUser.IsInRole("stock") Then
                 MessageBox.Show(Template.TemplateValue("Application_Access_Denied"), "Access Denied", MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
                 Me.Close()
+                Exit Sub
             End If
 
             LoadData()
@@ -216,7 +218,12 @@ Public Class frmProductGroups
     End Sub
 
     Private Sub chkEnabled_CheckedChanged(sender As Object, e As EventArgs) Handles chkEnabled.CheckedChanged
-        LoadData()
+        Try
+            LoadData()
+        Catch ex As Exception
+            MessageBox.Show(ex.Message, "frmProductGroups.chkEnabled_CheckedChanged")
+            Log.Exception(CurrentUser, ex)
+        End Try
     End Sub
 #End Region
 
