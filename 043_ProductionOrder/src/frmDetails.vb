@@ -580,6 +580,8 @@ Partial Public Class frmDetails
                             CheckMinMaxDatesWithoutSalesOrders()
                         End If
                     Catch ex As Exception
+                        MessageBox.Show(ex.Message, "Production_Order.frmDetails.cboProduct_SelectedIndexChanged", MessageBoxButtons.OK, MessageBoxIcon.Error)
+                        DalviTra.Log.Exception(frmOrders.CurrentUser, ex)
                     End Try
 
                 End If
@@ -694,7 +696,7 @@ Partial Public Class frmDetails
                     Dim currentStatus As New DalviTra.Status(CType(cboStatus.SelectedValue, Guid))
 
                     '' Set the status of the related sales order line to be cancelled if the produced qty is 0
-                    If Order.ProducedQty = 0 And currentStatus.Code.ToString.ToUpper = "CANCELLED" Then
+                    If Order.ProducedQty = 0 And currentStatus.Code.ToString.ToUpper = "CANCELLED" AndAlso Order.SalesOrderDetail <> Guid.Empty Then
                         If MessageBox.Show(My.Resources.Strings.Production_Order_Status_Cancelled_Sales_Line_Body, My.Resources.Strings.Production_Order_Status_Cancelled_Sales_Line_Caption, MessageBoxButtons.YesNo, MessageBoxIcon.Question) = System.Windows.Forms.DialogResult.Yes Then
                             ' The sales order line is saved at once, so its cancellation stands
                             ' even if this dialog is then cancelled.

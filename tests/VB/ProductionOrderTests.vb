@@ -325,6 +325,22 @@ Public Class ProductionOrderTests
     End Sub
 
     <Fact>
+    Public Sub CancellingAnOrderWithoutASalesLineAsksNothing()
+        Dim S As New Stock()
+        Dim Order As DalviTra.Production_Order = S.Order()
+        Dim Dialogs As New ScreenDialogs()
+        Dialogs.Answers.Enqueue("Yes")
+        OpenDetails(Dialogs, Order.ID,
+            Sub(Window)
+                Find(Of ComboBox)(Window, "cboStatus").SelectedValue = StatusID("CANCELLED")
+                ModalDialogs.Press(Window, "cmdSave")
+            End Sub)
+
+        Assert.Empty(WithoutLineLimit(Dialogs.Dialogs))
+        Assert.Equal("CANCELLED", StatusCode(Order.ID))
+    End Sub
+
+    <Fact>
     Public Sub TickedDepotDateIsSavedWithItsPalletDateLimits()
         Dim S As New Stock()
         Dim Sold As New Sale(S)
