@@ -74,7 +74,7 @@ Public Class frmProduction_Order_Packaging_BOM
     End Sub
     Private Sub dgPackaging_CellClick(sender As Object, e As DataGridViewCellEventArgs) Handles dgPackaging.CellClick
         Try
-            If dgPackaging.RowCount > 0 Then
+            If dgPackaging.RowCount > 0 AndAlso e.RowIndex >= 0 AndAlso e.ColumnIndex >= 0 Then
                 ' Column names are compared in upper case, so "Delete" and "DELETE" both match.
                 If dgPackaging.Columns(e.ColumnIndex).Name.ToUpper = "DELETE" Then
                     Dim pob As New DalviTra.Production_Order_Packaging_BOM(New Guid(dgPackaging.CurrentRow.Cells.Item("ID").Value.ToString))

@@ -470,6 +470,25 @@ Public Class ProductionOrderTests
     End Sub
 
     <Fact>
+    Public Sub ClickOnTheDeleteColumnsHeaderDeletesNoLine()
+        Dim S As New Stock()
+        Dim Order As DalviTra.Production_Order = S.Order()
+        Dim After As Dictionary(Of String, Decimal)
+        Dim Dialogs As New ScreenDialogs()
+        OpenPackaging(Dialogs, Order,
+            Sub(Window)
+                Dim Grid As DataGridView = Find(Of DataGridView)(Window, "dgPackaging")
+                If Grid.IsHandleCreated Then Grid.CurrentCell = Grid.Rows(0).Cells("Packaging")
+                Window.GetType.GetMethod("dgPackaging_CellClick", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).
+                    Invoke(Window, {Grid, New DataGridViewCellEventArgs(Grid.Columns("Delete").Index, -1)})
+                After = Lines(Window)
+            End Sub)
+
+        Assert.Empty(Dialogs.Dialogs)
+        Assert.Equal(New Dictionary(Of String, Decimal) From {{"Punnet " & S.Code, 12D}}, After)
+    End Sub
+
+    <Fact>
     Public Sub NewPackagingLineWithoutPackagingIsRefused()
         Dim S As New Stock()
         Dim Order As DalviTra.Production_Order = S.Order()
