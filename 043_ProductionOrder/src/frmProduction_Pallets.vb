@@ -184,7 +184,7 @@ Public Class frmProduction_Pallets
                 Else
                     iTotal = iTotal + CType(row.Cells("CurrentQuantity").Value, Integer)
                 End If
-                row.DefaultCellStyle.BackColor = Color.MistyRose
+                If row.ReadOnly Then row.DefaultCellStyle.BackColor = Color.MistyRose
             Next
 
             Production_Order.ProducedQty = iTotal
