@@ -227,16 +227,18 @@ Public Class frmBillOfMaterialProduct
     Private Sub cmdDelete_Click(sender As Object, e As EventArgs) Handles cmdDelete.Click
         Try
             If Me.dgMaterials.RowCount > 0 Then
-                If Not IsDBNull(Me.dgMaterials.CurrentRow.Cells("ID").Value) Then
+                ' When no row is current, the first row is deleted instead.
+                Dim Row As DataGridViewRow = If(Me.dgMaterials.CurrentRow, Me.dgMaterials.Rows(0))
+                If Not IsDBNull(Row.Cells("ID").Value) Then
                     ' The confirmation text shows the "Product Name" cell in place of the {0}
                     ' placeholder in Delete_BOM_Body.
-                    Dim RM As String = CType(dgMaterials.CurrentRow.Cells("Product Name").Value, String)
+                    Dim RM As String = CType(Row.Cells("Product Name").Value, String)
 
                     If MessageBox.Show(String.Format(My.Resources.Strings.Delete_BOM_Body, RM), My.Resources.Strings.Delete_BOM_Caption, MessageBoxButtons.YesNo, MessageBoxIcon.Question) = Windows.Forms.DialogResult.Yes Then
                         ' The wait cursor is shown only after the user confirms. The Finally block
                         ' restores it.
                         Cursor = Cursors.WaitCursor
-                        Dim BOM As New DalviTra.Bill_Of_Material(New Guid(Me.dgMaterials.CurrentRow.Cells("ID").Value.ToString))
+                        Dim BOM As New DalviTra.Bill_Of_Material(New Guid(Row.Cells("ID").Value.ToString))
                         BOM.Delete()
                         LoadData()
                     End If
