@@ -285,6 +285,8 @@ Public Class frmMassStock
 
     Private Sub cmdReport_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdReport.Click
 
+        Dim rptStockCount As ReportDocument = Nothing
+
         Try
             ' If no mode is checked, the name stays empty, the path points at the Reports folder,
             ' and File.Exists fails.
@@ -306,7 +308,7 @@ Public Class frmMassStock
 
             If System.IO.File.Exists(ReportPath) Then
 
-                Dim rptStockCount As New ReportDocument
+                rptStockCount = New ReportDocument
                 rptStockCount.Load(ReportPath)
 
                 rptStockCount = CrystalConnectionString(rptStockCount)
@@ -394,6 +396,10 @@ Public Class frmMassStock
             MessageBox.Show(String.Format("{0}{1}({2})", ex.Message, Environment.NewLine, "MassStockReports.frmMassStock.cmdReport_Click"))
             Log.Exception(CurrentUser, ex)
         Finally
+            If rptStockCount IsNot Nothing Then
+                rptStockCount.Close()
+                rptStockCount.Dispose()
+            End If
             Cursor = Cursors.Arrow
         End Try
 
