@@ -98,7 +98,7 @@ Public Class frmConsignmentSelection
             AddHandler cboSupplier.SelectedValueChanged, AddressOf cboSupplier_SelectedValueChanged
             AddHandler dtpConsignmentDateFrom.ValueChanged, AddressOf dtpConsignmentDateFrom_ValueChanged
             AddHandler dtpConsignmentDateTo.ValueChanged, AddressOf dtpConsignmentDateTo_ValueChanged
-            AddHandler chkStatus.SelectedIndexChanged, AddressOf chkStatus_SelectedIndexChanged
+            AddHandler chkStatus.ItemCheck, Sub() BeginInvoke(New EventHandler(AddressOf chkStatus_SelectedIndexChanged), chkStatus, EventArgs.Empty)
 
             LoadData()
 
@@ -220,6 +220,8 @@ Public Class frmConsignmentSelection
         Try
             LoadData()
         Catch ex As Exception
+            MessageBox.Show(ex.Message, "Traceabiliy.frmConsignmentSelection.chkStatus_SelectedIndexChanged", MessageBoxButtons.OK, MessageBoxIcon.Error)
+            DalviTra.Log.Exception(CurrentUser, ex)
         End Try
     End Sub
 #End Region
