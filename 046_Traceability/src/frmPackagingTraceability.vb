@@ -67,13 +67,14 @@ Partial Public Class frmPackagingTraceability
 
     Private Sub dgvQAChecks_CellClick(sender As Object, e As DataGridViewCellEventArgs) Handles dgvQAChecks.CellClick
         Try
-            If dgvQAChecks.RowCount > 0 Then
-                ' Uses CurrentRow, not e.RowIndex, so a header click opens the current row. A
+            If dgvQAChecks.RowCount > 0 AndAlso e.RowIndex >= 0 Then
+                ' Header clicks (negative row index) are ignored. A
                 ' missing or non-Guid ID throws and lands in the Catch.
                 Dim QaChecks As New QA_Checks_Packaging(New Guid(dgvQAChecks.CurrentRow.Cells("ID").Value.ToString))
-                Dim CheckDetail As New QA_Checks.frmCheck_Answer_Detail
+                Using CheckDetail As New QA_Checks.frmCheck_Answer_Detail
 
-                CheckDetail.ShowDialog(CurrentUser, QaChecks, "")
+                    CheckDetail.ShowDialog(CurrentUser, QaChecks, "")
+                End Using
             End If
         Catch ex As Exception
             MessageBox.Show(ex.Message, "Supplier_Maintenance.frmPackagingTraceability.dgvQAChecks_CellClick", MessageBoxButtons.OK, MessageBoxIcon.Error)
