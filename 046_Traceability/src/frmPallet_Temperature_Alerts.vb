@@ -65,11 +65,13 @@ Public Class frmPallet_Temperature_Alerts
 
                     MessageBox.Show(Template.TemplateValue("Application_Invalid_StartUp"), "Invalid start up", MessageBoxButtons.OK, MessageBoxIcon.Warning)
                     Me.Close()
+                    Exit Sub
 
                 ElseIf Not (CurrentUser.IsInRole("Admin") Or CurrentUser.IsInRole("QA")) Then
 
                     MessageBox.Show(Template.TemplateValue("Application_Access_Denied"), "Access Denied", MessageBoxButtons.OK, MessageBoxIcon.Warning)
                     Me.Close()
+                    Exit Sub
 
                 End If
 
