@@ -197,10 +197,10 @@ Public Class frmProductionSelection
 
     Private Sub dgvProduction_CellDoubleClick(sender As Object, e As System.Windows.Forms.DataGridViewCellEventArgs) Handles dgvProduction.CellDoubleClick
         Try
-            If Me.dgvProduction.RowCount > 0 Then
+            If Me.dgvProduction.RowCount > 0 AndAlso e.RowIndex >= 0 Then
                 ' The result set must contain an "ID" column holding a Guid. The RowCount check
                 ' keeps an empty grid from reaching this line.
-                Dim selectedProductionAsGUID As Guid = New Guid(dgvProduction.CurrentRow.Cells("ID").Value.ToString)
+                Dim selectedProductionAsGUID As Guid = New Guid(dgvProduction.Rows(e.RowIndex).Cells("ID").Value.ToString)
                 Production = New Production_Order(selectedProductionAsGUID)
                 ' Production is set first, so the caller can read it once the modal dialog closes
                 ' with OK. On cancel it is left unchanged.

@@ -380,6 +380,30 @@ Public Class TraceabilityTests
     End Sub
 
     <Fact>
+    Public Sub DoubleClickOnAProductionColumnHeaderChoosesNoOrder()
+        Dim S As New Scenario()
+        Dim Chosen As Boolean
+        Dim Screens As New TraceScreens()
+        Screens.Drive(Of Traceability.frmProductionSelection)(
+            Sub(Selection)
+                Dim Orders As DataGridView = Find(Of DataGridView)(Selection, "dgvProduction")
+                Orders.CurrentCell = Orders.Rows(0).Cells.Cast(Of DataGridViewCell).First(Function(C) C.Visible)
+                Selection.GetType.GetMethod("dgvProduction_CellDoubleClick", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).
+                    Invoke(Selection, {Orders, New DataGridViewCellEventArgs(Orders.Columns("Number").Index, -1)})
+                If Selection.Visible Then Selection.Close()
+            End Sub)
+        OpenTraceability(Screens, Admin(),
+                         Sub(Window)
+                             ModalDialogs.Press(Window, "cmdProductionTrace")
+                             Chosen = Find(Of Panel)(Window, "pnlProductionOrder").Visible
+                             Window.Close()
+                         End Sub)
+
+        Assert.Empty(Screens.Dialogs)
+        Assert.False(Chosen)
+    End Sub
+
+    <Fact>
     Public Sub ConsignmentTraceListsTheChosenConsignmentsPalletsAndTracesTheFirst()
         Dim S As New Scenario()
         Dim Offered, Panel, Pallets As New List(Of String)
