@@ -97,12 +97,12 @@ Public Class frmSalesOrderSelction
             Products.Rows.InsertAt(rowProduct, 0)
             cboProduct.DataSource = Products
 
-            ReloadManifestCombo()
-
             ' The default window runs from yesterday to tomorrow. These lines sit before
             ' InitialLoadComplete is set, so changing the values does not start a reload.
             dtpDespatchDateFrom.Value = Today.AddDays(-1)
             dtpDespatchDateTo.Value = Today.AddDays(1)
+
+            ReloadManifestCombo()
 
             ' Setting this flag before LoadData is needed, because LoadData returns without
             ' loading anything while the flag is False.
@@ -229,7 +229,7 @@ Public Class frmSalesOrderSelction
     End Sub
 
     ''' <summary>
-    ''' Only a change to the From date rebuilds the manifest list before the grid is reloaded.
+    ''' A change to the From date rebuilds the manifest list before the grid is reloaded.
     ''' </summary>
     Private Sub dtpBestBefore_ValueChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles dtpDespatchDateFrom.ValueChanged
         Try
@@ -258,6 +258,7 @@ Public Class frmSalesOrderSelction
     Private Sub dtpOrderReqDateTo_ValueChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles dtpDespatchDateTo.ValueChanged
         Try
             If InitialLoadComplete Then
+                ReloadManifestCombo()
                 LoadData()
             End If
         Catch ex As Exception
