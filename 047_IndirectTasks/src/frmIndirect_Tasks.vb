@@ -55,12 +55,14 @@ Public Class frmIndirect_Tasks
             If CurrentUser Is Nothing Then
                 MessageBox.Show(My.Resources.Strings.Security_Startup_Body, My.Resources.Strings.Security_Startup_Caption, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
                 Me.Close()
+                Exit Sub
             ' //
             ' // Does the current user have the correct role?
             ' //
             ElseIf Not (CurrentUser.IsInRole("Admin") OrElse CurrentUser.IsInRole("Labour") OrElse CurrentUser.IsInRole("HR")) Then
                 MessageBox.Show(My.Resources.Strings.Security_Check_Body, My.Resources.Strings.Security_Check_Caption, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
                 Me.Close()
+                Exit Sub
             End If
             ' //
             ' // Load data.
