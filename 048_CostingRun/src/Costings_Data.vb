@@ -907,7 +907,7 @@ Public Class Costings_Data
                 ' person rows of 49.98 adds 0.02 to the biggest row.
                 Dim ProductRows As DataRow() = dtCostings.Select(String.Format("Product = '{0}' AND DirectLabour > 0", Product("ID").ToString))
 
-                If ProductRows.Count > 0 Then
+                If ProductRows.Count > 0 AndAlso dtCostingByPerson.Select(String.Format("Product = '{0}'", Product("ID").ToString)).Count > 0 Then
                     Dim CostingsDirectLabour As Decimal = Math.Round(CDec(ProductRows.CopyToDataTable.Compute("SUM(DirectLabour)", String.Empty)), 2)
                     Dim CostingByPersonDirectLabour As Decimal = Math.Round(CDec(dtCostingByPerson.Select(String.Format("Product = '{0}'", Product("ID").ToString)).CopyToDataTable.Compute("SUM(DirectLabour)", String.Empty)), 2)
 
