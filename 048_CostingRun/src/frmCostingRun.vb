@@ -32,9 +32,11 @@ Public Class frmCostingRun
             If CurrentUser Is Nothing Then
                 MessageBox.Show(My.Resources.Strings.Security_Startup_Body, My.Resources.Strings.Security_Startup_Caption, MessageBoxButtons.OK, MessageBoxIcon.Warning)
                 Me.Close()
+                Exit Sub
             ElseIf Not CurrentUser.IsInRole("Admin") AndAlso Not CurrentUser.IsInRole("Costings") Then
                 MessageBox.Show(My.Resources.Strings.Security_Check_Body, My.Resources.Strings.Security_Check_Caption, MessageBoxButtons.OK, MessageBoxIcon.Warning)
                 Me.Close()
+                Exit Sub
             End If
 
             If Not PritaRia.Licensed_Modules.Costings AndAlso Not PritaRia.Licensed_Modules.Labour Then
@@ -70,10 +72,10 @@ Public Class frmCostingRun
             ' Stays disabled across the awaits so a second click cannot start an overlapping run.
             ' The Finally block always re-enables it.
             cmdRun.Enabled = False
-            ' Last_Date is one day past the To value, so the To day is included. For example, From
+            ' Last_Date is one day past the To date, so the To day is included. For example, From
             ' D1 10:00 and To D3 10:00 runs D1, D2 and D3. If From is later than To, no day runs
             ' but the completion message still shows.
-            Dim Start As DateTime = dtpDateFrom.Value, Last_Date As DateTime = dtpDateTo.Value.AddDays(1)
+            Dim Start As DateTime = dtpDateFrom.Value.Date, Last_Date As DateTime = dtpDateTo.Value.Date.AddDays(1)
             While Start < Last_Date
 
                 Dim Costings As New Costings_Data(CurrentUser)

@@ -169,4 +169,26 @@ Public Class CostingRunTests
         Assert.Equal(12D, CDec(Made.Costing(Made.First, "IndirectLabour")))
         Assert.Equal(36D, CDec(Made.Costing(Made.Second, "IndirectLabour")))
     End Sub
+
+    <Fact>
+    Public Sub RunCostsTheChosenDaysOnlyWhateverTheTimesPicked()
+        Dim Made As New Production(New Date(2022, 5, 16)), NextDay As New Production(New Date(2022, 5, 17))
+        Dim Dialogs As New ActionDialogs()
+        Dialogs.Run(Function() ScreenDialogs.WithoutLoad(New frmCostingRun(), "frmCostingRun_Load"),
+                    Sub(Window) DirectCast(Window, frmCostingRun).Show(Admin()),
+                    Sub(Window)
+                        DirectCast(Window.Controls.Find("dtpDateFrom", True).Single(), DateTimePicker).Value = Made.Day.AddHours(10)
+                        DirectCast(Window.Controls.Find("dtpDateTo", True).Single(), DateTimePicker).Value = Made.Day.AddHours(11)
+                        Threading.SynchronizationContext.SetSynchronizationContext(New ExportAccountsFieldLabourTests.ScreenContext(Window))
+                        ModalDialogs.Press(Window, "cmdRun")
+                        While Not Window.Controls.Find("cmdRun", True).Single().Enabled
+                            Application.DoEvents()
+                            Threading.Thread.Sleep(20)
+                        End While
+                        Window.Close()
+                    End Sub, Modal:=False)
+
+        Assert.Equal(12D, CDec(Made.Costing(Made.First, "DirectLabour")))
+        Assert.Null(NextDay.Costing(NextDay.First, "DirectLabour"))
+    End Sub
 End Class
