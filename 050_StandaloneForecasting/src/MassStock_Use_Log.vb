@@ -67,13 +67,16 @@ Public Class MassStock_Use_Log
         Try
             If ID = Guid.Empty Then
                 ' A new record is matched against existing ones listed from DateUsed onward, with
-                ' no end date. Only the MassStock value is compared, not customer, product or the
-                ' exact date, and the first match's ID is reused.
+                ' no end date. The MassStock, customer, product and date are compared, and the
+                ' first match's ID is reused.
                 Dim dtFetch As DataTable = MassStock_Use_Log.List(DateUsed)
 
                 If dtFetch.Rows IsNot Nothing AndAlso dtFetch.Rows.Count > 0 Then
                     For Each dr As DataRow In dtFetch.Rows
-                        If New Guid(dr("MassStock").ToString) = MassStock Then
+                        If New Guid(dr("MassStock").ToString) = MassStock AndAlso
+                            New Guid(dr("Customer").ToString) = Customer AndAlso
+                            New Guid(dr("Product").ToString) = Product AndAlso
+                            CDate(dr("DateUsed")).Date = DateUsed.Date Then
                             ID = New Guid(dr("ID").ToString)
                             Exit For
                         End If
@@ -111,6 +114,10 @@ Public Class MassStock_Use_Log
             End If
         Catch ex As Exception
             Throw
+        Finally
+            If dbConn.State = ConnectionState.Open Then
+                dbConn.Close()
+            End If
         End Try
     End Sub
 
