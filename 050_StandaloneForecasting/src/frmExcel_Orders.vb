@@ -28,29 +28,32 @@ Public Class frmExcel_Orders
             If _DialogResult = Windows.Forms.DialogResult.OK Then
                 If File.Exists(_OpenFileDialog.FileName) Then
 
-                    Dim fileExtension = Path.GetExtension(_OpenFileDialog.FileName)
+                    Dim fileExtension = Path.GetExtension(_OpenFileDialog.FileName).ToLowerInvariant()
 
-                    ' The extension match is case-sensitive. An unmatched extension leaves the
+                    ' The extension match ignores case. An unmatched extension leaves the
                     ' grid's previous DataSource in place, so the message below reflects that
                     ' earlier value.
                     If fileExtension = ".xlsx" Then
-                        Dim workbook = New XLWorkbook(_OpenFileDialog.FileName)
-                        ' Only the first worksheet is imported.
-                        Dim workSheet = workbook.Worksheets.ElementAtOrDefault(0)
-                        dgvImportExcel.DataSource = Orders.ImportXLSXOrders(workSheet, CurrentUser)
+                        Using workbook = New XLWorkbook(_OpenFileDialog.FileName)
+                            ' Only the first worksheet is imported.
+                            Dim workSheet = workbook.Worksheets.ElementAtOrDefault(0)
+                            dgvImportExcel.DataSource = Orders.ImportXLSXOrders(workSheet, CurrentUser)
+                        End Using
                     ElseIf fileExtension = ".xls" Then
 
-                        Dim _Stream As Stream = _OpenFileDialog.OpenFile()
-                        Dim _MemoryStream As New MemoryStream()
-                        _Stream.CopyTo(_MemoryStream)
-                        dgvImportExcel.DataSource = Orders.ImportXLSOrders(_MemoryStream, CurrentUser)
-                        _Stream.Close()
+                        Using _Stream As Stream = _OpenFileDialog.OpenFile()
+                            Dim _MemoryStream As New MemoryStream()
+                            _Stream.CopyTo(_MemoryStream)
+                            dgvImportExcel.DataSource = Orders.ImportXLSOrders(_MemoryStream, CurrentUser)
+                            _Stream.Close()
+                        End Using
 
                     ElseIf fileExtension = ".csv" Then
 
-                        Dim _Stream As Stream = _OpenFileDialog.OpenFile()
-                        dgvImportExcel.DataSource = Orders.ImportCSVOrders(_Stream, CurrentUser)
-                        _Stream.Close()
+                        Using _Stream As Stream = _OpenFileDialog.OpenFile()
+                            dgvImportExcel.DataSource = Orders.ImportCSVOrders(_Stream, CurrentUser)
+                            _Stream.Close()
+                        End Using
 
                     End If
 
