@@ -107,10 +107,12 @@ Public Class frmHarvests
                 For Each row As DataRow In dtMassStock.Rows
                     If row("DepotDayDate") IsNot Nothing AndAlso row("DepotDayDate") IsNot DBNull.Value Then
                         Dim MassStockDate As Date = CDate(row("DepotDayDate").ToString())
-                        ' A stock date outside today plus fourteen days has no column, so this
-                        ' lookup throws and the catch below reports it. Quantities for the same
+                        ' A stock date outside today plus fourteen days has no column, so it is
+                        ' not shown. Quantities for the same
                         ' date are summed.
-                        dtMassStockDGVSource.Rows(0)(MassStockDate.ToString("dd/MM/yyyy dddd")) = CDec(dtMassStockDGVSource.Rows(0)(MassStockDate.ToString("dd/MM/yyyy dddd"))) + CDec(row("Quantity").ToString)
+                        If dtMassStockDGVSource.Columns.Contains(MassStockDate.ToString("dd/MM/yyyy dddd")) Then
+                            dtMassStockDGVSource.Rows(0)(MassStockDate.ToString("dd/MM/yyyy dddd")) = CDec(dtMassStockDGVSource.Rows(0)(MassStockDate.ToString("dd/MM/yyyy dddd"))) + CDec(row("Quantity").ToString)
+                        End If
                     Else
                         dtMassStockDGVSource.Rows(0)("No Date") = CDec(dtMassStockDGVSource.Rows(0)("No Date")) + CDec(row("Quantity").ToString)
                     End If
