@@ -35,6 +35,10 @@ Public Class frmMain
     ''' The thread is kept so that FormClosing can stop it if loading is still running.
     ''' </summary>
     Protected trdForecast As Thread
+    ''' <summary>
+    ''' One bold font is shared by every formatting pass.
+    ''' </summary>
+    Private ReadOnly BoldCellFont As New Font("Microsoft Sans Serif", 8.25F, FontStyle.Bold)
 #End Region
 
 #Region "PROPERTIES"
@@ -330,7 +334,7 @@ Public Class frmMain
                     Dim curDate As Date = Date.Today.AddDays(intDay - 1)
                     Dim strDate As String = curDate.ToShortDateString
 
-                    Dim normFont As New Font("Microsoft Sans Serif", 8.25F, FontStyle.Bold)
+                    Dim normFont As Font = BoldCellFont
 
                     Dim strIDName As String = $"{strDate}|ID"
                     If dgvForecasting.Columns(strIDName) IsNot Nothing Then
@@ -506,13 +510,13 @@ Public Class frmMain
                                 dgvCell.ReadOnly = True
                                 dgvCell.Style.SelectionForeColor = dgvForecasting.DefaultCellStyle.SelectionBackColor
                             Next
-                            dgvRow.Cells("Product Group").Value = "Other"
+                            dgvRow.Cells("Product Group").Style.NullValue = "Other"
                             dgvRow.Cells("Product Group").Style.ForeColor = Color.White
                         End If
 
                         ' In rows with a positive yield, the order columns are read-only, and
                         ' Bag Labelling, Promotion and Waste are greyed out.
-                        If dgvRow.Cells("Yield") IsNot Nothing AndAlso dgvRow.Cells("Yield") IsNot DBNull.Value AndAlso CType(dgvRow.Cells("Yield").Value.ToString, Decimal) > 0 Then
+                        If dgvRow.Cells("Yield") IsNot Nothing AndAlso dgvRow.Cells("Yield").Value IsNot Nothing AndAlso dgvRow.Cells("Yield").Value IsNot DBNull.Value AndAlso CType(dgvRow.Cells("Yield").Value.ToString, Decimal) > 0 Then
 
                             For Each dgvCell As DataGridViewCell In dgvRow.Cells
 
@@ -675,7 +679,7 @@ Public Class frmMain
             ' Moving focus off the grid ends any cell edit in progress before the changes are
             ' checked.
             cmdSave.Focus()
-            If dtValue.GetChanges() IsNot Nothing AndAlso sender IsNot cmdCancel AndAlso MessageBox.Show(My.Resources.Strings.UnsavedChanges, My.Resources.Strings.UnsavedChangesCaption, MessageBoxButtons.YesNo, MessageBoxIcon.Question) = DialogResult.Yes Then
+            If dtValue IsNot Nothing AndAlso dtValue.GetChanges() IsNot Nothing AndAlso sender IsNot cmdCancel AndAlso MessageBox.Show(My.Resources.Strings.UnsavedChanges, My.Resources.Strings.UnsavedChangesCaption, MessageBoxButtons.YesNo, MessageBoxIcon.Question) = DialogResult.Yes Then
                 cmdSave_Click(sender, e)
             End If
 
@@ -721,7 +725,7 @@ Public Class frmMain
     Private Sub dgvForecasting_CellEndEdit(sender As Object, e As DataGridViewCellEventArgs)
         Try
             Cursor = Cursors.WaitCursor
-            dtValue.AcceptChanges()
+            dvForecasting.Item(e.RowIndex).EndEdit()
 
             ' The grid's column index is used to look up a column of dtValue. This only works
             ' while the bound columns come first in the grid in the table's order, with Spacer

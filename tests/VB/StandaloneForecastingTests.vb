@@ -198,6 +198,22 @@ Public Class StandaloneForecastingTests
     End Sub
 
     <Fact>
+    Public Sub OrderQuantitiesEnteredInTwoRowsAreBothSaved()
+        Dim Data As New Setup()
+        Dim Other As New Setup()
+        Dim Dialogs = RunMain(
+            Sub(Window)
+                SetCell(Window, Data, Day(5), 7)
+                SetCell(Window, Other, Day(5), 9)
+                ModalDialogs.Press(Window, "cmdSave")
+            End Sub)
+
+        NoDialogs(Dialogs)
+        Assert.Equal(7D, Data.Stored(Date.Today.AddDays(5)).OrderQuantity)
+        Assert.Equal(9D, Other.Stored(Date.Today.AddDays(5)).OrderQuantity)
+    End Sub
+
+    <Fact>
     Public Sub ProductStockEnteredBecomesAManualEntry()
         Dim Data As New Setup()
         Dim Source As Object
