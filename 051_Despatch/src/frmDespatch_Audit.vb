@@ -94,6 +94,8 @@ Public Class frmDespatch_Audit
                 Dim Report_Document As New CrystalDecisions.CrystalReports.Engine.ReportDocument
                 Dim Report_WithConnectionString As CrystalDecisions.CrystalReports.Engine.ReportDocument
 
+                Try
+
                 Report_Document.Load(Report_Path)
                 ' Parameters and images go on the returned document, not on Report_Document.
                 Report_WithConnectionString = Reports.Connections.CrystalConnectionString(Report_Document)
@@ -109,6 +111,10 @@ Public Class frmDespatch_Audit
 
                 ' A start and end page of 0 prints every page.
                 Report_WithConnectionString.PrintToPrinter(Copies, True, 0, 0)
+                Finally
+                    Report_Document.Close()
+                    Report_Document.Dispose()
+                End Try
             Else
                 MessageBox.Show(String.Format("The report template cannot be found: {0}{1}", vbCr, Report_Path), "404 File not found", MessageBoxButtons.OK, MessageBoxIcon.Error)
             End If
