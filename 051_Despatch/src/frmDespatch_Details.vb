@@ -986,9 +986,10 @@ Public Class frmDespatch_Details
     Private Sub btnPalletManifest_Click(sender As Object, e As EventArgs) Handles btnPalletManifest.Click
         Try
 
-            Dim pm As New frmPalletManifest
+            Using pm As New frmPalletManifest
 
-            frmPalletManifest.ShowDialog(CurrentUser, Despatch)
+                pm.ShowDialog(CurrentUser, Despatch)
+            End Using
         Catch ex As Exception
             MessageBox.Show(ex.Message & vbNewLine & "(" & "Despatch.frmDespatch_Details.dgDespatchLines_CellContentClick" & ")")
             DalviTra.Log.Exception(CurrentUser, ex)
