@@ -527,11 +527,15 @@ Public Class frmDespatch_POD
 
                     ' Show the modal edit line
 
-                    Dim frmDetails As New frmDespatch_POD_Details
+                    Dim POD_Record As Despatch_POD
 
-                    ' The detail form returns Nothing when nothing was changed. In that case the
-                    ' row is left as it was.
-                    Dim POD_Record As Despatch_POD = frmDetails.ShowDialog(Me.CurrentUser, Line)
+                    Using frmDetails As New frmDespatch_POD_Details
+
+                        ' The detail form returns Nothing when nothing was changed. In that case the
+                        ' row is left as it was.
+                        POD_Record = frmDetails.ShowDialog(Me.CurrentUser, Line)
+
+                    End Using
 
                     ' Check if the record has been updated
 
