@@ -97,8 +97,9 @@ Public Class frmDespatch_POD_Details
             Me.DialogResult = Windows.Forms.DialogResult.OK
 
         Catch ex As Exception
-            ' Errors keep the dialog open. Return_POD may already hold a partly filled record at
-            ' this point.
+            ' Errors keep the dialog open and clear any partly filled record, so closing the
+            ' dialog afterwards gives the caller Nothing.
+            Return_POD = Nothing
             Interfaces.ErrorMessageBox.Show(ex, "Despatch.frmDespatch_POD_Details.cmdSave_Click", My.Resources.Strings.ErrorTitle)
             DalviTra.Log.Exception(CurrentUser, ex)
         End Try
