@@ -132,6 +132,7 @@ Public Class frmDespatch_Questions
         _Form.ShowDialog(CurrentUser)
         ' The reload keeps the active-only choice from the checkbox.
         LoadDetails(chkActive.Checked)
+        AddFormatToColumns()
     End Sub
 
     Private Sub cmdEditItem_Click(sender As Object, e As EventArgs) Handles cmdEditItem.Click
@@ -141,6 +142,7 @@ Public Class frmDespatch_Questions
             ' Editing needs an ID column whose text parses as a Guid; otherwise this throws.
             _Form.ShowDialog(CurrentUser, New Guid(dgvDespatchQuestions.CurrentRow.Cells("ID").Value.ToString))
             LoadDetails(chkActive.Checked)
+            AddFormatToColumns()
         Else
             MessageBox.Show(Owner, "No item to edit!", "No Item", MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
         End If

@@ -983,6 +983,27 @@ Public Class DespatchTests
     End Sub
 
     <Fact>
+    Public Sub EditingAQuestionKeepsItsIDColumnHidden()
+        Dim Question As New DalviTra.Despatch_Questions With {.DisplayName = "E" & Unique(), .QuestionText = "Pulp temperature?", .DataType = "NUMERIC",
+                                                              .Enabled = True, .BeforePalletLoad = False}
+        Question.Save()
+        Dim IDShown As Boolean = True
+        Dim Dialogs As New ScreenDialogs()
+        Dialogs.Drivers("frmDespatch_Questions_Details") = Sub(Details) ModalDialogs.Press(Details, "cmdSave")
+        Dialogs.Run(Function() New frmDespatch_Questions(),
+                    Sub(Window)
+                        SelectRow(Window, "dgvDespatchQuestions", "DisplayName", Question.DisplayName)
+                        ModalDialogs.Press(Window, "cmdEditItem")
+                        IDShown = Find(Of DataGridView)(Window, "dgvDespatchQuestions").Columns("ID").Visible
+                        Window.Close()
+                    End Sub,
+                    Sub(Window) Window.ShowDialog(Admin()))
+
+        Assert.Empty(Dialogs.Dialogs)
+        Assert.False(IDShown)
+    End Sub
+
+    <Fact>
     Public Sub TheManifestAuditRecordsTheAnswersOnceOnly()
         Dim Question As New DalviTra.Despatch_Questions With {.DisplayName = "A" & Unique(), .QuestionText = "Doors sealed?", .DataType = "BOOLEAN",
                                                               .Enabled = True, .BeforePalletLoad = False}
