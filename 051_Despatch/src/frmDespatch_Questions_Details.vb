@@ -34,6 +34,7 @@ Public Class frmDespatch_Questions_Details
         Catch ex As Exception
             MessageBox.Show(ex.Message, "Despatch.frmDespatch_Questions_Details.ShowDialog", MessageBoxButtons.OK, MessageBoxIcon.Error)
             DalviTra.Log.Exception(CurrentUser, ex)
+            Return System.Windows.Forms.DialogResult.Cancel
 
         End Try
 
