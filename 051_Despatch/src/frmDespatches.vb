@@ -58,9 +58,11 @@ Public Class frmDespatches
             ElseIf CurrentUser Is Nothing Then
                 MessageBox.Show(Template.TemplateValue("Application_Invalid_StartUp"), "Invalid start up", MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
                 Me.Close()
+                Exit Sub
             ElseIf Not (CurrentUser.IsInRole("Admin") Or CurrentUser.IsInRole("Despatch")) Then
                 MessageBox.Show(Template.TemplateValue("Application_Access_Denied"), "Access Denied", MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
                 Me.Close()
+                Exit Sub
             End If
             dtb = Status.List("Despatch")
             chkStatus.DataSource = dtb
@@ -222,9 +224,17 @@ Public Class frmDespatches
     ''' This one handler serves both date pickers and the status list, so any filter change reloads
     ''' from the database.
     ''' </summary>
-    Private Sub dtpFromRequiredDate_ValueChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles dtpFromRequiredDate.ValueChanged, dtpToRequiredDate.ValueChanged, chkStatus.SelectedValueChanged
+    Private Sub dtpFromRequiredDate_ValueChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles dtpFromRequiredDate.ValueChanged, dtpToRequiredDate.ValueChanged, chkStatus.ItemCheck
         Try
-            LoadData()
+            If sender Is chkStatus Then
+                ' ItemCheck is raised before the new check state is applied, so the reload is
+                ' queued to run after it.
+                If booIsFormLoaded Then
+                    Me.BeginInvoke(New MethodInvoker(AddressOf LoadData))
+                End If
+            Else
+                LoadData()
+            End If
         Catch ex As Exception
             MessageBox.Show(String.Format("{0}{1}({2})", ex.Message, vbNewLine, "Despatch.frmDespatches.dtpFromRequiredDate_ValueChanged"))
             Log.Exception(CurrentUser, ex)

@@ -179,9 +179,8 @@ Public Class DespatchTests
         For i As Integer = 0 To List.Items.Count - 1
             List.SetItemChecked(i, Codes.Contains(CStr(DirectCast(List.Items(i), DataRowView)("Code"))))
         Next
-        ' The list reloads when its selection changes.
-        List.SelectedIndex = -1
-        List.SelectedIndex = 0
+        ' The list reloads after each tick.
+        Application.DoEvents()
     End Sub
 
     ' ---- the despatch list ----
