@@ -137,6 +137,7 @@ Public Class frmHaulier_Manifest_Sign_Off
                     ' Each move event stamps a 5x5 dot at the pointer, so fast strokes appear as
                     ' spaced dots.
                     If SignatureBox.Enabled Then g.FillEllipse(brush, e.X, e.Y, 5, 5)
+                    g.Dispose()
 
                     ' Any left-button drag, even a single dot, counts as a complete signature.
                     SignatureComplete = True
@@ -171,6 +172,8 @@ Public Class frmHaulier_Manifest_Sign_Off
 
             'Assign the signature
             CType(Manifest, PritaRia.Haulier_Manifest).Signature = m.ToArray()
+            bm.Dispose()
+            m.Dispose()
 
             'Save
             Manifest.Save()
