@@ -61,9 +61,11 @@ Public Class frmHaulier_Manifests
             ElseIf CurrentUser Is Nothing Then
                 MessageBox.Show(Template.TemplateValue("Application_Invalid_StartUp"), "Invalid start up", MessageBoxButtons.OK, MessageBoxIcon.Warning)
                 Me.Close()
+                Exit Sub
             ElseIf CurrentUser.IsInRole("Admin") = False And CurrentUser.IsInRole("Despatch") = False Then
                 MessageBox.Show(Template.TemplateValue("Application_Access_Denied"), "Access Denied", MessageBoxButtons.OK, MessageBoxIcon.Warning)
                 Me.Close()
+                Exit Sub
             End If
 
             'Show or hide vehicle check button
