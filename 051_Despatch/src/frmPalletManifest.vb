@@ -229,6 +229,7 @@ Public Class frmPalletManifest
             If IO.File.Exists(sReportFile) Then
 
                 Dim doc As New CrystalDecisions.CrystalReports.Engine.ReportDocument
+                Try
 
                 doc.Load(sReportFile)
                 doc = Reports.Connections.CrystalConnectionString(doc)
@@ -246,14 +247,20 @@ Public Class frmPalletManifest
                     ' Prints one collated copy. Start and end page 0 print all pages.
                     doc.PrintToPrinter(1, True, 0, 0)
                 Else
-                    Dim sdig As New SaveFileDialog
+                    Using sdig As New SaveFileDialog
                     ' The time uses hyphens because colons are not allowed in Windows file names.
                     sdig.FileName = String.Format("{0} {1}.pdf", "Pallet Manifest", Format(Now, "yyyy-MM-dd HH-mm-ss"))
                     sdig.Filter = "*.pdf|*.pdf"
                     If sdig.ShowDialog() = DialogResult.OK Then
                         doc.ExportToDisk(CrystalDecisions.[Shared].ExportFormatType.PortableDocFormat, sdig.FileName)
                     End If
+                    End Using
                 End If
+
+                Finally
+                    doc.Close()
+                    doc.Dispose()
+                End Try
 
             Else
                 MessageBox.Show(String.Format("The report template cannot be found: {0}{1}", vbNewLine, sReportFile), "404 File not found", MessageBoxButtons.OK, MessageBoxIcon.Error)
