@@ -64,6 +64,7 @@ Public Class frmPreDespatch_Header
                                 MessageBoxIcon.Exclamation)
 
                 Me.Close()
+                Return
 
             'Check User Has One Of The Despatch Roles
             ElseIf Not CurrentUser.IsInRole("Admin") AndAlso Not CurrentUser.IsInRole("Despatch") Then
@@ -75,6 +76,7 @@ Public Class frmPreDespatch_Header
                                 MessageBoxIcon.Exclamation)
 
                 Me.Close()
+                Return
 
             End If
 
@@ -180,6 +182,7 @@ Public Class frmPreDespatch_Header
             ' A Nothing result means no header came back, so the lines dialog and the refresh are
             ' skipped.
             PreDespatch_Header = frmPreDespatch_Header_Details.ShowDialog(CurrentUser, Nothing)
+            frmPreDespatch_Header_Details.Dispose()
 
             ''Check Data Has Been Populated
             If Not PreDespatch_Header Is Nothing Then
@@ -226,7 +229,7 @@ Public Class frmPreDespatch_Header
             Else
 
                 ' With no current row, the first row is used.
-                SelectedRow = dgPreDespatchHeaders.Rows(0)
+                SelectedRow = If(dgPreDespatchHeaders.Rows.Count > 0, dgPreDespatchHeaders.Rows(0), Nothing)
 
             End If
 
@@ -252,6 +255,7 @@ Public Class frmPreDespatch_Header
                             'Load Data
                             LoadData()
                         End If
+                        PreDespatchHeaderDetail.Dispose()
 
                     End If
 
@@ -285,7 +289,7 @@ Public Class frmPreDespatch_Header
 
             Else
 
-                SelectedRow = dgPreDespatchHeaders.Rows(0)
+                SelectedRow = If(dgPreDespatchHeaders.Rows.Count > 0, dgPreDespatchHeaders.Rows(0), Nothing)
 
             End If
 
