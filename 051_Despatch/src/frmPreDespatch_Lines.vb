@@ -109,8 +109,8 @@ Partial Public Class frmPreDespatch_Lines
                 SpacerColumn.Name = "Spacer"
                 SpacerColumn.HeaderText = String.Empty
                 SpacerColumn.AutoSizeMode = DataGridViewAutoSizeColumnMode.Fill
-                SpacerColumn.DisplayIndex = dgPreDespatchLines.Columns.Count - 1
                 dgPreDespatchLines.Columns.Add(SpacerColumn)
+                SpacerColumn.DisplayIndex = dgPreDespatchLines.Columns.Count - 1
             End If
         Catch ex As Exception
             Throw ex
@@ -151,10 +151,12 @@ Partial Public Class frmPreDespatch_Lines
                     'Determine if a valid Product has been selected.
                     If LoadPallets.Product <> Guid.Empty Then
                         'Show the Load Assignment Dialog.
-                        If New frmPreDespatch_Lines_Pallets().ShowDialog(CurrentUser, LoadPallets) <> Windows.Forms.DialogResult.Cancel Then
-                            'Load the Grid with Data.
-                            LoadData()
-                        End If
+                        Using PalletsForm As New frmPreDespatch_Lines_Pallets()
+                            If PalletsForm.ShowDialog(CurrentUser, LoadPallets) <> Windows.Forms.DialogResult.Cancel Then
+                                'Load the Grid with Data.
+                                LoadData()
+                            End If
+                        End Using
                     End If
                 End If
             End If
@@ -230,6 +232,7 @@ Partial Public Class frmPreDespatch_Lines
                         'Show the Remove Pallets Form.
                         Dim _RemovePalletsForm As New frmPreDespatch_Lines_RemovePallets()
                         _RemovePalletsForm.ShowDialog(CurrentUser, Line)
+                        _RemovePalletsForm.Dispose()
                         'Reload the Lines.
                         LoadData()
                     End If
@@ -321,7 +324,7 @@ Partial Public Class frmPreDespatch_Lines
                 ' After a new manifest is chosen, ReturnResult stays False, so the caller should
                 ' stop. The action runs again through the button's own click handler, which
                 ' re-checks the now-changed manifest.
-                If frmHaulier_Manifect_Selector.ShowDialog(CurrentUser, Despatch) = Windows.Forms.DialogResult.Yes Then
+                If ManifestSelector.ShowDialog(CurrentUser, Despatch) = Windows.Forms.DialogResult.Yes Then
 
                     ' Only these two buttons are re-run. For any other sender, the check returns
                     ' False and nothing is retried.
