@@ -131,8 +131,12 @@ Public Class frmSalesOrders
 
                 Next
 
-                ' Drops the trailing comma. At least one status must be checked, because Remove
-                ' throws on an empty builder.
+                ' With no status checked the grid is cleared. Otherwise drops the trailing comma.
+                If sb.Length = 0 Then
+                    Me.dgCustomerOrders.DataSource = Nothing
+                    Exit Sub
+                End If
+
                 sb.Remove(sb.Length - 1, 1)
 
                 ' SelectedValue must be the text of a Guid, or the Guid constructor throws.
@@ -171,10 +175,10 @@ Public Class frmSalesOrders
     End Sub
 
     ''' <summary>
-    ''' One handler serves the customer, both date pickers and the status list. Any change reloads
-    ''' the orders.
+    ''' One handler serves the customer and both date pickers, and the status list's ItemCheck
+    ''' queues it. Any change reloads the orders.
     ''' </summary>
-    Private Sub cboCustomer_SelectedIndexChanged(sender As Object, e As EventArgs) Handles cboCustomer.SelectedValueChanged, dtpFromRequiredDate.ValueChanged, dtpToRequiredDate.ValueChanged, chkStatus.SelectedValueChanged
+    Private Sub cboCustomer_SelectedIndexChanged(sender As Object, e As EventArgs) Handles cboCustomer.SelectedValueChanged, dtpFromRequiredDate.ValueChanged, dtpToRequiredDate.ValueChanged
         Try
 
             LoadData()
@@ -183,6 +187,15 @@ Public Class frmSalesOrders
             MessageBox.Show(ex.Message & vbCrLf & "(" & "Despatch.frmSalesOrders.cboCustomer_SelectedIndexChanged" & ")")
             Log.Exception(CurrentUser, ex)
         End Try
+    End Sub
+
+    ''' <summary>
+    ''' ItemCheck is raised before the check state changes, so the reload is queued to run after it.
+    ''' </summary>
+    Private Sub chkStatus_ItemCheck(sender As Object, e As ItemCheckEventArgs) Handles chkStatus.ItemCheck
+        If booIsFormLoaded = True Then
+            Me.BeginInvoke(New EventHandler(AddressOf cboCustomer_SelectedIndexChanged), sender, EventArgs.Empty)
+        End If
     End Sub
 
     Private Sub dgCustomerOrders_CellDoubleClick(sender As Object, e As DataGridViewCellEventArgs) Handles dgCustomerOrders.CellDoubleClick

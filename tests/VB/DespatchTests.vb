@@ -236,6 +236,26 @@ Public Class DespatchTests
         Assert.Equal({"12"}, Shown.Select(Function(Q) CDec(Q).ToString("0")))
     End Sub
 
+    <Fact>
+    Public Sub UntickingEveryStatusEmptiesTheSalesOrderList()
+        Dim S As New Order(5, MakeDespatch:=False)
+        Dim Before, After As List(Of String)
+        Dim Dialogs As New ScreenDialogs()
+        Dialogs.Run(Function() New frmSalesOrders(),
+                    Sub(Window)
+                        Find(Of EvtaVio.WELTERACombo)(Window, "cboCustomer").SelectedValue = S.Customer
+                        Before = Column(Window, "dgCustomerOrders", "ID")
+                        TickStatuses(Window)
+                        After = Column(Window, "dgCustomerOrders", "ID")
+                        Window.Close()
+                    End Sub,
+                    Sub(Window) Window.ShowDialog(Admin()))
+
+        Assert.Empty(Dialogs.Dialogs)
+        Assert.Equal({S.SalesOrder.ID.ToString}, Before)
+        Assert.Empty(After)
+    End Sub
+
     ' ---- despatch details and confirmation ----
 
     ''' <summary>Opens a despatch's details as the list's DESPATCH does, then presses a button there.</summary>
