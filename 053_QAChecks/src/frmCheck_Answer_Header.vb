@@ -42,6 +42,7 @@ Public Class frmCheck_Answer_Header
 
                 MessageBox.Show(DalviTra.Template.TemplateValue("Application_Invalid_StartUp"), "Invalid start up", MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
                 Me.Close()
+                Exit Sub
 
             Else
 
@@ -49,6 +50,7 @@ Public Class frmCheck_Answer_Header
 
                     MessageBox.Show(DalviTra.Template.TemplateValue("Application_Access_Denied"), "Access Denied", MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
                     Me.Close()
+                    Exit Sub
 
                 End If
 
@@ -166,7 +168,7 @@ Public Class frmCheck_Answer_Header
                     MessageBox.Show(My.Resources.Strings.No_Item_Found, My.Resources.Strings.Invalid, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
                     Exit Sub
                 End If
-                If Not (PackagingItem.Valid Or PackagingItem.Quantity >= 0) Then
+                If Not (PackagingItem.Valid And PackagingItem.Quantity >= 0) Then
                     MessageBox.Show(My.Resources.Strings.Invalid_Item, My.Resources.Strings.Invalid, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
                     Exit Sub
                 End If
@@ -217,6 +219,7 @@ Public Class frmCheck_Answer_Header
                     MessageBox.Show(String.Format("The report template cannot be found:  {0}{1}", vbCr, fname), "404 File not found", MessageBoxButtons.OK, MessageBoxIcon.Error)
                 Else
                     Dim rptDoc As New CrystalDecisions.CrystalReports.Engine.ReportDocument
+                    Try
                     rptDoc.Load(fname)
                     ' The connection is applied before any parameter is set, and the returned
                     ' document replaces the loaded one.
@@ -243,6 +246,10 @@ Public Class frmCheck_Answer_Header
                             MessageBox.Show("File Exported", "Saved", MessageBoxButtons.OK, MessageBoxIcon.Information)
                         End If
                     End If
+                    Finally
+                        rptDoc.Close()
+                        rptDoc.Dispose()
+                    End Try
                 End If
             End If
 
