@@ -58,7 +58,7 @@ Public Class frmQA_Attachment
 
     Private Sub brnAddAttachment_Click(sender As Object, e As EventArgs) Handles btnAddAttachment.Click
         Try
-            Dim O As New OpenFileDialog
+            Using O As New OpenFileDialog
             O.Filter = "Image Files(*.BMP;*.JPG;*.GIF;*.PNG)|*.BMP;*.JPG;*.GIF;*.PNG|All files (*.*)|*.*"
             O.Multiselect = False
             O.Title = "Select Image"
@@ -77,6 +77,7 @@ Public Class frmQA_Attachment
                 'If cancel is clicked, clear the picture
                 Me.picAttachment.Image = Nothing
             End If
+            End Using
         Catch ex As Exception
             MessageBox.Show(ex.Message, "QA_Product_Checks.frmQA_Attachment.brnAddAttachment_Click", MessageBoxButtons.OK, MessageBoxIcon.Error)
             Log.Exception(CurrentUser, ex)
@@ -85,12 +86,13 @@ Public Class frmQA_Attachment
 
     Private Sub btnCameraAttachment_Click(sender As Object, e As EventArgs) Handles btnCameraAttachment.Click
         Try
-            Dim frm As New Common_Tasks.frmCameraCapture
+            Using frm As New Common_Tasks.frmCameraCapture
 
             ' The image is read back from picAttachment after the capture dialog closes and stored
             ' as JPEG. If the box holds no image, Save throws and the attachment is left
             ' unchanged.
             frm.ShowDialog(Me.picAttachment)
+            End Using
 
             Dim MS As New IO.MemoryStream
             Me.picAttachment.Image.Save(MS, System.Drawing.Imaging.ImageFormat.Jpeg)
