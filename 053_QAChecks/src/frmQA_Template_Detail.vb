@@ -240,7 +240,7 @@ Public Class frmQA_Template_Detail
     Private Sub numGreenMin_ValueChanged(sender As Object, e As EventArgs) Handles numGreenMin.ValueChanged
         Try
             If numGreenMin.Value < numRAGMaxValue.Value Then
-                numGreenMax.Minimum = Convert.ToInt32(numGreenMin.Value)
+                numGreenMax.Minimum = numGreenMin.Value
             ElseIf numGreenMin.Value >= numRAGMaxValue.Value Then
                 numGreenMin.Value = numRAGMaxValue.Value
                 numGreenMax.Value = numRAGMaxValue.Value
@@ -259,7 +259,7 @@ Public Class frmQA_Template_Detail
     Private Sub numAmberMin_ValueChanged(sender As Object, e As EventArgs) Handles numAmberMin.ValueChanged
         Try
             If numAmberMin.Value < numRAGMaxValue.Value Then
-                numAmberMax.Minimum = Convert.ToInt32(numAmberMin.Value)
+                numAmberMax.Minimum = numAmberMin.Value
             ElseIf numAmberMin.Value >= numRAGMaxValue.Value Then
                 numAmberMin.Value = numRAGMaxValue.Value
                 numAmberMax.Value = numRAGMaxValue.Value

@@ -328,6 +328,21 @@ Public Class QAChecksTests
     End Sub
 
     <Fact>
+    Public Sub TemplateItemKeepsItsFractionalLimitsWhenSavedAgain()
+        Dim Template As QA_Template_Header = SavedTemplate()
+        Dim Item As QA_Template_Detail = SavedItem(Template, Unique("Film gauge"))
+        Item.DataType = "Numeric" : Item.DecimalPlaces = 1 : Item.MaxNumber = 10
+        Item.Status_GreenMinValue = 2.7D : Item.Status_GreenMaxValue = 2.8D : Item.Status_AmberMinValue = 1.6D : Item.Status_AmberMaxValue = 1.8D
+        Item.Save()
+        Dim Dialogs As New ScreenDialogs()
+        Dialogs.Run(Function() New frmQA_Template_Detail(), Sub(Form) ModalDialogs.Press(Form, "cmdSave"),
+                    Sub(Form) Modal(Form, Sub() Form.ShowDialog(Admin(), New QA_Template_Detail(Item.ID), Template)))
+        Assert.Empty(Dialogs.Dialogs)
+        Dim Saved As New QA_Template_Detail(Item.ID)
+        Assert.Equal({2.7D, 2.8D, 1.6D, 1.8D}, {Saved.Status_GreenMinValue, Saved.Status_GreenMaxValue, Saved.Status_AmberMinValue, Saved.Status_AmberMaxValue})
+    End Sub
+
+    <Fact>
     Public Sub TemplateItemIsDeleted()
         Dim Template As QA_Template_Header = SavedTemplate()
         Dim Kept As QA_Template_Detail = SavedItem(Template, Unique("Label legible"))
