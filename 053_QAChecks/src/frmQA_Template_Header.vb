@@ -109,9 +109,11 @@ Public Class frmQA_Template_Header
             ElseIf Me.CurrentUser Is Nothing Then
                 MessageBox.Show(DalviTra.Template.TemplateValue("Application_Invalid_StartUp"), "Invalid Start Up", MessageBoxButtons.OK, MessageBoxIcon.Warning)
                 Me.Close()
+                Exit Sub
             ElseIf Not (CurrentUser.IsInRole("Admin") Or CurrentUser.IsInRole("QA")) Then
                 MessageBox.Show(DalviTra.Template.TemplateValue("Application_Access_Denied"), "Access Denied", MessageBoxButtons.OK, MessageBoxIcon.Warning)
                 Me.Close()
+                Exit Sub
             End If
             ' Exit Sub stops the combo and grid setup for an unlicensed module.
             If Not PritaRia.Licensed_Modules.QA Then
