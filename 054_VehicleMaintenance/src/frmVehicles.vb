@@ -48,9 +48,11 @@ Public Class frmVehicles
             ElseIf CurrentUser Is Nothing Then
                 MessageBox.Show(My.Resources.Strings.Security_Startup_Body, My.Resources.Strings.Security_Startup_Caption, MessageBoxButtons.OK, MessageBoxIcon.Warning)
                 Me.Close()
+                Exit Sub
             ElseIf Not CurrentUser.IsInRole("Admin") And Not CurrentUser.IsInRole("farming") Then
                 MessageBox.Show(My.Resources.Strings.Security_Check_Body, My.Resources.Strings.Security_Check_Caption, MessageBoxButtons.OK, MessageBoxIcon.Warning)
                 Me.Close()
+                Exit Sub
             End If
 
             LoadData(chkActive.Checked)
