@@ -304,10 +304,11 @@ Partial Public Class frmPackaging_Detail
     Private Sub chkIncreaseQuantity_CheckedChanged(sender As Object, e As EventArgs) Handles chkIncreaseQuantity.CheckedChanged
         Try
             If chkIncreaseQuantity.Checked Then
-                ' Maximum is set before Value so the stock quantity always fits the new range.
+                ' Maximum is set before Value, and a stock quantity below the new minimum starts at
+                ' the minimum, so the value always fits the new range.
                 numQuantity.Maximum = Integer.MaxValue
                 numQuantity.Minimum = 1
-                numQuantity.Value = StockItem.Quantity
+                numQuantity.Value = Math.Max(numQuantity.Minimum, StockItem.Quantity)
             ElseIf Not chkIncreaseQuantity.Checked Then
                 ' Lowering Maximum below the current value clamps it, so unchecked the quantity
                 ' can only go down from the stock quantity.
@@ -342,7 +343,7 @@ Partial Public Class frmPackaging_Detail
                 dtpValidTo.Enabled = False
                 ' An invalidated item whose range starts today ends today, which shows orange but
                 ' still validates. Otherwise it ends yesterday so it is no longer current.
-                If dtpValidFrom.Value = Now.Date Then
+                If dtpValidFrom.Value.Date = Now.Date Then
                     dtpValidTo.Value = Now.Date
                 Else
                     dtpValidTo.Value = Now.Date.AddDays(-1)
