@@ -150,6 +150,7 @@ Public Class frmPackaging_Reports
     Private Sub cmdAuditReport_Click(ByVal sender As Object, ByVal e As EventArgs) Handles cmdAuditReport.Click
         ' This stays Nothing for ALL, which gives the generic file name further down.
         Dim product As Product_Packaging = Nothing
+        Dim crReportDocument As ReportDocument = Nothing
         Try
             '  Make sure the current selected row is populated
             If Not dgPackagingReport.CurrentRow Is Nothing Then
@@ -162,7 +163,7 @@ Public Class frmPackaging_Reports
                 Dim RPTLocation As String = My.Application.Info.DirectoryPath + "\Reports\" + RPTReport
 
                 If File.Exists(RPTLocation) Then
-                    Dim crReportDocument As New ReportDocument
+                    crReportDocument = New ReportDocument
 
                     crReportDocument.Load(RPTLocation)
 
@@ -230,11 +231,16 @@ Public Class frmPackaging_Reports
             Log.Exception(Me.CurrentUser, ex)
         Finally
             Cursor = Cursors.Arrow
+            If Not crReportDocument Is Nothing Then
+                crReportDocument.Close()
+                crReportDocument.Dispose()
+            End If
 
         End Try
     End Sub
 
     Private Sub cmdStockReport_Click(ByVal sender As Object, ByVal e As EventArgs) Handles cmdStockReport.Click
+        Dim crReportDocument As ReportDocument = Nothing
         Try
             '  Make sure the current selected row is populated
             If Not dgPackagingReport.CurrentRow Is Nothing Then
@@ -245,7 +251,7 @@ Public Class frmPackaging_Reports
                 Dim RPTLocation As String = My.Application.Info.DirectoryPath + "\Reports\" + RPTReport
 
                 If File.Exists(RPTLocation) Then
-                    Dim crReportDocument As New ReportDocument
+                    crReportDocument = New ReportDocument
 
                     crReportDocument.Load(RPTLocation)
 
@@ -280,6 +286,10 @@ Public Class frmPackaging_Reports
             Log.Exception(Me.CurrentUser, ex)
         Finally
             Cursor = Cursors.Arrow
+            If Not crReportDocument Is Nothing Then
+                crReportDocument.Close()
+                crReportDocument.Dispose()
+            End If
 
         End Try
     End Sub
@@ -297,6 +307,7 @@ Public Class frmPackaging_Reports
     End Sub
 
     Private Sub cmdAllocationReport_Click(sender As Object, e As EventArgs) Handles cmdAllocationReport.Click
+        Dim crReportDocument As ReportDocument = Nothing
         Try
             '  Make sure the current selected row is populated
             If Not dgPackagingReport.CurrentRow Is Nothing Then
@@ -308,7 +319,7 @@ Public Class frmPackaging_Reports
                 Dim RPTLocation As String = My.Application.Info.DirectoryPath + "\Reports\" + RPTReport
 
                 If File.Exists(RPTLocation) Then
-                    Dim crReportDocument As New ReportDocument
+                    crReportDocument = New ReportDocument
 
                     crReportDocument.Load(RPTLocation)
 
@@ -345,6 +356,10 @@ Public Class frmPackaging_Reports
             Log.Exception(Me.CurrentUser, ex)
         Finally
             Cursor = Cursors.Arrow
+            If Not crReportDocument Is Nothing Then
+                crReportDocument.Close()
+                crReportDocument.Dispose()
+            End If
 
         End Try
     End Sub
