@@ -485,7 +485,7 @@ Public Class frmPackaging_Stock
     Private Sub dgStock_CellDoubleClick(sender As Object, e As DataGridViewCellEventArgs) Handles dgStock.CellDoubleClick
 
         ' In enforced tablet mode double-click does nothing.
-        If Not Me.EnforceTabletMode Then
+        If Not Me.EnforceTabletMode AndAlso cmdEdit.Enabled Then
             Me.cmdEdit_Click(Me, e)
         End If
 

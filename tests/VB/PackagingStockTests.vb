@@ -146,6 +146,23 @@ Public Class PackagingStockTests
         Assert.False(Opened)
         Assert.Equal({"Licence Invalid | " & PritaRia.Licensed_Modules.Missing_Licensed_Message}, Dialogs.Dialogs)
     End Sub
+
+    <Fact>
+    Public Sub DoubleClickOpensNoBatchWhileEditIsDisabled()
+        Dim Batch As DalviTra.Packaging_Stock = New Packaging().Batch()
+        Dim Listed As Action(Of frmPackaging_Stock) = Sub(Screen) Find(Of DataGridView)(Screen, "dgStock").DataSource = New DataView(DalviTra.Packaging_Stock.List(Batch.Product, Guid.Empty))
+        Dim Dialogs As New ScreenDialogs()
+        Using Owner As New Form()
+            Dialogs.Run(Function() ScreenDialogs.WithoutLoad(New frmPackaging_Stock(), "frmPackaging_Stock_Load", Listed),
+                        Sub(Screen)
+                            GetType(DataGridView).GetMethod("OnCellDoubleClick", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(Find(Of DataGridView)(Screen, "dgStock"), {New DataGridViewCellEventArgs(1, 0)})
+                            Screen.Close()
+                        End Sub,
+                        Sub(Screen) Screen.ShowDialog(Owner, Admin()))
+        End Using
+
+        Assert.Empty(Dialogs.Dialogs)
+    End Sub
 #End Region
 
 #Region "Receive and edit a batch"
