@@ -80,13 +80,13 @@ Public Class frmPackaging_Products_Details
             cboQACheckTemplate_Receipt.DisplayColumns = "Name"
             cboQACheckTemplate_Receipt.ValueMember = "ID"
 
-            ' The allocation and usage lists use the same table as receipt, so the Guid.Empty row
+            ' The allocation and usage lists use copies of the receipt table, so the Guid.Empty row
             ' at index 0 appears in all three.
-            cboQACheckTemplate_Allocation.DataSource = dtbItems
+            cboQACheckTemplate_Allocation.DataSource = dtbItems.Copy()
             cboQACheckTemplate_Allocation.DisplayColumns = "Name"
             cboQACheckTemplate_Allocation.ValueMember = "ID"
 
-            cboQACheckTemplate_Usage.DataSource = dtbItems
+            cboQACheckTemplate_Usage.DataSource = dtbItems.Copy()
             cboQACheckTemplate_Usage.DisplayColumns = "Name"
             cboQACheckTemplate_Usage.ValueMember = "ID"
 
@@ -136,7 +136,7 @@ Public Class frmPackaging_Products_Details
                 cboQACheckTemplate_Receipt.Enabled = False
                 cboQACheckTemplate_Usage.Enabled = False
 
-                ' Index 0 is the "no checks" row inserted into the shared template table.
+                ' Index 0 is the "no checks" row inserted into the template table.
                 cboQACheckTemplate_Allocation.SelectedIndex = 0
                 cboQACheckTemplate_Receipt.SelectedIndex = 0
                 cboQACheckTemplate_Usage.SelectedIndex = 0
