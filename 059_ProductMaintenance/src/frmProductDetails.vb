@@ -699,8 +699,10 @@ Public Class frmProductDetails
             frmQA.ShowDialog(frmProducts.CurrentUser, Product)
             frmQA = Nothing
 
-            ' Refresh the specifications
+            ' Refresh the specifications, keeping the current choice
+            Dim currentSpecification As Object = cboSpecification.SelectedValue
             cboGroup_SelectedValueChanged(sender, e)
+            If currentSpecification IsNot Nothing Then cboSpecification.SelectedValue = currentSpecification
 
 
         Catch ex As Exception
