@@ -64,9 +64,11 @@ Public Class frmProducts
             ElseIf CurrentUser Is Nothing Then
                 MessageBox.Show(DalviTra.Template.TemplateValue("Application_Invalid_StartUp"), "Invalid start up", MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
                 Me.Close()
+                Exit Sub
             ElseIf Not (CurrentUser.IsInRole("Admin") Or CurrentUser.IsInRole("Stock")) Then
                 MessageBox.Show(DalviTra.Template.TemplateValue("Application_Access_Denied"), "Access Denied", MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
                 Me.Close()
+                Exit Sub
             End If
 
             ' Setting DataSource raises SelectedIndexChanged before ValueMember is set. At that
