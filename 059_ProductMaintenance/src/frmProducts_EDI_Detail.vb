@@ -127,7 +127,7 @@ Public Class frmProducts_EDI_Detail
             ' Nothing happens unless there is a code, a customer GUID and a product GUID. On
             ' failure the dialog stays open with no message. AndAlso stops before ToString when no
             ' product is selected.
-            If Me.txtEDICode.TextLength > 0 AndAlso Guid.TryParse(Me.ddlCustomer.SelectedValue.ToString, cust) AndAlso
+            If Me.txtEDICode.Text.Trim.Length > 0 AndAlso Me.ddlCustomer.SelectedValue IsNot Nothing AndAlso Guid.TryParse(Me.ddlCustomer.SelectedValue.ToString, cust) AndAlso
                 Me.ddlProduct.SelectedValue IsNot Nothing AndAlso Guid.TryParse(Me.ddlProduct.SelectedValue.ToString, prod) Then
 
                 ' Create the cross reference if it doesn't exist.
