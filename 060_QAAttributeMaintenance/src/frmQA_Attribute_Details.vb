@@ -4,6 +4,7 @@ Public Class frmQA_Attribute_Details
     Protected CurrentUser As User
     Protected QA_Attribute As QA_Product_Attribute
     Protected Product As Product
+    Private SaveSucceeded As Boolean
 
     '-------------------------------------------------------------------------------------------
     'Name: 		ShowDialog
@@ -231,6 +232,7 @@ Public Class frmQA_Attribute_Details
     ''' </summary>
     Private Sub cmdSave_Click(sender As Object, e As EventArgs) Handles cmdSave.Click
         Try
+            SaveSucceeded = False
             'Name Must be Set
             If txtName.Text.Length = 0 Then Return
 
@@ -271,6 +273,7 @@ Public Class frmQA_Attribute_Details
 
             'Saves the Attribute
             QA_Attribute.Save(False)
+            SaveSucceeded = True
 
             'Sets the Dialogue Result
             If sender IsNot cmdCopy Then Me.DialogResult = DialogResult.OK
@@ -327,6 +330,7 @@ Public Class frmQA_Attribute_Details
             ' cmdCopy is passed as the sender so that the save keeps this dialog open for the copy
             ' step.
             cmdSave_Click(cmdCopy, e)
+            If Not SaveSucceeded Then Return
 
             frmQA_Attribute_Copy_Details.ShowDialog(QA_Attribute)
 

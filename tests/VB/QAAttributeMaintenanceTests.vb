@@ -175,6 +175,21 @@ Public Class QAAttributeMaintenanceTests
     End Sub
 
     <Fact>
+    Public Sub CopyWithoutANameOpensNoCopy()
+        Dim Driver As New QAAttributeDialogs()
+        Driver.Answer(Sub(Details As Form)
+                          ModalDialogs.Press(Details, "cmdCopy")
+                          If Not Details.IsDisposed Then Details.Close()
+                      End Sub)
+        Driver.Run(Admin(), AddProduct(AddGroup()), Sub(List)
+                                                        ModalDialogs.Press(List, "cmdNew")
+                                                        List.Close()
+                                                    End Sub)
+
+        Assert.Single(Driver.Dialogs)
+    End Sub
+
+    <Fact>
     Public Sub BulkCopyCopiesEveryAttributeToTheTickedProducts()
         Dim Group As Guid = AddGroup()
         Dim Product As DalviTra.Product = AddProduct(Group)
