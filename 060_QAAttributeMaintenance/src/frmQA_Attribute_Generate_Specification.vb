@@ -524,6 +524,7 @@ Public Class frmQA_Attribute_Generate_Specification
         Catch ex As Exception
             MessageBox.Show(ex.Message, "QA_Attribute_Maintenance.frmQA_Attribute_Generate_Specification.cmdSave_Click", MessageBoxButtons.OK, MessageBoxIcon.Error)
             Log.Exception(Me.CurrentUser, ex)
+            Exit Sub
         Finally
             Me.Cursor = Cursors.Arrow
         End Try
