@@ -210,7 +210,7 @@ Public Class frmFieldDetails
             Me.chkEnabled.Checked = Field.Enabled
             Me.cboFarm.SelectedValue = Field.FarmID
 
-            If cboExternalCode.Visible Then
+            If Settings.Setting("WoodStarConnection", False) <> String.Empty Then
                 Me.cboExternalCode.SelectedValue = Field.ExternalCode
                 txtExternalCode.Visible = False
             Else
