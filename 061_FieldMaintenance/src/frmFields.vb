@@ -88,9 +88,11 @@ Public Class frmFields
             ElseIf CurrentUser Is Nothing Then
                 MessageBox.Show(My.Resources.Strings.Security_Startup_Body, My.Resources.Strings.Security_Startup_Caption, MessageBoxButtons.OK, MessageBoxIcon.Warning)
                 Me.Close()
+                Exit Sub
             ElseIf Not (CurrentUser.IsInRole("Admin") Or CurrentUser.IsInRole("Farming")) Then
                 MessageBox.Show(My.Resources.Strings.Security_Check_Body, My.Resources.Strings.Security_Check_Caption, MessageBoxButtons.OK, MessageBoxIcon.Warning)
                 Me.Close()
+                Exit Sub
             End If
 
             ' The first fill goes through the checkbox handler so it uses the same Enabled filter
