@@ -42,15 +42,12 @@ Public Class frmMain
     ''' <summary>
     ''' Procedure : frmMain_Load
     ''' Handles   : MyBase.Load
-    ''' Purpose   : Sets the current User and checks its access.
+    ''' Purpose   : Checks the current User's access.
     ''' </summary>
     Private Sub frmMain_Load(sender As Object, e As EventArgs) Handles MyBase.Load
         Try
 
-            ' If we're running in debug then set a current user
-            If System.Diagnostics.Debugger.IsAttached And CurrentUser Is Nothing Then
-                CurrentUser = New User(User.UserIDFromUsername("Admin.Strator"))
-            ElseIf CurrentUser Is Nothing Then
+            If CurrentUser Is Nothing Then
                 MessageBox.Show(Template.TemplateValue("Application_Invalid_StartUp"), "Invalid start up", MessageBoxButtons.OK, MessageBoxIcon.Warning)
                 ' Close does not leave this handler, so the count labels below are still
                 ' reset.
@@ -68,7 +65,6 @@ Public Class frmMain
         Catch ex As Exception
             MessageBox.Show(ex.Message, "External.frmMain.frmMain_Load", MessageBoxButtons.OK, MessageBoxIcon.Error)
 
-            ' CurrentUser can still be Nothing here if the debug-user lookup threw.
             Log.Exception(CurrentUser, ex)
         End Try
     End Sub
