@@ -12,8 +12,8 @@ Public Class frmForecasting_Packaging
     Protected dtForecastSalesValues As DataTable
 
     Public Overloads Function ShowDialog(ByVal User As User) As DialogResult
-        ' If showing the dialog throws, the caller still receives OK.
-        ShowDialog = DialogResult.OK
+        ' If showing the dialog throws, the caller receives Cancel.
+        ShowDialog = DialogResult.Cancel
         Try
             CurrentUser = User
             '
@@ -539,6 +539,9 @@ Public Class frmForecasting_Packaging
             If DoEvents Then
                 dtpDateFrom.Enabled = False
                 cboProduct.Enabled = False
+                optPackaging.Enabled = False
+                optPallet.Enabled = False
+                optTray.Enabled = False
             End If
         Catch ex As Exception
             Interfaces.ErrorMessageBox.Show(ex, "General.Forecasting.frmForecasting_Packaging", "dgvForecast_CellValueChanged")
@@ -561,6 +564,9 @@ Public Class frmForecasting_Packaging
             LockdownGrid()
             cboProduct.Enabled = True
             dtpDateFrom.Enabled = True
+            optPackaging.Enabled = True
+            optPallet.Enabled = True
+            optTray.Enabled = True
             Call FormatGrid()
             '
             MessageBox.Show(My.Resources.Strings.SaveMessage, My.Resources.Strings.SaveTitle, MessageBoxButtons.OK, MessageBoxIcon.Information)
@@ -608,7 +614,7 @@ Public Class frmForecasting_Packaging
             Dim usage As Integer = row("Usage")
             Dim purchase As Integer = row("Purchase")
             Dim stock1 As Integer = row("Stock")
-            Dim comments As String = row("Comments")
+            Dim comments As String = row("Comments").ToString()
             '
             If optPackaging.Checked Then
                 Dim p As Product_Packaging = SelectedItem
@@ -643,9 +649,14 @@ Public Class frmForecasting_Packaging
                 Me.Dispose()
             Else
                 dvForecasting.Table.RejectChanges()
+                Call UpdateCalculations(1)
+                dvForecasting.Table.AcceptChanges()
                 LockdownGrid()
                 cboProduct.Enabled = True
                 dtpDateFrom.Enabled = True
+                optPackaging.Enabled = True
+                optPallet.Enabled = True
+                optTray.Enabled = True
                 Call FormatGrid()
             End If
         Catch ex As Exception

@@ -368,6 +368,23 @@ Public Class ForecastingTests
     End Sub
 
     <Fact>
+    Public Sub PackagingForecastCancelRestoresTheStockOfLaterDays()
+        Dim Data As New Setup()
+        Dim Today As Date = Date.Today
+        PackagingStock(Data, 100)
+        Dim Later As Object = Nothing
+        Dim Dialogs = RunPackaging("optPackaging", Data.Packaging,
+            Sub(Window)
+                Edit(Window, Today.AddDays(2), "Purchase", "50")
+                ModalDialogs.Press(Window, "btnCancel")
+                Later = Value(Window, Today.AddDays(3), "Stock")
+            End Sub)
+
+        NoDialogs(Dialogs)
+        Assert.Equal(100, Later)
+    End Sub
+
+    <Fact>
     Public Sub PackagingForecastCoversPalletAndTrayTypes()
         Dim Data As New Setup()
         Dim Today As Date = Date.Today
