@@ -308,6 +308,7 @@ Public Class frmQAChecks
 	''' exports it to PDF.
 	''' </summary>
 	Private Sub cmdPrint_Click(sender As Object, e As EventArgs) Handles cmdPrint.Click
+		Dim oReport As ReportDocument = Nothing
 
 		Try
 			Me.Cursor = Cursors.WaitCursor
@@ -316,7 +317,7 @@ Public Class frmQAChecks
 			Dim strPath As String = My.Application.Info.DirectoryPath & "\Reports\" & ReportName
 
 			If File.Exists(strPath) Then
-				Dim oReport As New ReportDocument
+				oReport = New ReportDocument
 				oReport.Load(strPath)
 
 				oReport = Reports.Connections.CrystalConnectionString(oReport)
@@ -422,6 +423,10 @@ Public Class frmQAChecks
 			Log.Exception(CurrentUser, ex)
 		Finally
 			Me.Cursor = Cursors.Arrow
+			If oReport IsNot Nothing Then
+				oReport.Close()
+				oReport.Dispose()
+			End If
 		End Try
 	End Sub
 
