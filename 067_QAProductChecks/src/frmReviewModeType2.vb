@@ -144,6 +144,7 @@ Public Class frmReviewModeType2
                         Sig2Complete = True
                     End If
                 End If
+                _graphics.Dispose()
                 pictureBox1.Refresh()
 
             End If
