@@ -451,6 +451,9 @@ Public Class frmConsignment_Entry
             End If
 
             If cboVehicle.SelectedValue Is Nothing Then
+                If sender Is cmdNewReceipts Then
+                    Throw New Exception(My.Resources.Strings.No_Vehicle)
+                End If
                 MessageBox.Show(My.Resources.Strings.No_Vehicle, My.Resources.Strings.Missing_Data_Title, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
                 Return
             ElseIf cboVehicle.SelectedValue.ToString = Guid.Empty.ToString Then

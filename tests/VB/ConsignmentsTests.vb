@@ -315,6 +315,23 @@ Public Class ConsignmentsTests
         Assert.Null(HeaderWith("PO " & S.Code))
     End Sub
 
+    <Fact>
+    Public Sub ConsignmentIsNotReceivedWithoutAVehicle()
+        Dim S As New Setup()
+        Dim Header As DalviTra.Consignment = S.Consignment(S.Grower)
+        S.Line(Header)
+        Sql("UPDATE tblVEHICLE SET Enabled = false WHERE ID = @p0", S.Vehicle)
+        Dim Dialogs As New ConsignmentDialogs()
+        Dim Result As DialogResult = OpenEntry(Dialogs, Header,
+            Sub(Entry)
+                ModalDialogs.Press(Entry, "cmdNewReceipts")
+                If Entry.Visible Then ModalDialogs.Press(Entry, "cmdCancel")
+            End Sub)
+
+        Assert.Contains(Text("No_Vehicle"), Dialogs.Dialogs.Single())
+        Assert.NotEqual(DialogResult.OK, Result)
+    End Sub
+
     ''' <summary>Chooses a line of the entry screen's grid, as a click on it does.</summary>
     Private Shared Sub SelectLine(Entry As Form, Product As String)
         Dim Grid As DataGridView = Find(Of DataGridView)(Entry, "dgConsignmentLines")
