@@ -691,6 +691,7 @@ Public Class frmConsignment_Entry_Details
 
     Private Sub numTraysPerPallet_ValueChanged(sender As Object, e As EventArgs) Handles numTraysPerPallet.ValueChanged
         Try
+            If Not Product Is Nothing AndAlso Product.BulkProduct Then Exit Sub
             ' Ceiling rounds a part pallet up, so 100 trays at 24 per pallet need 5 pallets. The
             ' control minimum of 1 keeps the divisor above zero.
             numPallets.Value = Math.Ceiling(numTrays.Value / numTraysPerPallet.Value)
@@ -723,10 +724,9 @@ Public Class frmConsignment_Entry_Details
                 ' at 2.50 with Rate 20 give a line value of 25.00 and VAT of 5.00.
                 lblVatValue_Value.Text = Format(((numTrays.Value * numPricePerTray.Value) * Vat.Rate) / 100, "c2")
                 lblLineValue_Value.Text = Format(numTrays.Value * numPricePerTray.Value, "c2")
-                ' The total is parsed back from the two formatted labels after dropping their
-                ' first character. It therefore relies on the current currency format putting
-                ' exactly one symbol character in front. With the figures above it shows 30.00.
-                lblTotalValue_Value.Text = Format(CDec(lblVatValue_Value.Text.Remove(0, 1)) + CDec(lblLineValue_Value.Text.Remove(0, 1)), "c2")
+                ' The total is parsed back from the two formatted labels using the current
+                ' currency format. With the figures above it shows 30.00.
+                lblTotalValue_Value.Text = Format(Decimal.Parse(lblVatValue_Value.Text, System.Globalization.NumberStyles.Currency) + Decimal.Parse(lblLineValue_Value.Text, System.Globalization.NumberStyles.Currency), "c2")
 
             Else
                 ' With no Vat object only the line value is reset. The VAT and total labels keep

@@ -251,6 +251,32 @@ Public Class ConsignmentsTests
     End Sub
 
     <Fact>
+    Public Sub BulkProductChosenAfterTheWeightIsOneBulker()
+        Dim S As New Setup()
+        Dim Bulk As Guid = NewID("INSERT INTO tblPRODUCT (ProductCode, Name, ProductGroup, RawMaterial, BulkProduct, DefaultTraysPerPallet, LastModifiedBy) VALUES (@p0, @p1, @p2, true, true, 20, @p3)",
+                                 "B" & S.Code, "Bulk " & S.Code, S.Group, Admin().ID)
+        Dim Bulkers As Decimal
+        Dim Dialogs As New ConsignmentDialogs()
+        Dialogs.Drivers("frmConsignment_Entry_Details") =
+            Sub(Details)
+                Pick(Details, "cboProductGroup", S.Group)
+                Find(Of NumericUpDown)(Details, "numTrays").Value = 500
+                Pick(Details, "cboProduct", Bulk)
+                Bulkers = Find(Of NumericUpDown)(Details, "numPallets").Value
+                ModalDialogs.Press(Details, "cmdCancel")
+            End Sub
+        OpenEntry(Dialogs, Nothing,
+            Sub(Entry)
+                Find(Of CheckBox)(Entry, "chkOwnSupplier").Checked = False
+                Pick(Entry, "cboSupplier", S.Grower)
+                ModalDialogs.Press(Entry, "cmdNewLine")
+                ModalDialogs.Press(Entry, "cmdCancel")
+            End Sub)
+
+        Assert.Equal(1D, Bulkers)
+    End Sub
+
+    <Fact>
     Public Sub OwnSupplyLineOutsideItsHarvestDatesIsSavedWithTheGangAndLogged()
         Dim S As New Setup()
         Dim Gang As Guid = NewID("INSERT INTO tblSUPPLIER (Code, Name, Gang) VALUES (@p0, @p1, true)", "GA" & S.Code, "Gang " & S.Code)
