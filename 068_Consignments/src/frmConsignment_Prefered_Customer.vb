@@ -28,6 +28,7 @@ Public Class frmConsignment_Prefered_Customer
             If objConsignment_Detail.PreferredCustomer <> Guid.Empty Then
                 Dim objCustomer As New DalviTra.Customer(objConsignment_Detail.PreferredCustomer)
                 lblCustomer.Text = objCustomer.Name.ToString
+                cboPreferedCustomer.SelectedValue = objConsignment_Detail.PreferredCustomer
             Else
                 lblCustomer.Text = "No Prefered Customer"
             End If

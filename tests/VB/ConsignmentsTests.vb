@@ -833,6 +833,24 @@ Public Class ConsignmentsTests
     End Sub
 
     <Fact>
+    Public Sub PreferredCustomerIsKeptWhenOnlyThePriceIsChanged()
+        Dim S As New Setup()
+        Dim Line As DalviTra.Consignment_Detail = S.Line(S.Consignment(S.Grower))
+        NewID("INSERT INTO tblCUSTOMER (AccountCode, Name) VALUES (@p0, @p1)", "A" & S.Code, "AAA Bakery " & S.Code)
+        Line.PreferredCustomer = NewID("INSERT INTO tblCUSTOMER (AccountCode, Name) VALUES (@p0, @p1)", "C" & S.Code, "Grocer " & S.Code)
+        Line.Save()
+        Dim Dialogs As New ConsignmentDialogs()
+        Dialogs.Run(Function() New frmConsignment_Prefered_Customer(),
+                    Sub(Window)
+                        Find(Of NumericUpDown)(Window, "numPricePerTray").Value = 3D
+                        ModalDialogs.Press(Window, "cmdSave")
+                    End Sub,
+                    Sub(Window) DirectCast(Window, frmConsignment_Prefered_Customer).ShowDialog(Admin(), New DalviTra.Consignment_Detail(Line.ID)))
+
+        Assert.Equal(Line.PreferredCustomer, New DalviTra.Consignment_Detail(Line.ID).PreferredCustomer)
+    End Sub
+
+    <Fact>
     Public Sub PackagingCheckListsThePackagingOfTheProductToTick()
         Dim S As New Setup()
         Dim Packaging As Guid = NewID("INSERT INTO tblPRODUCT_GROUP (GroupCode, Name, Packaging, RawMaterial) VALUES (@p0, @p1, true, false)", "PK" & S.Code, "Punnets " & S.Code)
