@@ -220,6 +220,7 @@ Public Class frmConsignment_Price_Schedule
         Catch ex As Exception
             Interfaces.ErrorMessageBox.Show(ex, "Consignments.frmConsignment_Price_Schedule.ValidateDatesDoNotOverlap", My.Resources.Strings.ErrorTitle)
             DalviTra.Log.Exception(CurrentUser, ex)
+            pass = False
         End Try
 
         Return pass
