@@ -190,7 +190,11 @@ Public Class frmConsignment_Price_Schedule_Overview
 
         Catch ex As Exception
 
-            Throw New Exception(String.Format("{0} | {1}", ex.Message, "RefreshData"), ex)
+            WireUpEvents()
+
+            ErrorMessageBox.Show(ex, "Consignments.frmConsignment_Price_Schedule_Overview.RefreshData", My.Resources.Strings.ErrorTitle)
+
+            Log.Exception(CurrentUser, ex)
 
         End Try
 
