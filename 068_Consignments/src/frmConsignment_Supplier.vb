@@ -41,8 +41,8 @@ Public Class frmConsignment_Supplier
             'Check to make sure no Pallet has been moved to Off-Stock
             For Each drPallet As DataRow In dvPallets.Table.Rows
                 ' Every pallet row is checked, and a single off-stock pallet locks the whole form.
-                ' A null StatusCode makes CStr throw, which drops into the catch below.
-                If CStr(drPallet("StatusCode")) = "OFFSTOCK" Then
+                ' A null StatusCode reads as an empty string, so the loop carries on to the next pallet.
+                If drPallet("StatusCode").ToString() = "OFFSTOCK" Then
                     MessageBox.Show("One or more pallets associated with this consignment are now off stock. You cannot change the supplier", "Change Not allowed", MessageBoxButtons.OK, MessageBoxIcon.Stop)
                     cboSupplier.Enabled = False
                     cmdSave.Enabled = False

@@ -585,6 +585,23 @@ Public Class ConsignmentsTests
         Assert.Equal(S.Grower, New DalviTra.Consignment(Header.ID).Supplier)
     End Sub
 
+    <Fact>
+    Public Sub SupplierIsNotChangedOnceAPalletIsOffStockAfterOneWithoutStatus()
+        Dim S As New Setup()
+        Dim Header As DalviTra.Consignment = S.Consignment(S.Grower)
+        Dim Line As DalviTra.Consignment_Detail = S.Line(Header)
+        Sql("UPDATE tblPALLET SET Status = NULL WHERE ID = @p0", S.Pallet(Line, "ONSTOCK"))
+        S.Pallet(Line, "OFFSTOCK")
+        Dim CanSave As Boolean = True
+        ChangeSupplier(New ConsignmentDialogs(), Header,
+            Sub(Window)
+                CanSave = Find(Of Button)(Window, "cmdSave").Enabled
+                ModalDialogs.Press(Window, "cmdCancel")
+            End Sub)
+
+        Assert.False(CanSave)
+    End Sub
+
 #End Region
 
 #Region "Tray scan"
