@@ -191,7 +191,12 @@ Public Class frmConsignments
 
     End Sub
 
-    Protected Sub LoadDataControls(sender As Object, e As EventArgs) Handles chkStatus.SelectedValueChanged, dtpDateFrom.ValueChanged, dtpDateTo.ValueChanged
+    Private Sub chkStatus_ItemCheck(sender As Object, e As ItemCheckEventArgs) Handles chkStatus.ItemCheck
+        ' ItemCheck is raised before the check state changes, so the reload is posted to run after it.
+        If booFormLoaded Then BeginInvoke(New EventHandler(AddressOf LoadDataControls), sender, e)
+    End Sub
+
+    Protected Sub LoadDataControls(sender As Object, e As EventArgs) Handles dtpDateFrom.ValueChanged, dtpDateTo.ValueChanged
         Try
             LoadData()
         Catch ex As Exception
@@ -484,7 +489,7 @@ Public Class frmConsignments
             If dgConsignmentLines.RowCount <= 0 Then Exit Sub
 
             'Ignore clicks on the column headers
-            If e.RowIndex < 0 Then Exit Sub
+            If e.RowIndex < 0 OrElse e.ColumnIndex < 0 Then Exit Sub
 
             'Check for a delete
             Dim strColumnName As String = dgConsignmentLines.Columns(e.ColumnIndex).Name
@@ -723,6 +728,8 @@ Public Class frmConsignments
 
             'Check if there are any rows in grid
             If dgConsignmentsHeader.RowCount <= 0 Then Exit Sub
+
+            If e.ColumnIndex < 0 Then Exit Sub
 
             'Check for a status edit
             Dim strColumnName As String = dgConsignmentsHeader.Columns(e.ColumnIndex).Name
