@@ -92,9 +92,9 @@ Public Class frmQA_Packaging_Check
                     End If
                 Next
 
-                ' These columns are looked up by name only when rows survive the filter. With no
-                ' packaging items, Spacer does not fill and the hidden columns stay visible.
-                If dgBOMs.Rows.Count > 0 Then
+                ' These columns are looked up by name once the grid has its columns, whether or not
+                ' any rows survive the filter.
+                If dgBOMs.Columns.Count > 0 Then
                     dgBOMs.Columns("Spacer").AutoSizeMode = DataGridViewAutoSizeColumnMode.Fill
                     dgBOMs.Columns("Spacer").HeaderText = String.Empty
                     dgBOMs.Columns("Produce %").Visible = False
