@@ -429,10 +429,11 @@ Partial Public Class frmLabel_Room_Checks_Header_Detail
                 ' button for this box sets Image to Nothing, and Graphics.FromImage would throw
                 ' without an image.
                 If imgSignatureBoxSection2.Image Is Nothing Then PB.Image = New Bitmap(PB.Width, PB.Height)
-                Dim g As Graphics = Graphics.FromImage(PB.Image)
-                ' The dot is a 5 by 5 ellipse whose top-left corner is at the cursor. Mouse moves
-                ' are sampled, so a fast stroke leaves gaps between the dots.
-                If PB.Enabled Then g.FillEllipse(BR, e.X, e.Y, 5, 5)
+                Using g As Graphics = Graphics.FromImage(PB.Image)
+                    ' The dot is a 5 by 5 ellipse whose top-left corner is at the cursor. Mouse moves
+                    ' are sampled, so a fast stroke leaves gaps between the dots.
+                    If PB.Enabled Then g.FillEllipse(BR, e.X, e.Y, 5, 5)
+                End Using
                 ' Drawing into the bitmap does not repaint the PictureBox, so Refresh is needed
                 ' for the stroke to show.
                 PB.Refresh()
@@ -488,6 +489,7 @@ Partial Public Class frmLabel_Room_Checks_Header_Detail
             F.Filter = "Image Files(*.BMP;*.JPG;*.GIF;*.PNG)|*.BMP;*.JPG;*.GIF;*.PNG|All files (*.*)|*.*"
             F.Multiselect = False
             F.Title = "Select Image"
+            Dim oldImage As Image = imgSection2First.Image
             If F.ShowDialog() = DialogResult.OK Then
                 If IO.File.Exists(F.FileName) Then
                     ' Bitmap.FromFile keeps the file locked while the image is in use. A file that
@@ -499,6 +501,7 @@ Partial Public Class frmLabel_Room_Checks_Header_Detail
                 ' Cancelling the dialog removes any image already shown, not just the new choice.
                 imgSection2First.Image = Nothing
             End If
+            If oldImage IsNot Nothing AndAlso oldImage IsNot imgSection2First.Image Then oldImage.Dispose()
         Catch ex As Exception
             MessageBox.Show(ex.Message, "Label_Room_Checks.frmLabel_Room_Checks_Header.cmdSection2FirstImage_Click", MessageBoxButtons.OK, MessageBoxIcon.Error)
             DalviTra.Log.Exception(User, ex)
@@ -511,6 +514,7 @@ Partial Public Class frmLabel_Room_Checks_Header_Detail
             F.Filter = "Image Files(*.BMP;*.JPG;*.GIF;*.PNG)|*.BMP;*.JPG;*.GIF;*.PNG|All files (*.*)|*.*"
             F.Multiselect = False
             F.Title = "Select Image"
+            Dim oldImage As Image = imgSection2Last.Image
             If F.ShowDialog() = DialogResult.OK Then
                 If IO.File.Exists(F.FileName) Then
                     imgSection2Last.Image = Bitmap.FromFile(F.FileName)
@@ -518,6 +522,7 @@ Partial Public Class frmLabel_Room_Checks_Header_Detail
             Else
                 imgSection2Last.Image = Nothing
             End If
+            If oldImage IsNot Nothing AndAlso oldImage IsNot imgSection2Last.Image Then oldImage.Dispose()
             ' Runs after both OK and Cancel, so the change handler fires even when the user picked
             ' nothing or the file did not exist.
             Call Section2LastSampleChanged(sender, e)
@@ -541,8 +546,9 @@ Partial Public Class frmLabel_Room_Checks_Header_Detail
                 Dim BR As Brush = Brushes.Black
                 ' Needs an image already assigned to the box. If Image is Nothing, FromImage
                 ' throws and the catch shows the message on every mouse move.
-                Dim g As Graphics = Graphics.FromImage(imgSection3Chk1Sig.Image)
-                If imgSection3Chk1Sig.Enabled Then g.FillEllipse(BR, e.X, e.Y, 5, 5)
+                Using g As Graphics = Graphics.FromImage(imgSection3Chk1Sig.Image)
+                    If imgSection3Chk1Sig.Enabled Then g.FillEllipse(BR, e.X, e.Y, 5, 5)
+                End Using
                 imgSection3Chk1Sig.Refresh()
             End If
         Catch ex As Exception
@@ -572,8 +578,9 @@ Partial Public Class frmLabel_Room_Checks_Header_Detail
                 booSignatureCompleteSection3Chk2 = True
                 Dim PB As PictureBox = imgSection3Chk2Sig
                 Dim BR As Brush = Brushes.Black
-                Dim g As Graphics = Graphics.FromImage(imgSection3Chk2Sig.Image)
-                If imgSection3Chk2Sig.Enabled Then g.FillEllipse(BR, e.X, e.Y, 5, 5)
+                Using g As Graphics = Graphics.FromImage(imgSection3Chk2Sig.Image)
+                    If imgSection3Chk2Sig.Enabled Then g.FillEllipse(BR, e.X, e.Y, 5, 5)
+                End Using
                 imgSection3Chk2Sig.Refresh()
             End If
         Catch ex As Exception
@@ -603,8 +610,9 @@ Partial Public Class frmLabel_Room_Checks_Header_Detail
                 booSignatureCompleteSection3Chk3 = True
                 Dim PB As PictureBox = imgSection3Chk3Sig
                 Dim BR As Brush = Brushes.Black
-                Dim g As Graphics = Graphics.FromImage(imgSection3Chk3Sig.Image)
-                If imgSection3Chk3Sig.Enabled Then g.FillEllipse(BR, e.X, e.Y, 5, 5)
+                Using g As Graphics = Graphics.FromImage(imgSection3Chk3Sig.Image)
+                    If imgSection3Chk3Sig.Enabled Then g.FillEllipse(BR, e.X, e.Y, 5, 5)
+                End Using
                 imgSection3Chk3Sig.Refresh()
             End If
         Catch ex As Exception
@@ -636,8 +644,9 @@ Partial Public Class frmLabel_Room_Checks_Header_Detail
                 Dim BR As Brush = Brushes.Black
                 ' No bitmap is created here, so the box must already hold an image for signing to
                 ' work.
-                Dim g As Graphics = Graphics.FromImage(PB.Image)
-                If PB.Enabled Then g.FillEllipse(BR, e.X, e.Y, 5, 5)
+                Using g As Graphics = Graphics.FromImage(PB.Image)
+                    If PB.Enabled Then g.FillEllipse(BR, e.X, e.Y, 5, 5)
+                End Using
                 PB.Refresh()
             End If
         Catch ex As Exception
@@ -667,8 +676,9 @@ Partial Public Class frmLabel_Room_Checks_Header_Detail
                 booSignatureCompleteSection21stLabel = True
                 Dim PB As PictureBox = CType(Me.Controls.Find("imgSignatureBoxSection21stLabel", True)(0), PictureBox)
                 Dim BR As Brush = Brushes.Black
-                Dim g As Graphics = Graphics.FromImage(PB.Image)
-                If PB.Enabled Then g.FillEllipse(BR, e.X, e.Y, 5, 5)
+                Using g As Graphics = Graphics.FromImage(PB.Image)
+                    If PB.Enabled Then g.FillEllipse(BR, e.X, e.Y, 5, 5)
+                End Using
                 PB.Refresh()
             End If
         Catch ex As Exception
