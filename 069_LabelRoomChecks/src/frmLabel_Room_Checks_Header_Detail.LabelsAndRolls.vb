@@ -144,7 +144,7 @@ Partial Public Class frmLabel_Room_Checks_Header_Detail
 
             For Each tab As TabPage In Me.TabControl1.TabPages
                 'if a print check exists then get the rol number and add one to it.
-                If CStr("tabAdditionalRoll") = tab.Name.Substring(0, tab.Name.Length - 1) Then
+                If tab.Name.StartsWith("tabAdditionalRoll") AndAlso IsNumeric(tab.Name.Substring("tabAdditionalRoll".Length)) Then
                     intRollNumber += 1
                 End If
             Next
@@ -213,7 +213,7 @@ Partial Public Class frmLabel_Room_Checks_Header_Detail
             Dim intRollNumber As Integer = 1
             For Each tab As TabPage In Me.TabControl1.TabPages
                 'if a print check exists then get the rol number and add one to it.
-                If CStr("tabHourlyCheck") = tab.Name.Substring(0, tab.Name.Length - 1) Then
+                If tab.Name.StartsWith("tabHourlyCheck") AndAlso IsNumeric(tab.Name.Substring("tabHourlyCheck".Length)) Then
                     intRollNumber += 1
                 End If
             Next

@@ -410,4 +410,31 @@ Public Class LabelRoomChecksTests
         Assert.Equal(New Byte() {9, 9}, Loaded.FirstImage)
         Assert.Equal(New Byte() {6}, Loaded.LastSignature)
     End Sub
+
+    ''' <summary>A check as NewCheck makes it, its first label's photo and signature a real picture.</summary>
+    Private Shared Function CheckWithPhoto(Day As Date, Picture As String) As Label_Room_Check_Header
+        Dim Check As New Label_Room_Check_Header(NewCheck(NewProduct(), Day).ID)
+        Check.Section2FirstImage = IO.File.ReadAllBytes(Picture) : Check.Section2Signature1stLabel = Check.Section2FirstImage
+        Check.Save()
+        Return Check
+    End Function
+
+    <Fact>
+    Public Sub ATenthExtraRollGetsANumberOfItsOwn()
+        Dim Day As Date = Date.Today.AddDays(-8)
+        Dim Picture As String = Photo()
+        Dim Check As Label_Room_Check_Header = CheckWithPhoto(Day, Picture)
+        Dim Names As List(Of String) = Nothing
+        Session(Day, Check.ID,
+            Sub(Window)
+                For Roll As Integer = 1 To 10
+                    ModalDialogs.Press(Window, "cmdAddRoll")
+                Next
+                Names = Find(Of TabControl)(Window, "TabControl1").TabPages.Cast(Of TabPage).Select(Function(Tab) Tab.Name).Where(Function(Name) Name.StartsWith("tabAdditionalRoll")).ToList()
+                Window.Close()
+            End Sub)
+        IO.File.Delete(Picture)
+
+        Assert.Equal(10, Names.Distinct().Count())
+    End Sub
 End Class
