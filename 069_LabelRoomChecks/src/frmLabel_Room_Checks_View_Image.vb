@@ -102,6 +102,13 @@ Public Class frmLabel_Room_Checks_View_Image
         Me.Close()
     End Sub
 
+    Private Sub frmLabel_Room_Checks_View_Image_FormClosed(sender As Object, e As FormClosedEventArgs) Handles MyBase.FormClosed
+        If Me.imgSample.Image IsNot Nothing Then
+            Me.imgSample.Image.Dispose()
+            Me.imgSample.Image = Nothing
+        End If
+    End Sub
+
 #End Region 'Form Event
 
 End Class 'Label_Room_Checks.frmLabel_Room_Checks_View_Image
