@@ -222,6 +222,7 @@ Public Class frmTabTemplate_LabelRoom_AdditionalRole
                     Dim bmp As Bitmap = New Bitmap(imgFirstSignatureBox.Width, imgFirstSignatureBox.Height)
                     imgFirstSignatureBox.DrawToBitmap(bmp, New Rectangle(0, 0, imgFirstSignatureBox.Width, imgFirstSignatureBox.Height))
                     bmp.Save(imgstr, Imaging.ImageFormat.Jpeg)
+                    bmp.Dispose()
                     AdditionalRoll.FirstSignature = imgstr.ToArray
                     AdditionalRoll.FirstSignatureComplete = True
                 End If
@@ -267,6 +268,7 @@ Public Class frmTabTemplate_LabelRoom_AdditionalRole
                     Dim bmp As Bitmap = New Bitmap(imgLastSignatureBox.Width, imgLastSignatureBox.Height)
                     imgLastSignatureBox.DrawToBitmap(bmp, New Rectangle(0, 0, imgLastSignatureBox.Width, imgLastSignatureBox.Height))
                     bmp.Save(imgstr, Imaging.ImageFormat.Jpeg)
+                    bmp.Dispose()
                     AdditionalRoll.LastSignature = imgstr.ToArray
                 End If
 
@@ -297,6 +299,7 @@ Public Class frmTabTemplate_LabelRoom_AdditionalRole
 
             Return True
         Catch ex As Exception
+            AdditionalRoll.Complete = False
             MessageBox.Show(ex.Message, "Label_Room_Checks.frmTabTemplate_LabelRoom_AdditionalRole.Save(Guid)", MessageBoxButtons.OK, MessageBoxIcon.Error)
             Call DalviTra.Log.Exception(Me.CurrentUser, ex)
             Return False
@@ -353,6 +356,7 @@ Public Class frmTabTemplate_LabelRoom_AdditionalRole
             If Not Me.imgLastSignatureBox.Image Is Nothing Then
                 If Me.imgLastSignatureBox.Enabled = True Then
                     Me.imgLastSignatureBox.Image = Common_Tasks.Images.ClearImage(Me.imgLastSignatureBox.Image)
+                    LastSignatureComplete = False
                 End If
                 Me.imgLastSignatureBox.Refresh()
             End If
@@ -402,6 +406,7 @@ Public Class frmTabTemplate_LabelRoom_AdditionalRole
                 If imgLastSignatureBox.Enabled = True Then
                     imgGraphics.FillEllipse(signBrush, e.X, e.Y, 5, 5)
                 End If
+                imgGraphics.Dispose()
                 imgLastSignatureBox.Refresh()
             End If
 
@@ -423,6 +428,7 @@ Public Class frmTabTemplate_LabelRoom_AdditionalRole
                 If imgFirstSignatureBox.Enabled = True Then
                     imgGraphics.FillEllipse(signBrush, e.X, e.Y, 5, 5)
                 End If
+                imgGraphics.Dispose()
                 imgFirstSignatureBox.Refresh()
             End If
 
@@ -435,7 +441,7 @@ Public Class frmTabTemplate_LabelRoom_AdditionalRole
         Try
             ' Both resource strings take SortOrder as {0}. For example, roll 3 gives the third
             ' check's name.
-            Dim CheckName As String = IIf(Me.AdditionalRoll.HourlyCheck, My.Resources.Strings.strCheckNameHourly, My.Resources.Strings.strCheckNameAdditional).ToString
+            Dim CheckName As String = IIf(optHourly.Checked, My.Resources.Strings.strCheckNameHourly, My.Resources.Strings.strCheckNameAdditional).ToString
             CheckName = String.Format(CheckName, SortOrder)
 
             ' Without a header there is no parent record to attach the roll to, so saving is

@@ -420,6 +420,29 @@ Public Class LabelRoomChecksTests
     End Function
 
     <Fact>
+    Public Sub AnExtraRollWhoseLastSignatureIsClearedIsSavedNotComplete()
+        Dim Day As Date = Date.Today.AddDays(-7)
+        Dim Picture As String = Photo()
+        Dim Check As Label_Room_Check_Header = CheckWithPhoto(Day, Picture)
+        Session(Day, Check.ID,
+            Sub(Window)
+                ModalDialogs.Press(Window, "cmdAddRoll")
+                Dim Roll As TabPage = Find(Of TabPage)(Window, "tabAdditionalRoll2")
+                Find(Of TabControl)(Window, "TabControl1").SelectedTab = Roll
+                ModalDialogs.Press(Window, "cmdUploadFirstImage")
+                Draw(Window, "imgFirstSignatureBox")
+                ModalDialogs.Press(Window, "cmdUploadLastImage")
+                Draw(Window, "imgLastSignatureBox")
+                ModalDialogs.Press(Window, "cmdLastSignature")
+                DirectCast(Roll.Controls.Find("cmdSave", True).Single(), Button).PerformClick()
+                Window.Close()
+            End Sub, Sub(Files) ActionDialogs.ChooseFile(Files, Picture), Sub(Files) ActionDialogs.ChooseFile(Files, Picture))
+        IO.File.Delete(Picture)
+
+        Assert.Equal(False, Scalar("SELECT Complete FROM tblLabel_Room_Check_Additional_Rolls WHERE HeaderID = @p0", Check.ID))
+    End Sub
+
+    <Fact>
     Public Sub ATenthExtraRollGetsANumberOfItsOwn()
         Dim Day As Date = Date.Today.AddDays(-8)
         Dim Picture As String = Photo()
