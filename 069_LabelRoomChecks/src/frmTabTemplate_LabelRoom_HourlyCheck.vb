@@ -81,7 +81,11 @@ Public Class frmTabTemplate_LabelRoom_HourlyCheck
 
             If dlgFile.ShowDialog() = Windows.Forms.DialogResult.OK Then
                 If IO.File.Exists(dlgFile.FileName) Then
-                    imgHourlyCheck.Image = Bitmap.FromFile(dlgFile.FileName)
+                    Dim oldImage As Image = imgHourlyCheck.Image
+                    Using fileImage As Image = Bitmap.FromFile(dlgFile.FileName)
+                        imgHourlyCheck.Image = New Bitmap(fileImage)
+                    End Using
+                    If oldImage IsNot Nothing Then oldImage.Dispose()
                 End If
             Else
                 ' Cancelling the dialog clears any image already chosen.
@@ -194,10 +198,11 @@ Public Class frmTabTemplate_LabelRoom_HourlyCheck
             If e.Button = Windows.Forms.MouseButtons.Left Then
                 SignatureComplete = True
                 Dim drawBrush As Brush = Brushes.Black
-                Dim g As Graphics = Graphics.FromImage(imgSignatureBox.Image)
-                ' Each mouse move paints a 5 by 5 dot at the cursor, so a fast stroke can leave
-                ' gaps between dots.
-                If imgSignatureBox.Enabled Then g.FillEllipse(drawBrush, e.X, e.Y, 5, 5)
+                Using g As Graphics = Graphics.FromImage(imgSignatureBox.Image)
+                    ' Each mouse move paints a 5 by 5 dot at the cursor, so a fast stroke can leave
+                    ' gaps between dots.
+                    If imgSignatureBox.Enabled Then g.FillEllipse(drawBrush, e.X, e.Y, 5, 5)
+                End Using
                 imgSignatureBox.Refresh()
             End If
         Catch ex As Exception
