@@ -159,6 +159,30 @@ Public Class frmActiveLinesMaintenance
         End Try
     End Sub
 
+    ''' <summary>
+    ''' Item controls are reused as the list scrolls, so set the icon for the row being drawn.
+    ''' </summary>
+    Private Sub drLines_DrawItem(ByVal sender As Object, ByVal e As Microsoft.VisualBasic.PowerPacks.DataRepeaterItemEventArgs) Handles drLines.DrawItem
+        Try
+            If lstActiveLines Is Nothing OrElse Me.dvLines Is Nothing Then Return
+            If e.DataRepeaterItem.ItemIndex < 0 OrElse e.DataRepeaterItem.ItemIndex >= Me.dvLines.Count Then Return
+
+            Dim ProductionLineID As String = Me.dvLines(e.DataRepeaterItem.ItemIndex)("ID").ToString
+
+            For Each GUIItem As Control In e.DataRepeaterItem.Controls
+                If GUIItem.Name.ToUpper = "LBLSELECT" Then
+                    If lstActiveLines.Contains(ProductionLineID) Then
+                        CType(GUIItem, Label).Image = My.Resources.notification_done
+                    Else
+                        CType(GUIItem, Label).Image = My.Resources.notification_error
+                    End If
+                End If
+            Next
+        Catch ex As Exception
+            DalviTra.Log.Exception(Me.CurrentUser, ex)
+        End Try
+    End Sub
+
     Private Sub cmdCancel_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdCancel.Click
         Try
 
