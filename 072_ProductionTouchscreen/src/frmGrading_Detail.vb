@@ -143,6 +143,11 @@ Public Class frmGrading_Detail
     Private Sub frmGrading_Detail_FormClosed(sender As Object, e As FormClosedEventArgs) Handles Me.FormClosed
         Try
             ' A form shown with ShowDialog is not disposed when it closes, so it is released here.
+            If timRefresh IsNot Nothing Then
+                timRefresh.Stop()
+                timRefresh.Dispose()
+                timRefresh = Nothing
+            End If
             MyBase.Dispose()
 
         Catch ex As Exception
@@ -342,11 +347,12 @@ Public Class frmGrading_Detail
                             Element(0).Text = dr("Produced").ToString
                         End If
                     Else
-                        'otherwise this product will be outstanding (ommit any quantity produced as they will all be different - should be 0 unless they just click form open than close.
+                        'otherwise this product is new, so add its panel with the quantity produced so far.
                         Dim Prod As New DalviTra.Product(idProduct)
                         ' This branch only adds panels, never removes them; only a rebuild drops
                         ' products no longer listed.
-                        AddProducedProduct(Prod)
+                        AddProducedProduct(Prod, CDec(dr("Produced")))
+                        fpnlOutputProducts.VerticalScroll.Maximum += fpnlOutputLines.Height
                     End If
                 Next
             End If
@@ -456,7 +462,8 @@ Public Class frmGrading_Detail
             vObj.ShowDialog(CurrentUser, New DalviTra.Production_Order(Grading.Production_Order))
 
         Catch ex As Exception
-            Throw New Exception(String.Format(Strings.Error_Message, ex.Message, "btnViewRawPallets_Click"), ex)
+            My.Forms.MessageBoxScreen.Show(Me, String.Format(Strings.Error_Message, ex.Message, "Grading Detail.btnViewRawPallets_Click"), Strings.Error_Title, MessageBoxButtons.OK, MessageBoxIcon.Error, False)
+            DalviTra.Log.Exception(CurrentUser, ex)
         End Try
     End Sub
 

@@ -345,6 +345,26 @@ Public Class ProductionTouchscreenTests
         Assert.Equal(30D, CDec(Sql("SELECT Total_Quantity FROM tblPRODUCTION_GRADED_HEADER WHERE Production_Order = @p0", G.Order.ID)))
     End Sub
 
+    <Fact>
+    Public Sub AProductAddedToTheGradingShowsTheQuantityPackedOfIt()
+        Dim G As New GradingSetup()
+        Sql("UPDATE tblPRODUCT SET RawMaterial = true, Produce = true WHERE ID = @p0", G.Graded)
+        Dim Packed As String = Nothing
+        Dim Dialogs As New ScreenDialogs()
+        TypeOnNumberPads(Dialogs, G.RawPallet.Number, 30)
+        Dialogs.Drivers("frmProductSelection") = Sub(Chooser) CallOn(Chooser, "lblSelect_Click", RowButton(Chooser, G.Graded, "drProducts", "lblSelect"), EventArgs.Empty)
+        Dialogs.Run(Function() New frmGrading_Detail(),
+                    Sub(Window)
+                        CallOn(Window, "btnAddOutputProduct_Click", Window, EventArgs.Empty)
+                        Packed = Find(Of Label)(Window, "lblAmountPacked_" & G.Graded.ToString).Text
+                        Window.Close()
+                    End Sub,
+                    Sub(Window) Window.ShowDialog(Admin(), G.Order))
+
+        Assert.Empty(Dialogs.Dialogs)
+        Assert.Equal(30D, CDec(Packed))
+    End Sub
+
 #End Region
 
 #Region "Raw-material pre-allocation and the batch run"
