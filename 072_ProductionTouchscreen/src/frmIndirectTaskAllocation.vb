@@ -196,8 +196,9 @@ Public Class frmIndirectTaskAllocation
 
         Try
 
-            Dim New_Manual As New frmIndirectTaskAllocationManual()
-            New_Manual.ShowDialog(Me, CurrentUser)
+            Using New_Manual As New frmIndirectTaskAllocationManual()
+                New_Manual.ShowDialog(Me, CurrentUser)
+            End Using
 
         Catch ex As Exception
             MessageBoxScreen.Show(Me, ex.Message, "frmIndirectTaskAllocation.cmdManual_Click", MessageBoxButtons.OK, MessageBoxIcon.Error, False)
