@@ -105,10 +105,11 @@ Public Class frmIndirectTaskAllocationManual
     End Sub
     Private Sub txtSearch_MouseDown(sender As Object, e As System.Windows.Forms.MouseEventArgs) Handles txtSearch.MouseDown
         Try
-            Dim _KeyBoard As New kbdAlphaNumeric
-            If _KeyBoard.ShowDialog("", False) = Windows.Forms.DialogResult.OK Then
-                txtSearch.Text = _KeyBoard.Value
-            End If
+            Using _KeyBoard As New kbdAlphaNumeric
+                If _KeyBoard.ShowDialog("", False) = Windows.Forms.DialogResult.OK Then
+                    txtSearch.Text = _KeyBoard.Value
+                End If
+            End Using
 
         Catch ex As Exception
             MessageBoxScreen.Show(Me, ex.Message, "frmIndirectTaskAllocationManual.txtSearch_MouseDown", MessageBoxButtons.OK, MessageBoxIcon.Error, False)
