@@ -194,11 +194,13 @@ Public Class frmOrders
                 If CurrentUser Is Nothing Then
                     MessageBox.Show(Template.TemplateValue("Application_Invalid_StartUp"), My.Resources.Strings.Invalid_Startup_Params, MessageBoxButtons.OK, MessageBoxIcon.Warning)
                     Me.Close()
+                    Exit Sub
                 Else
                     If Not ((CurrentUser.IsInRole("Admin") OrElse CurrentUser.IsInRole("touchscreen_user")) Or CurrentUser.IsInRoleAsAdmin("production")) Then
                         MessageBox.Show(Template.TemplateValue("Application_Access_Denied"), My.Resources.Strings.Access_Denied, MessageBoxButtons.OK, MessageBoxIcon.Warning)
 
                         Me.Close()
+                        Exit Sub
                     End If
                 End If
             End If
@@ -251,6 +253,7 @@ Public Class frmOrders
             'Start timer for timed QA checks
             If IIf(Settings.Setting("TimedProductionLineQAChecks").ToUpper = "TRUE", True, False) Then
                 timTimeQAChecks = New Timers.Timer(60000)
+                timTimeQAChecks.SynchronizingObject = Me
                 timTimeQAChecks.Start()
             End If
         Catch ex As Exception
@@ -335,9 +338,11 @@ Public Class frmOrders
             ' Orders without a production line are dropped. If none remain, the existing table is
             ' emptied instead of replaced, because CopyToDataTable needs at least one row.
             If filteredData.Select("[Production Line] IS NOT NULL").Length = 0 Then
-                If Me.drOrders.DataSource IsNot Nothing AndAlso DirectCast(Me.drOrders.DataSource, DataView).Table IsNot Nothing Then
-                    DirectCast(Me.drOrders.DataSource, DataView).Table.Clear()
-                End If
+                Me.Invoke(New MethodInvoker(Sub()
+                                                If Me.drOrders.DataSource IsNot Nothing AndAlso DirectCast(Me.drOrders.DataSource, DataView).Table IsNot Nothing Then
+                                                    DirectCast(Me.drOrders.DataSource, DataView).Table.Clear()
+                                                End If
+                                            End Sub))
             Else
                 Dim dataTable As DataTable = filteredData.Select("[Production Line] IS NOT NULL").CopyToDataTable
                 dataTable.TableName = "tblOrders"
@@ -362,10 +367,12 @@ Public Class frmOrders
                 dataTable.Columns.Add(StartStopColumn)
                 dataTable.Columns.Add(OrderSortColumn)
 
-                dvOrders.Table = dataTable
-                ' With descending sort on those codes, closed rows come first, then running,
-                ' finished and not started orders. Rows with the same code are ordered by Number.
-                dvOrders.Sort = "[ColSortOrder] DESC, Number ASC"
+                Me.Invoke(New MethodInvoker(Sub()
+                                                dvOrders.Table = dataTable
+                                                ' With descending sort on those codes, closed rows come first, then running,
+                                                ' finished and not started orders. Rows with the same code are ordered by Number.
+                                                dvOrders.Sort = "[ColSortOrder] DESC, Number ASC"
+                                            End Sub))
 
             End If
 
@@ -976,7 +983,7 @@ Public Class frmOrders
                 e.Result = BatchProcess(BatchMode, Line, Order)
             End If
         Catch ex As Exception
-            MessageBoxScreen.Show(Me, ex.Message, "Production_Touchscreen.frmOrders.BatchProcess_DoWork", MessageBoxButtons.OK, MessageBoxIcon.Error, False)
+            Me.BeginInvoke(New MethodInvoker(Sub() MessageBoxScreen.Show(Me, ex.Message, "Production_Touchscreen.frmOrders.BatchProcess_DoWork", MessageBoxButtons.OK, MessageBoxIcon.Error, False)))
             Log.Exception(CurrentUser, ex)
             e.Result = ex.Message
         End Try
@@ -999,7 +1006,7 @@ Public Class frmOrders
             End If
 
             ''' Check missing checkweigher pallets (If online checkweigher)
-            If Line.WeighingMachine_FinishedType <> Guid.Empty Then
+            If Line.WeighingMachine_FinishedType <> Guid.Empty AndAlso Order IsNot Nothing Then
                 Dim dtCheckWeigherNull As DataTable = Order.PalletsMissedCheckWeigher
                 If dtCheckWeigherNull IsNot Nothing AndAlso dtCheckWeigherNull.Rows.Count > 0 Then
                     Dim sb As New Text.StringBuilder
@@ -1400,6 +1407,7 @@ Public Class frmOrders
 #End Region
     Public Property CurrentUser As User
     Protected tmpFileCleanup As New List(Of String)
+    Private QAChecksOpen As New HashSet(Of Guid)
 
     Private Sub timTimeQAChecks_timerElapsed(sender As Object, e As EventArgs) Handles timTimeQAChecks.Elapsed
         Try
@@ -1421,16 +1429,18 @@ Public Class frmOrders
                         ' An entry is due once its last check time plus the configured minutes has
                         ' passed. Example: last check at 08:00 with 30 minutes configured falls
                         ' due on the first tick at or after 08:30.
-                        If itm.Value.Value.AddMinutes(reqdMinutes) <= Now Then
+                        If itm.Value.Value.AddMinutes(reqdMinutes) <= Now AndAlso Not QAChecksOpen.Contains(itm.Key) Then
                             Dim ProdOrder As New Production_Order(itm.Key)
 
                             ' Only check orders in progress on a started line
                             If ProdOrder.Status = New Status("PROGRESS", "ProductionOrder").ID AndAlso New Production_Line(ProdOrder.ProductionLine).Started Then
-                                ' The timer raises Elapsed on a thread-pool thread because no
-                                ' SynchronizingObject is set. The QA form and the dictionary
-                                ' update are therefore posted to the UI thread, and they run after
-                                ' this loop has finished.
+                                ' The timer raises Elapsed on the UI thread through its
+                                ' SynchronizingObject. The QA form and the dictionary update are
+                                ' posted to run after this loop has finished, and the order is
+                                ' skipped while its QA form is open.
+                                QAChecksOpen.Add(itm.Key)
                                 Me.BeginInvoke(New MethodInvoker(Sub()
+                                                                     Try
                                                                      Dim checkPallet As Pallet
                                                                      Dim val As KeyValuePair(Of Guid, DateTime) = itm.Value
 
@@ -1452,6 +1462,9 @@ Public Class frmOrders
                                                                          lstProdOrderLastQACheck.Remove(itm.Key)
                                                                          lstProdOrderLastQACheck.Add(itm.Key, val2)
                                                                      End If
+                                                                     Finally
+                                                                         QAChecksOpen.Remove(itm.Key)
+                                                                     End Try
                                                                  End Sub))
                             End If
 

@@ -631,6 +631,19 @@ Public Class ProductionTouchscreenTests
         Assert.Equal("50 125.0 2.5", $"{Weighed.PackedOutUnitCount:0} {Weighed.PackedOutTotalWeight:0.0} {Weighed.PackedOutAvgWeight:0.0}")
     End Sub
 
+    <Fact>
+    Public Sub TheBatchRunForALineWithACheckweigherReportsWithoutAnOrder()
+        Dim S As New Setup()
+        Dim Plugin As Guid = NewID("INSERT INTO tblPLUGIN (Code, Name, Type) VALUES (@p0, 'Check-weigher', 'CHECKWEIGHER')", "CW" & S.Code)
+        Sql("UPDATE tblPRODUCTION_LINE SET WeighingMachine_FinishedType = @p1 WHERE ID = @p0", S.Line, Plugin)
+        Dim Result As Object
+        Using Board As New frmOrders With {.CurrentUser = Admin()}
+            Result = CallOn(Board, "BatchProcess", "AutoAllocationBatch", New DalviTra.Production_Line(S.Line), Nothing)
+        End Using
+
+        Assert.Equal(Text("BatchProcessing_Title"), CStr(Result.GetType().GetField("Title").GetValue(Result)))
+    End Sub
+
 #End Region
 
 #Region "Order board: the list"
