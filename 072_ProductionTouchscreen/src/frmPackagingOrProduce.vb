@@ -109,8 +109,9 @@ Public Class frmPackagingOrProduce
 
         Try
 
-            Dim frmIndirectAllocation As frmIndirectTaskAllocation = New frmIndirectTaskAllocation
-            frmIndirectAllocation.ShowDialog(Me, Me.CurrentUser)
+            Using frmIndirectAllocation As frmIndirectTaskAllocation = New frmIndirectTaskAllocation
+                frmIndirectAllocation.ShowDialog(Me, Me.CurrentUser)
+            End Using
 
             ' Returns OK whatever the indirect dialog returned, and Mode stays as it was.
             DialogResult = Windows.Forms.DialogResult.OK
