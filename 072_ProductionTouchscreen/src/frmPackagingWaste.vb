@@ -94,13 +94,14 @@ Public Class frmPackagingWaste
     Private Sub txtValue_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles txtValue.Click
         Try
             'Get a value from the numeric pad
-            Dim NumPad As New kbdNumberPad
+            Using NumPad As New kbdNumberPad
             ' Cancelling the pad leaves the current text, including the proposed default,
             ' unchanged.
             If NumPad.ShowDialog = System.Windows.Forms.DialogResult.OK Then
                 'Assign the value to the textbox
                 Me.txtValue.Text = NumPad.Value.ToString
             End If
+            End Using
         Catch ex As Exception
             MessageBoxScreen.ShowDialog(Me, ex.Message, "Production_Touchscreen.frmPackagingWaste.txtValue_Click", MessageBoxButtons.OK, MessageBoxIcon.Error, False)
             Log.Exception(Me.User, ex)
@@ -112,10 +113,11 @@ Public Class frmPackagingWaste
     ''' </summary>
     Private Sub txtComments_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles txtComments.Click
         Try
-            Dim frmKeyboard As New kbdAlphaNumeric
+            Using frmKeyboard As New kbdAlphaNumeric
             If frmKeyboard.ShowDialog("", False) = System.Windows.Forms.DialogResult.OK Then
                 Me.txtComments.Text = frmKeyboard.Value
             End If
+            End Using
         Catch ex As Exception
             MessageBoxScreen.ShowDialog(Me, ex.Message, "Production_Touchscreen.frmPackagingWaste.txtComments_Click", MessageBoxButtons.OK, MessageBoxIcon.Error, False)
             Log.Exception(Me.User, ex)
