@@ -46,6 +46,7 @@ Public Class frmRAWMaterialUsage
             ' rest.
             For Each tmpFile As String In Me.tmpFileCleanup
                 Try
+                    File.SetAttributes(tmpFile, FileAttributes.Normal)
                     File.Delete(tmpFile)
                 Catch ex_1 As Exception
                     'Ignore this, will be cleaned up on temp file clean up
@@ -340,7 +341,7 @@ Public Class frmRAWMaterialUsage
                     Dim Pallets As Decimal = Order.RequiredQty / Decimal.Round(Decimal_Pallets_Value)
                     'Run the frmcheckdetail and create check when at pallet threshold
                     Dim pallet__Threshold As Decimal = (Decimal.Multiply(New Decimal(Complete_Count), Pallets) + Pallets)
-                    While Order.ProducedQty >= pallet__Threshold
+                    While Pallets > 0 AndAlso Order.ProducedQty >= pallet__Threshold
 
                         Dim frmQA As New QA_Product_Checks.frmQACheckDetail
                         frmQA.ShowDialog(Me, CurrentUser, NewPallet, Order, False, True)
@@ -444,7 +445,7 @@ Public Class frmRAWMaterialUsage
                 ElseIf PrevPallet.Status = OffStatus.ID Then
                     IsError = True
                     ErrorMessage = String.Format(My.Resources.Strings.Destination_Pallet_Is, OffStatus.Display)
-                ElseIf New QA_Positive_Release_Detail_Pallet(NewPallet).ID <> Guid.Empty Then
+                ElseIf New QA_Positive_Release_Detail_Pallet(PrevPallet).ID <> Guid.Empty Then
                     IsError = True
                     ErrorMessage = My.Resources.Strings.Pallet_On_Positive_Release
                 End If

@@ -243,6 +243,27 @@ Public Class ProductionTouchscreenTests
         Assert.Equal("OFFSTOCK 0", CStr(Sql("SELECT s.Code || ' ' || p.CurrentQuantity::integer FROM tblPALLET p JOIN tblSTATUS s ON s.ID = p.Status WHERE p.Production = @p0", Order.ID)))
     End Sub
 
+    <Fact>
+    Public Sub APalletOnPositiveReleaseIsNotExtended()
+        Dim Order As DalviTra.Production_Order = New Setup().Order(100)
+        Dim Existing As New DalviTra.Pallet With {.Product = Order.Product, .CurrentQuantity = 40, .OriginalQuanity = 40, .Status = New DalviTra.Status("ONSTOCK", "PALLET").ID}
+        Existing.Save(Admin().ID, False, False)
+        Dim Release As Guid = NewID("INSERT INTO tblQA_POSITIVE_RELEASE_HEADER (EnteredBy) VALUES (@p0)", Admin().ID)
+        Sql("INSERT INTO tblQA_POSITIVE_RELEASE_DETAIL_PALLET (HeaderID, StockPallet) VALUES (@p0, @p1)", Release, Existing.ID)
+        Dim Dialogs As New ScreenDialogs()
+        TypeOnNumberPads(Dialogs, New DalviTra.Pallet(Existing.ID).Number)
+        Dialogs.Run(Function() New frmRAWMaterialUsage(),
+                    Sub(Window)
+                        ModalDialogs.Press(Window, "cmdExtendExistingPallet")
+                        If Not Window.IsDisposed Then Window.Close()
+                    End Sub,
+                    Sub(Window) Window.ShowDialog(New Form(), Admin(), Order, 12D))
+
+        Assert.Equal({Text("Pallet_Invalid_Title")}, Dialogs.Dialogs)
+        Assert.Equal(40D, New DalviTra.Pallet(Existing.ID).CurrentQuantity)
+        Assert.Null(Sql("SELECT ID FROM tblPALLET WHERE Production = @p0", Order.ID))
+    End Sub
+
 #End Region
 
 #Region "Line target"
