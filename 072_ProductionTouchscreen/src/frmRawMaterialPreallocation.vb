@@ -349,12 +349,13 @@ Public Class frmRawMaterialPreallocation
                         If SentOffPalletTotal > 0 Then
                             ' Check-weigher counts are units, so they are divided by UnitsInTray
                             ' to compare with the pallet quantity. For example, 240 units at 12
-                            ' per tray is 20, so on a pallet of 50 any split quantity above 30 is
-                            ' refused. UnitsInTray must not be zero, because Decimal division by
-                            ' zero throws.
+                            ' per tray is 20, so on a pallet of 50 a remaining quantity above 30,
+                            ' or a used quantity below 20, is refused. UnitsInTray must not be
+                            ' zero, because Decimal division by zero throws.
                             Dim CountsInTraysInt As Decimal = SentOffPalletTotal / orderProduct.UnitsInTray
 
-                            If SplitQty > Usedpallet.CurrentQuantity - CountsInTraysInt Then
+                            If (UsedPalletQtyMode.ToUpper = "PRODUCEDQUANTITY" AndAlso SplitQty < CountsInTraysInt) OrElse
+                                (UsedPalletQtyMode.ToUpper <> "PRODUCEDQUANTITY" AndAlso SplitQty > Usedpallet.CurrentQuantity - CountsInTraysInt) Then
                                 MessageBoxScreen.Show(Me, My.Resources.Strings.BELBEVIK_Quantity_Already_Used_Body, My.Resources.Strings.BELBEVIK_Quantity_Already_Used_Caption, MessageBoxButtons.OK, MessageBoxIcon.Information, False)
                                 Exit Sub
                             End If
@@ -385,6 +386,8 @@ Public Class frmRawMaterialPreallocation
                         ElseIf UsedPalletQtyMode.ToUpper = "QUANTITYREMAINING" Then
                             evacPallet = Usedpallet.Split(CurrentUser, Usedpallet.CurrentQuantity - SplitQty, True, Nothing, True)
                         End If
+
+                        If evacPallet Is Nothing Then Exit Sub
 
                         ' The original pallet is saved with its cold store before any allocation
                         ' record changes, so a failed save returns with none written.
@@ -460,6 +463,8 @@ Public Class frmRawMaterialPreallocation
                         ElseIf UsedPalletQtyMode.ToUpper = "QUANTITYREMAINING" Then
                             returnPallet = Usedpallet.Split(CurrentUser, SplitQty, True, Nothing, False)
                         End If
+
+                        If returnPallet Is Nothing Then Exit Sub
 
                         Usedpallet.Save(CurrentUser.ID, True, False)
 
@@ -626,6 +631,7 @@ Public Class frmRawMaterialPreallocation
                     Dim PalletSaveResult = Usedpallet.Save(CurrentUser.ID, False, False)
 
                     If PalletSaveResult.Status = WELTERA_Functions.Save_Return_Status.Failed Then
+                        Preallocation.Delete()
                         MessageBoxScreen.Show(Me, PalletSaveResult.Message, My.Resources.Strings.Save_Failed, MessageBoxButtons.OK, MessageBoxIcon.Information, False)
                         Exit Sub
                     End If

@@ -653,6 +653,35 @@ Public Class ProductionTouchscreenTests
     End Sub
 
     <Fact>
+    Public Sub OnACheckweigherLineAUsedQuantityAboveTheWeighedOneSplitsThePallet()
+        LabelFolder()
+        Dim G As New RawOnLine()
+        Dim Plugin As Guid = NewID("INSERT INTO tblPLUGIN (Code, Name, Type) VALUES (@p0, 'Check-weigher', 'CHECKWEIGHER')", "CW" & G.S.Code)
+        Sql("UPDATE tblPRODUCTION_LINE SET WeighingMachine_FinishedType = @p1 WHERE ID = @p0", G.S.Line, Plugin)
+        Call New DalviTra.Production_Raw_Material_Preallocation With {.Pallet = G.RawPallet.ID, .ProductionLine = G.S.Line}.Save(Admin())
+        Sql("UPDATE tblPALLET SET Status = (SELECT ID FROM tblSTATUS WHERE Code = 'OFFSTOCK' AND Type = 'PALLET') WHERE ID = @p0", G.RawPallet.ID)
+        Sql("INSERT INTO tblRECIEVED_PALLETS_BELBEVIK (Pallet, TotalCount, ProductionLine) VALUES (@p0, 20, @p1)", G.RawPallet.ID, G.S.Line)
+        Dim Dialogs As New ScreenDialogs()
+        TypeOnNumberPads(Dialogs, 40)
+        Try
+            WithSetting("Production_SplitPalletQuestion", "PRODUCEDQUANTITY",
+                        Sub() Dialogs.Run(Function() New frmRawMaterialPreallocation(),
+                                          Sub(Window)
+                                              ModalDialogs.Press(Window, "cmdShowAllocated")
+                                              ModalDialogs.Press(Window, "cmdReturnPallet")
+                                              CallOn(Window, "lblAllocate_Click", RowButton(Window, G.RawPallet.ID), EventArgs.Empty)
+                                              Window.Close()
+                                          End Sub,
+                                          Sub(Window) Window.ShowDialog(New Form(), Admin(), New DalviTra.Production_Line(G.S.Line), G.Order)))
+        Finally
+            G.Restore()
+        End Try
+
+        Assert.Empty(Dialogs.Dialogs)
+        Assert.Equal(40D, New DalviTra.Pallet(G.RawPallet.ID).CurrentQuantity)
+    End Sub
+
+    <Fact>
     Public Sub TheBatchRunForALineWithACheckweigherReportsWithoutAnOrder()
         Dim S As New Setup()
         Dim Plugin As Guid = NewID("INSERT INTO tblPLUGIN (Code, Name, Type) VALUES (@p0, 'Check-weigher', 'CHECKWEIGHER')", "CW" & S.Code)
