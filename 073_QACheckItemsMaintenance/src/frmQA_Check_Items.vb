@@ -131,10 +131,12 @@ Public Class frmQA_Check_Items
                 ' attached.
                 MessageBox.Show(Template.TemplateValue("Application_Invalid_StartUp"), "Invalid start up", MessageBoxButtons.OK, MessageBoxIcon.Warning)
                 Me.Close()
+                Exit Sub
             ElseIf Me.CurrentUser.IsInRole("Admin") = False And Me.CurrentUser.IsInRole("Purchase") = False Then
                 ' Only users in the Admin or Purchase role pass.
                 MessageBox.Show(Template.TemplateValue("Application_Access_Denied"), "Access Denied", MessageBoxButtons.OK, MessageBoxIcon.Warning)
                 Me.Close()
+                Exit Sub
 
             End If
 
