@@ -53,12 +53,12 @@ Public Class frmProduction_Lines
 			' With no user passed in, a warning is shown and the form is closed.
 			If CurrentUser Is Nothing Then
 				MessageBox.Show(My.Resources.Strings.Security_Startup_Body, My.Resources.Strings.Security_Startup_Caption, MessageBoxButtons.OK, MessageBoxIcon.Warning)
-				' Close does not leave this handler, so LoadData and the key handler below
-				' still run after the warning.
 				Me.Close()
+				Exit Sub
 			ElseIf Not (CurrentUser.IsInRole("Admin") Or CurrentUser.IsInRole("Production")) Then
 				MessageBox.Show(My.Resources.Strings.Security_Check_Body, My.Resources.Strings.Security_Check_Caption, MessageBoxButtons.OK, MessageBoxIcon.Warning)
 				Me.Close()
+				Exit Sub
 			End If
 
 			LoadData(chkEnabled.Checked)
