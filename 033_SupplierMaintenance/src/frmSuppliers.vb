@@ -38,14 +38,14 @@ Public Class frmSuppliers
             Me.Cursor = Cursors.WaitCursor
             If Debugger.IsAttached Then Dim Trash As New Encryption(New Guid("00000000-0000-0000-0000-000000000000"))
             'Security
-            If Debugger.IsAttached And CurrentUser Is Nothing Then
-                Me.CurrentUser = New User(User.UserIDFromUsername("Admin.Strator"))
-            ElseIf CurrentUser Is Nothing Then
+            If CurrentUser Is Nothing Then
                 MessageBox.Show(My.Resources._String.Security_Startup_Body, My.Resources._String.Security_Startup_Caption, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
                 Me.Close()
+                Exit Sub
             ElseIf Not CurrentUser.IsInRole("Admin") And Not CurrentUser.IsInRole("Purchase") Then
                 MessageBox.Show(My.Resources._String.Security_Check_Body, My.Resources._String.Security_Check_Caption, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
                 Me.Close()
+                Exit Sub
             End If
             'Details
 
