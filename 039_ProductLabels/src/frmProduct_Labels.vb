@@ -46,22 +46,19 @@ Public Class frmProduct_Labels
             If Debugger.IsAttached Then
                 Dim e2 As New DalviTra.Encryption(New Guid("00000000-0000-0000-0000-000000000000"))
             End If
-            ' Under the debugger a missing user is filled in, so the form can be opened without a
-            ' caller.
-            If Debugger.IsAttached And CurrentUser Is Nothing Then
-                CurrentUser = New DalviTra.User(DalviTra.User.UserIDFromUsername("Admin.Strator"))
-            ElseIf CurrentUser Is Nothing Then
+            If CurrentUser Is Nothing Then
                 MessageBox.Show(DalviTra.Template.TemplateValue("Application_Invalid_StartUp"), "Invalid start up", MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
-                ' Close does not leave this method; the checks below still run.
                 Me.Close()
+                Exit Sub
             Else
                 ' Any one of the Admin, Production or QA roles is enough.
                 If (Not CurrentUser.IsInRole("Admin") And Not CurrentUser.IsInRole("Production") And Not CurrentUser.IsInRole("QA")) Then
                     MessageBox.Show(DalviTra.Template.TemplateValue("Application_Access_Denied"), "Access Denied", MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
                     Me.Close()
+                    Exit Sub
                 End If
             End If
-            ' Applies to every user, including the one filled in under the debugger.
+            ' Applies to every admitted user.
             If Not PritaRia.Licensed_Modules.LabelChecks Then
                 MessageBox.Show(PritaRia.Licensed_Modules.Not_Licensed_Module_Message, "License", MessageBoxButtons.OK, MessageBoxIcon.Information)
                 Me.Close()
