@@ -62,12 +62,7 @@ Public Class frmSpecifications
                 Exit Sub
             End If
 
-            ' With a debugger attached and no user supplied, the account looked up by that
-            ' username is used.
-            If System.Diagnostics.Debugger.IsAttached And CurrentUser Is Nothing Then
-                CurrentUser = New User(User.UserIDFromUsername("Admin.Strator"))
-
-            ElseIf CurrentUser Is Nothing Then
+            If CurrentUser Is Nothing Then
                 'display warning message and close
                 MessageBox.Show(Template.TemplateValue("Application_Invalid_StartUp"), "Invalid start up", MessageBoxButtons.OK, MessageBoxIcon.Warning)
                 Me.Close()
