@@ -48,11 +48,7 @@ Public Class frmPositive_Release_KeyChecks
                 Encryption = New Encryption(New Guid("00000000-0000-0000-0000-000000000000"))
             End If
 
-            ' With a debugger attached and no user passed in, the form runs as the user found by
-            ' this username, so it can be opened without a caller.
-            If System.Diagnostics.Debugger.IsAttached And CurrentUser Is Nothing Then
-                CurrentUser = New User(User.UserIDFromUsername("Admin.Strator"))
-            ElseIf CurrentUser Is Nothing Then
+            If CurrentUser Is Nothing Then
                 MessageBox.Show(Template.TemplateValue("Application_Invalid_StartUp"), "Invalid Start Up", MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
                 Close()
                 Exit Sub
