@@ -52,28 +52,21 @@ Public Class frmCustomers
 
             End If
 
-            If Debugger.IsAttached And CurrentUser Is Nothing Then
+            If CurrentUser Is Nothing Then
 
-                CurrentUser = New User(User.UserIDFromUsername("Admin.Strator"))
+                MessageBox.Show(Template.TemplateValue("Application_Invalid_StartUp"), "Invalid start up", MessageBoxButtons.OK, MessageBoxIcon.Warning)
+
+                Close()
+                Exit Sub
 
             Else
-                If CurrentUser Is Nothing Then
 
-                    MessageBox.Show(Template.TemplateValue("Application_Invalid_StartUp"), "Invalid start up", MessageBoxButtons.OK, MessageBoxIcon.Warning)
+                If (Not CurrentUser.IsInRole("Admin") And Not CurrentUser.IsInRole("Customer_Admin")) Then
+
+                    MessageBox.Show(Template.TemplateValue("Application_Access_Denied"), "Access Denied", MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
 
                     Close()
                     Exit Sub
-
-                Else
-
-                    If (Not CurrentUser.IsInRole("Admin") And Not CurrentUser.IsInRole("Customer_Admin")) Then
-
-                        MessageBox.Show(Template.TemplateValue("Application_Access_Denied"), "Access Denied", MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
-
-                        Close()
-                        Exit Sub
-
-                    End If
 
                 End If
 
