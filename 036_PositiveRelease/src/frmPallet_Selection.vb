@@ -146,10 +146,7 @@ Public Class frmPallet_Selection
 
     Private Sub frmPallet_Selection_Load(sender As Object, e As EventArgs) Handles MyBase.Load
         Try
-            ' Under a debugger with no user supplied, the dialog runs as a fixed admin account.
-            If System.Diagnostics.Debugger.IsAttached = True And Me.CurrentUser Is Nothing Then
-                Me.CurrentUser = New DalviTra.User(DalviTra.User.UserIDFromUsername("Admin.Strator"))
-            ElseIf Me.CurrentUser Is Nothing Then
+            If Me.CurrentUser Is Nothing Then
                 MessageBox.Show(DalviTra.Template.TemplateValue("Application_Invalid_StartUp"), "Invalid start up", MessageBoxButtons.OK, MessageBoxIcon.Warning)
                 Me.Close()
             ElseIf Me.CurrentUser.IsInRole("Admin") = False And Me.CurrentUser.IsInRole("QA") = False And Me.CurrentUser.IsInRole("despatch") = False Then
