@@ -46,11 +46,7 @@ Public Class frmTrayType
                 Dim Encryption As New DalviTra.Encryption(New Guid("F0572ADE-292E-4E5C-A8DA-AAD75281835B"))
             End If
 
-            ' With a debugger attached and no user passed in, a fixed account is loaded so the
-            ' form can run without the normal start-up.
-            If Debugger.IsAttached And CurrentUser Is Nothing Then
-                CurrentUser = New DalviTra.User(DalviTra.User.UserIDFromUsername("Admin.Strator"))
-            ElseIf CurrentUser Is Nothing Then
+            If CurrentUser Is Nothing Then
                 MessageBox.Show(DalviTra.Template.TemplateValue("Application_Invalid_StartUp"), "Invalid start up", MessageBoxButtons.OK, MessageBoxIcon.Warning)
                 Me.Close()
                 Exit Sub
