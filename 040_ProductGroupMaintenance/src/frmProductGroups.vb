@@ -45,11 +45,8 @@ Public Class frmProductGroups
         Try
             Me.Cursor = Cursors.WaitCursor
 
-            ' When debugging with no user given, a fixed user is loaded so the screen can open.
-            ' Otherwise a user holding the Admin or stock role is required.
-            If Debugger.IsAttached And CurrentUser Is Nothing Then
-                CurrentUser = New User(User.UserIDFromUsername("Admin.Strator"))
-            ElseIf CurrentUser Is Nothing Then
+            ' A user holding the Admin or stock role is required.
+            If CurrentUser Is Nothing Then
                 MessageBox.Show(Template.TemplateValue("Application_Invalid_StartUp"), "Invalid start up", MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
                 Me.Close()
                 Exit Sub
