@@ -280,6 +280,7 @@ Partial Public Class frmPositive_Release
     ''' </summary>
     Private Sub PrintRelease()
         Dim Report As New ReportDocument
+        Try
         Report.Load(IO.Path.Combine(Application.StartupPath, "Reports", "QA_Positive_Release.rpt"))
         Report = Reports.Connections.CrystalConnectionString(Report)
         Report.SetParameterValue("@ID", QA_Positive_Release_Header.ID)
@@ -295,5 +296,9 @@ Partial Public Class frmPositive_Release
                 MessageBox.Show("File Exported", "Saved", MessageBoxButtons.OK, MessageBoxIcon.Information)
             End If
         End If
+        Finally
+            Report.Close()
+            Report.Dispose()
+        End Try
     End Sub
 End Class
