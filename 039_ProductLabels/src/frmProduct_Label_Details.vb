@@ -350,8 +350,9 @@ Public Class frmProduct_Label_Details
 
     Private Sub cmdCaptureImage_Click(sender As Object, e As EventArgs) Handles cmdCaptureImage.Click
         Try
-            Dim C As New frmCameraCapture()
-            C.ShowDialog(imgLabel)
+            Using C As New frmCameraCapture()
+                C.ShowDialog(imgLabel)
+            End Using
         Catch ex As Exception
             MessageBox.Show(ex.Message, "Product_Labels.frmProduct_Label_Details.cmdCaptureImage_Click", MessageBoxButtons.OK, MessageBoxIcon.Error)
             Log.Exception(frmProduct_Labels.CurrentUser, ex)
