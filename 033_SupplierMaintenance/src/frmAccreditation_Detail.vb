@@ -104,7 +104,9 @@ Public Class frmAccreditation_Detail
                 If File.Exists(ImageFile.FileName) Then
                     Me.Accreditation.Logo = File.ReadAllBytes(ImageFile.FileName)
                     Dim msStream As New MemoryStream(Me.Accreditation.Logo)
+                    Dim oldImage As Image = Me.picLogo.Image
                     Me.picLogo.Image = Image.FromStream(msStream)
+                    If oldImage IsNot Nothing Then oldImage.Dispose()
                 End If
             End If
             If Not Me.Accreditation.Logo Is Nothing Then
