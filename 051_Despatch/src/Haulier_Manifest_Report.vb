@@ -16,6 +16,7 @@ Friend Module Haulier_Manifest_Report
         End If
 
         Dim Report_Document As New CrystalDecisions.CrystalReports.Engine.ReportDocument
+        Try
         Report_Document.Load(Report_Path)
         Dim Report As CrystalDecisions.CrystalReports.Engine.ReportDocument = Reports.Connections.CrystalConnectionString(Report_Document)
 
@@ -39,5 +40,9 @@ Friend Module Haulier_Manifest_Report
             Report.ExportToDisk(CrystalDecisions.Shared.ExportFormatType.PortableDocFormat, SaveFile.FileName)
         End Using
         Return True
+        Finally
+            Report_Document.Close()
+            Report_Document.Dispose()
+        End Try
     End Function
 End Module
