@@ -191,7 +191,8 @@ Public Class frmPreDespatch_Header
                 Dim PreDespatchLines As New frmPreDespatch_Lines
                 ' The lines dialog is modal and owned by this form's owner, so LoadData runs only
                 ' after it closes.
-                frmPreDespatch_Lines.ShowDialog(Owner, CurrentUser, PreDespatch_Header)
+                PreDespatchLines.ShowDialog(Owner, CurrentUser, PreDespatch_Header)
+                PreDespatchLines.Dispose()
 
                 'Load Data
                 LoadData()
@@ -310,7 +311,8 @@ Public Class frmPreDespatch_Header
                         Dim PreDespatchLines As New Despatch.frmPreDespatch_Lines
                         ' The grid is reloaded after the lines dialog closes, whatever it
                         ' returned.
-                        frmPreDespatch_Lines.ShowDialog(Owner, CurrentUser, ThisPreDespatch_Header)
+                        PreDespatchLines.ShowDialog(Owner, CurrentUser, ThisPreDespatch_Header)
+                        PreDespatchLines.Dispose()
 
                         'Load Data
                         LoadData()
