@@ -130,6 +130,7 @@ Public Class frmDespatch_Questions
         Dim _Form As New frmDespatch_Questions_Details
 
         _Form.ShowDialog(CurrentUser)
+        _Form.Dispose()
         ' The reload keeps the active-only choice from the checkbox.
         LoadDetails(chkActive.Checked)
         AddFormatToColumns()
@@ -141,6 +142,7 @@ Public Class frmDespatch_Questions
         If dgvDespatchQuestions.RowCount > 0 Then
             ' Editing needs an ID column whose text parses as a Guid; otherwise this throws.
             _Form.ShowDialog(CurrentUser, New Guid(dgvDespatchQuestions.CurrentRow.Cells("ID").Value.ToString))
+            _Form.Dispose()
             LoadDetails(chkActive.Checked)
             AddFormatToColumns()
         Else
