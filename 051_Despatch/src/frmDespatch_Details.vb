@@ -973,6 +973,7 @@ Public Class frmDespatch_Details
                             Dim frmPallets As New frmDespatch_Pallets
 
                             frmPallets.ShowDialog(CurrentUser, oDSD, booViewModeOnly)
+                            frmPallets.Dispose()
                         End If
                     End If
                 End If
