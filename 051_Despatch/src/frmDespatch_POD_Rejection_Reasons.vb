@@ -156,6 +156,7 @@ Public Class frmDespatch_POD_Rejection_Reasons
             If (NewItem.ShowDialog(CurrentUser, Item) = Windows.Forms.DialogResult.OK) Then
                 Call LoadData()
             End If
+            NewItem.Dispose()
 
         Catch ex As Exception
             Interfaces.ErrorMessageBox.Show(ex, "Despatch.frmDespatch_POD_Rejection_Reasons.cmdNew_Click", My.Resources.Strings.ErrorTitle)
@@ -179,6 +180,7 @@ Public Class frmDespatch_POD_Rejection_Reasons
                 If (EditItem.ShowDialog(CurrentUser, Item) = Windows.Forms.DialogResult.OK) Then
                     Call LoadData()
                 End If
+                EditItem.Dispose()
             End If
 
         Catch ex As Exception
