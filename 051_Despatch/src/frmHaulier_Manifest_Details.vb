@@ -165,6 +165,7 @@ Public Class frmHaulier_Manifest_Details
             If newRecord AndAlso IIf(DalviTra.Settings.Setting("AskManifestQuestionsOnCreation", False).ToString.ToUpper().Trim() = "TRUE", True, False) Then
                 Dim DespatchAuditCustom As New frmDespatch_Audit_Custom
                 Dim auditResult As DialogResult = DespatchAuditCustom.ShowDialog(CurrentUser, Haulier_Manifest, False, False)
+                DespatchAuditCustom.Dispose()
                 If auditResult <> Windows.Forms.DialogResult.OK Then
                     ' Any answer header found for this manifest is unlinked before the manifest is
                     ' deleted.
