@@ -377,7 +377,9 @@ Public Class frmHaulier_Manifests
                 Exit Sub
             End If
 
-            If New frmHaulier_Manifest_Sign_Off().ShowDialog(Me, CurrentUser, hmManifest) = Windows.Forms.DialogResult.OK Then LoadData()
+            Using SignOff As New frmHaulier_Manifest_Sign_Off()
+                If SignOff.ShowDialog(Me, CurrentUser, hmManifest) = Windows.Forms.DialogResult.OK Then LoadData()
+            End Using
 
         Catch ex As Exception
 
@@ -511,6 +513,7 @@ Public Class frmHaulier_Manifests
                     Dim frmDespatches As New frmHaulier_Manifests_Despatches
 
                     frmDespatches.ShowDialog(CurrentUser, dmHaulierManifest)
+                    frmDespatches.Dispose()
                 End If
             End If
 
@@ -550,6 +553,7 @@ Public Class frmHaulier_Manifests
                 If dmInspectionCheck.ID <> Guid.Empty Then
                     Dim frmChecks As New QA_Facility_Checks.frmQA_Facility_Check_Items
                     frmChecks.ShowDialog(CurrentUser, New QA_Check_Item_Detail(dmInspectionCheck.CheckType), True, dmInspectionCheck)
+                    frmChecks.Dispose()
                 Else
                     MessageBox.Show(My.Resources.Strings.InspectionCheckNotFound, My.Resources.Strings.InspectionCheckNotFound_Caption, MessageBoxButtons.OK, MessageBoxIcon.Information)
                 End If
@@ -780,6 +784,7 @@ Public Class frmHaulier_Manifests
                     Dim dspAudit As New frmDespatch_Audit_Custom
                     ' The despatched state is passed on as it was read before the checks above.
                     dspAudit.ShowDialog(CurrentUser, hmManifest, hmManifest.Despatched, True)
+                    dspAudit.Dispose()
                 Else
                     'Manifest Questions are not enabled in the settings file, so don't allow the user to perform the action.
                     MessageBox.Show(My.Resources.Strings.ManifestQuestionsNotRequired, My.Resources.Strings.ManifestQuestionsNotRequired_Caption, MessageBoxButtons.OK, MessageBoxIcon.Error)
