@@ -150,6 +150,7 @@ Public Class frmPalletManifest
             Dim dlg As New frmPalletManifest_Detail
 
             dlg.ShowDialog(CurrentUser, Me.Despatch)
+            dlg.Dispose()
 
             ' The data is reloaded whatever the dialog returns, which clears the search and resets
             ' the pallet selection.
@@ -181,6 +182,7 @@ Public Class frmPalletManifest
             Dim dlg As New frmPalletManifest_Detail
 
             dlg.ShowDialog(CurrentUser, Me.Despatch, Pallet)
+            dlg.Dispose()
 
             LoadData()
         Catch ex As Exception
