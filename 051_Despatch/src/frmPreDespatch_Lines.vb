@@ -337,6 +337,7 @@ Partial Public Class frmPreDespatch_Lines
                     End If
 
                 End If
+                ManifestSelector.Dispose()
             Else
                 ReturnResult = True
             End If
