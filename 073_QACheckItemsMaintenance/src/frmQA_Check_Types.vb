@@ -46,11 +46,13 @@ Public Class frmQA_Check_Types
                 If Me.CurrentUser Is Nothing Then
                     MessageBox.Show(Template.TemplateValue("Application_Invalid_StartUp"), "Invalid start up", MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
                     Me.Close()
+                    Exit Sub
                 Else
                     ' Any one of the Admin, Purchase or QA roles is enough to use this screen.
                     If Me.CurrentUser.IsInRole("Admin") = False And Me.CurrentUser.IsInRole("Purchase") = False And Me.CurrentUser.IsInRole("QA") = False Then
                         MessageBox.Show(Template.TemplateValue("Application_Access_Denied"), "Access Denied", MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
                         Me.Close()
+                        Exit Sub
                     End If
                 End If
             End If
