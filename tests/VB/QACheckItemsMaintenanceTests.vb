@@ -95,6 +95,17 @@ Public Class QACheckItemsMaintenanceTests
     End Sub
 
     <Fact>
+    Public Sub FootersScreenRefusesAUserWithoutTheQARoleOnce()
+        TestDatabase.Connect()
+        Dim Clerk As Guid = CType(Scalar("INSERT INTO tblUSERS (Username, Name) VALUES (@p0, 'Sales Clerk') RETURNING ID", Unique("clerk")), Guid)
+        Scalar("INSERT INTO tblUSER_ROLES (""user"", Role) SELECT @p0, ID FROM tblROLES WHERE Role = 'Sales'", Clerk)
+        Dim Dialogs As New QADialogs()
+        Dialogs.Run(Function() New frmQA_Footers(), Sub(Screen) Screen.Show(New DalviTra.User(Clerk)), Sub(Screen) If Not Screen.IsDisposed Then Screen.Close())
+        Assert.Single(Dialogs.Dialogs)
+        Assert.StartsWith("Access Denied", Dialogs.Dialogs(0))
+    End Sub
+
+    <Fact>
     Public Sub NewLineCheckTypeIsSaved()
         Dim Name As String = Unique("Line check")
         Dim Dialogs As New QADialogs()
