@@ -87,7 +87,7 @@ Public Class frmGrading_Detail
     ''' </summary>
     Protected Sub MakeNewGrading(ByVal Order As DalviTra.Production_Order)
         Try
-            Dim Keyboard As New kbdNumberPad
+            Using Keyboard As New kbdNumberPad
             If Keyboard.ShowDialog(Strings.Pallet_EnterNumber, 0) = Windows.Forms.DialogResult.OK Then
                 Dim Number As Integer = Keyboard.Value
 
@@ -126,6 +126,7 @@ Public Class frmGrading_Detail
             Else
                 Me.Close()
             End If
+            End Using
         Catch ex As Exception
             Throw New Exception(String.Format(Strings.Error_Message, ex.Message, "MakeNewGrading"), ex)
         End Try
@@ -194,7 +195,7 @@ Public Class frmGrading_Detail
 
     Private Sub btnAddRawPallet_Click(sender As Object, e As EventArgs) Handles btnAddRawPallet.Click
         Try
-            Dim Keyboard As New kbdNumberPad
+            Using Keyboard As New kbdNumberPad
             If Keyboard.ShowDialog(Strings.Pallet_EnterNumber, 0) = Windows.Forms.DialogResult.OK Then
                 Dim Number As Integer = Keyboard.Value
 
@@ -217,6 +218,7 @@ Public Class frmGrading_Detail
                     RefreshData()
                 End If
             End If
+            End Using
         Catch ex As Exception
             My.Forms.MessageBoxScreen.Show(Me, String.Format(Strings.Error_Message, ex.Message, "Grading Detail.btnAddRawPallet_Click"), Strings.Error_Title, MessageBoxButtons.OK, MessageBoxIcon.Error, False)
             DalviTra.Log.Exception(CurrentUser, ex)
@@ -229,7 +231,7 @@ Public Class frmGrading_Detail
     ''' </summary>
     Private Sub btnProduce_Click(sender As Object, e As EventArgs) Handles btnProduce.Click
         Try
-            Dim Keyboard As New kbdNumberPad
+            Using Keyboard As New kbdNumberPad
             If Keyboard.ShowDialog(Strings.Quantity_To_Produce, 0) = Windows.Forms.DialogResult.OK Then
                 Dim Quantity As Integer = Keyboard.Value
 
@@ -256,6 +258,7 @@ Public Class frmGrading_Detail
                     RefreshData()
                 End If
             End If
+            End Using
 
         Catch ex As Exception
             My.Forms.MessageBoxScreen.Show(Me, String.Format(Strings.Error_Message, ex.Message, "Grading Detail.btnProduce_Click"), Strings.Error_Title, MessageBoxButtons.OK, MessageBoxIcon.Error, False)
@@ -264,12 +267,12 @@ Public Class frmGrading_Detail
     End Sub
     Private Sub btnAddOutputProduct_Click(sender As Object, e As EventArgs) Handles btnAddOutputProduct.Click
         Try
-            Dim Keyboard As New frmProductSelection
+            Using Keyboard As New frmProductSelection
             ' The product choice is limited to the product group of the run's consignment line.
             Dim Line As New DalviTra.Consignment_Detail(Grading.ConsignmentLine)
             Dim Product As DalviTra.Product = Keyboard.ShowDialog(CurrentUser, Line.ProductGroupID, Nothing)
             If Product IsNot Nothing Then
-                Dim Num As New kbdNumberPad
+                Using Num As New kbdNumberPad
 
                 If Num.ShowDialog(Strings.Quantity_To_Produce, 0) = Windows.Forms.DialogResult.OK Then
                     Dim Quantity As Integer = Num.Value
@@ -280,7 +283,9 @@ Public Class frmGrading_Detail
                         RefreshData()
                     End If
                 End If
+                End Using
             End If
+            End Using
 
         Catch ex As Exception
             My.Forms.MessageBoxScreen.Show(Me, String.Format(Strings.Error_Message, ex.Message, "Grading Detail.btnAddOutputProduct_Click"), Strings.Error_Title, MessageBoxButtons.OK, MessageBoxIcon.Error, False)
@@ -456,10 +461,11 @@ Public Class frmGrading_Detail
 
     Private Sub btnViewRawPallets_Click(sender As Object, e As EventArgs) Handles btnViewRawPallets.Click
         Try
-            Dim vObj As New frmGrading_Detail_Pallets
+            Using vObj As New frmGrading_Detail_Pallets
 
             ' The pallets screen is opened for the production order, not for this grading run.
             vObj.ShowDialog(CurrentUser, New DalviTra.Production_Order(Grading.Production_Order))
+            End Using
 
         Catch ex As Exception
             My.Forms.MessageBoxScreen.Show(Me, String.Format(Strings.Error_Message, ex.Message, "Grading Detail.btnViewRawPallets_Click"), Strings.Error_Title, MessageBoxButtons.OK, MessageBoxIcon.Error, False)
