@@ -213,7 +213,7 @@ Public Class frmLines
 
     Private Sub cmdPallet_Click(sender As Object, e As EventArgs) Handles cmdPallet.Click
         Try
-            Dim numberpad As New kbdNumberPad
+            Using numberpad As New kbdNumberPad
             numberpad.ShowDialog(My.Resources.Strings.Pallet_Number_Select, 0)
             Dim PalletID As Integer
 
@@ -233,6 +233,7 @@ Public Class frmLines
                     MessageBoxScreen.Show(Me, My.Resources.Strings.Pallet_Not_On_Stock, My.Resources.Strings.Pallet_Not_On_Stock_Title, MessageBoxButtons.OK, MessageBoxIcon.Information, False)
                 End If
             End If
+            End Using
         Catch ex As Exception
             MessageBoxScreen.Show(Me, ex.Message,
                                 "Production_Touchscreen.RawMaterialPreallocation.cmdAddPallet_Click",
