@@ -90,8 +90,9 @@ Public Class frmLogIn
     Private Sub txtUsername_Click(sender As Object, e As EventArgs) Handles txtUsername.Click, txtPassword.Click
         Try
             Dim txt As TextBox = DirectCast(sender, TextBox)
-            Dim Keyboard As New kbdAlphaNumeric
+            Using Keyboard As New kbdAlphaNumeric
             If Keyboard.ShowDialog(txt.Text, txt Is txtPassword) = DialogResult.OK Then txt.Text = Keyboard.Value
+            End Using
         Catch ex As Exception
             MessageBoxScreen.ShowDialog(Me, ex.Message, "Production_Touchscreen.frmLogIn.txtUsername_Click", MessageBoxButtons.OK, MessageBoxIcon.Error, False)
         End Try
