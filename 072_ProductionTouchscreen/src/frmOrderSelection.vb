@@ -241,7 +241,7 @@ Public Class frmOrderSelection
         Dim AuthorisingUser As User = Nothing
 
         Try
-            Dim kbd As New kbdNumberPad
+            Using kbd As New kbdNumberPad
             Dim PalletNo As Integer
 
             kbd.ShowDialog(My.Resources.Strings.Pallet_Number_Select, 0)
@@ -332,6 +332,7 @@ Public Class frmOrderSelection
             Else
                 MessageBoxScreen.Show(Me, My.Resources.Strings.Pallet_Not_On_Stock, My.Resources.Strings.Pallet_Not_On_Stock_Title, MessageBoxButtons.OK, MessageBoxIcon.Information, False)
             End If
+            End Using
         Catch ex As Exception
             MessageBoxScreen.Show(Me, ex.Message, "Production_Touchscreen.RawMaterialPreallocation.cmdAddPallet_Click", MessageBoxButtons.OK, MessageBoxIcon.Error, False)
             Log.Exception(CurrentUser, ex)
