@@ -450,11 +450,12 @@ Public Class frmOrders
     Private Sub welteraLogo_Click(sender As Object, e As MouseEventArgs) Handles welteraLogo.MouseClick
         Try
             If e.Button = Windows.Forms.MouseButtons.Right Then
-                Dim kbdNumberPad As New Interfaces.kbdNumberPad
+                Using kbdNumberPad As New Interfaces.kbdNumberPad
                 Dim Exit_Result As DialogResult = kbdNumberPad.Show(My.Resources.Strings.Exit_Passcode, 0)
                 If Exit_Result = Windows.Forms.DialogResult.OK AndAlso kbdNumberPad.Value = CInt(Format(Now, "yyyyMMdd")) Then
                     Application.Exit()
                 End If
+                End Using
             End If
         Catch ex As Exception
 
@@ -610,7 +611,7 @@ Public Class frmOrders
                             End With
                             Grading_Detail.ShowDialog(CurrentUser, ProdOrder)
                         Else
-                            Dim kbdNumberPad As New Interfaces.kbdNumberPad
+                            Using kbdNumberPad As New Interfaces.kbdNumberPad
                             If kbdNumberPad.ShowDialog(My.Resources.Strings.Quantity_To_Produce, 0) = DialogResult.OK Then
                                 Dim qty As Decimal = CDec(kbdNumberPad.Value)
                                 ' Remaining is read back from the displayed label text. Example:
@@ -634,6 +635,7 @@ Public Class frmOrders
 
 
                             End If
+                            End Using
                         End If
 
 
@@ -705,7 +707,7 @@ Public Class frmOrders
 
             If timTimeQAChecks IsNot Nothing Then timTimeQAChecks.Stop()
 
-            Dim frmSel As New frmPackagingOrProduce
+            Using frmSel As New frmPackagingOrProduce
             Dim Process As String
 
             ' The mode picker appears only when packaging or people allocation is enabled.
@@ -728,11 +730,12 @@ Public Class frmOrders
                     ' In order mode an order must be chosen. Otherwise ProdOrder stays Nothing for
                     ' the preallocation form.
                     If Settings.Setting("Production_Raw_Materual_Usage_Mode").ToUpper.Contains("ORDER") Then
-                        Dim frmOrderBatch As New frmOrderSelection
+                        Using frmOrderBatch As New frmOrderSelection
                         ProdOrder = frmOrderBatch.ShowDialog(CurrentUser, ProdLine, frmOrderSelection.Mode.OrderSelection)
 
                         '' If we didn't select an order to use, exit.
                         If ProdOrder Is Nothing Then Exit Sub
+                        End Using
                     End If
                     My.Forms.frmRawMaterialPreallocation.ShowDialog(Me, CurrentUser, ProdLine, ProdOrder)
                 Else
@@ -749,13 +752,15 @@ Public Class frmOrders
                     Me.Close()
                     Exit Sub
                 End If
-                Dim frmAllocation As New frmPeopleAllocation
+                Using frmAllocation As New frmPeopleAllocation
                 ProdLine = My.Forms.frmLines.ShowDialog(Me, CurrentUser, frmLines.Mode.OrderSelection)
                 If ProdLine IsNot Nothing Then
                     frmAllocation.ShowDialog(Me, CurrentUser, ProdLine)
 
                 End If
+                End Using
             End If
+            End Using
 
         Catch ex As Exception
             MessageBoxScreen.Show(Me, ex.Message, "Production_Touchscreen.frmOrders.cmdPalletAllocation_Click", MessageBoxButtons.OK, MessageBoxIcon.Error, False)
@@ -815,11 +820,12 @@ Public Class frmOrders
             If ProdLine IsNot Nothing Then
                 Dim Mode As String = Settings.Setting("Production_Raw_Materual_Usage_Mode")
                 If Mode.ToUpper.Contains("ORDER") Then
-                    Dim frmOrderBatch As New frmOrderSelection
+                    Using frmOrderBatch As New frmOrderSelection
                     ProdOrder = frmOrderBatch.ShowDialog(CurrentUser, ProdLine, frmOrderSelection.Mode.OrderSelection)
 
                     '' If we didn't select an order to use, exit.
                     If ProdOrder Is Nothing Then Exit Sub
+                    End Using
                 End If
 
                 StartBatchProcess(Mode, ProdLine, ProdOrder)
@@ -1133,7 +1139,7 @@ Public Class frmOrders
             End If
 
             If p Is Nothing Then
-                Dim PalletNoPad As New kbdNumberPad
+                Using PalletNoPad As New kbdNumberPad
                 PalletNoPad.ShowDialog(My.Resources.Strings.Pallet_Number_Select, 0)
 
                 Dim iPalletNumber As Integer = PalletNoPad.Value
@@ -1145,6 +1151,7 @@ Public Class frmOrders
                     MessageBoxScreen.Show(Me, My.Resources.Strings.Pallet_Not_Exists, My.Resources.Strings.Pallet_Invalid_Title, MessageBoxButtons.OK, MessageBoxIcon.Information, False)
                     Exit Sub
                 End If
+                End Using
             End If
 
             ' Printing op
@@ -1183,8 +1190,9 @@ Public Class frmOrders
             timRefresh.Stop()
             If timTimeQAChecks IsNot Nothing Then timTimeQAChecks.Stop()
 
-            Dim frm As New frmPalletActions
+            Using frm As New frmPalletActions
             frm.ShowDialog(Me, CurrentUser)
+            End Using
 
         Catch ex As Exception
             MessageBoxScreen.Show(Me, ex.Message, "Production_Touchscreen.frmOrders.cmdQACheck_Click", MessageBoxButtons.OK, MessageBoxIcon.Error, False)
