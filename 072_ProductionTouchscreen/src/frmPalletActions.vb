@@ -38,7 +38,7 @@ Public Class frmPalletActions
 
     ''' <summary>The pallet to check, by number; Nothing when none is entered or it does not exist.</summary>
     Protected Function SelectPallet() As Pallet
-        Dim NumberPad As New Interfaces.kbdNumberPad
+        Using NumberPad As New Interfaces.kbdNumberPad
         If NumberPad.ShowDialog(My.Resources.Strings.Pallet_Number_Select, 0) <> DialogResult.OK OrElse NumberPad.Value = 0 Then Return Nothing
         Dim Chosen As New Pallet(NumberPad.Value)
         If Chosen.ID = Guid.Empty Then
@@ -46,6 +46,7 @@ Public Class frmPalletActions
             Return Nothing
         End If
         Return Chosen
+        End Using
     End Function
 
     Private Sub cmdQACheck_Click(sender As Object, e As EventArgs) Handles cmdQACheck.Click
