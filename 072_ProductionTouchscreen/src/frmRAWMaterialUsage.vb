@@ -422,7 +422,7 @@ Public Class frmRAWMaterialUsage
         Dim SourcePallet As Pallet
         Dim ReturnValue As WELTERA_Functions.Save_Return_Struct
 
-        Dim kbd As New kbdNumberPad
+        Using kbd As New kbdNumberPad
         Try
             OffStatus = New Status("OFFSTOCK", "PALLET")
             If kbd.ShowDialog(My.Resources.Strings.Pallet_Number_To_Extend, 0) = Windows.Forms.DialogResult.OK Then
@@ -508,6 +508,7 @@ Public Class frmRAWMaterialUsage
             MessageBoxScreen.ShowDialog(Me, ex.Message, "Production_Touchscreen.frmRAWMaterialUsage.cmdExtendExistingPallet_Click", MessageBoxButtons.OK, MessageBoxIcon.Error, False)
             DalviTra.Log.Exception(Me.CurrentUser, ex)
         End Try
+        End Using
     End Sub
 
     Private Sub drProductSpec_Detail_DataSourceChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles drProductSpec_Detail.DataSourceChanged
@@ -573,8 +574,9 @@ Public Class frmRAWMaterialUsage
                 tmpImage = CType(sender, PictureBox).Image
             End If
             If Not tmpImage Is Nothing Then
-                Dim tmpScreen As New frmBigPicture
+                Using tmpScreen As New frmBigPicture
                 tmpScreen.ShowDialog(Me, Me.CurrentUser, tmpImage)
+                End Using
             End If
         Catch ex As Exception
             MessageBoxScreen.ShowDialog(Me, ex.Message, "Production_Touchscreen.frmRAWMaterialUsage.imgProductSpec_Image_Click", MessageBoxButtons.OK, MessageBoxIcon.Error, False)
