@@ -306,7 +306,7 @@ Public Class frmRawMaterialPreallocation
 
             If CurrentMode = ScreenModes.ReturnPalletToStock Then ' For palets to be split
 
-                Dim SplitPallet As New kbdNumberPad
+                Using SplitPallet As New kbdNumberPad
                 Dim SplitQty As Decimal
                 Dim useOriginalPallet As Boolean
                 Dim originalPalletMessage As String = String.Empty
@@ -510,6 +510,7 @@ Public Class frmRawMaterialPreallocation
                         CurrentMode = ScreenModes.RemoveFromUsage
                     End If
                 End If
+                End Using
             Else
                 If CurrentMode = ScreenModes.ShowAvailable Then
 
@@ -565,7 +566,7 @@ Public Class frmRawMaterialPreallocation
                     ' a later cancel leaves that entry in the log.
                     If UsedPalletProduct.WarnBeforeUsingOnTS Then
                         MessageBoxScreen.Show(Me, My.Resources.Strings.AllocatingFinishedPallet, My.Resources.Strings.AllocatingFinishedPalletCaption, MessageBoxButtons.OK, MessageBoxIcon.Information, False)
-                        Dim LineKeyboard As New kbdAlphaNumeric
+                        Using LineKeyboard As New kbdAlphaNumeric
                         Dim LineNotes As String = String.Empty
                         If LineKeyboard.ShowDialog("", False) = DialogResult.OK Then
                             LineNotes = LineKeyboard.Value
@@ -580,6 +581,7 @@ Public Class frmRawMaterialPreallocation
                             'Cancel
                             Exit Sub
                         End If
+                        End Using
                     End If
 
                     Dim TemperatureOverridden As Boolean = False
@@ -863,7 +865,7 @@ Public Class frmRawMaterialPreallocation
 
     Private Sub cmdAddPallet_Click(sender As Object, e As EventArgs) Handles cmdAddPallet.Click
         Try
-            Dim Keyboard As New kbdNumberPad
+            Using Keyboard As New kbdNumberPad
             Keyboard.ShowDialog(My.Resources.Strings.Pallet_Number_Select, 0)
             Dim NewPallet As Integer = Keyboard.Value
 
@@ -960,6 +962,7 @@ Public Class frmRawMaterialPreallocation
                 MessageBoxScreen.Show(Me, My.Resources.Strings.Pallet_Not_On_Stock, My.Resources.Strings.Pallet_Not_On_Stock_Title, MessageBoxButtons.OK, MessageBoxIcon.Information, False)
                 Exit Sub
             End If
+            End Using
 
         Catch ex As Exception
             MessageBoxScreen.Show(Me, ex.Message, "Production_Touchscreen.RawMaterialPreallocation.cmdAddPallet_Click", MessageBoxButtons.OK, MessageBoxIcon.Error, False)
