@@ -73,8 +73,9 @@ Public Class frmSQLConnection
             If txt.ReadOnly = False Then
                 ' Only txtPassword has PasswordChar "*", so only it opens the keyboard in masked
                 ' mode.
-                Dim kbdAlphaNumeric As New Interfaces.kbdAlphaNumeric
+                Using kbdAlphaNumeric As New Interfaces.kbdAlphaNumeric
                 If kbdAlphaNumeric.ShowDialog(txt.Text, txt.PasswordChar.ToString = "*") = Windows.Forms.DialogResult.OK Then txt.Text = kbdAlphaNumeric.Value
+                End Using
             End If
         Catch ex As Exception
             MessageBoxScreen.ShowDialog(Me, ex.Message, "frmSQLConnection Error - txtPassword_Enter", MessageBoxButtons.OK, MessageBoxIcon.Error, False)
