@@ -328,6 +328,7 @@ Public Class frmFields
             If System.IO.File.Exists(reportpath) Then 'Only proceed if the specified file path exists
 
                 Dim report = New CrystalDecisions.CrystalReports.Engine.ReportDocument()
+                Try
                 report.Load(reportpath)
                 ' The returned report replaces the loaded one, so all later settings go to that
                 ' instance.
@@ -355,6 +356,10 @@ Public Class frmFields
                         report.ExportToDisk(ExportFormatType.PortableDocFormat, SFD.FileName)
                     End If
                 End If
+                Finally
+                    report.Close()
+                    report.Dispose()
+                End Try
             Else
                 ' vbCr puts the path on its own line in the message.
                 MessageBox.Show(String.Format("The report template cannot be found: {0}{1}", vbCr, reportpath), "404 File not found", MessageBoxButtons.OK, MessageBoxIcon.Stop)
