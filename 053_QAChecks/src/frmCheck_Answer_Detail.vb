@@ -812,7 +812,7 @@ Public Class frmCheck_Answer_Detail
                 Dim SelectedButton As Button = CType(sender, Button)
                 Dim SelectedPictureBox As PictureBox = DynamicControls_Images(SelectedButton.Name)
 
-                Dim FileOpen As New OpenFileDialog
+                Using FileOpen As New OpenFileDialog
 
                 FileOpen.Filter = "Image Files(*.BMP;*.JPG;*.GIF;*.PNG)|*.BMP;*.JPG;*.GIF;*.PNG|All files (*.*)|*.*"
                 FileOpen.Multiselect = False
@@ -822,6 +822,7 @@ Public Class frmCheck_Answer_Detail
                 Else
                     SelectedPictureBox.Image = Nothing
                 End If
+                End Using
 
                 dynControl_Change(sender, e)
             End If
@@ -839,8 +840,9 @@ Public Class frmCheck_Answer_Detail
                 ' Replace removes every occurrence, so a row Name must not itself contain _Webcam
                 ' or the lookup misses.
                 Dim SelectedPictureBox As PictureBox = DynamicControls_Images(SelectedButton.Name.Replace("_Webcam", String.Empty))
-                Dim LoadCameraScreen As New frmCameraCapture
+                Using LoadCameraScreen As New frmCameraCapture
                 LoadCameraScreen.ShowDialog(SelectedPictureBox)
+                End Using
                 dynControl_Change(sender, e)
             End If
         Catch ex As Exception
