@@ -48,12 +48,13 @@ Public Class frmPackaging_Products
 
             ElseIf CurrentUser Is Nothing Then
                 MessageBox.Show(DalviTra.Template.TemplateValue("Application_Invalid_StartUp"), "Invalid start up", MessageBoxButtons.OK, MessageBoxIcon.Warning)
-                ' Close does not leave Load, so the steps below still run.
                 Me.Close()
+                Exit Sub
             Else
                 If (CurrentUser.IsInRole("Admin") = False And CurrentUser.IsInRole("Stock") = False) Then
                     MessageBox.Show(DalviTra.Template.TemplateValue("Application_Access_Denied"), "Access Denied", MessageBoxButtons.OK, MessageBoxIcon.Warning)
                     Me.Close()
+                    Exit Sub
                 End If
             End If
 
