@@ -59,9 +59,7 @@ Public Class frmProducts
 
             Me.Cursor = Cursors.WaitCursor
 
-            If Debugger.IsAttached() = True And (CurrentUser Is Nothing) Then
-                CurrentUser = New DalviTra.User(DalviTra.User.UserIDFromUsername("Admin.Strator"))
-            ElseIf CurrentUser Is Nothing Then
+            If CurrentUser Is Nothing Then
                 MessageBox.Show(DalviTra.Template.TemplateValue("Application_Invalid_StartUp"), "Invalid start up", MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
                 Me.Close()
                 Exit Sub
