@@ -86,36 +86,27 @@ Public Class frmPackaging_Stock
             End If
 
             ' current user
-            If Debugger.IsAttached And CurrentUser Is Nothing Then
-                ' Only with a debugger attached does a missing user fall back to this account,
-                ' and the role checks below are then skipped, so New, Edit and Delete keep
-                ' their designer state of disabled.
-                Me.CurrentUser = New DalviTra.User(DalviTra.User.UserIDFromUsername("Admin.Strator"))
+            If CurrentUser Is Nothing Then
+                MessageBox.Show(DalviTra.Template.TemplateValue("Application_Invalid_StartUp"), "Invalid start up", MessageBoxButtons.OK, MessageBoxIcon.Warning)
+                Me.Close()
+                Exit Sub
+            End If
+
+            ' more complex user check
+            If CurrentUser.IsInRole("Admin") = True Or CurrentUser.IsInRole("Production") = True Then
+                ' Can Create New Items
+                cmdNew.Enabled = True
+                cmdEdit.Enabled = True
+                cmdDelete.Enabled = True
+
+            ElseIf CurrentUser.IsInRole("Admin") = True Or CurrentUser.IsInRole("Production") = True Or CurrentUser.IsInRole("Stock") = True Then
+
             Else
-
-                If CurrentUser Is Nothing Then
-                    MessageBox.Show(DalviTra.Template.TemplateValue("Application_Invalid_StartUp"), "Invalid start up", MessageBoxButtons.OK, MessageBoxIcon.Warning)
-                    Me.Close()
-                    Exit Sub
-                End If
-
-                ' more complex user check
-                If CurrentUser.IsInRole("Admin") = True Or CurrentUser.IsInRole("Production") = True Then
-                    ' Can Create New Items
-                    cmdNew.Enabled = True
-                    cmdEdit.Enabled = True
-                    cmdDelete.Enabled = True
-
-                ElseIf CurrentUser.IsInRole("Admin") = True Or CurrentUser.IsInRole("Production") = True Or CurrentUser.IsInRole("Stock") = True Then
-
-                Else
-                    ' A user with none of Admin, Production or Stock is refused. Stock alone
-                    ' gets the screen with New, Edit and Delete left disabled.
-                    MessageBox.Show(DalviTra.Template.TemplateValue("Application_Access_Denied"), "Access Denied", MessageBoxButtons.OK, MessageBoxIcon.Warning)
-                    Me.Close()
-                    Exit Sub
-                End If
-
+                ' A user with none of Admin, Production or Stock is refused. Stock alone
+                ' gets the screen with New, Edit and Delete left disabled.
+                MessageBox.Show(DalviTra.Template.TemplateValue("Application_Access_Denied"), "Access Denied", MessageBoxButtons.OK, MessageBoxIcon.Warning)
+                Me.Close()
+                Exit Sub
             End If
 
             ' set whether valid use is relevant
