@@ -55,11 +55,11 @@ Public Class frmForecasting_Product
 
 #Region "Overrides"
     ''' <summary>
-    ''' CurrentUser must be set before the dialog opens because saving uses it. If showing fails, OK
-    ''' is returned.
+    ''' CurrentUser must be set before the dialog opens because saving uses it. If showing fails,
+    ''' Cancel is returned.
     ''' </summary>
     Public Overloads Function ShowDialog(ByVal User As User) As DialogResult
-        Dim Result As DialogResult = DialogResult.OK
+        Dim Result As DialogResult = DialogResult.Cancel
 
         Try
             Me.CurrentUser = User
@@ -775,6 +775,8 @@ Public Class frmForecasting_Product
                 MyBase.Dispose()
             Else
                 dvForecasting.Table.RejectChanges()
+                UpdateCalculations()
+                dvForecasting.Table.AcceptChanges()
                 LockdownGrid()
                 cboProductGroup.Enabled = True
                 dtpDateFrom.Enabled = True
