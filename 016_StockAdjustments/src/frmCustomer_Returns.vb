@@ -20,9 +20,11 @@ Public Class frmCustomer_Returns
             ElseIf Me.CurrentUser Is Nothing Then
                 MessageBox.Show(Template.TemplateValue("Application_Invalid_StartUp"), "Invalid start up", MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
                 Me.Close()
+                Exit Sub
             ElseIf Me.CurrentUser.IsInRole("Admin") = False And Me.CurrentUser.IsInRole("Stock") = False Then
                 MessageBox.Show(Template.TemplateValue("Application_Access_Denied"), "Access Denied", MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
                 Me.Close()
+                Exit Sub
             End If
 
             dtpRequiredDateFrom.Value = Today
@@ -87,6 +89,7 @@ Public Class frmCustomer_Returns
         Try
             Me.cboDeliveryNote.DataSource = Nothing
             Me.dgPallets.DataSource = Nothing
+            Me.dvPallets = Nothing
 
             If Me.cboDepot IsNot Nothing Then
                 ' While a list is being bound, SelectedValue can be a DataRowView rather than an
