@@ -69,6 +69,7 @@ Public Class frmPeople
                                 MessageBoxIcon.Exclamation)
 
                 Me.Close()
+                Exit Sub
 
             ElseIf Not (CurrentUser.IsInRole("Admin") Or CurrentUser.IsInRole("HR")) Then
 
@@ -78,6 +79,7 @@ Public Class frmPeople
                                 MessageBoxIcon.Exclamation)
 
                 Me.Close()
+                Exit Sub
 
             End If
 
