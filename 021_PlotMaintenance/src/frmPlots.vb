@@ -72,10 +72,12 @@ Public Class frmPlots
                 If CurrentUser Is Nothing Then
                     MessageBox.Show(My.Resources.strings.Security_Startup_Body, My.Resources.strings.Security_Startup_Caption, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
                     Me.Close()
+                    Exit Sub
                 Else
                     If Not (CurrentUser.IsInRole("Admin") Or CurrentUser.IsInRole("Farming")) Then
                         MessageBox.Show(My.Resources.strings.Security_Check_Body, My.Resources.strings.Security_Check_Caption, MessageBoxButtons.OK, MessageBoxIcon.Warning)
                         Me.Close()
+                        Exit Sub
                     End If
                 End If
             End If
