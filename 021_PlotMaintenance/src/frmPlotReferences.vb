@@ -37,9 +37,11 @@ Public Class frmPlotReferences
 			ElseIf CurrentUser Is Nothing Then
 				MessageBox.Show(My.Resources.strings.Security_Startup_Body, My.Resources.strings.Security_Startup_Caption, MessageBoxButtons.OK, MessageBoxIcon.Warning)
 				Close()
+				Exit Sub
 			ElseIf Not (CurrentUser.IsInRole("Admin") Or CurrentUser.IsInRole("Farming")) Then
 				MessageBox.Show(My.Resources.strings.Security_Check_Body, My.Resources.strings.Security_Check_Caption, MessageBoxButtons.OK, MessageBoxIcon.Warning)
 				Close()
+				Exit Sub
 			End If
 
 			' Loads through the checkbox handler so load errors are shown and logged there, not in
