@@ -47,9 +47,11 @@ Public Class frmStock_Useage_Allocation
             ElseIf frmStock_Report.CurrentUser Is Nothing Then
                 MessageBox.Show(DalviTra.Template.TemplateValue("Application_Invalid_StartUp"), "Invalid start up", MessageBoxButtons.OK, MessageBoxIcon.Warning)
                 Me.Close()
+                Exit Sub
             ElseIf Not frmStock_Report.CurrentUser.IsInRole("Admin") And Not frmStock_Report.CurrentUser.IsInRole("Stock") Then
                 MessageBox.Show(DalviTra.Template.TemplateValue("Application_Access_Denied"), "Access Denied", MessageBoxButtons.OK, MessageBoxIcon.Warning)
                 Me.Close()
+                Exit Sub
             End If
 
             ' The lists must be bound before the first load. The filter handlers are wired only at
