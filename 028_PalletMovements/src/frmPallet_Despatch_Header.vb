@@ -66,12 +66,14 @@ Public Class frmPallet_Despatch_Header
                                 MessageBoxButtons.OK,
                                 MessageBoxIcon.Warning)
                 Me.Close()
+                Exit Sub
             ElseIf (Not Me.CurrentUser.IsInRole("Admin") And Not Me.CurrentUser.IsInRole("Despatch")) Then
                 MessageBox.Show(Template.TemplateValue("Application_Access_Denied"),
                                 "Access Denied",
                                 MessageBoxButtons.OK,
                                 MessageBoxIcon.Warning)
                 Me.Close()
+                Exit Sub
             End If
 
             LoadData()
