@@ -65,11 +65,13 @@ Public Class frmPeople_Allocation_Maintenance
             If CurrentUser Is Nothing Then
                 MessageBox.Show(My.Resources.Strings.Security_Startup_Body, My.Resources.Strings.Security_Startup_Caption, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
                 Me.Close()
+                Exit Sub
             ElseIf Not CurrentUser.IsInRole("Admin") AndAlso
                     Not CurrentUser.IsInRole("Labour") AndAlso
                     Not CurrentUser.IsInRole("HR") Then
                 MessageBox.Show(My.Resources.Strings.Security_Check_Body, My.Resources.Strings.Security_Check_Caption, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
                 Me.Close()
+                Exit Sub
             End If
 
             ' This raises ValueChanged and so LoadData. The person combo has no data source yet,
