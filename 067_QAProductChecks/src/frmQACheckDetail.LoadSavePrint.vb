@@ -423,6 +423,8 @@ Partial Public Class frmQACheckDetail
                 MessageBox.Show("File Exported", "Saved", MessageBoxButtons.OK, MessageBoxIcon.Asterisk)
             End If
         End If
+        Report.Close()
+        Report.Dispose()
     End Sub
 
 #End Region
