@@ -209,6 +209,7 @@ Public Class frmLabel_Room_Checks
 
     Private Sub cmdPrint_Click(sender As Object, e As EventArgs) Handles cmdPrint.Click
         Me.Cursor = Cursors.WaitCursor
+        Dim oReport As ReportDocument = Nothing
 
         Try
             Dim sReport As String = "Label_Room_Check.rpt"
@@ -217,7 +218,7 @@ Public Class frmLabel_Room_Checks
             Dim sReportPath As String = String.Format("{0}\Reports\{1}", My.Application.Info.DirectoryPath, sReport)
             If System.IO.File.Exists(sReportPath) Then
 
-                Dim oReport As New ReportDocument
+                oReport = New ReportDocument
                 oReport.Load(sReportPath)
                 oReport = Connections.CrystalConnectionString(oReport)
 
@@ -284,6 +285,10 @@ Public Class frmLabel_Room_Checks
             Log.Exception(CurrentUser, ex)
         Finally
             Me.Cursor = Cursors.Arrow
+            If oReport IsNot Nothing Then
+                oReport.Close()
+                oReport.Dispose()
+            End If
 
         End Try
     End Sub
