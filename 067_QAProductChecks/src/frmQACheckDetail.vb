@@ -924,6 +924,7 @@ Partial Public Class frmQACheckDetail
                 ' The signature counts as complete once any left-button move has happened over the
                 ' box.
                 Sig2Complete = True
+                FormGraphics.Dispose()
                 FormPicture.Refresh()
             End If
         Catch ex As Exception
@@ -945,6 +946,7 @@ Partial Public Class frmQACheckDetail
                 End If
 
                 Sig1Complete = True
+                FormGraphics.Dispose()
                 FormPicture.Refresh()
             End If
         Catch ex As Exception
