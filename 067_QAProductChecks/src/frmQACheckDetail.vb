@@ -964,6 +964,7 @@ Partial Public Class frmQACheckDetail
                 ofdImage.Filter = "Image Files(*.BMP;*.JPG;*.GIF;*.PNG)|*.BMP;*.JPG;*.GIF;*.PNG|All files (*.*)|*.*"
                 ofdImage.Multiselect = False
                 ofdImage.Title = "Select Image"
+                Dim oldImage As Image = PictureBox.Image
                 ' Cancelling the dialog clears any image already chosen.
                 If ofdImage.ShowDialog = Windows.Forms.DialogResult.OK Then
                     ' Image.FromFile keeps the file locked until the image is disposed.
@@ -971,6 +972,7 @@ Partial Public Class frmQACheckDetail
                 Else
                     PictureBox.Image = Nothing
                 End If
+                If oldImage IsNot Nothing AndAlso oldImage IsNot PictureBox.Image Then oldImage.Dispose()
 
                 dynControl_Change(sender, e)
             End If
