@@ -176,6 +176,7 @@ Public Class frmTabTemplate_LabelRoom_AdditionalRole
             FileDialog.Title = "Select Image"
             ' Cancelling the dialog clears any image already chosen. Image.FromFile keeps the file
             ' open while the image lives.
+            Dim oldImage As Image = imgFirstSample.Image
             If FileDialog.ShowDialog() = DialogResult.OK Then
                 If IO.File.Exists(FileDialog.FileName) Then
                     imgFirstSample.Image = Image.FromFile(FileDialog.FileName)
@@ -183,6 +184,7 @@ Public Class frmTabTemplate_LabelRoom_AdditionalRole
             Else
                 imgFirstSample.Image = Nothing
             End If
+            If oldImage IsNot Nothing AndAlso oldImage IsNot imgFirstSample.Image Then oldImage.Dispose()
 
         Catch ex As Exception
             MessageBox.Show(ex.Message, "Label_Room_Checks.frmTabTemplate_LabelRoom_AdditionalRole.cmdUploadFirstImage_Click", MessageBoxButtons.OK, MessageBoxIcon.Error)
@@ -312,6 +314,7 @@ Public Class frmTabTemplate_LabelRoom_AdditionalRole
             FileDialog.Filter = "Image Files(*.BMP;*.JPG;*.GIF;*.PNG)|*.BMP;*.JPG;*.GIF;*.PNG|All files (*.*)|*.*"
             FileDialog.Multiselect = False
             FileDialog.Title = "Select Image"
+            Dim oldImage As Image = imgLastSample.Image
             If FileDialog.ShowDialog() = DialogResult.OK Then
                 If IO.File.Exists(FileDialog.FileName) Then
                     imgLastSample.Image = Image.FromFile(FileDialog.FileName)
@@ -319,6 +322,7 @@ Public Class frmTabTemplate_LabelRoom_AdditionalRole
             Else
                 imgLastSample.Image = Nothing
             End If
+            If oldImage IsNot Nothing AndAlso oldImage IsNot imgLastSample.Image Then oldImage.Dispose()
 
         Catch ex As Exception
             MessageBox.Show(ex.Message, "Label_Room_Checks.frmTabTemplate_LabelRoom_AdditionalRole.cmdUploadLastImage_Click", MessageBoxButtons.OK, MessageBoxIcon.Error)
