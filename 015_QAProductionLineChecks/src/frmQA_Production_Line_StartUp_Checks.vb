@@ -114,17 +114,16 @@ Partial Public Class frmQA_Production_Line_StartUp_Checks
                 Me.Close()
                 Exit Sub
             End If
-            If Debugger.IsAttached And CurrentUser Is Nothing Then
-                'automatically logsin from the development environment
-                CurrentUser = New User(User.UserIDFromUsername("Admin.Strator"))
-            ElseIf CurrentUser Is Nothing Then
-                'Debugger is not attached, so close the application on failure
+            If CurrentUser Is Nothing Then
+                'no user was passed in, so close the form
                 MessageBox.Show(Template.TemplateValue("Application_Invalid_StartUp"), "Invalid start up", MessageBoxButtons.OK, MessageBoxIcon.Warning)
                 Me.Close()
+                Exit Sub
             ElseIf CurrentUser.IsInRole("Admin") = False And CurrentUser.IsInRole("QA") = False And CurrentUser.IsInRole("production") = False And CurrentUser.IsInRole("touchscreen_user") = False Then
-                'Debugger is not attached, so close the application on failure
+                'the user has none of the roles, so close the form
                 MessageBox.Show(Template.TemplateValue("Application_Access_Denied"), "Access Denied", MessageBoxButtons.OK, MessageBoxIcon.Warning)
                 Me.Close()
+                Exit Sub
             End If
 
             'assign control event handlers
@@ -442,9 +441,10 @@ ResetStartFlag:
 
     Private Sub cmdHistory_Click(sender As Object, e As EventArgs) Handles cmdHistory.Click
         Try
-            Dim HistoryForm As New frmQA_Production_Line_Startup_Checks_History
-            ' The history form is modal over this form and uses the same user.
-            HistoryForm.ShowDialog(Me, Me.CurrentUser)
+            Using HistoryForm As New frmQA_Production_Line_Startup_Checks_History
+                ' The history form is modal over this form and uses the same user.
+                HistoryForm.ShowDialog(Me, Me.CurrentUser)
+            End Using
         Catch ex As Exception
             MessageBox.Show(ex.Message, "QA_Production_Line_Checks.frmQA_Production_Line_StartUp_Checks.cmdHistory_Click")
             Log.Exception(CurrentUser, ex)
