@@ -19,14 +19,14 @@ Public Class frmCountries
             If Debugger.IsAttached Then
                 Dim Temp As New Encryption(New Guid("00000000-0000-0000-0000-000000000000"))
             End If
-            If Debugger.IsAttached And CurrentUser Is Nothing Then
-                CurrentUser = New User(User.UserIDFromUsername("Admin.Strator"))
-            ElseIf CurrentUser Is Nothing Then
+            If CurrentUser Is Nothing Then
                 MessageBox.Show(My.Resources.Strings.Security_Startup_Body, My.Resources.Strings.Security_Startup_Caption, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
                 Close()
+                Exit Sub
             ElseIf Not (CurrentUser.IsInRole("Admin") Or CurrentUser.IsInRole("Purchase")) Then
                 MessageBox.Show(My.Resources.Strings.Security_Check_Body, My.Resources.Strings.Security_Check_Caption, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
                 Close()
+                Exit Sub
             End If
 
             ' Loads the grid once at startup using the check box's current state.
