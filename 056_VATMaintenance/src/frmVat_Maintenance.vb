@@ -66,16 +66,15 @@ Public Class frmVat_Maintenance
                 Dim Encrypt As New Encryption(New Guid("00000000-0000-0000-0000-000000000000"))
             End If
 
-            If System.Diagnostics.Debugger.IsAttached And CurrentUser Is Nothing Then
-                CurrentUser = New User(User.UserIDFromUsername("Admin.Strator"))   ' Override your username for testing
-
-            ElseIf CurrentUser Is Nothing Then
+            If CurrentUser Is Nothing Then
                 MessageBox.Show(Template.TemplateValue("Application_Invalid_StartUp"), "Invalid start up", MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
                 Me.Close()
+                Exit Sub
 
             ElseIf Not (CurrentUser.IsInRole("Admin") Or CurrentUser.IsInRole("Purchase")) Then   ' Access Control
                 MessageBox.Show(Template.TemplateValue("Application_Access_Denied"), "Access Denied", MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
                 Me.Close()
+                Exit Sub
 
             End If
 
