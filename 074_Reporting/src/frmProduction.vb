@@ -27,19 +27,16 @@ Public Class frmProduction : Inherits System.Windows.Forms.Form
             If Diagnostics.Debugger.IsAttached Then
                 Dim dasEncryption As New DalviTra.Encryption(New Guid("00000000-0000-0000-0000-000000000000"))
             End If
-            If System.Diagnostics.Debugger.IsAttached And CurrentUser Is Nothing Then
-                ' We are in a debug session so bypass the login form.
-                CurrentUser = New DalviTra.User(DalviTra.User.UserIDFromUsername("Admin.Strator"))
-            Else
-                ' With no user, or a user lacking the Admin or Production role, the form is
-                ' closed.
-                If CurrentUser Is Nothing Then
-                    MessageBox.Show(DalviTra.Template.TemplateValue("Application_Invalid_StartUp"), "Invalid start up", MessageBoxButtons.OK, MessageBoxIcon.Warning)
-                    Me.Close()
-                ElseIf Not (CurrentUser.IsInRole("Admin") Or CurrentUser.IsInRole("Production")) Then
-                    MessageBox.Show(DalviTra.Template.TemplateValue("Application_Access_Denied"), "Access Denied", MessageBoxButtons.OK, MessageBoxIcon.Warning)
-                    Me.Close()
-                End If
+            ' With no user, or a user lacking the Admin or Production role, the form is
+            ' closed.
+            If CurrentUser Is Nothing Then
+                MessageBox.Show(DalviTra.Template.TemplateValue("Application_Invalid_StartUp"), "Invalid start up", MessageBoxButtons.OK, MessageBoxIcon.Warning)
+                Me.Close()
+                Exit Sub
+            ElseIf Not (CurrentUser.IsInRole("Admin") Or CurrentUser.IsInRole("Production")) Then
+                MessageBox.Show(DalviTra.Template.TemplateValue("Application_Access_Denied"), "Access Denied", MessageBoxButtons.OK, MessageBoxIcon.Warning)
+                Me.Close()
+                Exit Sub
             End If
 
             cboProductionLine.DataSource = DalviTra.Production_Line.List(True, Nothing)
@@ -346,6 +343,7 @@ Public Class frmProduction : Inherits System.Windows.Forms.Form
     ''' parameters from the filters, then prints or exports to PDF.
     ''' </summary>
     Private Sub cmdPrint_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdPrint.Click
+        Dim RPTDoc As CrystalDecisions.CrystalReports.Engine.ReportDocument = Nothing
         Try
             Me.Cursor = Cursors.WaitCursor
             Dim strFilename As String
@@ -363,7 +361,7 @@ Public Class frmProduction : Inherits System.Windows.Forms.Form
             ' gets a message and nothing else.
             Dim strFullFilename As String = My.Application.Info.DirectoryPath & "\Reports\" & strFilename
             If System.IO.File.Exists(strFullFilename) Then
-                Dim RPTDoc As New CrystalDecisions.CrystalReports.Engine.ReportDocument
+                RPTDoc = New CrystalDecisions.CrystalReports.Engine.ReportDocument
                 RPTDoc.Load(strFullFilename)
                 RPTDoc = Reports.Connections.CrystalConnectionString(RPTDoc)
                 RPTDoc.SetParameterValue("ProductGroupName", cboProductGroup.Text)
@@ -445,6 +443,10 @@ Public Class frmProduction : Inherits System.Windows.Forms.Form
             DalviTra.Log.Exception(CurrentUser, ex)
         Finally
             Me.Cursor = Cursors.Arrow
+            If RPTDoc IsNot Nothing Then
+                RPTDoc.Close()
+                RPTDoc.Dispose()
+            End If
         End Try
 
 
