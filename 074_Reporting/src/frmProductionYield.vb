@@ -54,14 +54,14 @@ Public Class frmProductionYield
             If System.Diagnostics.Debugger.IsAttached Then
                 Dim oEncryption As New Encryption(New System.Guid("00000000-0000-0000-0000-000000000000"))
             End If
-            If System.Diagnostics.Debugger.IsAttached And CurrentUser Is Nothing Then
-                CurrentUser = New DalviTra.User(User.UserIDFromUsername("Admin.Strator"))
-            ElseIf CurrentUser Is Nothing Then
+            If CurrentUser Is Nothing Then
                 MessageBox.Show(Template.TemplateValue("Application_Invalid_StartUp"), "Invalid start up", MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
                 Me.Close()
+                Exit Sub
             ElseIf Not (CurrentUser.IsInRole("Admin") Or CurrentUser.IsInRole("Production")) Then
                 MessageBox.Show(Template.TemplateValue("Application_Access_Denied"), "Access Denied", MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
                 Me.Close()
+                Exit Sub
             End If
 
             cboProductionLine.DataSource = DalviTra.Production_Line.List(True, Nothing)
@@ -303,6 +303,10 @@ Public Class frmProductionYield
             Log.Exception(CurrentUser, ex)
         Finally
             Cursor = Cursors.Arrow
+            If oCryRpt IsNot Nothing Then
+                oCryRpt.Close()
+                oCryRpt.Dispose()
+            End If
         End Try
     End Sub
 
