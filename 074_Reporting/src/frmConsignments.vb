@@ -38,17 +38,15 @@ Public Class frmConsignments
 
         Try
             If Debugger.IsAttached Then Dim Encrypt As New Encryption(New Guid("00000000-0000-0000-0000-000000000000"))
-            If Debugger.IsAttached And CurrentUser Is Nothing Then
-                CurrentUser = New DalviTra.User(DalviTra.User.UserIDFromUsername("Admin.Strator"))
-            ElseIf CurrentUser Is Nothing Then
+            If CurrentUser Is Nothing Then
                 MessageBox.Show(DalviTra.Template.TemplateValue("Application_Invalid_StartUp"), "Invalid start up", MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
-                ' Close does not leave this sub. The lists below are still filled before the form
-                ' closes.
                 Me.Close()
+                Exit Sub
             ElseIf Not (CurrentUser.IsInRole("Admin") Or CurrentUser.IsInRole("Purchase")) Then
                 ' Only the Admin and Purchase roles may open this form.
                 MessageBox.Show(DalviTra.Template.TemplateValue("Application_Access_Denied"), "Access Denied", MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
                 Me.Close()
+                Exit Sub
             End If
 
 
@@ -359,6 +357,7 @@ Public Class frmConsignments
 
     Private Sub cmdPrint_Click(sender As Object, e As EventArgs) Handles cmdPrint.Click
 
+        Dim _Report As CrystalDecisions.CrystalReports.Engine.ReportDocument = Nothing
         Try
             Cursor = Cursors.WaitCursor
             Dim ReportName As String
@@ -374,7 +373,7 @@ Public Class frmConsignments
             Dim ReportPath As String = My.Application.Info.DirectoryPath & "\Reports\" & ReportName
 
             If System.IO.File.Exists(ReportPath) Then
-                Dim _Report As New CrystalDecisions.CrystalReports.Engine.ReportDocument
+                _Report = New CrystalDecisions.CrystalReports.Engine.ReportDocument
                 Dim SupplierName As String
 
                 _Report.Load(ReportPath)
@@ -496,6 +495,10 @@ Public Class frmConsignments
             Log.Exception(CurrentUser, ex)
         Finally
             Cursor = Cursors.Arrow
+            If _Report IsNot Nothing Then
+                _Report.Close()
+                _Report.Dispose()
+            End If
         End Try
 
     End Sub
