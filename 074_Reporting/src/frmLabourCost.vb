@@ -57,11 +57,13 @@ Public Class frmLabourCost
             If CurrentUser Is Nothing Then
                 MessageBox.Show(Template.TemplateValue("Application_Invalid_StartUp"), InvalidStartup_Title, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
                 Me.Close()
+                Exit Sub
 
             'Is the current user an admin, labour rep or HR? 
             ElseIf Not CurrentUser.IsInRole("Admin") AndAlso Not CurrentUser.IsInRole("Labour") AndAlso Not CurrentUser.IsInRole("HR") Then
                 MessageBox.Show(Template.TemplateValue("Application_Access_Denied"), Access_Denied_Title, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
                 Me.Close()
+                Exit Sub
             End If
 
             'Is the module licensed? 
@@ -395,6 +397,7 @@ Public Class frmLabourCost
     End Sub
 
     Private Sub cmdPrint_Click(sender As Object, e As EventArgs) Handles cmdPrint.Click
+        Dim report As ReportDocument = Nothing
         Try
             Dim reportToLoad As String = ""
 
@@ -418,7 +421,7 @@ Public Class frmLabourCost
 
             If System.IO.File.Exists(fullReportPath) Then
 
-                Dim report As New ReportDocument()
+                report = New ReportDocument()
                 report.Load(fullReportPath)
 
                 'Set new connection string.
@@ -536,6 +539,10 @@ Public Class frmLabourCost
             MessageBox.Show(ex.Message & vbNewLine & "Reporting.frmLabour.cmdPrint_Click")
         Finally
             Me.Cursor = Cursors.Default
+            If report IsNot Nothing Then
+                report.Close()
+                report.Dispose()
+            End If
         End Try
     End Sub
 
