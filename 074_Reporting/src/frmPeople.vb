@@ -61,11 +61,13 @@ Public Class frmPeople
             If CurrentUser Is Nothing Then
                 MessageBox.Show(Template.TemplateValue("Application_Invalid_StartUp"), Licensed_Modules.InvalidStartup_Title, MessageBoxButtons.OK, MessageBoxIcon.Warning)
                 Me.Close()
+                Exit Sub
 
             'Check that User has permission to view the Form.
             ElseIf Me.CurrentUser.IsInRole("Admin") = False AndAlso Me.CurrentUser.IsInRole("Labour") = False AndAlso Me.CurrentUser.IsInRole("HR") = False Then
                 MessageBox.Show(Template.TemplateValue("Application_Access_Denied"), Licensed_Modules.Access_Denied_Title, MessageBoxButtons.OK, MessageBoxIcon.Warning)
                 Me.Close()
+                Exit Sub
             End If
 
             'Check that the Module is Licensed
@@ -337,6 +339,7 @@ Public Class frmPeople
 #Region "Permanent Bottom ToolBar Functions (Search, Refresh, Print, Write to Excel)"
 
     Private Sub cmdPrint_Click(sender As Object, e As EventArgs) Handles cmdPrint.Click
+        Dim _Report As CrystalDecisions.CrystalReports.Engine.ReportDocument = Nothing
         Try
 
             Dim ReportName As String = ""
@@ -352,7 +355,7 @@ Public Class frmPeople
             Dim ReportPath As String = System.IO.Path.Combine(My.Application.Info.DirectoryPath, "Reports\" & ReportName)
             If System.IO.File.Exists(ReportPath) Then
 
-                Dim _Report As New CrystalDecisions.CrystalReports.Engine.ReportDocument
+                _Report = New CrystalDecisions.CrystalReports.Engine.ReportDocument
                 _Report.Load(ReportPath)
                 _Report = Connections.CrystalConnectionString(_Report)
 
@@ -437,6 +440,10 @@ Public Class frmPeople
             MessageBox.Show(String.Format("{0}{1}({2})", ex.Message, Environment.NewLine, "Reporting.frmPurchases.cmdPrint_Click"))
         Finally
             Me.Cursor = Cursors.Arrow
+            If _Report IsNot Nothing Then
+                _Report.Close()
+                _Report.Dispose()
+            End If
         End Try
     End Sub
 
