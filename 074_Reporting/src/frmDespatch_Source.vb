@@ -74,10 +74,12 @@ Public Class frmDespatch_Source
             If frmPurchases.CurrentUser Is Nothing Then
                 MessageBox.Show(Template.TemplateValue("Application_Invalid_StartUp"), "Invalid start up", MessageBoxButtons.OK, MessageBoxIcon.Warning)
                 Me.Close()
+                Exit Sub
             ElseIf Not (frmPurchases.CurrentUser.IsInRole("Admin") Or frmPurchases.CurrentUser.IsInRole("Despatch")) Then
                 ' Check that the user is a member of the admin or despatch group
                 MessageBox.Show(Template.TemplateValue("Application_Access_Denied"), "Access Denied", MessageBoxButtons.OK, MessageBoxIcon.Warning)
                 Me.Close()
+                Exit Sub
             End If
 
             ' An ALL row with ID Guid.Empty is put at index 0. Other code compares SelectedValue
@@ -145,6 +147,7 @@ Public Class frmDespatch_Source
 
 #Region "cmdPrint_Click"
     Private Sub cmdPrint_Click(sender As Object, e As System.EventArgs) Handles cmdPrint.Click
+        Dim rptDoc As ReportDocument = Nothing
         Try
 
             Dim v As New DataTable
@@ -195,7 +198,8 @@ Public Class frmDespatch_Source
                     ' If a template is missing in Both mode, the user is told and the other report
                     ' still runs.
                     If File.Exists(strReportFile) Then
-                        Dim rptDoc As ReportDocument = New ReportDocument
+                        If rptDoc IsNot Nothing Then rptDoc.Close() : rptDoc.Dispose()
+                        rptDoc = New ReportDocument
                         rptDoc.Load(strReportFile)
                         rptDoc = Reports.Connections.CrystalConnectionString(rptDoc)
                         rptDoc.SetParameterValue("@ProductGroupName", cboProductGroup.Text)
@@ -233,7 +237,7 @@ Public Class frmDespatch_Source
             Else
                 Dim strReportFile As String = My.Application.Info.DirectoryPath & "\Reports\" & strReportName
                 If File.Exists(strReportFile) Then
-                    Dim rptDoc As ReportDocument = New ReportDocument
+                    rptDoc = New ReportDocument
                     rptDoc.Load(strReportFile)
                     rptDoc = Reports.Connections.CrystalConnectionString(rptDoc)
                     rptDoc.SetParameterValue("@ProductGroupName", cboProductGroup.Text)
@@ -267,6 +271,10 @@ Public Class frmDespatch_Source
         Finally
             ' This also runs on the mixed pallet Exit Sub, so the cursor is always reset.
             Me.Cursor = Cursors.Arrow
+            If rptDoc IsNot Nothing Then
+                rptDoc.Close()
+                rptDoc.Dispose()
+            End If
         End Try
     End Sub
 #End Region
