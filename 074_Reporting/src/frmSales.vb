@@ -64,9 +64,11 @@ Public Class frmSales
             If CurrentUser Is Nothing Then
                 MessageBox.Show(Template.TemplateValue("Application_Invalid_StartUp"), "Invalid start up", MessageBoxButtons.OK, MessageBoxIcon.Warning)
                 Me.Close()
+                Exit Sub
             ElseIf Not CurrentUser.IsInRole("Admin") And Not CurrentUser.IsInRole("Sales") Then
                 MessageBox.Show(Template.TemplateValue("Application_Access_Denied"), "Access Denied", MessageBoxButtons.OK, MessageBoxIcon.Warning)
                 Me.Close()
+                Exit Sub
             End If
 
             cboProductGroup.DataSource = Product_Group.ProductGroups(True, False, Nothing, True)
@@ -219,6 +221,7 @@ Public Class frmSales
     End Sub
 
     Private Sub cmdPrint_Click(sender As Object, e As EventArgs) Handles cmdPrint.Click
+        Dim report As ReportDocument = Nothing
         Try
 
             Me.Cursor = Cursors.WaitCursor
@@ -229,7 +232,7 @@ Public Class frmSales
 
             If File.Exists(strFilepath) Then
 
-                Dim report As New ReportDocument
+                report = New ReportDocument
                 report.Load(strFilepath)
                 report = Reports.Connections.CrystalConnectionString(report)
 
@@ -291,6 +294,10 @@ Public Class frmSales
             Log.Exception(frmConsignments.CurrentUser, ex)
         Finally
             Me.Cursor = Cursors.Arrow
+            If report IsNot Nothing Then
+                report.Close()
+                report.Dispose()
+            End If
         End Try
     End Sub
 
@@ -299,6 +306,7 @@ Public Class frmSales
     ''' template.
     ''' </summary>
     Private Sub cmdCustomerReturns_Click(sender As Object, e As EventArgs) Handles cmdCustomerReturns.Click
+        Dim report As ReportDocument = Nothing
         Try
 
             Me.Cursor = Cursors.WaitCursor
@@ -308,7 +316,7 @@ Public Class frmSales
 
             If File.Exists(strFilepath) Then
 
-                Dim report As New ReportDocument
+                report = New ReportDocument
                 report.Load(strFilepath)
                 report = Reports.Connections.CrystalConnectionString(report)
 
@@ -362,6 +370,10 @@ Public Class frmSales
             Log.Exception(frmConsignments.CurrentUser, ex)
         Finally
             Me.Cursor = Cursors.Arrow
+            If report IsNot Nothing Then
+                report.Close()
+                report.Dispose()
+            End If
         End Try
     End Sub
 
