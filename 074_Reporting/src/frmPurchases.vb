@@ -69,9 +69,11 @@ Public Class frmPurchases
             If CurrentUser Is Nothing Then
                 MessageBox.Show(Template.TemplateValue("Application_Invalid_StartUp"), "Invalid start up", MessageBoxButtons.OK, MessageBoxIcon.Warning)
                 Me.Close()
+                Exit Sub
             ElseIf Not (CurrentUser.IsInRole("Admin") Or CurrentUser.IsInRole("Purchase")) Then
                 MessageBox.Show(Template.TemplateValue("Application_Access_Denied"), "Access Denied", MessageBoxButtons.OK, MessageBoxIcon.Warning)
                 Me.Close()
+                Exit Sub
             End If
 
             Me.cboProductGroup.DataSource = Product_Group.ProductGroups(True, False, Nothing, True)
@@ -324,6 +326,10 @@ Public Class frmPurchases
 
         Finally
             Cursor = Cursors.Arrow
+            If cr IsNot Nothing Then
+                cr.Close()
+                cr.Dispose()
+            End If
 
         End Try
     End Sub
