@@ -47,11 +47,13 @@ Public Class frmCostings
       If Me.CurrentUser Is Nothing Then
         MessageBox.Show(Template.TemplateValue("Application_Invalid_StartUp"), Licensed_Modules.InvalidStartup_Title, MessageBoxButtons.OK, MessageBoxIcon.Warning)
         Me.Close()
+        Exit Sub
       Else
         ' Only users in the Admin or Costings role may use this screen.
         If Not (Me.CurrentUser.IsInRole("Admin") OrElse Me.CurrentUser.IsInRole("Costings")) Then
           MessageBox.Show(Template.TemplateValue("Application_Access_Denied"), Licensed_Modules.Access_Denied_Title, MessageBoxButtons.OK, MessageBoxIcon.Warning)
           Me.Close()
+          Exit Sub
         End If
       End If
       If Not Licensed_Modules.Costings Then
@@ -277,6 +279,7 @@ Public Class frmCostings
   ''' Prints to defaut printer or saves PDF
   ''' </summary>
   Private Sub cmdPrint_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdPrint.Click
+    Dim cryRpt As ReportDocument = Nothing
     Try
       Dim strReportPath As String = ""
       Me.Cursor = Cursors.WaitCursor
@@ -309,7 +312,7 @@ Public Class frmCostings
       strReportPath = My.Application.Info.DirectoryPath & "\Reports\" & strReportPath
       ' If the template file is missing, a message is shown and nothing is printed or saved.
       If System.IO.File.Exists(strReportPath) Then
-        Dim cryRpt As New ReportDocument
+        cryRpt = New ReportDocument
         cryRpt.Load(strReportPath)
         cryRpt = Reports.Connections.CrystalConnectionString(cryRpt)
 
@@ -537,6 +540,10 @@ Public Class frmCostings
       MessageBox.Show(String.Format("{0}{1}({2})", ex.Message, vbCrLf, "Reporting.frmCostings.cmdPrint_Click"))
     Finally
       Me.Cursor = Cursors.Arrow
+      If cryRpt IsNot Nothing Then
+        cryRpt.Close()
+        cryRpt.Dispose()
+      End If
     End Try
   End Sub
 
