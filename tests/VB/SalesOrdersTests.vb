@@ -154,6 +154,25 @@ Public Class SalesOrdersTests
         Assert.Equal("Access Denied | " & DalviTra.Template.TemplateValue("Application_Access_Denied"), Dialogs.Dialogs.First())
     End Sub
 
+    <Fact>
+    Public Sub OrderListLoadsNoOrdersForARefusedUser()
+        Dim S As New Setup()
+        S.Order(S.Apples)
+        Dim Username As String = "Stock." & Unique()
+        Sql("INSERT INTO tblUSERS (Username, Name) VALUES (@p0, 'Stock Clerk')", Username)
+        Dim Listed As Object = Nothing
+        Dim Dialogs As New SalesDialogs()
+        Dialogs.Run(Function()
+                        Dim List As New frmSalesOrders()
+                        Dim Grid = Find(Of DataGridView)(List, "dgSalesOrders")
+                        AddHandler List.Load, Sub() Listed = Grid.DataSource
+                        Return List
+                    End Function, Sub(Window) DirectCast(Window, frmSalesOrders).Show(New DalviTra.User(Username)),
+                    Sub(Window) If Window.Visible Then Window.Close(), Modal:=False)
+
+        Assert.Null(Listed)
+    End Sub
+
 #End Region
 
 #Region "Order and lines"
