@@ -179,8 +179,9 @@ Public Class frmProduct_Label_Check
     ''' <param name="e"></param>
     Private Sub cmdQuestionsMaintenance_Click(sender As Object, e As EventArgs) Handles cmdQuestionsMaintenance.Click
         Try
-            Dim maintenance As New frmProduct_Label_Check_Questions
-            maintenance.ShowDialog(CurrentUser, Me)
+            Using maintenance As New frmProduct_Label_Check_Questions
+                maintenance.ShowDialog(CurrentUser, Me)
+            End Using
 
         Catch ex As Exception
             MessageBox.Show(Me, ex.Message, "QA.frmProduct_Label_Check.cmdQuestionsMaintenance_Click", MessageBoxButtons.OK, MessageBoxIcon.Error)
@@ -198,16 +199,18 @@ Public Class frmProduct_Label_Check
     Private Sub cmdNew_Click(sender As Object, e As EventArgs) Handles cmdNew.Click
         Try
             Dim OrderTypes As List(Of Guid)
-            Dim frmTypes As New frmProduct_Label_Check_Type_Selection
-            ' A cancelled selection or one with no label types leaves without opening the detail
-            ' form.
-            If frmTypes.ShowDialog(CurrentUser, Me) = DialogResult.OK AndAlso frmTypes.LabelTypes.Count > 0 Then
-                OrderTypes = frmTypes.LabelTypes
-            Else
-                Exit Sub
-            End If
-            Dim frm As New frmProduct_Label_Check_Detail
-            frm.ShowDialog(CurrentUser, Me, OrderTypes)
+            Using frmTypes As New frmProduct_Label_Check_Type_Selection
+                ' A cancelled selection or one with no label types leaves without opening the detail
+                ' form.
+                If frmTypes.ShowDialog(CurrentUser, Me) = DialogResult.OK AndAlso frmTypes.LabelTypes.Count > 0 Then
+                    OrderTypes = frmTypes.LabelTypes
+                Else
+                    Exit Sub
+                End If
+            End Using
+            Using frm As New frmProduct_Label_Check_Detail
+                frm.ShowDialog(CurrentUser, Me, OrderTypes)
+            End Using
             ' Reload so a check saved in the detail form appears in the list.
             LoadData()
 
@@ -239,14 +242,15 @@ Public Class frmProduct_Label_Check
             Else
                 Exit Sub
             End If
-            Dim frm As New frmProduct_Label_Check_Detail
-            ' The mode is decided by comparing the button text set in Load, so changing that text
-            ' or its resource changes whether the detail form opens for editing or for viewing.
-            If cmdEdit.Text = My.Resources.Strings.Edit.ToUpper Then
-                frm.ShowDialog(CurrentUser, Me, New DalviTra.Product_Label_Check(New Guid(SelectedRow.Cells("ID").Value.ToString)), False)
-            Else
-                frm.ShowDialog(CurrentUser, Me, New DalviTra.Product_Label_Check(New Guid(SelectedRow.Cells("ID").Value.ToString)), True)
-            End If
+            Using frm As New frmProduct_Label_Check_Detail
+                ' The mode is decided by comparing the button text set in Load, so changing that text
+                ' or its resource changes whether the detail form opens for editing or for viewing.
+                If cmdEdit.Text = My.Resources.Strings.Edit.ToUpper Then
+                    frm.ShowDialog(CurrentUser, Me, New DalviTra.Product_Label_Check(New Guid(SelectedRow.Cells("ID").Value.ToString)), False)
+                Else
+                    frm.ShowDialog(CurrentUser, Me, New DalviTra.Product_Label_Check(New Guid(SelectedRow.Cells("ID").Value.ToString)), True)
+                End If
+            End Using
             LoadData()
 
         Catch ex As Exception
@@ -262,6 +266,7 @@ Public Class frmProduct_Label_Check
     ''' <param name="e"></param>
     ''' <remarks></remarks>
     Private Sub cmdPrint_Click(sender As Object, e As EventArgs) Handles cmdPrint.Click
+        Dim report_doc As ReportDocument = Nothing
         Try
             If dgvProduct_Label_Checks.Rows.Count = 0 Then Exit Sub
 
@@ -285,8 +290,6 @@ Public Class frmProduct_Label_Check
             ' the user is told the full path instead.
             Dim report_path As String = My.Application.Info.DirectoryPath & "\Reports\" & report_name
             If IO.File.Exists(report_path) Then
-
-                Dim report_doc As ReportDocument
 
                 report_doc = New CrystalDecisions.CrystalReports.Engine.ReportDocument
 
@@ -346,6 +349,10 @@ Public Class frmProduct_Label_Check
         Finally
             ' Runs after an error or a cancelled save too, so the wait cursor never sticks.
             Me.Cursor = Cursors.Arrow
+            If report_doc IsNot Nothing Then
+                report_doc.Close()
+                report_doc.Dispose()
+            End If
         End Try
     End Sub
 
