@@ -229,6 +229,7 @@ Public Class frmConsignment_Waste
         End Try
     End Sub
     Private Sub cmdPrint_Range_Click(sender As Object, e As EventArgs) Handles cmdPrint_Range.Click
+        Dim CMR As CrystalDecisions.CrystalReports.Engine.ReportDocument = Nothing
         Try
             ' With an empty grid nothing is printed and no message is shown.
             If dgvConsignmentHeader.RowCount > 0 Then
@@ -244,7 +245,7 @@ Public Class frmConsignment_Waste
                 ' The template is looked up in a Reports folder beside the executable.
                 Dim sReportFile As String = My.Application.Info.DirectoryPath & "\Reports\Consignment_Waste.rpt"
                 If IO.File.Exists(sReportFile) Then
-                    Dim CMR As New CrystalDecisions.CrystalReports.Engine.ReportDocument
+                    CMR = New CrystalDecisions.CrystalReports.Engine.ReportDocument
                     CMR.Load(sReportFile)
                     ' Set connection String
                     CMR = Reports.Connections.CrystalConnectionString(CMR)
@@ -280,15 +281,21 @@ Public Class frmConsignment_Waste
         Catch ex As Exception
             MessageBox.Show(ex.Message, "Reporting.frmConsignment_Waste.cmdPrint_Range_Click", MessageBoxButtons.OK, MessageBoxIcon.Error)
             Log.Exception(CurrentUser, ex)
+        Finally
+            If CMR IsNot Nothing Then
+                CMR.Close()
+                CMR.Dispose()
+            End If
         End Try
     End Sub
     Private Sub cmdPrint_Click(sender As Object, e As EventArgs) Handles cmdPrint.Click
+        Dim CMR As CrystalDecisions.CrystalReports.Engine.ReportDocument = Nothing
         Try
             ' Prints the consignment last clicked in the grid; with none chosen nothing is printed.
             If Consignment IsNot Nothing Then
                 Dim sReportFile As String = My.Application.Info.DirectoryPath & "\Reports\Consignment_Waste.rpt"
                 If IO.File.Exists(sReportFile) Then
-                    Dim CMR As New CrystalDecisions.CrystalReports.Engine.ReportDocument
+                    CMR = New CrystalDecisions.CrystalReports.Engine.ReportDocument
                     CMR.Load(sReportFile)
                     CMR = Reports.Connections.CrystalConnectionString(CMR)
                     CMR.SetParameterValue("@ConsignmentHeader", Consignment.ID.ToString)
@@ -312,6 +319,11 @@ Public Class frmConsignment_Waste
         Catch ex As Exception
             MessageBox.Show(ex.Message, "Reporting.frmConsignment_Waste.cmdPrint_Click", MessageBoxButtons.OK, MessageBoxIcon.Error)
             Log.Exception(CurrentUser, ex)
+        Finally
+            If CMR IsNot Nothing Then
+                CMR.Close()
+                CMR.Dispose()
+            End If
         End Try
     End Sub
 #End Region
