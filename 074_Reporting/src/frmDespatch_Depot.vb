@@ -265,6 +265,7 @@ Public Class frmDespatch_Depot
 
     Private Sub cmdPrint_Click(sender As Object, e As EventArgs) Handles cmdPrint.Click
 
+        Dim rptDoc As ReportDocument = Nothing
         Try
 
             Cursor = Cursors.WaitCursor
@@ -273,7 +274,7 @@ Public Class frmDespatch_Depot
 
             If File.Exists(filepath) Then
 
-                Dim rptDoc As New ReportDocument()
+                rptDoc = New ReportDocument()
                 rptDoc.Load(filepath)
 
                 ' The returned document replaces the loaded one, so the connection settings apply
@@ -334,6 +335,10 @@ Public Class frmDespatch_Depot
             DalviTra.Log.Exception(frmConsignments.CurrentUser, ex)
         Finally
             Cursor = Cursors.Arrow
+            If rptDoc IsNot Nothing Then
+                rptDoc.Close()
+                rptDoc.Dispose()
+            End If
         End Try
 
     End Sub
