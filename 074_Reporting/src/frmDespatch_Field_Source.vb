@@ -164,6 +164,7 @@ Public Class frmDespatch_Field_Source
 #Region "Reporting"
 
     Private Sub cmdPrint_Click(sender As Object, e As EventArgs) Handles cmdPrint.Click
+        Dim RPT As CrystalDecisions.CrystalReports.Engine.ReportDocument = Nothing
         Try
             Dim ReportName As String = "Despatch_Source_Field.rpt"
 
@@ -173,7 +174,7 @@ Public Class frmDespatch_Field_Source
 
             ' When the report file is absent, the click does nothing and shows no message.
             If System.IO.File.Exists(File) Then
-                Dim RPT As New CrystalDecisions.CrystalReports.Engine.ReportDocument
+                RPT = New CrystalDecisions.CrystalReports.Engine.ReportDocument
                 RPT.Load(File)
                 RPT = Reports.Connections.CrystalConnectionString(RPT)
                 DalviTra.Settings_Reports.AddToReport(RPT, "ALL", "Company Logo", "imgLogo")
@@ -214,6 +215,10 @@ Public Class frmDespatch_Field_Source
             Log.Exception(Me.CurrentUser, ex)
         Finally
             Me.Cursor = Cursors.Arrow
+            If RPT IsNot Nothing Then
+                RPT.Close()
+                RPT.Dispose()
+            End If
         End Try
     End Sub
 
