@@ -101,11 +101,12 @@ Public Class frmGrading_Detail
 
     Private Sub cmdPrint_Click(sender As Object, e As EventArgs) Handles cmdPrint.Click
         'PURPOSE: Prints (or saves as PDF) the grading detail of this consignment on the grading date.
+        Dim RPTDoc As CrystalDecisions.CrystalReports.Engine.ReportDocument = Nothing
         Try
             Cursor = Cursors.WaitCursor
             Dim strFilename As String = My.Application.Info.DirectoryPath & "\Reports\Grading_Detail.rpt"
             If System.IO.File.Exists(strFilename) Then
-                Dim RPTDoc As New CrystalDecisions.CrystalReports.Engine.ReportDocument
+                RPTDoc = New CrystalDecisions.CrystalReports.Engine.ReportDocument
                 RPTDoc.Load(strFilename)
                 RPTDoc = Reports.Connections.CrystalConnectionString(RPTDoc)
                 RPTDoc.SetParameterValue("@Consignment", String.Format("{0}{1}{2}", "{", Consignment.ID.ToString, "}"))
@@ -132,6 +133,10 @@ Public Class frmGrading_Detail
             DalviTra.Log.Exception(CurrentUser, ex)
         Finally
             Cursor = Cursors.Arrow
+            If RPTDoc IsNot Nothing Then
+                RPTDoc.Close()
+                RPTDoc.Dispose()
+            End If
         End Try
     End Sub
 #End Region
