@@ -143,9 +143,9 @@ Public Class frmPackaging_Waste
         End Try
     End Sub
     Private Sub cmdPrint_Click(sender As Object, e As EventArgs) Handles cmdPrint.Click
+        Dim obj_ReportDocument_ExcludeSickLeave As ReportDocument = Nothing
         Try
             Dim str_ReportPath_ExcludeSickLeave As String
-            Dim obj_ReportDocument_ExcludeSickLeave As ReportDocument
 
             If optProduct.Checked Then
                 If cboProduct.SelectedValue Is Nothing Then
@@ -269,6 +269,11 @@ Public Class frmPackaging_Waste
         Catch ex As Exception
             MessageBox.Show(ex.Message, "cmdPrint_Click", MessageBoxButtons.OK, MessageBoxIcon.Error)
             DalviTra.Log.Exception(CurrentUser, ex)
+        Finally
+            If obj_ReportDocument_ExcludeSickLeave IsNot Nothing Then
+                obj_ReportDocument_ExcludeSickLeave.Close()
+                obj_ReportDocument_ExcludeSickLeave.Dispose()
+            End If
         End Try
     End Sub
     Private Sub LoadProductCombo()
