@@ -210,6 +210,7 @@ Partial Public Class frmSalesOrders_Details
     ''' </summary>
     Private Sub cmdPrint_Click(sender As Object, e As EventArgs)
 
+        Dim Report As CrystalDecisions.CrystalReports.Engine.ReportDocument = Nothing
         Try
             If Sales_Order.ID = Guid.Empty Then
                 MessageBox.Show("Please save the order before printing it.", "Print", MessageBoxButtons.OK, MessageBoxIcon.Information)
@@ -223,7 +224,7 @@ Partial Public Class frmSalesOrders_Details
             End If
 
             Me.Cursor = Cursors.WaitCursor
-            Dim Report As New CrystalDecisions.CrystalReports.Engine.ReportDocument
+            Report = New CrystalDecisions.CrystalReports.Engine.ReportDocument
             Report.Load(ReportPath)
             Report.SetDataSource(Sales_Order_Detail.List(Sales_Order.ID))
             Report.SetParameterValue("@ID", Sales_Order.ID)
@@ -246,6 +247,10 @@ Partial Public Class frmSalesOrders_Details
             Log.Exception(CurrentUser, ex)
         Finally
             Me.Cursor = Cursors.Arrow
+            If Report IsNot Nothing Then
+                Report.Close()
+                Report.Dispose()
+            End If
         End Try
 
     End Sub
