@@ -49,11 +49,13 @@ Public Class frmOrders
       ElseIf CurrentUser Is Nothing Then
         System.Windows.Forms.MessageBox.Show(My.Resources.Strings.Security_Startup_Body, My.Resources.Strings.Security_Startup_Caption, System.Windows.Forms.MessageBoxButtons.OK, System.Windows.Forms.MessageBoxIcon.Warning)
         Me.Close()
+        Exit Sub
       ElseIf CurrentUser.IsInRole("Admin") Or CurrentUser.IsInRole("production") Then
         'Continue
       Else
         System.Windows.Forms.MessageBox.Show(My.Resources.Strings.Security_Check_Body, My.Resources.Strings.Security_Check_Caption, System.Windows.Forms.MessageBoxButtons.OK, System.Windows.Forms.MessageBoxIcon.Warning)
         Me.Close()
+        Exit Sub
       End If
 
       If PritaRia.Licensed_Modules.Core = False Then
@@ -324,7 +326,7 @@ Public Class frmOrders
   Private Sub dgOrders_CellClick(sender As Object, e As DataGridViewCellEventArgs) Handles dgOrders.CellClick
     Try
 
-      If dgOrders.RowCount > 0 Then
+      If dgOrders.RowCount > 0 AndAlso e.RowIndex >= 0 AndAlso e.ColumnIndex >= 0 Then
         'Check if Pacakaging is being clicked to edit the BOM
         If dgOrders.Columns(e.ColumnIndex).Name.ToUpper = "PACKAGING".ToUpper Then
           Dim objOrderID As New Guid
@@ -338,6 +340,7 @@ Public Class frmOrders
 
           Dim frmPack As New frmProduction_Order_Packaging_BOM
           Dim objResponse As DialogResult = frmPack.ShowDialog(CurrentUser, objOrder)
+          frmPack.Dispose()
 
           If objResponse = Windows.Forms.DialogResult.OK Then 'Reload data to update quantites.
             LoadData(Me, e)
