@@ -37,11 +37,13 @@ Public Class frmMarketing_Organisation
                 MessageBox.Show(Template.TemplateValue("Application_Invalid_StartUp"),
                     "Invalid start up", MessageBoxButtons.OK, MessageBoxIcon.Warning)
                 Me.Close()
+                Exit Sub
 
             ElseIf Not (CurrentUser.IsInRole("Admin") Or CurrentUser.IsInRole("Settings")) Then
                 MessageBox.Show(Template.TemplateValue("Application_Access_Denied"),
                     "Access Denied", MessageBoxButtons.OK, MessageBoxIcon.Warning)
                 Me.Close()
+                Exit Sub
 
             End If
             LoadData()
