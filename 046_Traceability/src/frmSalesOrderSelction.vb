@@ -279,10 +279,10 @@ Public Class frmSalesOrderSelction
     End Sub
     Private Sub dgvSalesOrder_CellDoubleClick(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewCellEventArgs) Handles dgvSalesOrder.CellDoubleClick
         Try
-            If dgvSalesOrder.CurrentRow IsNot Nothing Then
+            If e.RowIndex >= 0 Then
                 ' Double-clicking loads the full order from the hidden ID column. When the form
                 ' was opened with ShowDialog, setting DialogResult closes it.
-                Me.SalesOrder = New Sales_Order(New Guid(dgvSalesOrder.CurrentRow.Cells("ID").Value.ToString), False)
+                Me.SalesOrder = New Sales_Order(New Guid(dgvSalesOrder.Rows(e.RowIndex).Cells("ID").Value.ToString), False)
                 Me.DialogResult = Windows.Forms.DialogResult.OK
             End If
         Catch ex As Exception
