@@ -149,6 +149,10 @@ Public Class Harvests
             End If
         Catch ex As Exception
             Throw
+        Finally
+            If dbConn.State = ConnectionState.Open Then
+                dbConn.Close()
+            End If
         End Try
     End Sub
 
