@@ -208,6 +208,10 @@ Public Class Harvests_Use_Log
             End If
         Catch ex As Exception
             Throw
+        Finally
+            If dbConn.State = ConnectionState.Open Then
+                dbConn.Close()
+            End If
         End Try
     End Sub
 
