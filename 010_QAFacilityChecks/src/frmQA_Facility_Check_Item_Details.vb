@@ -150,7 +150,7 @@ GetNew:
             Next
             dgFacilityCheckItemChecks.Columns("imgComment").DisplayIndex = 0
 
-            If dgFacilityCheckItemChecks.Rows.Count > 0 Then
+            If dgFacilityCheckItemChecks.Columns.Contains("Spacer") Then
                 dgFacilityCheckItemChecks.Columns("Spacer").AutoSizeMode = DataGridViewAutoSizeColumnMode.Fill
                 dgFacilityCheckItemChecks.Columns("Spacer").HeaderText = String.Empty
             End If
@@ -288,6 +288,7 @@ GetNew:
                 imgImageCheck.DrawToBitmap(bm, New Rectangle(0, 0, CType(imgImageCheck.Width, Integer), CType(imgImageCheck.Height, Integer)))
                 Dim MSMap As System.IO.MemoryStream = New System.IO.MemoryStream
                 bm.Save(MSMap, System.Drawing.Imaging.ImageFormat.Jpeg)
+                bm.Dispose()
 
 
                 ' The header is saved before the detail below is built, because the detail takes
@@ -480,6 +481,7 @@ GetNew:
 
     Private Sub dgFacilityCheckItemChecks_CellDoubleClick(sender As Object, e As DataGridViewCellEventArgs) Handles dgFacilityCheckItemChecks.CellDoubleClick
         Try
+            If e.RowIndex < 0 Then Exit Sub
             If dgFacilityCheckItemChecks.Columns(e.ColumnIndex).Name.ToUpper = ("INSTRUCTIONS") Or dgFacilityCheckItemChecks.Columns(e.ColumnIndex).Name.ToUpper = ("imgComment").ToUpper Then
                 If dgFacilityCheckItemChecks.Rows.Count > 0 Then
                     Dim ID As New Guid
