@@ -48,6 +48,7 @@ Public Class frmFieldLabour_Export
                                 MessageBoxButtons.OK,
                                 MessageBoxIcon.Exclamation)
                     Me.Close()
+                    Exit Sub
                 Else
                     ' Only Admin or HR users may use this form.
                     If Not (CurrentUser.IsInRole("Admin") Or CurrentUser.IsInRole("HR")) Then
@@ -56,6 +57,7 @@ Public Class frmFieldLabour_Export
                                MessageBoxButtons.OK,
                                MessageBoxIcon.Exclamation)
                         Me.Close()
+                        Exit Sub
                     End If
                 End If
             End If
@@ -131,8 +133,8 @@ Public Class frmFieldLabour_Export
 
         Try
 
-            ' The Spacer settings are applied only when there are rows.
-            If dgLabour.Rows.Count > 0 Then
+            ' The Spacer settings are applied with or without rows.
+            If dgLabour.Columns.Contains("Spacer") Then
                 dgLabour.Columns("Spacer").AutoSizeMode = DataGridViewAutoSizeColumnMode.Fill
                 dgLabour.Columns("Spacer").HeaderText = String.Empty
             End If
