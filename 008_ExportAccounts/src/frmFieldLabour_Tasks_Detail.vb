@@ -6,6 +6,7 @@ Public Class frmFieldLabour_Tasks_Detail
     Protected Property FieldLabour_Task As FieldLabour_Task
 
     Private Opened_As_New As Boolean
+    Private isSaving As Boolean
 
     ''' <summary>
     ''' The task must not be Nothing, because Load reads its ID. An ID of Guid.Empty marks a new
@@ -19,6 +20,7 @@ Public Class frmFieldLabour_Tasks_Detail
 
     Public Overloads Sub Show(User As User)
         CurrentUser = User
+        FieldLabour_Task = New FieldLabour_Task
         MyBase.Show()
     End Sub
 
@@ -65,6 +67,8 @@ Public Class frmFieldLabour_Tasks_Detail
     End Sub
 
     Private Async Sub cmdSave_Click(sender As System.Object, e As System.EventArgs) Handles cmdSave.Click
+        If isSaving Then Exit Sub
+        isSaving = True
         Try
             ' An empty name leaves the dialog open without a message; a name of only spaces is
             ' accepted.
@@ -102,6 +106,8 @@ Public Class frmFieldLabour_Tasks_Detail
         Catch ex As Exception
             MessageBox.Show(ex.Message, "External.Export_Accounts.frmFieldLabour_Tasks_Detail.cmdSave_Click", MessageBoxButtons.OK, MessageBoxIcon.Error)
             Log.Exception(CurrentUser, ex)
+        Finally
+            isSaving = False
         End Try
     End Sub
 
