@@ -21,6 +21,7 @@ Public Class frmFieldLabour_Rigs_Detail
     Public Overloads Sub Show(ByVal User As User)
 
         CurrentUser = User
+        FieldLabour_Rig = New FieldLabour_Rig
         MyBase.Show()
 
     End Sub
@@ -28,8 +29,8 @@ Public Class frmFieldLabour_Rigs_Detail
     Private Sub frmFieldLabour_Rigs_Detail_Load(sender As Object, e As EventArgs) Handles Me.Load
         Try
 
-            ' Requires FieldLabour_Rig to be set, as ShowDialog does; Show(User) leaves it unset,
-            ' and this line then throws into the Catch.
+            ' Requires FieldLabour_Rig to be set, as ShowDialog does; Show(User) sets it to a new
+            ' rig.
             If FieldLabour_Rig.ID = Guid.Empty Then
                 lblRig.Text = My.Resources.Strings.Field_Labour_Rig_New
             Else
