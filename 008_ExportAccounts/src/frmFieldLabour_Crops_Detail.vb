@@ -4,6 +4,8 @@ Public Class frmFieldLabour_Crops_Detail
 
     Public Property CurrentUser As DalviTra.User
     Protected Property FieldLabour_Crop As DalviTra.FieldLabour_Crop
+    Private Opened_As_New As Boolean
+    Private isSaving As Boolean
 
 #End Region
 
@@ -30,6 +32,7 @@ Public Class frmFieldLabour_Crops_Detail
         Try
 
             ' FieldLabour_Crop must be set before the form loads. Show(User) sets it to a new crop.
+            Opened_As_New = Me.FieldLabour_Crop.ID = Guid.Empty
             If Me.FieldLabour_Crop.ID = Guid.Empty Then
                 Me.lblCrop.Text = My.Resources.Strings.Field_Labour_Crop_New
 
@@ -85,6 +88,8 @@ Public Class frmFieldLabour_Crops_Detail
 
     Private Async Sub cmdSave_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdSave.Click
 
+        If isSaving Then Exit Sub
+        isSaving = True
         Try
 
             ' An empty name leaves the dialog open with no message. A name of only spaces passes
@@ -97,9 +102,9 @@ Public Class frmFieldLabour_Crops_Detail
 
             Dim NewRecordFromExternal As Boolean = False
 
-            ' Decided before Save, while ID still shows whether the crop was opened as new; the
-            ' partner copy is told this through NewRecordFromExternal.
-            If Me.FieldLabour_Crop.ID = Guid.Empty Then
+            ' Taken when the dialog loaded, so the partner copy is told whether the crop was opened
+            ' as new, even on a retry after the local save gave it an ID.
+            If Opened_As_New Then
 
                 NewRecordFromExternal = True
 
@@ -139,6 +144,8 @@ Public Class frmFieldLabour_Crops_Detail
         Catch ex As Exception
             MessageBox.Show(ex.Message, "External.Export_Accounts.frmFieldLabour_Croips_Detail.cmdSave_Click", MessageBoxButtons.OK, MessageBoxIcon.Error)
             DalviTra.Log.Exception(Me.CurrentUser, ex)
+        Finally
+            isSaving = False
         End Try
 
     End Sub
