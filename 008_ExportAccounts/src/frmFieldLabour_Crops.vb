@@ -102,8 +102,8 @@ Public Class frmFieldLabour_Crops
 
     Private Sub dgFieldLabourCrops_CellDoubleClick(sender As System.Object, e As System.Windows.Forms.DataGridViewCellEventArgs) Handles dgFieldLabourCrops.CellDoubleClick
         Try
-            ' A double-click anywhere, including a header cell, opens the current row through the
-            ' edit handler.
+            ' A double-click on a header cell has a negative row index and opens nothing.
+            If e.RowIndex < 0 Then Exit Sub
             Me.cmdEdit_Click(Me, e)
         Catch ex As Exception
             MessageBox.Show(ex.Message, "External.Export_Accounts.frmFieldLabour_Rigs.dgFieldLabourCrops_CellDoubleClick", MessageBoxButtons.OK, MessageBoxIcon.Error)
@@ -137,7 +137,7 @@ Public Class frmFieldLabour_Crops
     Public Sub AddFormatColumns()
         Try
 
-            If dgFieldLabourCrops.Rows.Count > 0 Then
+            If dgFieldLabourCrops.Columns.Contains("Spacer") Then
 
                 dgFieldLabourCrops.Columns("Spacer").AutoSizeMode = DataGridViewAutoSizeColumnMode.Fill
                 dgFieldLabourCrops.Columns("Spacer").HeaderText = String.Empty
