@@ -145,7 +145,8 @@ Public Class frmFieldLabour_Rigs
 
     Private Sub dgFieldLabourRigs_CellDoubleClick(ByVal sender As Object, ByVal e As DataGridViewCellEventArgs) Handles dgFieldLabourRigs.CellDoubleClick
         Try
-            ' The clicked cell is ignored, and the edit handler opens the current row.
+            ' A double-click on a header cell has a negative row index and opens nothing.
+            If e.RowIndex < 0 Then Exit Sub
             Call cmdEdit_Click(Me, e)
         Catch ex As Exception
             MessageBox.Show(ex.Message, "External.Export_Accounts.frmFieldLabour_Rigs.dgFieldLabourRigs_CellDoubleClick", MessageBoxButtons.OK, MessageBoxIcon.Error)
