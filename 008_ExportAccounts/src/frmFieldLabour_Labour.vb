@@ -123,7 +123,7 @@ Public Class frmFieldLabour_Labour
 
   Sub AddFormatColumns()
     Try
-      If dgLabour.Rows.Count > 0 Then
+      If dgLabour.Columns.Contains("Spacer") Then
         ' Spacer fills the leftover width so the other columns keep their content size.
         dgLabour.Columns("Spacer").AutoSizeMode = DataGridViewAutoSizeColumnMode.Fill
         dgLabour.Columns("Spacer").HeaderText = String.Empty
@@ -223,6 +223,7 @@ Public Class frmFieldLabour_Labour
 
   Private Sub dgLabour_CellDoubleClick(sender As Object, e As DataGridViewCellEventArgs) Handles dgLabour.CellDoubleClick
     Try
+      If e.RowIndex < 0 Then Exit Sub
       cmdEdit_Click(Me, e)
     Catch ex As Exception
       MessageBox.Show(ex.Message, "External.Export_Accounts.frmFieldLabour_Labour_Detail.dgLabour_CellDoubleClick", MessageBoxButtons.OK, MessageBoxIcon.Error)
