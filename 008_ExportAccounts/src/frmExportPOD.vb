@@ -181,7 +181,7 @@ Public Class frmExportPOD
 
     Public Sub AddFormatColumns()
         Try
-            If dgPOD.Rows.Count > 0 Then
+            If dgPOD.Columns.Contains("Spacer") Then
                 dgPOD.Columns("Spacer").AutoSizeMode = DataGridViewAutoSizeColumnMode.Fill
                 dgPOD.Columns("Spacer").HeaderText = String.Empty
             End If
