@@ -141,8 +141,8 @@ Public Class frmQA_Facility_Checks
     Private Sub dgFacilityChecks_CellDoubleClick(sender As Object, e As System.Windows.Forms.DataGridViewCellEventArgs) Handles dgFacilityChecks.CellDoubleClick
         Try
 
-            ' This goes through CurrentRow rather than e.RowIndex, so a double-click on a header
-            ' opens the current row too.
+            ' A double-click on a header cell has a negative row index and opens nothing.
+            If e.RowIndex < 0 Then Exit Sub
             cmdSelectFacility_Click(Me, e)
         Catch ex As Exception
             MessageBox.Show(ex.Message, "QA_facility_Checks.frmQa-facility_Checks.dgFacilityChecks_CellDoubleClick", MessageBoxButtons.OK, MessageBoxIcon.Error)
