@@ -44,8 +44,8 @@ Public Class frmQA_Facility_History
 
     Sub AddFormatColumns()
         Try
-            ' The spacer is only set to Fill and given a blank header when the list has rows.
-            If dgFacilityAnswerHeaderHistory.Rows.Count > 0 Then
+            ' The spacer is set to Fill and given a blank header, with or without rows.
+            If dgFacilityAnswerHeaderHistory.Columns.Contains("Spacer") Then
                 dgFacilityAnswerHeaderHistory.Columns("Spacer").AutoSizeMode = DataGridViewAutoSizeColumnMode.Fill
                 dgFacilityAnswerHeaderHistory.Columns("Spacer").HeaderText = String.Empty
             End If
@@ -115,6 +115,7 @@ Public Class frmQA_Facility_History
 
     Private Sub dgFacilityAnswerHeaderHistory_CellDoubleClick(sender As Object, e As DataGridViewCellEventArgs) Handles dgFacilityAnswerHeaderHistory.CellDoubleClick
         Try
+            If e.RowIndex < 0 Then Exit Sub
             cmdView_Click(Me, e)
         Catch ex As Exception
             MessageBox.Show(ex.Message, "QA_Facility_Checks_frmQA_Facility_History.dgFacilityAnswerHeaderHistory_CellDoubleClick", MessageBoxButtons.OK, MessageBoxIcon.Error)
