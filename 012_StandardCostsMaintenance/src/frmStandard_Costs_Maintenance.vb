@@ -133,8 +133,8 @@ Public Class frmStandard_Costs_Maintenance
 
     Public Sub AddFormatColumns()
         Try
-            ' The Spacer layout is only applied when there are rows.
-            If dgCosts.Rows.Count > 0 Then
+            ' The Spacer layout is applied with or without rows.
+            If dgCosts.Columns.Contains("Spacer") Then
                 dgCosts.Columns("Spacer").AutoSizeMode = DataGridViewAutoSizeColumnMode.Fill
                 dgCosts.Columns("Spacer").HeaderText = String.Empty
             End If
