@@ -249,8 +249,9 @@ Public Class frmVarieties
     ''' <param name="e">Event arguments that can be examined.</param>
     Private Sub dgVarieties_CellContentClick(sender As Object, e As DataGridViewCellEventArgs) Handles dgVarieties.CellContentClick
         Try
-            ' A content click edits the current row, with the same no-row and first-row rules as
-            ' the Edit button.
+            ' A content click on a data row edits the current row, with the same no-row and
+            ' first-row rules as the Edit button; a header cell has a negative row index.
+            If e.RowIndex < 0 Then Exit Sub
             cmdEdit_Click(Me, e)
         Catch ex As Exception
             MessageBox.Show(String.Format("{0}{1}({2})", ex.Message, vbCrLf,
