@@ -186,9 +186,9 @@ Public Class frmShelf_Life
 
     Public Sub AddFormatColumns()
         Try
-            ' Spacer and Product are touched only once rows exist, since on the call from Load the
-            ' grid holds no columns yet.
-            If dgShelfLife.Rows.Count > 0 Then
+            ' Spacer and Product are touched only once the grid has its columns, which it lacks on
+            ' the call from Load.
+            If dgShelfLife.Columns.Contains("Spacer") Then
                 dgShelfLife.Columns("Spacer").AutoSizeMode = DataGridViewAutoSizeColumnMode.Fill
                 dgShelfLife.Columns("Spacer").HeaderText = String.Empty
                 dgShelfLife.Columns("Product").Width = 190
@@ -243,8 +243,9 @@ Public Class frmShelf_Life
 
     Private Sub dgShelfLife_CellDoubleClick(ByVal sender As System.Object, ByVal e As System.Windows.Forms.DataGridViewCellEventArgs) Handles dgShelfLife.CellDoubleClick
         Try
-            ' Reuses the edit handler, which ignores its arguments and opens the current row, so a
-            ' double-click on a header also opens it.
+            ' Reuses the edit handler, which opens the current row. A double-click on a header cell
+            ' has a negative row index and opens nothing.
+            If e.RowIndex < 0 Then Exit Sub
             cmdEdit_Click(Me, e)
         Catch ex As Exception
             MessageBox.Show(ex.Message, "Shelf_Life.frmShelf_Life.dgShelfLife_CellDoubleClick", MessageBoxButtons.OK, MessageBoxIcon.Error)
