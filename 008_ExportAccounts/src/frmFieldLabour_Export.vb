@@ -37,28 +37,22 @@ Public Class frmFieldLabour_Export
 
         Try
 
-            ' With a debugger attached and no user passed in, a fixed admin user is used, so the
-            ' form can be run on its own.
-            If System.Diagnostics.Debugger.IsAttached And CurrentUser Is Nothing Then
-                CurrentUser = New User(DalviTra.User.UserIDFromUsername("Admin.Strator"))
+            If CurrentUser Is Nothing Then
+                MessageBox.Show(My.Resources.Strings.Security_Startup_Body,
+                            My.Resources.Strings.Security_Startup_Caption,
+                            MessageBoxButtons.OK,
+                            MessageBoxIcon.Exclamation)
+                Me.Close()
+                Exit Sub
             Else
-                If CurrentUser Is Nothing Then
-                    MessageBox.Show(My.Resources.Strings.Security_Startup_Body,
-                                My.Resources.Strings.Security_Startup_Caption,
-                                MessageBoxButtons.OK,
-                                MessageBoxIcon.Exclamation)
+                ' Only Admin or HR users may use this form.
+                If Not (CurrentUser.IsInRole("Admin") Or CurrentUser.IsInRole("HR")) Then
+                    MessageBox.Show(My.Resources.Strings.Security_Check_Body,
+                           My.Resources.Strings.Security_Check_Caption,
+                           MessageBoxButtons.OK,
+                           MessageBoxIcon.Exclamation)
                     Me.Close()
                     Exit Sub
-                Else
-                    ' Only Admin or HR users may use this form.
-                    If Not (CurrentUser.IsInRole("Admin") Or CurrentUser.IsInRole("HR")) Then
-                        MessageBox.Show(My.Resources.Strings.Security_Check_Body,
-                               My.Resources.Strings.Security_Check_Caption,
-                               MessageBoxButtons.OK,
-                               MessageBoxIcon.Exclamation)
-                        Me.Close()
-                        Exit Sub
-                    End If
                 End If
             End If
 
