@@ -18,9 +18,7 @@ Public Class frmFieldLabour_Labour
     Try
 
       'Check user
-      If Debugger.IsAttached And CurrentUser Is Nothing Then
-        CurrentUser = New DalviTra.User(DalviTra.User.UserIDFromUsername("Admin.Strator"))
-      ElseIf CurrentUser Is Nothing Then
+      If CurrentUser Is Nothing Then
         MessageBox.Show(My.Resources.Strings.Security_Startup_Body, My.Resources.Strings.Security_Startup_Caption, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
         Me.Close()
         Exit Sub
