@@ -30,11 +30,8 @@ Public Class frmQA_Facility_Checks
         Try
             Me.Cursor = Cursors.WaitCursor
 
-            ' Only with a debugger attached does a missing user fall back to a fixed account, so
-            ' the form can be started on its own. Otherwise a missing user closes the form.
-            If System.Diagnostics.Debugger.IsAttached And CurrentUser Is Nothing Then
-                CurrentUser = New DalviTra.User(DalviTra.User.UserIDFromUsername("Admin.Strator"))
-            ElseIf CurrentUser Is Nothing Then
+            ' A missing user closes the form.
+            If CurrentUser Is Nothing Then
                 MessageBox.Show(DalviTra.Template.TemplateValue("Application_Invalid_StartUp"), "Invalid start up", MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
                 Me.Close()
                 Return
