@@ -43,12 +43,8 @@ Public Class frmVarieties
     Private Sub frmVarieties_Load(sender As Object, e As EventArgs) Handles Me.Load
         Try
             Me.Cursor = Cursors.WaitCursor
-            ' With a debugger attached and no user supplied, a user looked up by name is
-            ' substituted so the screen can open. Without a debugger, a missing user or a user in
-            ' neither role gets a message and Close.
-            If Debugger.IsAttached And IsNothing(CurrentUser) Then
-                CurrentUser = New User(User.UserIDFromUsername("Admin.Strator"))
-            ElseIf IsNothing(CurrentUser) Then
+            ' A missing user or a user in neither role gets a message and Close.
+            If IsNothing(CurrentUser) Then
                 MessageBox.Show(My.Resources.Strings.Security_Startup_Body,
                                 My.Resources.Strings.Security_Startup_Caption, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
                 Me.Close()
