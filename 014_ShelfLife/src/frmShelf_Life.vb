@@ -54,11 +54,8 @@ Public Class frmShelf_Life
 
     Private Sub frmShelf_Life_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
         Try
-            ' Under a debugger with no user passed, a fixed account is loaded. Outside a debugger,
-            ' a missing user, or one without the Admin or QA role, gets a warning.
-            If System.Diagnostics.Debugger.IsAttached And CurrentUser Is Nothing Then
-                CurrentUser = New User(User.UserIDFromUsername("Admin.Strator"))
-            ElseIf CurrentUser Is Nothing Then
+            ' A missing user, or one without the Admin or QA role, gets a warning.
+            If CurrentUser Is Nothing Then
                 MessageBox.Show(Template.TemplateValue("Application_Invalid_StartUp"), "Invalid start up", MessageBoxButtons.OK, MessageBoxIcon.Warning)
                 Me.Close()
                 Exit Sub
