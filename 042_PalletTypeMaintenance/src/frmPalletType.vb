@@ -38,11 +38,7 @@ Public Class frmPalletType
                 Dim Enc As New Encryption(New Guid("00000000-0000-0000-0000-000000000000"))
             End If
 
-            ' With a debugger attached and no user supplied, a user is looked up by a fixed
-            ' username so the screen can be opened on its own.
-            If Debugger.IsAttached And CurrentUser Is Nothing Then
-                CurrentUser = New User(User.UserIDFromUsername("Admin.Strator"))
-            ElseIf CurrentUser Is Nothing Then
+            If CurrentUser Is Nothing Then
                 MessageBox.Show(Template.TemplateValue("Application_Invalid_StartUp"), "Invalid start up", MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
                 Close()
                 Exit Sub
