@@ -44,9 +44,7 @@ Public Class frmOrders
 
       Dim objEncryption As New DalviTra.Encryption(New Guid("00000000-0000-0000-0000-000000000000"))
 
-      If Debugger.IsAttached = True And CurrentUser Is Nothing Then
-        CurrentUser = New DalviTra.User(DalviTra.User.UserIDFromUsername("Admin.Strator"))
-      ElseIf CurrentUser Is Nothing Then
+      If CurrentUser Is Nothing Then
         System.Windows.Forms.MessageBox.Show(My.Resources.Strings.Security_Startup_Body, My.Resources.Strings.Security_Startup_Caption, System.Windows.Forms.MessageBoxButtons.OK, System.Windows.Forms.MessageBoxIcon.Warning)
         Me.Close()
         Exit Sub
