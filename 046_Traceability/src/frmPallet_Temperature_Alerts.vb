@@ -53,27 +53,17 @@ Public Class frmPallet_Temperature_Alerts
     Private Sub frmPallet_Temperature_Alerts_Load(sender As Object, e As EventArgs) Handles MyBase.Load
         Try
 
-            ' With a debugger attached and no user passed, the form runs as the account found by
-            ' that username, and the role check in the Else branch is not applied.
-            If Debugger.IsAttached And CurrentUser Is Nothing Then
+            If CurrentUser Is Nothing Then
 
-                CurrentUser = New User(User.UserIDFromUsername("Admin.Strator"))
+                MessageBox.Show(Template.TemplateValue("Application_Invalid_StartUp"), "Invalid start up", MessageBoxButtons.OK, MessageBoxIcon.Warning)
+                Me.Close()
+                Exit Sub
 
-            Else
+            ElseIf Not (CurrentUser.IsInRole("Admin") Or CurrentUser.IsInRole("QA")) Then
 
-                If CurrentUser Is Nothing Then
-
-                    MessageBox.Show(Template.TemplateValue("Application_Invalid_StartUp"), "Invalid start up", MessageBoxButtons.OK, MessageBoxIcon.Warning)
-                    Me.Close()
-                    Exit Sub
-
-                ElseIf Not (CurrentUser.IsInRole("Admin") Or CurrentUser.IsInRole("QA")) Then
-
-                    MessageBox.Show(Template.TemplateValue("Application_Access_Denied"), "Access Denied", MessageBoxButtons.OK, MessageBoxIcon.Warning)
-                    Me.Close()
-                    Exit Sub
-
-                End If
+                MessageBox.Show(Template.TemplateValue("Application_Access_Denied"), "Access Denied", MessageBoxButtons.OK, MessageBoxIcon.Warning)
+                Me.Close()
+                Exit Sub
 
             End If
 
