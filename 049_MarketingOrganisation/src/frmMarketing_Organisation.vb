@@ -27,13 +27,7 @@ Public Class frmMarketing_Organisation
             Me.Cursor = Cursors.WaitCursor
             ' This runs only when a debugger is attached. The instance is not kept.
             If Debugger.IsAttached Then Dim Encryption_ As New Encryption(New Guid("F0572ADE-292E-4E5C-A8DA-AAD75281835B"))
-            ' When a debugger is attached and no user was passed in, a user is looked up by name
-            ' so the form can be run on its own.
-            If Debugger.IsAttached And CurrentUser Is Nothing Then
-                ' Only use this line when testing / developing, never in a live environment!
-                CurrentUser = New User(User.UserIDFromUsername("Admin.Strator"))
-
-            ElseIf CurrentUser Is Nothing Then
+            If CurrentUser Is Nothing Then
                 MessageBox.Show(Template.TemplateValue("Application_Invalid_StartUp"),
                     "Invalid start up", MessageBoxButtons.OK, MessageBoxIcon.Warning)
                 Me.Close()
