@@ -15,9 +15,7 @@ Public Class frmCustomer_Returns
                 Dim Crypt As New Encryption(New Guid("00000000-0000-0000-0000-000000000000"))
             End If
 
-            If System.Diagnostics.Debugger.IsAttached And Me.CurrentUser Is Nothing Then
-                Me.CurrentUser = New User(User.UserIDFromUsername("Admin.Strator"))
-            ElseIf Me.CurrentUser Is Nothing Then
+            If Me.CurrentUser Is Nothing Then
                 MessageBox.Show(Template.TemplateValue("Application_Invalid_StartUp"), "Invalid start up", MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
                 Me.Close()
                 Exit Sub
