@@ -27,10 +27,7 @@ Public Class frmStock_Write_Off
             If Debugger.IsAttached Then
                 Dim Encrypt As New Encryption(New Guid("00000000-0000-0000-0000-000000000000"))
             End If
-            'If Not user is nothing then this is a live environment..and not via the stand alone debug...
-            If Debugger.IsAttached And CurrentUser Is Nothing Then
-                CurrentUser = New DalviTra.User(DalviTra.User.UserIDFromUsername("Admin.Strator"))
-            ElseIf CurrentUser Is Nothing Then
+            If CurrentUser Is Nothing Then
                 MessageBox.Show(DalviTra.Template.TemplateValue("Application_Invalid_StartUp"), "Invalid start up", MessageBoxButtons.OK, MessageBoxIcon.Warning)
                 Close()
                 Exit Sub
