@@ -28,11 +28,7 @@ Public Class frmUserList
         Dim Encryption As New DalviTra.Encryption(New Guid("00000000-0000-0000-0000-000000000000"))
       End If
 
-      ' With a debugger attached and no user passed in, the form runs as the built-in admin
-      ' account instead of refusing to start.
-      If Debugger.IsAttached And CurrentUser Is Nothing Then
-        CurrentUser = New User(User.UserIDFromUsername("Admin.Strator"))
-      ElseIf CurrentUser Is Nothing Then
+      If CurrentUser Is Nothing Then
         MessageBox.Show(Template.TemplateValue("Application_Invalid_StartUp"), "Invalid start up", MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
         Me.Close()
         Exit Sub
