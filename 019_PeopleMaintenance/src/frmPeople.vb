@@ -55,13 +55,7 @@ Public Class frmPeople
 
             End If
 
-            ' When a debugger is attached and no user was passed, a fallback user is loaded so the
-            ' form can open.
-            If Debugger.IsAttached And CurrentUser Is Nothing Then
-
-                CurrentUser = New DalviTra.User(DalviTra.User.UserIDFromUsername("Admin.Strator"))
-
-            ElseIf CurrentUser Is Nothing Then
+            If CurrentUser Is Nothing Then
 
                 MessageBox.Show(My.Resources.Strings.Security_Startup_Body,
                                 My.Resources.Strings.Security_Startup_Caption,
