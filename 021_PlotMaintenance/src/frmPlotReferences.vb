@@ -31,10 +31,7 @@ Public Class frmPlotReferences
 		Try
 			Cursor = Cursors.WaitCursor
 
-			If Debugger.IsAttached And CurrentUser Is Nothing Then
-				Dim strAdmin As Guid = DalviTra.User.UserIDFromUsername("Admin.Strator")
-				CurrentUser = New DalviTra.User(strAdmin)
-			ElseIf CurrentUser Is Nothing Then
+			If CurrentUser Is Nothing Then
 				MessageBox.Show(My.Resources.strings.Security_Startup_Body, My.Resources.strings.Security_Startup_Caption, MessageBoxButtons.OK, MessageBoxIcon.Warning)
 				Close()
 				Exit Sub
