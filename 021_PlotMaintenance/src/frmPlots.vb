@@ -64,21 +64,15 @@ Public Class frmPlots
     Private Sub frmPlots_Load(sender As System.Object, e As System.EventArgs) Handles MyBase.Load
         Try
             Cursor = Cursors.WaitCursor
-            ' With a debugger attached and no user passed in, a fixed account is looked up by
-            ' username instead of showing the startup warning.
-            If System.Diagnostics.Debugger.IsAttached And CurrentUser Is Nothing Then
-                CurrentUser = New DalviTra.User(DalviTra.User.UserIDFromUsername("Admin.Strator"))
+            If CurrentUser Is Nothing Then
+                MessageBox.Show(My.Resources.strings.Security_Startup_Body, My.Resources.strings.Security_Startup_Caption, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
+                Me.Close()
+                Exit Sub
             Else
-                If CurrentUser Is Nothing Then
-                    MessageBox.Show(My.Resources.strings.Security_Startup_Body, My.Resources.strings.Security_Startup_Caption, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
+                If Not (CurrentUser.IsInRole("Admin") Or CurrentUser.IsInRole("Farming")) Then
+                    MessageBox.Show(My.Resources.strings.Security_Check_Body, My.Resources.strings.Security_Check_Caption, MessageBoxButtons.OK, MessageBoxIcon.Warning)
                     Me.Close()
                     Exit Sub
-                Else
-                    If Not (CurrentUser.IsInRole("Admin") Or CurrentUser.IsInRole("Farming")) Then
-                        MessageBox.Show(My.Resources.strings.Security_Check_Body, My.Resources.strings.Security_Check_Caption, MessageBoxButtons.OK, MessageBoxIcon.Warning)
-                        Me.Close()
-                        Exit Sub
-                    End If
                 End If
             End If
             With cboField
