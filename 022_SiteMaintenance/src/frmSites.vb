@@ -25,7 +25,7 @@ Public Class frmSites
 #Region "Shows"
     ''' <summary>
     ''' Callers must use these overloads so that CurrentUser is set. Without a user, Load refuses
-    ''' the form unless a debugger is attached.
+    ''' the form.
     ''' </summary>
     Public Shadows Function ShowDialog(ByVal User As DalviTra.User) As DialogResult
         CurrentUser = User
@@ -44,11 +44,7 @@ Public Class frmSites
         Try
             Me.Cursor = Cursors.WaitCursor
 
-            ' When a debugger is attached and no user was passed, the form runs as the named user
-            ' instead.
-            If System.Diagnostics.Debugger.IsAttached And CurrentUser Is Nothing Then
-                CurrentUser = New DalviTra.User(DalviTra.User.UserIDFromUsername("Admin.Strator"))
-            ElseIf CurrentUser Is Nothing Then
+            If CurrentUser Is Nothing Then
                 MessageBox.Show(My.Resources.Strings.Security_Startup_Body, My.Resources.Strings.Security_Startup_Caption, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
                 Me.Close()
                 Exit Sub
