@@ -40,11 +40,7 @@ Public Class frmStock_Useage_Allocation
                 Dim crypt As New DalviTra.Encryption(New System.Guid("00000000-0000-0000-0000-000000000000"))
             End If
 
-            ' With a debugger attached and no user supplied, the form runs as a fixed admin
-            ' account instead of refusing to start.
-            If Debugger.IsAttached And frmStock_Report.CurrentUser Is Nothing Then
-                frmStock_Report.CurrentUser = New User(User.UserIDFromUsername("Admin.Strator"))
-            ElseIf frmStock_Report.CurrentUser Is Nothing Then
+            If frmStock_Report.CurrentUser Is Nothing Then
                 MessageBox.Show(DalviTra.Template.TemplateValue("Application_Invalid_StartUp"), "Invalid start up", MessageBoxButtons.OK, MessageBoxIcon.Warning)
                 Me.Close()
                 Exit Sub
