@@ -58,10 +58,7 @@ Public Class frmConsignments
             If Debugger.IsAttached Then Dim tmp As New Encryption(New Guid("00000000-0000-0000-0000-000000000000"))
 
             ' Check Security
-            If Debugger.IsAttached And CurrentUser Is Nothing Then
-                ' Only Permited To bypass security check if in Debug Mode
-                CurrentUser = New DalviTra.User(DalviTra.User.UserIDFromUsername("Admin.Strator"))
-            ElseIf CurrentUser Is Nothing Then
+            If CurrentUser Is Nothing Then
                 MessageBox.Show(My.Resources.Strings.Security_Startup_Body, My.Resources.Strings.Security_Startup_Caption, MessageBoxButtons.OK, MessageBoxIcon.Warning)
                 Me.Close()
                 Exit Sub
