@@ -32,10 +32,7 @@ Public Class frmPallet_Details_Change
 			If Debugger.IsAttached Then
 				Dim Enc As New DalviTra.Encryption(New Guid("00000000-0000-0000-0000-000000000000"))
 			End If
-			If Debugger.IsAttached And CurrentUser Is Nothing Then
-				'Create fake user permissions if debugger attached
-				CurrentUser = New DalviTra.User(DalviTra.User.UserIDFromUsername("Admin.Strator"))
-			ElseIf CurrentUser Is Nothing Then
+			If CurrentUser Is Nothing Then
 				MessageBox.Show(My.Resources.Strings.Security_Startup_Body, My.Resources.Strings.Security_Startup_Caption, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
 				Me.Close()
 				Exit Sub
