@@ -33,11 +33,7 @@ Public Class frmPallets
 
     Private Sub frmPallets_Load(sender As Object, e As EventArgs) Handles Me.Load
         Try
-            ' Under the debugger, a missing user falls back to the named admin account so the form
-            ' can be opened directly.
-            If Debugger.IsAttached And CurrentUser Is Nothing Then
-                CurrentUser = New DalviTra.User(DalviTra.User.UserIDFromUsername("Admin.Strator"))
-            ElseIf CurrentUser Is Nothing Then
+            If CurrentUser Is Nothing Then
                 MessageBox.Show(Template.TemplateValue("Application_Invalid_StartUp"), "Invalid start up", MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
                 Me.Close()
                 Exit Sub
