@@ -42,18 +42,14 @@ Public Class frmPallet_BookIn
     End Sub
 
     ''' <summary>
-    ''' Load form create current user if not supplied
+    ''' Load form, close it if no current user is supplied
     ''' </summary>
     ''' <param name="sender">System.Object sender</param>
     ''' <param name="e">System.EventArgs e</param>
     Private Sub frmPallet_BookIn_Load(sender As Object, e As EventArgs) Handles Me.Load
         Try
 
-            ' Only with a debugger attached does a missing user fall back to the Admin.Strator
-            ' account.
-            If Debugger.IsAttached And CurrentUser Is Nothing Then
-                CurrentUser = New User(User.UserIDFromUsername("Admin.Strator"))
-            ElseIf CurrentUser Is Nothing Then
+            If CurrentUser Is Nothing Then
                 MessageBox.Show(Template.TemplateValue("Application_Invalid_StartUp"), "Invalid start up", MessageBoxButtons.OK, MessageBoxIcon.Warning)
                 Close()
             ElseIf Not (CurrentUser.IsInRole("Admin") Or CurrentUser.IsInRole("stock")) Then
