@@ -56,11 +56,7 @@ Public Class frmPallet_Despatch_Header
     Private Sub frmPallet_Despatch_Header_Load(sender As Object, e As EventArgs) Handles MyBase.Load
         Try
 
-            ' Only under the debugger, a missing user is replaced by a fixed account so the form
-            ' can be run on its own.
-            If System.Diagnostics.Debugger.IsAttached And Me.CurrentUser Is Nothing Then
-                Me.CurrentUser = New User(User.UserIDFromUsername("Admin.Strator"))
-            ElseIf Me.CurrentUser Is Nothing Then
+            If Me.CurrentUser Is Nothing Then
                 MessageBox.Show(Template.TemplateValue("Application_Invalid_StartUp"),
                                 "Invalid start up",
                                 MessageBoxButtons.OK,
