@@ -26,11 +26,7 @@ Public Class frmPallet_Remove_From_Despatch
     Private Sub frmPallet_Remove_From_Despatch_Load(sender As Object, e As EventArgs) Handles MyBase.Load
         Try
 
-            ' With a debugger attached and no user, a fixed account is loaded and the role check
-            ' below is skipped.
-            If Debugger.IsAttached And CurrentUser Is Nothing Then
-                CurrentUser = New User(User.UserIDFromUsername("Admin.Strator"))
-            ElseIf CurrentUser Is Nothing Then
+            If CurrentUser Is Nothing Then
                 MessageBox.Show(Template.TemplateValue("Application_Invalid_StartUp"), "Invalid start up", MessageBoxButtons.OK, MessageBoxIcon.Warning)
                 Close()
             ElseIf Not (CurrentUser.IsInRole("Admin") Or CurrentUser.IsInRole("Despatch")) Then
