@@ -56,12 +56,7 @@ Partial Public Class frmPallet_Split
 
         Try
 
-            If System.Diagnostics.Debugger.IsAttached And CurrentUser Is Nothing Then
-
-                ' Debugger is being used, assume administrator
-                CurrentUser = New DalviTra.User(DalviTra.User.UserIDFromUsername("Admin.Strator"))
-
-            ElseIf CurrentUser Is Nothing Then
+            If CurrentUser Is Nothing Then
 
                 MessageBox.Show(DalviTra.Template.TemplateValue("Application_Invalid_StartUp"), "Invalid start up", MessageBoxButtons.OK, MessageBoxIcon.Warning)
                 Me.Close()
