@@ -52,11 +52,7 @@ Public Class frmPallets
 
         Try
 
-            If Debugger.IsAttached And CurrentUser Is Nothing Then
-                'Default the user for debugging only
-                Me.CurrentUser = New User(User.UserIDFromUsername("Admin.Strator"))
-
-            ElseIf CurrentUser Is Nothing Then
+            If CurrentUser Is Nothing Then
                 'Make the user select the user
                 MessageBox.Show(Template.TemplateValue("Application_Invalid_StartUp"), "Invalid start up", MessageBoxButtons.OK, MessageBoxIcon.Warning)
                 Me.Close()
