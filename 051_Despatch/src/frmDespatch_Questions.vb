@@ -178,11 +178,7 @@ Public Class frmDespatch_Questions
 #Region "Load Form"
     Private Sub frmDespatch_Questions_Load(sender As Object, e As EventArgs) Handles Me.Load
         Try
-            ' With a debugger attached and no user passed in, a fixed admin account is loaded;
-            ' otherwise a missing user closes the form.
-            If Debugger.IsAttached And CurrentUser Is Nothing Then
-                CurrentUser = New User(User.UserIDFromUsername("Admin.Strator"))
-            ElseIf CurrentUser Is Nothing Then
+            If CurrentUser Is Nothing Then
                 MessageBox.Show(Template.TemplateValue("Application_Invalid_StartUp"), "Invalid start up", MessageBoxButtons.OK, MessageBoxIcon.Warning)
                 Me.Close()
             Else
