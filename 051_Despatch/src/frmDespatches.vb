@@ -51,11 +51,7 @@ Public Class frmDespatches
                 Dim enc As New DalviTra.Encryption(Guid.Parse("00000000-0000-0000-0000-000000000000"))
             End If
 
-            ' With a debugger attached and no user passed in, a fixed user is loaded so the form
-            ' can be run on its own.
-            If Debugger.IsAttached And CurrentUser Is Nothing Then
-                CurrentUser = New DalviTra.User(DalviTra.User.UserIDFromUsername("Admin.Strator"))
-            ElseIf CurrentUser Is Nothing Then
+            If CurrentUser Is Nothing Then
                 MessageBox.Show(Template.TemplateValue("Application_Invalid_StartUp"), "Invalid start up", MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
                 Me.Close()
                 Exit Sub
