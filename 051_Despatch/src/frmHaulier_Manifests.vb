@@ -56,9 +56,7 @@ Public Class frmHaulier_Manifests
 
         Try
 
-            If Debugger.IsAttached = True And CurrentUser Is Nothing Then
-                CurrentUser = New User(User.UserIDFromUsername("Admin.Strator"))
-            ElseIf CurrentUser Is Nothing Then
+            If CurrentUser Is Nothing Then
                 MessageBox.Show(Template.TemplateValue("Application_Invalid_StartUp"), "Invalid start up", MessageBoxButtons.OK, MessageBoxIcon.Warning)
                 Me.Close()
                 Exit Sub
