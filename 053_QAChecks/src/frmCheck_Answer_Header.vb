@@ -32,13 +32,7 @@ Public Class frmCheck_Answer_Header
     Private Sub frmCheck_Answer_Header_Load(sender As Object, e As EventArgs) Handles MyBase.Load
         Try
             Me.Cursor = Cursors.WaitCursor
-            ' When run under a debugger with no user, this falls back to a fixed account so the
-            ' form can open on its own.
-            If System.Diagnostics.Debugger.IsAttached And Me.CurrentUser Is Nothing Then
-
-                Me.CurrentUser = New DalviTra.User(DalviTra.User.UserIDFromUsername("Admin.Strator"))
-
-            ElseIf Me.CurrentUser Is Nothing Then
+            If Me.CurrentUser Is Nothing Then
 
                 MessageBox.Show(DalviTra.Template.TemplateValue("Application_Invalid_StartUp"), "Invalid start up", MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
                 Me.Close()
@@ -55,7 +49,7 @@ Public Class frmCheck_Answer_Header
                 End If
 
             End If
-            ' The licence check runs for every user, including the debugger fallback.
+            ' The licence check runs for every user.
             If Me.QACheckType = emQAType.Packaging And Not PritaRia.Licensed_Modules.PackagingChecks Then
                 MessageBox.Show(PritaRia.Licensed_Modules.Not_Licensed_Module_Message, "Licence Invalid", MessageBoxButtons.OK, MessageBoxIcon.Information)
                 Me.Close()
