@@ -104,9 +104,7 @@ Public Class frmQA_Template_Header
             If Debugger.IsAttached Then
                 Dim o As New DalviTra.Encryption(New Guid("00000000-0000-0000-0000-000000000000"))
             End If
-            If Debugger.IsAttached And Me.CurrentUser Is Nothing Then
-                Me.CurrentUser = New DalviTra.User(DalviTra.User.UserIDFromUsername("Admin.Strator"))
-            ElseIf Me.CurrentUser Is Nothing Then
+            If Me.CurrentUser Is Nothing Then
                 MessageBox.Show(DalviTra.Template.TemplateValue("Application_Invalid_StartUp"), "Invalid Start Up", MessageBoxButtons.OK, MessageBoxIcon.Warning)
                 Me.Close()
                 Exit Sub
