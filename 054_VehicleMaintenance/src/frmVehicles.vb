@@ -43,9 +43,7 @@ Public Class frmVehicles
                 Dim Encryption As New Encryption(New Guid("00000000-0000-0000-0000-000000000000"))
 
             End If
-            If Debugger.IsAttached And CurrentUser Is Nothing Then
-                CurrentUser = New User(User.UserIDFromUsername("Admin.Strator"))
-            ElseIf CurrentUser Is Nothing Then
+            If CurrentUser Is Nothing Then
                 MessageBox.Show(My.Resources.Strings.Security_Startup_Body, My.Resources.Strings.Security_Startup_Caption, MessageBoxButtons.OK, MessageBoxIcon.Warning)
                 Me.Close()
                 Exit Sub
