@@ -41,12 +41,7 @@ Public Class frmPackaging_Products
             Me.Cursor = Cursors.WaitCursor
 
 
-            ' Under the debugger with no user given, the user is looked up by this username so the
-            ' form can open on its own.
-            If Debugger.IsAttached = True And CurrentUser Is Nothing Then
-                CurrentUser = New DalviTra.User(DalviTra.User.UserIDFromUsername("Admin.Strator"))
-
-            ElseIf CurrentUser Is Nothing Then
+            If CurrentUser Is Nothing Then
                 MessageBox.Show(DalviTra.Template.TemplateValue("Application_Invalid_StartUp"), "Invalid start up", MessageBoxButtons.OK, MessageBoxIcon.Warning)
                 Me.Close()
                 Exit Sub
