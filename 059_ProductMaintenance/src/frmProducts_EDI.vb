@@ -32,11 +32,7 @@ Public Class frmProducts_EDI
 
             Me.Cursor = Cursors.WaitCursor
 
-            ' When a debugger is attached and no user was passed in, it falls back to the user
-            ' found by this username instead of refusing to start.
-            If Debugger.IsAttached And CurrentUser Is Nothing Then
-                CurrentUser = New DalviTra.User(DalviTra.User.UserIDFromUsername("Admin.Strator"))
-            ElseIf CurrentUser Is Nothing Then
+            If CurrentUser Is Nothing Then
                 MessageBox.Show(DalviTra.Template.TemplateValue("Application_Invalid_StartUp"), "Invalid start up", MessageBoxButtons.OK, MessageBoxIcon.Warning)
                 Me.Close()
                 Exit Sub
