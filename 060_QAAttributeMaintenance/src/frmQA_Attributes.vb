@@ -55,12 +55,7 @@ Public Class frmQA_Attributes
             End If
 
             'Actually do some loading, load all the data relevant to the current user, just load all
-            If System.Diagnostics.Debugger.IsAttached And Me.CurrentUser Is Nothing Then
-                ' With a debugger attached and no user passed, a user is loaded by username so the
-                ' form can open on its own. The role check below is in the same ElseIf chain, so
-                ' it is skipped on this path.
-                Me.CurrentUser = New DalviTra.User(DalviTra.User.UserIDFromUsername("Admin.Strator"))
-            ElseIf Me.CurrentUser Is Nothing Then
+            If Me.CurrentUser Is Nothing Then
                 MessageBox.Show(DalviTra.Template.TemplateValue("Application_Invalid_StartUp"), "Invalid start up", MessageBoxButtons.OK, MessageBoxIcon.Warning)
                 ' Return after Close so that LoadData and the product label are not reached.
                 ' Finally still resets the cursor.
