@@ -83,9 +83,7 @@ Public Class frmFields
             Me.Cursor = Cursors.WaitCursor
 
             'Security
-            If (Debugger.IsAttached And CurrentUser Is Nothing) Then
-                CurrentUser = New DalviTra.User(DalviTra.User.UserIDFromUsername("Admin.Strator"))
-            ElseIf CurrentUser Is Nothing Then
+            If CurrentUser Is Nothing Then
                 MessageBox.Show(My.Resources.Strings.Security_Startup_Body, My.Resources.Strings.Security_Startup_Caption, MessageBoxButtons.OK, MessageBoxIcon.Warning)
                 Me.Close()
                 Exit Sub
