@@ -62,9 +62,7 @@ Public Class frmQAChecks
 				Dim myEncryption As New Encryption(New Guid("00000000-0000-0000-0000-000000000000"))
 			End If
 
-			If Diagnostics.Debugger.IsAttached And CurrentUser Is Nothing Then
-				CurrentUser = New User(User.UserIDFromUsername("Admin.Strator"))
-			ElseIf CurrentUser Is Nothing Then
+			If CurrentUser Is Nothing Then
 				MessageBox.Show(New Template("Application_Invalid_StartUp").Value, "Invalid start up", MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
 				Me.Close()
 				Exit Sub
