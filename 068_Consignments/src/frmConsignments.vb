@@ -39,7 +39,7 @@ Public Class frmConsignments
 
     ''' <summary>
     ''' CurrentUser must be set before the base call because Load reads it. Showing the form without
-    ''' a user leads to the invalid start-up message unless a debugger is attached.
+    ''' a user leads to the invalid start-up message.
     ''' </summary>
     Public Shadows Function ShowDialog(ByVal User As DalviTra.User) As DialogResult
         CurrentUser = User
@@ -67,18 +67,14 @@ Public Class frmConsignments
                 Dim oEncryption As New DalviTra.Encryption(New Guid("00000000-0000-0000-0000-000000000000"))
             End If
 
-            ' With a debugger attached and no user passed in, the form runs as the user looked up
-            ' by this fixed username.
-            If Diagnostics.Debugger.IsAttached And CurrentUser Is Nothing Then
-                CurrentUser = New DalviTra.User(DalviTra.User.UserIDFromUsername("Admin.Strator"))
-            ElseIf CurrentUser Is Nothing Then
+            If CurrentUser Is Nothing Then
                 MessageBox.Show(DalviTra.Template.TemplateValue("Application_Invalid_StartUp"), "Invalid start up", MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
-                ' Close does not leave this handler; the setup below still runs. If the user is
-                ' missing and the licence check also fails, both messages are shown.
                 Me.Close()
+                Exit Sub
             ElseIf Not (CurrentUser.IsInRole("Admin") Or CurrentUser.IsInRole("Purchase")) Then
                 MessageBox.Show(DalviTra.Template.TemplateValue("Application_Access_Denied"), "Access Denied", MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
                 Me.Close()
+                Exit Sub
             End If
 
             If Not PritaRia.Licensed_Modules.Core Then
