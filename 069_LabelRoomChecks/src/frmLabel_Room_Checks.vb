@@ -59,17 +59,14 @@ Public Class frmLabel_Room_Checks
                 Dim enc = New Encryption(New Guid("00000000-0000-0000-0000-000000000000"))
             End If
 
-            ' Under the debugger with no user passed in, a fixed account is loaded so the form
-            ' opens without a login.
-            If Debugger.IsAttached And CurrentUser Is Nothing Then
-
-                CurrentUser = New DalviTra.User(DalviTra.User.UserIDFromUsername("Admin.Strator"))
-            ElseIf CurrentUser Is Nothing Then
+            If CurrentUser Is Nothing Then
                 MessageBox.Show(My.Resources.Strings.Security_Startup_Body, My.Resources.Strings.Security_Startup_Caption, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
                 Me.Close()
+                Exit Sub
             ElseIf Not (CurrentUser.IsInRole("Admin") Or CurrentUser.IsInRole("QA")) Then
                 MessageBox.Show(My.Resources.Strings.Security_Check_Body, My.Resources.Strings.Security_Check_Caption, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
                 Me.Close()
+                Exit Sub
             End If
 
             If Not PritaRia.Licensed_Modules.LabelChecks Then

@@ -346,7 +346,7 @@ Public Class LabelRoomChecksTests
         Dim Screens As New ScreenDialogs()
         Screens.Run(Function() New Label_Room_Checks.frmLabel_Room_Checks(), Sub(Screen) Screen.Close(), Sub(Screen) Screen.Show(Clerk))
         Assert.StartsWith("Predefined Access | Sorry, you do not have permission to make any changes here.", Screens.Dialogs(0))
-        Assert.StartsWith("No License | ", Screens.Dialogs(1))
+        Assert.Single(Screens.Dialogs)
     End Sub
 
     <Fact>
