@@ -187,21 +187,17 @@ Public Class frmOrders
                 QtyIsDecimal = False
             End Try
 
-            'Set the current user according to the model
-            If System.Diagnostics.Debugger.IsAttached And CurrentUser Is Nothing Then
-                CurrentUser = New User(User.UserIDFromUsername("Admin.Strator"))
+            'Check the current user
+            If CurrentUser Is Nothing Then
+                MessageBox.Show(Template.TemplateValue("Application_Invalid_StartUp"), My.Resources.Strings.Invalid_Startup_Params, MessageBoxButtons.OK, MessageBoxIcon.Warning)
+                Me.Close()
+                Exit Sub
             Else
-                If CurrentUser Is Nothing Then
-                    MessageBox.Show(Template.TemplateValue("Application_Invalid_StartUp"), My.Resources.Strings.Invalid_Startup_Params, MessageBoxButtons.OK, MessageBoxIcon.Warning)
+                If Not ((CurrentUser.IsInRole("Admin") OrElse CurrentUser.IsInRole("touchscreen_user")) Or CurrentUser.IsInRoleAsAdmin("production")) Then
+                    MessageBox.Show(Template.TemplateValue("Application_Access_Denied"), My.Resources.Strings.Access_Denied, MessageBoxButtons.OK, MessageBoxIcon.Warning)
+
                     Me.Close()
                     Exit Sub
-                Else
-                    If Not ((CurrentUser.IsInRole("Admin") OrElse CurrentUser.IsInRole("touchscreen_user")) Or CurrentUser.IsInRoleAsAdmin("production")) Then
-                        MessageBox.Show(Template.TemplateValue("Application_Access_Denied"), My.Resources.Strings.Access_Denied, MessageBoxButtons.OK, MessageBoxIcon.Warning)
-
-                        Me.Close()
-                        Exit Sub
-                    End If
                 End If
             End If
 
