@@ -121,14 +121,7 @@ Public Class frmQA_Check_Items
             End If
 
             'Sometimes we need to stop startup
-            If Debugger.IsAttached = True And Me.CurrentUser Is Nothing Then
-
-                'load super user()
-                Me.CurrentUser = New User(User.UserIDFromUsername("Admin.Strator"))
-
-            ElseIf Me.CurrentUser Is Nothing Then
-                ' A missing user is only replaced by the Admin.Strator account when a debugger is
-                ' attached.
+            If Me.CurrentUser Is Nothing Then
                 MessageBox.Show(Template.TemplateValue("Application_Invalid_StartUp"), "Invalid start up", MessageBoxButtons.OK, MessageBoxIcon.Warning)
                 Me.Close()
                 Exit Sub
