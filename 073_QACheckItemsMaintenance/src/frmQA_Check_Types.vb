@@ -38,22 +38,16 @@ Public Class frmQA_Check_Types
             If Debugger.IsAttached Then
                 Dim encryption As New Encryption(New Guid("00000000-0000-0000-0000-000000000000"))
             End If
-            ' With a debugger attached and no user passed in, a user is looked up by username so
-            ' the form can run on its own.
-            If Debugger.IsAttached = True And Me.CurrentUser Is Nothing Then
-                Me.CurrentUser = New User(User.UserIDFromUsername("Admin.Strator"))
+            If Me.CurrentUser Is Nothing Then
+                MessageBox.Show(Template.TemplateValue("Application_Invalid_StartUp"), "Invalid start up", MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
+                Me.Close()
+                Exit Sub
             Else
-                If Me.CurrentUser Is Nothing Then
-                    MessageBox.Show(Template.TemplateValue("Application_Invalid_StartUp"), "Invalid start up", MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
+                ' Any one of the Admin, Purchase or QA roles is enough to use this screen.
+                If Me.CurrentUser.IsInRole("Admin") = False And Me.CurrentUser.IsInRole("Purchase") = False And Me.CurrentUser.IsInRole("QA") = False Then
+                    MessageBox.Show(Template.TemplateValue("Application_Access_Denied"), "Access Denied", MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
                     Me.Close()
                     Exit Sub
-                Else
-                    ' Any one of the Admin, Purchase or QA roles is enough to use this screen.
-                    If Me.CurrentUser.IsInRole("Admin") = False And Me.CurrentUser.IsInRole("Purchase") = False And Me.CurrentUser.IsInRole("QA") = False Then
-                        MessageBox.Show(Template.TemplateValue("Application_Access_Denied"), "Access Denied", MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
-                        Me.Close()
-                        Exit Sub
-                    End If
                 End If
             End If
             If PritaRia.Licensed_Modules.QA = False Then MessageBox.Show(PritaRia.Licensed_Modules.Missing_Licensed_Message, "Licence Invalid", MessageBoxButtons.OK, MessageBoxIcon.Error) : Me.Close()
