@@ -55,11 +55,7 @@ Public Class frmQA_Footers
     Private Sub frmQA_Footers_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         Try
             'Check if user is authorised
-            If System.Diagnostics.Debugger.IsAttached And CurrentUser Is Nothing Then
-                ' Only when a debugger is attached and no user was passed in does this fall back
-                ' to a built-in admin account, so the form can be opened directly while debugging.
-                CurrentUser = New DalviTra.User(DalviTra.User.UserIDFromUsername("Admin.Strator"))
-            ElseIf CurrentUser Is Nothing Then
+            If CurrentUser Is Nothing Then
                 MessageBox.Show(DalviTra.Template.TemplateValue("Application_Invalid_StartUp"), "Invalid start up", MessageBoxButtons.OK, MessageBoxIcon.Warning)
                 Me.Close()
                 Exit Sub
