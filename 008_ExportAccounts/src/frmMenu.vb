@@ -34,12 +34,7 @@ Public Class frmMenu
 
         Try
 
-            ' With a debugger attached and no user passed in, Load refuses just as it does
-            ' without a debugger.
-            If System.Diagnostics.Debugger.IsAttached And CurrentUser Is Nothing Then
-                MessageBox.Show(My.Resources.Strings.Security_Startup_Body, My.Resources.Strings.Security_Startup_Caption, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
-                Me.Close()
-            ElseIf CurrentUser Is Nothing Then
+            If CurrentUser Is Nothing Then
                 MessageBox.Show(My.Resources.Strings.Security_Startup_Body, My.Resources.Strings.Security_Startup_Caption, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
                 Me.Close()
             ElseIf Not (CurrentUser.IsInRole("Admin") Or CurrentUser.IsInRole("sales")) Then

@@ -68,10 +68,10 @@ Public Class frmShelf_Life_Image
                 If IO.File.Exists(OpenFile.FileName) Then
                     ' The "All files" filter lets non-image files through; FromFile then throws,
                     ' and the error is shown and logged below.
-                    Dim Original As Drawing.Image = Drawing.Image.FromFile(OpenFile.FileName)
-                    cmdSave.Enabled = True
-                    imgPhoto.Image = Common_Tasks.Images.ResizeImage(Original, 500)
-                    If imgPhoto.Image IsNot Original Then Original.Dispose()
+                    Using Original As Drawing.Image = Drawing.Image.FromFile(OpenFile.FileName)
+                        cmdSave.Enabled = True
+                        imgPhoto.Image = Common_Tasks.Images.ResizeImage(Original, 500)
+                    End Using
                 End If
             End If
         Catch ex As Exception

@@ -32,8 +32,6 @@ Public Class ErrorMessageBox
             End If
 
             ErrorWindow.ShowDialog()
-            ' A form shown with ShowDialog is not disposed when it closes, so it is disposed here.
-            ErrorWindow.Dispose()
             End Using
 
             Return True

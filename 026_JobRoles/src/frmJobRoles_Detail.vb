@@ -16,7 +16,7 @@ Public Class frmJobRoles_Detail
     End Function
 
     Private Sub frmJobRoles_Detail_FormClosed(sender As Object, e As FormClosedEventArgs) Handles Me.FormClosed
-        ' Disposed once closed, so the next use of the default instance makes a new form.
+        ' Disposed once closed; callers create a new instance each time.
         Me.Dispose()
     End Sub
 

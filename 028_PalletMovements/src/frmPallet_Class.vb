@@ -23,12 +23,7 @@ Public Class frmPallet_Class
     End Function
     Private Sub frmPallet_Class_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
         Try
-            ' With a debugger attached and no user passed in, the form is treated like any other
-            ' start up without a user and closes.
-            If Debugger.IsAttached And Me.CurrentUser Is Nothing Then
-                MessageBox.Show(Template.TemplateValue("Application_Invalid_StartUp"), "Invalid start up", MessageBoxButtons.OK, MessageBoxIcon.Warning)
-                Me.Close()
-            ElseIf Me.CurrentUser Is Nothing Then
+            If Me.CurrentUser Is Nothing Then
                 MessageBox.Show(Template.TemplateValue("Application_Invalid_StartUp"), "Invalid start up", MessageBoxButtons.OK, MessageBoxIcon.Warning)
                 Me.Close()
             ElseIf Not (Me.CurrentUser.IsInRole("Admin") Or Me.CurrentUser.IsInRole("stock")) Then

@@ -987,10 +987,9 @@ Public Class frmDespatch_Details
     Private Sub btnPalletManifest_Click(sender As Object, e As EventArgs) Handles btnPalletManifest.Click
         Try
 
-            Using pm As New frmPalletManifest
+            Dim pm As New frmPalletManifest
 
-                pm.ShowDialog(CurrentUser, Despatch)
-            End Using
+            pm.ShowDialog(CurrentUser, Despatch)
         Catch ex As Exception
             MessageBox.Show(ex.Message & vbNewLine & "(" & "Despatch.frmDespatch_Details.dgDespatchLines_CellContentClick" & ")")
             DalviTra.Log.Exception(CurrentUser, ex)

@@ -15,8 +15,8 @@ Public Class frmDespatch_POD_Details
         CurrentUser = User
         Despatch_Line = Despatch_Line_
 
-        ' Blocks until the form closes. Return_POD stays Nothing unless Save got past the price
-        ' check, so cancelling or closing the window gives the caller Nothing.
+        ' Blocks until the form closes. Return_POD stays Nothing unless Save completed, so
+        ' cancelling, closing or a failed save gives the caller Nothing.
         MyBase.ShowDialog()
 
         Return Return_POD

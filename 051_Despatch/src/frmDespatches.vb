@@ -468,7 +468,6 @@ Public Class frmDespatches
             End If
             Dim UnDespatch As New frmUndespatch()
             UnDespatch.ShowDialog(CurrentUser, Ref_Despatch)
-            UnDespatch.Dispose()
             ' Reloads whatever the dialog result was.
             LoadData()
 

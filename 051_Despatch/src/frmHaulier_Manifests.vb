@@ -551,7 +551,6 @@ Public Class frmHaulier_Manifests
                 If dmInspectionCheck.ID <> Guid.Empty Then
                     Dim frmChecks As New QA_Facility_Checks.frmQA_Facility_Check_Items
                     frmChecks.ShowDialog(CurrentUser, New QA_Check_Item_Detail(dmInspectionCheck.CheckType), True, dmInspectionCheck)
-                    frmChecks.Dispose()
                 Else
                     MessageBox.Show(My.Resources.Strings.InspectionCheckNotFound, My.Resources.Strings.InspectionCheckNotFound_Caption, MessageBoxButtons.OK, MessageBoxIcon.Information)
                 End If

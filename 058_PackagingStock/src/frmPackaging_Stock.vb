@@ -475,8 +475,8 @@ Public Class frmPackaging_Stock
 
     Private Sub dgStock_CellDoubleClick(sender As Object, e As DataGridViewCellEventArgs) Handles dgStock.CellDoubleClick
 
-        ' In enforced tablet mode double-click does nothing.
-        If Not Me.EnforceTabletMode AndAlso cmdEdit.Enabled Then
+        ' Double-click edits only while Edit is enabled (not for Stock-only users or in enforced tablet mode).
+        If cmdEdit.Enabled Then
             Me.cmdEdit_Click(Me, e)
         End If
 

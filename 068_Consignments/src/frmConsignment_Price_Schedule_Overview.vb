@@ -186,15 +186,15 @@ Public Class frmConsignment_Price_Schedule_Overview
 
             LoadData()
 
-            WireUpEvents()
-
         Catch ex As Exception
-
-            WireUpEvents()
 
             ErrorMessageBox.Show(ex, "Consignments.frmConsignment_Price_Schedule_Overview.RefreshData", My.Resources.Strings.ErrorTitle)
 
             Log.Exception(CurrentUser, ex)
+
+        Finally
+
+            WireUpEvents()
 
         End Try
 

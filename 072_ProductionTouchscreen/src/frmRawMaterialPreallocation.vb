@@ -865,9 +865,11 @@ Public Class frmRawMaterialPreallocation
 
     Private Sub cmdAddPallet_Click(sender As Object, e As EventArgs) Handles cmdAddPallet.Click
         Try
+            Dim NewPallet As Integer
             Using Keyboard As New kbdNumberPad
-            Keyboard.ShowDialog(My.Resources.Strings.Pallet_Number_Select, 0)
-            Dim NewPallet As Integer = Keyboard.Value
+                Keyboard.ShowDialog(My.Resources.Strings.Pallet_Number_Select, 0)
+                NewPallet = Keyboard.Value
+            End Using
 
             ' A keypad value of 0 means no pallet was chosen.
             If NewPallet = 0 Then
@@ -962,7 +964,6 @@ Public Class frmRawMaterialPreallocation
                 MessageBoxScreen.Show(Me, My.Resources.Strings.Pallet_Not_On_Stock, My.Resources.Strings.Pallet_Not_On_Stock_Title, MessageBoxButtons.OK, MessageBoxIcon.Information, False)
                 Exit Sub
             End If
-            End Using
 
         Catch ex As Exception
             MessageBoxScreen.Show(Me, ex.Message, "Production_Touchscreen.RawMaterialPreallocation.cmdAddPallet_Click", MessageBoxButtons.OK, MessageBoxIcon.Error, False)
