@@ -6,7 +6,7 @@ Public Class frmFieldLabour_Rigs_Detail
     Public Property CurrentUser As User
     Protected Property FieldLabour_Rig As FieldLabour_Rig
     Private isSaving As Boolean
-    Private pendingCloudCreate As Boolean
+    Private Opened_As_New As Boolean
 
     '------------------------------------------------------------------------------------------------------
     Public Overloads Function ShowDialog(ByVal User As User, ByVal FieldLabour_Rig_ As FieldLabour_Rig) As DialogResult
@@ -31,6 +31,7 @@ Public Class frmFieldLabour_Rigs_Detail
 
             ' Requires FieldLabour_Rig to be set, as ShowDialog does; Show(User) sets it to a new
             ' rig.
+            Opened_As_New = FieldLabour_Rig.ID = Guid.Empty
             If FieldLabour_Rig.ID = Guid.Empty Then
                 lblRig.Text = My.Resources.Strings.Field_Labour_Rig_New
             Else
@@ -112,9 +113,9 @@ Public Class frmFieldLabour_Rigs_Detail
             If txtRigNumber.Text.Length = 0 Then Exit Sub
             If txtRigName.Text.Length = 0 Then Exit Sub
 
-            ' Taken before the local Save so the flag reflects whether the dialog opened on a new
-            ' rig, whatever Save does to the ID.
-            Dim isNewRig As Boolean = (FieldLabour_Rig.ID = Guid.Empty) OrElse pendingCloudCreate
+            ' Taken when the dialog loaded, so the flag reflects whether it opened on a new rig,
+            ' even on a retry after the local save gave it an ID.
+            Dim isNewRig As Boolean = Opened_As_New
 
             FieldLabour_Rig.RigNumber = txtRigNumber.Text
             FieldLabour_Rig.Name = txtRigName.Text
@@ -124,7 +125,6 @@ Public Class frmFieldLabour_Rigs_Detail
 
             ' Save field rig to eldadex database
             FieldLabour_Rig.Save()
-            pendingCloudCreate = isNewRig
 
             ' Save Global Hierarchy
             Dim ExternalPartner As String = Settings.Setting("FieldLabourPartner", False)
@@ -147,7 +147,6 @@ Public Class frmFieldLabour_Rigs_Detail
                 ' Awaited inside the Try, so a failed online save lands in the Catch and the
                 ' dialog is not closed with OK.
                 Await CloudRig.Save()
-                pendingCloudCreate = False
 
 
             End If
