@@ -263,6 +263,22 @@ Public Class frmQA_Check_Type_Details
                         QA_Check_Type.Value6ColumnHeaderText = String.Empty
                         QA_Check_Type.Footer = String.Empty
                         QA_Check_Type.Header = String.Empty
+                        If QA_Check_Type.MapCheck Then
+                            '* Delete the image check item details
+                            Dim QaCheckItems As DataTable = DalviTra.QA_Check_Item.List(True, QA_Check_Type.ID)
+                            If QaCheckItems.Rows IsNot Nothing Then
+                                For Each Dr As DataRow In QaCheckItems.Rows
+                                    Dim qaCheckItem = New DalviTra.QA_Check_Item(New Guid(Dr("ID").ToString))
+                                    If qaCheckItem.SystemEntry Then
+                                        For Each QaDetailDr As DataRow In DalviTra.QA_Check_Item_Detail.List(True, qaCheckItem.ID).Rows
+                                            Dim qaDetail = New DalviTra.QA_Check_Item_Detail(New Guid(QaDetailDr("ID").ToString))
+                                            qaDetail.Delete()
+                                        Next
+                                        qaCheckItem.Delete()
+                                    End If
+                                Next
+                            End If
+                        End If
                         QA_Check_Type.MapCheck = False
                         QA_Check_Type.MapCheckFile = Nothing
 
@@ -362,10 +378,11 @@ Public Class frmQA_Check_Type_Details
             If OpenFileDialog.ShowDialog = Windows.Forms.DialogResult.OK Then
                 If IO.File.Exists(OpenFileDialog.FileName) Then
                     ' The raw file bytes are what Save stores, not the image decoded from them.
-                    MapBinary = IO.File.ReadAllBytes(OpenFileDialog.FileName)
+                    Dim FileBytes As Byte() = IO.File.ReadAllBytes(OpenFileDialog.FileName)
 
                     '* Check size - A max of 1280 X 500, preferred
-                    Dim bm As Image = Image.FromStream(New IO.MemoryStream(MapBinary))
+                    Dim bm As Image = Image.FromStream(New IO.MemoryStream(FileBytes))
+                    MapBinary = FileBytes
 
                     ' Either side over the limit shows the warning. For example, a 1600×400 image
                     ' exceeds the 1280 width and shows "1600X400".
@@ -383,6 +400,8 @@ Public Class frmQA_Check_Type_Details
         Catch ex As Exception
             MessageBox.Show(ex.Message, "QA_Check_Items_Maintenance.frmQA_Check_Type_Details.cmdUploadMap_Click")
             DalviTra.Log.Exception(frmQA_Check_Types.CurrentUser, ex)
+        Finally
+            OpenFileDialog.Dispose()
         End Try
     End Sub
 
