@@ -157,7 +157,7 @@ Public Class frmConsignments
 
         Catch ex As Exception
             MessageBox.Show(String.Format("{0}{1}({2})", ex.Message, Environment.NewLine, "Reporting.frmConsignments.frmConsignments_Load"))
-            Log.Exception(frmProductionYield.CurrentUser, ex)
+            Log.Exception(CurrentUser, ex)
         End Try
 
     End Sub
@@ -303,7 +303,7 @@ Public Class frmConsignments
             LoadData()
         Catch ex As Exception
             MessageBox.Show(String.Format("{0}{1}({2})", ex.Message, Environment.NewLine, "Reporting.frmConsignments.optPallets_ValueChanged"))
-            Log.Exception(frmProductionYield.CurrentUser, ex)
+            Log.Exception(CurrentUser, ex)
         End Try
 
 
@@ -320,10 +320,14 @@ Public Class frmConsignments
             ' Whatever the flag held before, it is True when this handler ends, so any date change
             ' reloads the grid.
             booIsFormLoad = True
-            LoadData()
+            If TypeOf Me.cboField.SelectedValue Is Guid Then
+                cboField_SelectedIndexChanged(Me, e)
+            Else
+                LoadData()
+            End If
         Catch ex As Exception
             MessageBox.Show(String.Format("{0}{1}({2})", ex.Message, Environment.NewLine, "Reporting.frmConsignments.dtpDateFrom_ValueChanged"))
-            Log.Exception(frmProductionYield.CurrentUser, ex)
+            Log.Exception(CurrentUser, ex)
         End Try
 
 
@@ -449,6 +453,8 @@ Public Class frmConsignments
                 End If
                 If Me.cboVariety.SelectedValue.ToString <> Guid.Empty.ToString Then
                     _Report.SetParameterValue("@Variety", "{" & Me.cboVariety.SelectedValue.ToString & "}")
+                Else
+                    _Report.SetParameterValue("@Variety", System.DBNull.Value)
                 End If
                 If Me.cboField.SelectedValue.ToString <> Guid.Empty.ToString Then
                     _Report.SetParameterValue("@Field", "{" & Me.cboField.SelectedValue.ToString & "}")
