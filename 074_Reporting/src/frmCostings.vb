@@ -268,6 +268,7 @@ Public Class frmCostings
         booRefreshingData = False
       End If
     Catch ex As Exception
+      booRefreshingData = False
       MessageBox.Show(ex.Message & Environment.NewLine & "(" & "Reporting.frmCostings.LoadData" & ")")
       Log.Exception(Me.CurrentUser, ex)
     Finally
@@ -409,7 +410,7 @@ Public Class frmCostings
             Else
               cryRpt.SetParameterValue("@Customer", String.Format("{0}{1}{2}", "{", Me.cboCustomer.SelectedValue.ToString, "}"))
             End If
-            If Me.cboPlots.SelectedValue.ToString = Guid.Empty.ToString Then
+            If Not Me.chkPlots.Checked OrElse Me.cboPlots.SelectedValue.ToString = Guid.Empty.ToString Then
               cryRpt.SetParameterValue("@Plot", DBNull.Value)
             Else
               cryRpt.SetParameterValue("@Plot", String.Format("{0}{1}{2}", "{", Me.cboPlots.SelectedValue.ToString, "}"))
@@ -499,7 +500,7 @@ Public Class frmCostings
             Else
               cryRpt.SetParameterValue("@Customer", String.Format("{0}{1}{2}", "{", Me.cboCustomer.SelectedValue.ToString, "}"))
             End If
-            If Me.cboPlots.SelectedValue.ToString = Guid.Empty.ToString Then
+            If Not Me.chkPlots.Checked OrElse Me.cboPlots.SelectedValue.ToString = Guid.Empty.ToString Then
               cryRpt.SetParameterValue("@Plot", DBNull.Value)
             Else
               cryRpt.SetParameterValue("@Plot", String.Format("{0}{1}{2}", "{", Me.cboPlots.SelectedValue.ToString, "}"))
@@ -666,6 +667,7 @@ Public Class frmCostings
         End If
       End If
     Catch ex As Exception
+      booRefreshingData = False
       MessageBox.Show(ex.Message & Environment.NewLine & "(" & "Reporting.frmCostings.LoadConsignments" & ")")
       Log.Exception(Me.CurrentUser, ex)
     End Try
