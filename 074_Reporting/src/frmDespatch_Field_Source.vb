@@ -198,7 +198,7 @@ Public Class frmDespatch_Field_Source
                     ' This prints one collated copy; start and end page 0 print every page.
                     RPT.PrintToPrinter(1, True, 0, 0)
                 Else
-                    Dim salfd As New SaveFileDialog()
+                    Using salfd As New SaveFileDialog()
                     ' The timestamp keeps default names distinct between exports. Hyphens replace
                     ' colons, which Windows file names do not allow.
                     salfd.FileName = String.Format("{0} {1}.pdf", "Despatch Source Plot Report", Format(Now, "yyyy-MM-dd HH-mm-ss"))
@@ -207,6 +207,7 @@ Public Class frmDespatch_Field_Source
                     If salfd.ShowDialog() = DialogResult.OK Then
                         RPT.ExportToDisk(CrystalDecisions.Shared.ExportFormatType.PortableDocFormat, salfd.FileName)
                     End If
+                    End Using
                 End If
             End If
 
