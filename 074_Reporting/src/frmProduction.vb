@@ -108,6 +108,7 @@ Public Class frmProduction : Inherits System.Windows.Forms.Form
     ''' </summary>
     Protected Sub WireUpEvents()
         Try
+            RemoveHandler cboProductionBatch.SelectedValueChanged, AddressOf cboProductionBatch_SelectedValueChanged
             AddHandler cboProductionBatch.SelectedValueChanged, AddressOf cboProductionBatch_SelectedValueChanged
             AddHandler cboProductGroup.SelectedValueChanged, AddressOf dtpDateFrom_ValueChanged
             AddHandler cboProductionLine.SelectedValueChanged, AddressOf dtpDateFrom_ValueChanged
@@ -499,8 +500,8 @@ Public Class frmProduction : Inherits System.Windows.Forms.Form
             Else
                 If optPallet.Checked Then
                     formatTotalWeight()
-                    Dim decRawTotalWeight As Double = CType(dvRawMaterial.Table.Compute("SUM([Standard Weight])", String.Empty), Double)
-                    Dim decRawSCaleTotalWeight As Double = CType(dvRawMaterial.Table.Compute("SUM([Scale Weight])", String.Empty), Double)
+                    Dim decRawTotalWeight As Double = CType(dvRawMaterial.Table.Compute("SUM([Standard Weight])", dvRawMaterial.RowFilter), Double)
+                    Dim decRawSCaleTotalWeight As Double = CType(dvRawMaterial.Table.Compute("SUM([Scale Weight])", dvRawMaterial.RowFilter), Double)
                     lblTotalRawWeight.Text = decRawTotalWeight.ToString
                     lblTotalScaleWeight.Text = decRawSCaleTotalWeight.ToString
                     lblRawCommonDenom.Visible = True
@@ -542,7 +543,7 @@ Public Class frmProduction : Inherits System.Windows.Forms.Form
             Else
                 If optPallet.Checked Then
                     formatTotalWeight()
-                    Dim decFinTotalWeight As Double = CType(dvFinished.Table.Compute("SUM([Weight])", String.Empty), Double)
+                    Dim decFinTotalWeight As Double = CType(dvFinished.Table.Compute("SUM([Weight])", dvFinished.RowFilter), Double)
                     lblTotalFinishedWeight.Text = decFinTotalWeight.ToString
                     lblCommonDenominatorUnitsFinished.Visible = True
                     If CType(If(cboProductGroup.SelectedValue, System.Guid.Empty), Guid) <> System.Guid.Empty Then
