@@ -211,7 +211,7 @@ Public Class frmProductionYield
     End Sub
 
     Private Sub cmdPrint_Click(sender As System.Object, e As System.EventArgs) Handles cmdPrint.Click
-        Dim oCryRpt As ReportDocument
+        Dim oCryRpt As ReportDocument = Nothing
 
         Dim strReportFile As String
         Dim strReport As String
