@@ -220,7 +220,7 @@ Public Class frmPurchases
     End Sub
 
     Private Sub cmdPrint_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdPrint.Click
-        Dim cr As CrystalDecisions.CrystalReports.Engine.ReportDocument
+        Dim cr As CrystalDecisions.CrystalReports.Engine.ReportDocument = Nothing
         Dim strReportLocation As String
         Dim strSupplierName As String = String.Empty
         Dim ReportName As String
@@ -301,7 +301,7 @@ Public Class frmPurchases
                 If Me.chkAutoPrint.Checked = True Then
                     cr.PrintToPrinter(1, True, 0, 0)
                 Else
-                    Dim Dialog As New SaveFileDialog
+                    Using Dialog As New SaveFileDialog
                     If Me.optPurchaseReport.Checked = True Then
                         Dialog.FileName = String.Format("{0} {1}.pdf", "Purchases Report", Strings.Format(Now, "yyyy-MM-dd HH-mm-ss"))
                     Else
@@ -311,6 +311,7 @@ Public Class frmPurchases
                     If Dialog.ShowDialog() = Windows.Forms.DialogResult.OK Then
                         cr.ExportToDisk(ExportFormatType.PortableDocFormat, Dialog.FileName)
                     End If
+                    End Using
                 End If
             Else
                 MessageBox.Show(String.Format("The report template cannot be found: {0}{1}", vbCr.ToString, strReportLocation), "404 File not found", MessageBoxButtons.OK, MessageBoxIcon.Error)
