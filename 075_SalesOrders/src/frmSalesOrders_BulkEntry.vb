@@ -366,10 +366,9 @@ Public Class frmSalesOrders_BulkEntry
                     If dgC.Name.ToUpper() = "SORT ORDER" Then
                         Dim r As Integer = 0
                         ' Rows are numbered 0, 1, 2 and so on in table order, ignoring any filter.
-                        ' This runs after existing lines are loaded, so it replaces the Sort Order
-                        ' copied from them.
+                        ' Rows loaded from existing detail lines keep the Sort Order copied from them.
                         For Each dr As DataRow In dvProducts.Table.Rows
-                            dr("Sort Order") = r
+                            If IsDBNull(dr("DetailLineID")) Then dr("Sort Order") = r
                             r += 1
                         Next
                     End If
