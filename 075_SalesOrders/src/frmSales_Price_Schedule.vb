@@ -118,6 +118,7 @@ Public Class frmSales_Price_Schedule
         Catch ex As Exception
             Interfaces.ErrorMessageBox.Show(ex, "Sales_Orders.frmSales_Price_Schedule.ValidateDatesDoNotOverlap", My.Resources.Strings.ErrorTitle)
             DalviTra.Log.Exception(CurrentUser, ex)
+            out = False
         End Try
         Return out
     End Function
