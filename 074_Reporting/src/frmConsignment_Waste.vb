@@ -264,13 +264,14 @@ Public Class frmConsignment_Waste
 
                     Else
                         ' Save to PDF
-                        Dim oSave As New SaveFileDialog
+                        Using oSave As New SaveFileDialog
                         oSave.FileName = "Consignment Waste Report"
                         oSave.Filter = "*.pdf|*.pdf"
                         ' Cancelling the dialog skips the export without a message.
                         If oSave.ShowDialog = Windows.Forms.DialogResult.OK Then
                             CMR.ExportToDisk(CrystalDecisions.Shared.ExportFormatType.PortableDocFormat, oSave.FileName)
                         End If
+                        End Using
                     End If
                 Else
                     MessageBox.Show(String.Format("The report template cannot be found: {0}{1}", Environment.NewLine, sReportFile), "404 File not found", MessageBoxButtons.OK, MessageBoxIcon.Error)
@@ -305,12 +306,13 @@ Public Class frmConsignment_Waste
                     If chkPrintToPrinter.Checked Then
                         CMR.PrintToPrinter(1, True, 0, 0)
                     Else
-                        Dim oSave As New SaveFileDialog
+                        Using oSave As New SaveFileDialog
                         oSave.FileName = "Consignment Waste Report"
                         oSave.Filter = "*.pdf|*.pdf"
                         If oSave.ShowDialog = Windows.Forms.DialogResult.OK Then
                             CMR.ExportToDisk(CrystalDecisions.Shared.ExportFormatType.PortableDocFormat, oSave.FileName)
                         End If
+                        End Using
                     End If
                 Else
                     MessageBox.Show(String.Format("The report template cannot be found: {0}{1}", Environment.NewLine, sReportFile), "404 File not found", MessageBoxButtons.OK, MessageBoxIcon.Error)
