@@ -478,7 +478,7 @@ Public Class frmConsignments
                     ' One copy, collated; start and end page 0 print every page.
                     _Report.PrintToPrinter(1, True, 0, 0)
                 Else
-                    Dim saveFileDialog_Main As New SaveFileDialog
+                    Using saveFileDialog_Main As New SaveFileDialog
                     ' The time uses hyphens because colons are not allowed in Windows file names.
                     saveFileDialog_Main.FileName = String.Format("{0} {1}.pdf",
                                                "Consignment Report",
@@ -487,6 +487,7 @@ Public Class frmConsignments
                     If saveFileDialog_Main.ShowDialog() = DialogResult.OK Then
                         _Report.ExportToDisk(ExportFormatType.PortableDocFormat, saveFileDialog_Main.FileName)
                     End If
+                    End Using
                 End If
 
             Else
