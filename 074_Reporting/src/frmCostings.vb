@@ -516,7 +516,7 @@ Public Class frmCostings
           ' This prints one collated copy. Start and end page 0 print every page.
           cryRpt.PrintToPrinter(1, True, 0, 0)
         Else
-          Dim dlgSave As New SaveFileDialog()
+          Using dlgSave As New SaveFileDialog()
           If optDetailed.Checked Then
             ' The time part uses hyphens because colons are not allowed in Windows file names.
             dlgSave.FileName = String.Format("{0} {1}.pdf", "Detailed Costing Report", Format(Now, "yyyy-MM-dd HH-mm-ss"))
@@ -531,6 +531,7 @@ Public Class frmCostings
           If dlgSave.ShowDialog = Windows.Forms.DialogResult.OK Then
             cryRpt.ExportToDisk(ExportFormatType.PortableDocFormat, dlgSave.FileName)
           End If
+          End Using
         End If
       Else
         MessageBox.Show(String.Format("The report template cannot be found: {0}{1}", vbCr, strReportPath), "404 File not found", MessageBoxButtons.OK, MessageBoxIcon.Error)
