@@ -509,7 +509,7 @@ Public Class frmLabourCost
                     ' Prints one collated copy; a start and end page of 0 prints all pages.
                     report.PrintToPrinter(1, True, 0, 0)
                 Else
-                    Dim saveFile As New System.Windows.Forms.SaveFileDialog
+                    Using saveFile As New System.Windows.Forms.SaveFileDialog
                     If optPerson.Checked Then
                         ' The time in the name uses hyphens because colons are not allowed in
                         ' Windows file names, and it keeps each save's name distinct.
@@ -528,6 +528,7 @@ Public Class frmLabourCost
                     If saveFile.ShowDialog() = Windows.Forms.DialogResult.OK Then
                         report.ExportToDisk(ExportFormatType.PortableDocFormat, saveFile.FileName)
                     End If
+                    End Using
                 End If
             Else
                 MessageBox.Show("The report template cannot be found: " & vbCr & fullReportPath, "404 File not found", MessageBoxButtons.OK, MessageBoxIcon.Error)
