@@ -182,7 +182,7 @@ Public Class frmPackaging_Waste
                     obj_ReportDocument_ExcludeSickLeave.PrintToPrinter(1, True, 0, 0)
                 Else
 
-                    Dim obj_SaveFileDialog As New SaveFileDialog
+                    Using obj_SaveFileDialog As New SaveFileDialog
                     ' The timestamp uses hyphens because colons are not allowed in Windows file
                     ' names.
                     obj_SaveFileDialog.FileName = String.Format("{0} {1} {2}.pdf", New DalviTra.Product_Packaging(New Guid(cboProduct.SelectedValue.ToString)).Name, "Packaging Product Waste Report", Format(Now(), "yyyy-MM-dd HH-mm-ss"))
@@ -192,6 +192,7 @@ Public Class frmPackaging_Waste
                     If obj_SaveFileDialog.ShowDialog() = DialogResult.OK Then
                         obj_ReportDocument_ExcludeSickLeave.ExportToDisk(ExportFormatType.PortableDocFormat, obj_SaveFileDialog.FileName)
                     End If
+                    End Using
 
                 End If
 
@@ -220,13 +221,14 @@ Public Class frmPackaging_Waste
                     obj_ReportDocument_ExcludeSickLeave.PrintToPrinter(1, True, 0, 0)
                 Else
 
-                    Dim obj_SaveFileDialog As New SaveFileDialog
+                    Using obj_SaveFileDialog As New SaveFileDialog
                     obj_SaveFileDialog.FileName = String.Format("{0} {1} {2}.pdf", New DalviTra.Production_Line(New Guid(rppcboProductionLine.SelectedValue.ToString)).Name, "Packaging Waste Report", Format(Now(), "yyyy-MM-dd HH-mm-ss"))
                     obj_SaveFileDialog.Filter = "*.pdf|*.pdf"
 
                     If obj_SaveFileDialog.ShowDialog() = DialogResult.OK Then
                         obj_ReportDocument_ExcludeSickLeave.ExportToDisk(ExportFormatType.PortableDocFormat, obj_SaveFileDialog.FileName)
                     End If
+                    End Using
 
                 End If
 
@@ -254,13 +256,14 @@ Public Class frmPackaging_Waste
                     obj_ReportDocument_ExcludeSickLeave.PrintToPrinter(1, True, 0, 0)
                 Else
 
-                    Dim obj_SaveFileDialog As New SaveFileDialog
+                    Using obj_SaveFileDialog As New SaveFileDialog
                     obj_SaveFileDialog.FileName = String.Format("Production Order {0} {1} {2}.pdf", New DalviTra.Production_Order(New Guid(rppcboProductionOrder.SelectedValue.ToString)).Number, "Packaging Waste Report", Format(Now(), "yyyy-MM-dd HH-mm-ss"))
                     obj_SaveFileDialog.Filter = "*.pdf|*.pdf"
 
                     If obj_SaveFileDialog.ShowDialog() = DialogResult.OK Then
                         obj_ReportDocument_ExcludeSickLeave.ExportToDisk(ExportFormatType.PortableDocFormat, obj_SaveFileDialog.FileName)
                     End If
+                    End Using
 
                 End If
 
