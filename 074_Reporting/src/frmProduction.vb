@@ -420,7 +420,7 @@ Public Class frmProduction : Inherits System.Windows.Forms.Form
                     ' Prints one collated copy; a start and end page of 0 prints every page.
                     RPTDoc.PrintToPrinter(1, True, 0, 0)
                 Else
-                    Dim dlgOpenType As New SaveFileDialog
+                    Using dlgOpenType As New SaveFileDialog
                     If optPallet.Checked Then
                         ' The timestamp uses hyphens because colons are not allowed in Windows
                         ' file names.
@@ -432,6 +432,7 @@ Public Class frmProduction : Inherits System.Windows.Forms.Form
                     If dlgOpenType.ShowDialog = Windows.Forms.DialogResult.OK Then
                         RPTDoc.ExportToDisk(CrystalDecisions.Shared.ExportFormatType.PortableDocFormat, dlgOpenType.FileName)
                     End If
+                    End Using
                 End If
             Else
                 MessageBox.Show(String.Format("The report template cannot be found: {0}{1}", vbCr, strFullFilename), "404 File not found", MessageBoxButtons.OK, MessageBoxIcon.Error)
