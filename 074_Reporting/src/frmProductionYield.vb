@@ -280,7 +280,7 @@ Public Class frmProductionYield
                     oCryRpt.PrintToPrinter(1, True, 0, 0)
                 Else
                     'Save to disk and prompt
-                    Dim sfd As New SaveFileDialog
+                    Using sfd As New SaveFileDialog
                     ' The time uses dashes because a colon is not allowed in a Windows file name,
                     ' giving "Yield Report yyyy-MM-dd HH-mm-ss.pdf".
                     sfd.FileName = String.Format("{0} {1}.pdf", "Yield Report", Strings.Format(Now(), "yyyy-MM-dd HH-mm-ss"))
@@ -289,6 +289,7 @@ Public Class frmProductionYield
                     If sfd.ShowDialog = DialogResult.OK Then
                         oCryRpt.ExportToDisk(ExportFormatType.PortableDocFormat, sfd.FileName)
                     End If
+                    End Using
 
                 End If
             Else
