@@ -56,7 +56,7 @@ Public Class frmGrading
 
         Catch ex As Exception
             MessageBox.Show(String.Format("{0}{1}({2})", ex.Message, ControlChars.NewLine, "Reporting.frmGRading.frmGrading_Load"))
-            Log.Exception(frmProduction.CurrentUser, ex)
+            Log.Exception(CurrentUser, ex)
         End Try
 
     End Sub
@@ -81,7 +81,7 @@ Public Class frmGrading
             LoadData()
         Catch ex As Exception
             MessageBox.Show(String.Format("{0}{1}({2})", ex.Message, ControlChars.NewLine, "Reporting.frmGRading.cboSupplier_SelectedIndexChanged"))
-            Log.Exception(frmProduction.CurrentUser, ex)
+            Log.Exception(CurrentUser, ex)
         End Try
     End Sub
 
@@ -90,7 +90,7 @@ Public Class frmGrading
             LoadData()
         Catch ex As Exception
             MessageBox.Show(String.Format("{0}{1}({2})", ex.Message, ControlChars.NewLine, "Reporting.frmGRading.dtpDateFrom_ValueChanged"))
-            Log.Exception(frmProduction.CurrentUser, ex)
+            Log.Exception(CurrentUser, ex)
         End Try
     End Sub
 
@@ -125,7 +125,7 @@ Public Class frmGrading
             txtSearch.Focus()
         Catch ex As Exception
             MessageBox.Show(String.Format("{0}{1}({2})", ex.Message, ControlChars.NewLine, "Reporting.frmGRading.cmdSearch_Click"))
-            Log.Exception(frmProduction.CurrentUser, ex)
+            Log.Exception(CurrentUser, ex)
         Finally
             Cursor = Cursors.Arrow
         End Try
@@ -145,7 +145,7 @@ Public Class frmGrading
             End If
         Catch ex As Exception
             MessageBox.Show(String.Format("{0}{1}({2})", ex.Message, ControlChars.NewLine, "Reporting.frmGRading.dgGrading_CellContentDoubleClick"))
-            Log.Exception(frmProduction.CurrentUser, ex)
+            Log.Exception(CurrentUser, ex)
         End Try
     End Sub
     ''' <summary>
@@ -162,7 +162,7 @@ Public Class frmGrading
             Next
         Catch ex As Exception
             MessageBox.Show(String.Format("{0}{1}({2})", ex.Message, ControlChars.NewLine, "Reporting.frmGRading.AddFormatColumns"))
-            Log.Exception(frmProduction.CurrentUser, ex)
+            Log.Exception(CurrentUser, ex)
         End Try
     End Sub
 End Class
