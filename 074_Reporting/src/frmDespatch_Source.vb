@@ -97,7 +97,7 @@ Public Class frmDespatch_Source
 
         Catch ex As Exception
             MessageBox.Show(ex.Message & vbNewLine & "(" & "Reporting.frmDespatch_Source.frmDespatch_Source_Load" & ")")
-            DalviTra.Log.Exception(frmProductionYield.CurrentUser, ex)
+            DalviTra.Log.Exception(CurrentUser, ex)
         End Try
     End Sub
 #End Region
@@ -140,7 +140,7 @@ Public Class frmDespatch_Source
             LoadData()
         Catch ex As Exception
             MessageBox.Show(ex.Message & vbNewLine & "(" & "Reporting.frmDespatch_Source.dtpDateFrom_ValueChanged" & ")")
-            DalviTra.Log.Exception(frmPurchases.CurrentUser, ex)
+            DalviTra.Log.Exception(CurrentUser, ex)
         End Try
     End Sub
 #End Region
@@ -215,12 +215,13 @@ Public Class frmDespatch_Source
                             ' page.
                             rptDoc.PrintToPrinter(1, True, 0, 0)
                         Else
-                            Dim saveDialog As New SaveFileDialog
+                            Using saveDialog As New SaveFileDialog
                             saveDialog.FileName = "Despatch Source Report" & " " & Format(Now(), "yyyy-MM-dd HH-mm-ss") & ".pdf"
                             saveDialog.Filter = "*.pdf|*.pdf"
                             If saveDialog.ShowDialog = DialogResult.OK Then
                                 rptDoc.ExportToDisk(ExportFormatType.PortableDocFormat, saveDialog.FileName)
                             End If
+                            End Using
                         End If
 
                     Else
@@ -249,12 +250,13 @@ Public Class frmDespatch_Source
                     If chkAutoPrint.Checked = True Then
                         rptDoc.PrintToPrinter(1, True, 0, 0)
                     Else
-                        Dim saveDialog As New SaveFileDialog
+                        Using saveDialog As New SaveFileDialog
                         saveDialog.FileName = "Despatch Source Report" & " " & Format(Now(), "yyyy-MM-dd HH-mm-ss") & ".pdf"
                         saveDialog.Filter = "*.pdf|*.pdf"
                         If saveDialog.ShowDialog = DialogResult.OK Then
                             rptDoc.ExportToDisk(ExportFormatType.PortableDocFormat, saveDialog.FileName)
                         End If
+                        End Using
                     End If
 
                 Else
