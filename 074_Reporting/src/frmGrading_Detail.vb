@@ -44,7 +44,7 @@ Public Class frmGrading_Detail
             AddHandler Me.dgRawMaterial.KeyUp, AddressOf Common_Tasks.DataGridView.DataGrid_KeyUp
         Catch ex As Exception
             MessageBox.Show(String.Format("{0}{1}({2})", ex.Message, vbNewLine, "Reporting.frmGrading_Detail.frmGrading_Detail_Load"))
-            DalviTra.Log.Exception(frmProductionYield.CurrentUser, ex)
+            DalviTra.Log.Exception(CurrentUser, ex)
         End Try
     End Sub
 #End Region
@@ -93,7 +93,7 @@ Public Class frmGrading_Detail
             CalcTotals()
         Catch ex As Exception
             MessageBox.Show(String.Format("{0}{1}({2})", ex.Message, vbNewLine, "Reporting.frmGrading_Detail.cmdSearch_Click"))
-            DalviTra.Log.Exception(frmProductionYield.CurrentUser, ex)
+            DalviTra.Log.Exception(CurrentUser, ex)
         Finally
             Cursor = Cursors.Arrow
         End Try
@@ -118,12 +118,13 @@ Public Class frmGrading_Detail
                 If chkAutoPrint.Checked Then
                     RPTDoc.PrintToPrinter(1, True, 0, 0)
                 Else
-                    Dim sfd As New SaveFileDialog
+                    Using sfd As New SaveFileDialog
                     sfd.Filter = "*.pdf|*.pdf"
                     sfd.FileName = String.Format("{0} {1}.pdf", "Grading Report", Strings.Format(Now, "yyyy-MM-dd HH-mm-ss"))
                     If sfd.ShowDialog = DialogResult.OK Then
                         RPTDoc.ExportToDisk(CrystalDecisions.Shared.ExportFormatType.PortableDocFormat, sfd.FileName)
                     End If
+                    End Using
                 End If
             Else
                 MessageBox.Show(String.Format("The report template cannot be found: {0}{1}", Environment.NewLine, strFilename), "404 File not found", MessageBoxButtons.OK, MessageBoxIcon.Error)
