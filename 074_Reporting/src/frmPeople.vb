@@ -117,7 +117,7 @@ Public Class frmPeople
 
         Catch ex As Exception
             MessageBox.Show(String.Format("{0}{1}({2})", ex.Message, vbNewLine, "Reporting.frmPeople.frmPeople_Load"))
-            Log.Exception(frmProduction.CurrentUser, ex)
+            Log.Exception(CurrentUser, ex)
         End Try
 
     End Sub
@@ -412,7 +412,7 @@ Public Class frmPeople
                     'Print Report
                     _Report.PrintToPrinter(nCopies:=1, collated:=True, startPageN:=0, endPageN:=0)
                 Else
-                    Dim FD As New SaveFileDialog
+                    Using FD As New SaveFileDialog
                     If optOnSite.Checked Then
                         ' The timestamp uses hyphens because colons are not allowed in Windows
                         ' file names.
@@ -427,6 +427,7 @@ Public Class frmPeople
                         'Export Report to Chosen Output
                         _Report.ExportToDisk(CrystalDecisions.[Shared].ExportFormatType.PortableDocFormat, FD.FileName)
                     End If
+                    End Using
                 End If
 
             Else
