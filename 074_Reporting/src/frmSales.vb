@@ -104,7 +104,7 @@ Public Class frmSales
 
         Catch ex As Exception
             MessageBox.Show(String.Format("{0}{1}({2})", ex.Message, vbCrLf, "Reporting.frmSales.frmSales_Load"))
-            DalviTra.Log.Exception(frmProductionYield.CurrentUser, ex)
+            DalviTra.Log.Exception(CurrentUser, ex)
         End Try
     End Sub
 
@@ -147,7 +147,7 @@ Public Class frmSales
 
         Catch ex As Exception
             MessageBox.Show(String.Format("{0}{1}({2})", ex.Message, vbCrLf, "Reporting.frmPurchases.dtpDateFrom_ValueChanged"))
-            Log.Exception(frmProductionYield.CurrentUser, ex)
+            Log.Exception(CurrentUser, ex)
         End Try
     End Sub
 
@@ -171,7 +171,7 @@ Public Class frmSales
 
         Catch ex As Exception
             MessageBox.Show(String.Format("{0}{1}({2})", ex.Message, vbCrLf, "Reporting.frmPurchases.cmdSearch_Click"))
-            Log.Exception(frmProductionYield.CurrentUser, ex)
+            Log.Exception(CurrentUser, ex)
         Finally
             Me.Cursor = Cursors.Arrow
         End Try
@@ -216,7 +216,7 @@ Public Class frmSales
 
         Catch ex As Exception
             MessageBox.Show(String.Format("{0}{1}({2})", ex.Message, vbCrLf, "Reporting.frmPurchases.AddFormatColumns"))
-            Log.Exception(frmProductionYield.CurrentUser, ex)
+            Log.Exception(CurrentUser, ex)
         End Try
     End Sub
 
@@ -270,7 +270,7 @@ Public Class frmSales
                     report.PrintToPrinter(1, True, 0, 0)
 
                 Else
-                    Dim dlgExportPDF As New SaveFileDialog
+                    Using dlgExportPDF As New SaveFileDialog
                     ' The timestamp uses hyphens because Windows file names cannot hold colons.
                     dlgExportPDF.FileName = String.Format("{0} {1}.pdf", "Sales Report", Format(Now, "yyyy-MM-dd HH-mm-ss"))
                     dlgExportPDF.Filter = "*.pdf|*.pdf"
@@ -278,6 +278,7 @@ Public Class frmSales
                     If dlgExportPDF.ShowDialog = DialogResult.OK Then
                         report.ExportToDisk(ExportFormatType.PortableDocFormat, dlgExportPDF.FileName)
                     End If
+                    End Using
 
                 End If
 
@@ -287,11 +288,11 @@ Public Class frmSales
 
         Catch ex As CrystalDecisions.CrystalReports.Engine.DataSourceException
             MessageBox.Show(String.Format("{0}{1}({2})", ex.Message, vbCrLf, "Reporting.frmSales.cmdPrint_Click"))
-            Log.Exception(frmConsignments.CurrentUser, ex)
+            Log.Exception(CurrentUser, ex)
 
         Catch ex As Exception
             MessageBox.Show(String.Format("{0}{1}({2})", ex.Message, vbCrLf, "Reporting.frmSales.cmdPrint_Click"))
-            Log.Exception(frmConsignments.CurrentUser, ex)
+            Log.Exception(CurrentUser, ex)
         Finally
             Me.Cursor = Cursors.Arrow
             If report IsNot Nothing Then
@@ -347,13 +348,14 @@ Public Class frmSales
                     report.PrintToPrinter(1, True, 0, 0)
 
                 Else
-                    Dim dlgExportPDF As New SaveFileDialog
+                    Using dlgExportPDF As New SaveFileDialog
                     dlgExportPDF.FileName = String.Format("{0} {1}.pdf", "Customer Returns", Format(Now, "yyyy-MM-dd HH-mm-ss"))
                     dlgExportPDF.Filter = "*.pdf|*.pdf"
 
                     If dlgExportPDF.ShowDialog = DialogResult.OK Then
                         report.ExportToDisk(ExportFormatType.PortableDocFormat, dlgExportPDF.FileName)
                     End If
+                    End Using
 
                 End If
 
@@ -363,11 +365,11 @@ Public Class frmSales
 
         Catch ex As CrystalDecisions.CrystalReports.Engine.DataSourceException
             MessageBox.Show(String.Format("{0}{1}({2})", ex.Message, vbCrLf, "Reporting.frmSales.cmdCustomerReturns_Click"))
-            Log.Exception(frmConsignments.CurrentUser, ex)
+            Log.Exception(CurrentUser, ex)
 
         Catch ex As Exception
             MessageBox.Show(String.Format("{0}{1}({2})", ex.Message, vbCrLf, "Reporting.frmSales.cmdCustomerReturns_Click"))
-            Log.Exception(frmConsignments.CurrentUser, ex)
+            Log.Exception(CurrentUser, ex)
         Finally
             Me.Cursor = Cursors.Arrow
             If report IsNot Nothing Then
