@@ -40,7 +40,6 @@ Public Class frmDespatch_Depot
             AddAllHandlers()
 
             AddHandler dgDespatchLines.KeyUp, AddressOf Common_Tasks.DataGridView.DataGrid_KeyUp
-            AddHandler dgDespatchLines.KeyUp, AddressOf Common_Tasks.DataGridView.DataGrid_KeyUp
 
         Catch ex As Exception
             ErrorMessageBox.Show(ex, "Reporting.frmDespatch_Depot", My.Resources.Strings.ErrorTitle)
@@ -311,7 +310,7 @@ Public Class frmDespatch_Depot
                     ' page.
                     rptDoc.PrintToPrinter(1, True, 0, 0)
                 Else
-                    Dim dialogS As New SaveFileDialog()
+                    Using dialogS As New SaveFileDialog()
                     ' The time is formatted with hyphens because colons are not allowed in Windows
                     ' file names.
                     dialogS.FileName = $"{ "Despatch Depot Pallet Report" } { Format(Now, "yyyy-MM-dd HH-mm-ss") }.pdf"
@@ -320,6 +319,7 @@ Public Class frmDespatch_Depot
                     If dialogS.ShowDialog() = DialogResult.OK Then
                         rptDoc.ExportToDisk(ExportFormatType.PortableDocFormat, dialogS.FileName)
                     End If
+                    End Using
 
                 End If
 
@@ -329,10 +329,10 @@ Public Class frmDespatch_Depot
 
         Catch ds As DataSourceException
             MessageBox.Show($"{ ds.Message }{ Environment.NewLine }({ "Reporting.frmDespatch_Depot.cmdPrint_Click" })")
-            DalviTra.Log.Exception(frmConsignments.CurrentUser, ds)
+            DalviTra.Log.Exception(CurrentUser, ds)
         Catch ex As Exception
             MessageBox.Show($"{ ex.Message }{ Environment.NewLine }({ "Reporting.frmDespatch_Depot.cmdPrint_Click" })")
-            DalviTra.Log.Exception(frmConsignments.CurrentUser, ex)
+            DalviTra.Log.Exception(CurrentUser, ex)
         Finally
             Cursor = Cursors.Arrow
             If rptDoc IsNot Nothing Then
