@@ -102,10 +102,10 @@ Public Class frmAccreditation_Detail
             ImageFile.Title = "Select Image"
             If ImageFile.ShowDialog = Windows.Forms.DialogResult.OK Then
                 If File.Exists(ImageFile.FileName) Then
-                    Me.Accreditation.Logo = File.ReadAllBytes(ImageFile.FileName)
-                    Dim msStream As New MemoryStream(Me.Accreditation.Logo)
+                    Dim msStream As New MemoryStream(File.ReadAllBytes(ImageFile.FileName))
                     Dim oldImage As Image = Me.picLogo.Image
                     Me.picLogo.Image = Image.FromStream(msStream)
+                    Me.Accreditation.Logo = msStream.ToArray
                     If oldImage IsNot Nothing Then oldImage.Dispose()
                 End If
             End If
