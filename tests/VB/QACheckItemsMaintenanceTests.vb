@@ -183,6 +183,46 @@ Public Class QACheckItemsMaintenanceTests
     End Sub
 
     <Fact>
+    Public Sub MapCheckTypeTurnedIntoALineCheckKeepsNoImageCheckItem()
+        Dim Type As DalviTra.QA_Check_Type = SavedType(Png())
+        Dim Dialogs As New QADialogs()
+        For Each Box As String In {"chkFacilityMapCheck", "optLineCheck"}
+            Dialogs.Run(Function() New frmQA_Check_Type_Details(), Sub(Details) Modal(Details, Sub() Details.ShowDialog(Type.ID, Admin().ID)),
+                        Sub(Details)
+                            Tick(Details, Box, True)
+                            ModalDialogs.Press(Details, "cmdSave")
+                        End Sub)
+        Next
+
+        Assert.Empty(Dialogs.Dialogs)
+        Assert.False(New DalviTra.QA_Check_Type(Type.ID).FacilityCheck)
+        Assert.Equal(0, DalviTra.QA_Check_Item.List(False, Type.ID).Rows.Count)
+    End Sub
+
+    <Fact>
+    Public Sub MapFileThatIsNotAnImageIsNotKept()
+        Dim Map As Byte() = Png()
+        Dim Type As DalviTra.QA_Check_Type = SavedType(Map)
+        Dim NotAnImage As String = IO.Path.Combine(IO.Path.GetTempPath(), Unique("Map") & ".png")
+        IO.File.WriteAllText(NotAnImage, "not an image")
+        Dim Dialogs As New QADialogs()
+        Dialogs.Answers.Enqueue(Sub(Open)
+                                    Open.Controls.OfType(Of ComboBox).First(Function(Box) Box.DropDownStyle = ComboBoxStyle.DropDown).Text = NotAnImage
+                                    Open.Controls.OfType(Of Button).Single(Function(Button) Button.Text.Replace("&", "") = "Open").PerformClick()
+                                End Sub)
+        Dialogs.Run(Function() New frmQA_Check_Type_Details(), Sub(Details) Modal(Details, Sub() Details.ShowDialog(Type.ID, Admin().ID)),
+                    Sub(Details)
+                        Tick(Details, "chkFacilityMapCheck", True)
+                        ModalDialogs.Press(Details, "cmdUploadMap")
+                        ModalDialogs.Press(Details, "cmdSave")
+                    End Sub)
+        IO.File.Delete(NotAnImage)
+
+        Assert.Equal(2, Dialogs.Dialogs.Count)
+        Assert.Equal(Map, New DalviTra.QA_Check_Type(Type.ID).MapCheckFile)
+    End Sub
+
+    <Fact>
     Public Sub NewCheckItemIsSavedAndListed()
         Dim Type As DalviTra.QA_Check_Type = SavedType()
         Dim Name As String = Unique("Floor clean")

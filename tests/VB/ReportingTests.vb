@@ -180,6 +180,34 @@ Public Class ReportingTests
         Assert.Contains("(@ProductionLine = ) Tj", Text)
     End Sub
 
+    <Fact>
+    Public Sub ProductionPalletWeightsFollowTheSearch()
+        Dim P As New Plant(New Date(2024, 2, 7))
+        Dim OnionName As String = "Raw onion " & Code()
+        Dim Onion As Guid = NewID("INSERT INTO tblPRODUCT (ProductCode, Name, ProductGroup, DefaultTrayWeight, LastModifiedBy) VALUES (@p0, @p1, @p2, 5, @p3)", Code(), OnionName, P.Group, Admin().ID)
+        Dim Pallet As Guid = NewID("INSERT INTO tblPALLET (Product, OriginalQuanity, CurrentQuantity, OriginalNetWeight, LastModifiedBy) VALUES (@p0, 10, 6, 50, @p1)", Onion, Admin().ID)
+        Query("INSERT INTO tblPRODUCTION_RAW_MATERIAL_USAGE (""Order"", RawPallet, ProducedPallet, Amount, Wasteage, ProducedQty, AddedBy, AddedDate) VALUES (@p0, @p1, @p2, 4, 0, 0, @p3, @p4)",
+              P.Order, Pallet, P.MadePallet, Admin().ID, P.Day.AddHours(11))
+        Dim Weights As String() = Nothing, Total As String = Nothing
+        Dim Dialogs As New ScreenDialogs()
+        Dialogs.Run(Function() New frmProduction(),
+                    Sub(Window)
+                        Dates(Window, P.Day)
+                        Find(Of ComboBox)(Window, "cboProductGroup").SelectedValue = P.Group
+                        Find(Of RadioButton)(Window, "optPallet").Checked = True
+                        ModalDialogs.Type(Window, "txtSearch", OnionName)
+                        ModalDialogs.Press(Window, "cmdSearch")
+                        Weights = Rows(Window, "dgRawMaterial", "Standard Weight")
+                        Total = Find(Of Label)(Window, "lblTotalRawWeight").Text
+                        Window.Close()
+                    End Sub,
+                    Sub(Window) Window.ShowDialog(Admin()))
+
+        Assert.Empty(Dialogs.Dialogs)
+        Assert.Equal({"Standard Weight=20.00"}, Weights)
+        Assert.Equal("20", Total)
+    End Sub
+
     Private Shared Function OpenFromMenu(Dialogs As ScreenDialogs, User As User) As Boolean
         Dim Opened As Boolean
         Dialogs.Run(Function() New frmProduction(),
@@ -342,6 +370,27 @@ Public Class ReportingTests
         Assert.Contains($"@Supplier = {{{P.Supplier}}}", Text)
         Assert.Contains("SupplierName = " & P.SupplierName, Text)
         Assert.Contains("(@Plot = ) Tj", Text)
+        Assert.Contains("(@Variety = ) Tj", Text)
+    End Sub
+
+    <Fact>
+    Public Sub ConsignmentReceiptsOfferTheFieldsPlotsOfTheDatesChosen()
+        Dim P As New Plant(New Date(2024, 2, 12))
+        Dim Field As Guid = NewID("INSERT INTO tblFIELD (Field, Name) VALUES (@p0, @p1)", Code(), "Field " & Code())
+        Dim Plot As Guid = NewID("INSERT INTO tblPLOT (Code, Name, FieldID, ProductGroup, StartDate, EndDate) VALUES (@p0, @p1, @p2, @p3, @p4, @p4)", Code(), "Plot " & Code(), Field, P.Group, P.Day)
+        Dim Offered As Guid() = Nothing
+        Dim Dialogs As New ScreenDialogs()
+        Dialogs.Run(Function() New frmConsignments(),
+                    Sub(Window)
+                        Find(Of ComboBox)(Window, "cboField").SelectedValue = Field
+                        Dates(Window, P.Day)
+                        Offered = CType(Find(Of ComboBox)(Window, "cboPlot").DataSource, DataTable).Rows.Cast(Of DataRow).Select(Function(Row) CType(Row("ID"), Guid)).ToArray()
+                        Window.Close()
+                    End Sub,
+                    Sub(Window) Window.ShowDialog(Admin()))
+
+        Assert.Empty(Dialogs.Dialogs)
+        Assert.Equal({Guid.Empty, Plot}, Offered)
     End Sub
 #End Region
 
@@ -556,6 +605,19 @@ Public Class ReportingTests
         Assert.Contains("@DepotName = " & DepotName, Text)
     End Sub
     <Fact>
+    Public Sub DespatchByDepotExportKeyAsksForTheFileOnce()
+        Dim Dialogs As New ScreenDialogs()
+        Dialogs.Run(Function() New frmDespatch_Depot(),
+                    Sub(Window)
+                        GetType(Control).GetMethod("OnKeyUp", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(Find(Of DataGridView)(Window, "dgDespatchLines"), {New KeyEventArgs(Keys.Alt Or Keys.E)})
+                        Window.Close()
+                    End Sub,
+                    Sub(Window) Window.ShowDialog(Admin()))
+
+        Assert.Equal(1, Dialogs.Dialogs.Count)
+        Assert.StartsWith("Save As", Dialogs.Dialogs(0))
+    End Sub
+    <Fact>
     Public Sub DespatchSourceListsThePalletsBySourceAndPrintsTheProductionAndDirectsReports()
         Dim P As New Plant(New Date(2024, 2, 16))
         Dim D As New Despatched(P)
@@ -713,12 +775,17 @@ Public Class ReportingTests
     <Fact>
     Public Sub CostingsPrintTheTemplateOfTheModeAndConsignmentChosen()
         Dim P As New Plant(New Date(2024, 2, 19))
+        Dim Plot As Guid = NewID("INSERT INTO tblPLOT (Code, Name, FieldID, ProductGroup) VALUES (@p0, @p1, @p2, @p3)", Code(), "Plot " & Code(), NewID("INSERT INTO tblFIELD (Field, Name) VALUES (@p0, @p1)", Code(), "Field " & Code()), P.Group)
         Dim Texts As New List(Of String)
         Dim Dialogs As New ScreenDialogs()
         Dialogs.Run(Function() ScreenDialogs.WithoutLoad(New frmCostings(), "frmCostings_Load", Sub(Window) PastTheLicence(Window, "LoadCombos")),
                     Sub(Window)
                         Dates(Window, P.Day)
                         Find(Of CheckBox)(Window, "chkAutoPrint").Checked = False
+                        ' A plot picked and then given up is not printed.
+                        Find(Of CheckBox)(Window, "chkPlots").Checked = True
+                        Find(Of ComboBox)(Window, "cboPlots").SelectedValue = Plot
+                        Find(Of CheckBox)(Window, "chkPlots").Checked = False
                         For Each Mode As String In {"optDetailed", "optSummary"}
                             For Each Consignment As Guid In {Guid.Empty, P.Consignment}
                                 Find(Of RadioButton)(Window, Mode).Checked = True
@@ -737,6 +804,8 @@ Public Class ReportingTests
         Assert.Contains("Costings_Consignment_Summary.rpt", Texts(3))
         Assert.Contains("(@DateFrom = 19/02/2024 00:00:00) Tj", Texts(0))
         Assert.Contains($"@Consignment = {{{P.Consignment}}}", Texts(3))
+        Assert.Contains("(@Plot = ) Tj", Texts(1))
+        Assert.Contains("(@Plot = ) Tj", Texts(3))
     End Sub
 
     <Fact>

@@ -381,6 +381,19 @@ Public Class SalesOrdersTests
     End Sub
 
     <Fact>
+    Public Sub BulkEditKeepsTheSortOrderOfTheOrdersLines()
+        Dim S As New Setup()
+        Dim SalesOrder As DalviTra.Sales_Order = S.Order(S.Pears, S.Apples)
+        Dim Dialogs As New SalesDialogs()
+        OpenBulk(Dialogs, New DalviTra.Sales_Order(SalesOrder.ID), Sub(Bulk) ModalDialogs.Press(Bulk, "btnSave"))
+
+        Assert.Empty(Dialogs.Dialogs)
+        Dim Sorted = S.Lines(SalesOrder.ID).Rows.Cast(Of DataRow).ToDictionary(Function(Line) CType(Line("ProductID"), Guid), Function(Line) CInt(Line("Sort Order")))
+        Assert.Equal(1, Sorted(S.Pears))
+        Assert.Equal(2, Sorted(S.Apples))
+    End Sub
+
+    <Fact>
     Public Sub BulkOrderWithoutQuantitiesIsNotSaved()
         Dim S As New Setup()
         Dim Dialogs As New SalesDialogs()
