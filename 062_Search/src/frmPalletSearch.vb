@@ -278,29 +278,29 @@ Partial Public Class frmPalletSearch
         'Check if there are any amber loads that the user needs to put through the override process.
         If AmberFailedPallets.Count > 0 Then
 			Using objOverrideScreen As New Interfaces.frmSupervisorOverride()
-				' Returns False if there are no amber pallets or the supervisor dialog is not
-				' confirmed. Nothing is logged in that case.
-				If objOverrideScreen.ShowDialog(False, CurrentUser, True, My.Resources.Strings.QAOverridePalletHistoryTask) = DialogResult.OK Then
-					objauthUser = objOverrideScreen.AuthorisingUser
-					strReason = objOverrideScreen.Reason
+			' Returns False if there are no amber pallets or the supervisor dialog is not
+			' confirmed. Nothing is logged in that case.
+			If objOverrideScreen.ShowDialog(False, CurrentUser, True, My.Resources.Strings.QAOverridePalletHistoryTask) = DialogResult.OK Then
+				objauthUser = objOverrideScreen.AuthorisingUser
+				strReason = objOverrideScreen.Reason
 
-					'Override all identified amber loads.
-					For Each objPallet As Pallet In AmberFailedPallets
-						Dim objQALog As New QA_Log
+				'Override all identified amber loads.
+				For Each objPallet As Pallet In AmberFailedPallets
+					Dim objQALog As New QA_Log
 
-						'Add an entry onto Pallet History showing the current user has authorised the override along with additional information.
-						objPallet.Log(CurrentUser, String.Format(My.Resources.Strings.QAOverridePalletHistoryNotes, CurrentUser.Name, objauthUser.Name, strReason), My.Resources.Strings.QAOverridePalletHistoryTask, "")
+					'Add an entry onto Pallet History showing the current user has authorised the override along with additional information.
+					objPallet.Log(CurrentUser, String.Format(My.Resources.Strings.QAOverridePalletHistoryNotes, CurrentUser.Name, objauthUser.Name, strReason), My.Resources.Strings.QAOverridePalletHistoryTask, "")
 
-						objQALog.EnteredBy = objauthUser.ID
-						objQALog.Notes = String.Format(My.Resources.Strings.QAOverridePalletHistoryNotes, CurrentUser.Name, objauthUser.Name, strReason)
-						objQALog.Task = My.Resources.Strings.QAOverridePalletHistoryTask
-						objQALog.Save()
+					objQALog.EnteredBy = objauthUser.ID
+					objQALog.Notes = String.Format(My.Resources.Strings.QAOverridePalletHistoryNotes, CurrentUser.Name, objauthUser.Name, strReason)
+					objQALog.Task = My.Resources.Strings.QAOverridePalletHistoryTask
+					objQALog.Save()
 
-						objPallet.QAStatusOverride = True
-						objPallet.Save(CurrentUser, False)
-					Next
-					Return True
-				End If
+					objPallet.QAStatusOverride = True
+					objPallet.Save(CurrentUser, False)
+				Next
+				Return True
+			End If
 			End Using
 		End If
 		Return False
@@ -317,28 +317,28 @@ Partial Public Class frmPalletSearch
         'Check if there are any loads that the user needs to put through the override process.
         If DepotDateFailedPallets.Count > 0 Then
 			Using objOverrideScreen As New Interfaces.frmSupervisorOverride()
-				' Returns False if no pallet failed the depot date check or the dialog is not
-				' confirmed.
-				If objOverrideScreen.ShowDialog(False, CurrentUser, True, My.Resources.Strings.Depot_Date_Override_Pallet_History_Task) = DialogResult.OK Then
-					objauthUser = objOverrideScreen.AuthorisingUser
-					strReason = objOverrideScreen.Reason
+			' Returns False if no pallet failed the depot date check or the dialog is not
+			' confirmed.
+			If objOverrideScreen.ShowDialog(False, CurrentUser, True, My.Resources.Strings.Depot_Date_Override_Pallet_History_Task) = DialogResult.OK Then
+				objauthUser = objOverrideScreen.AuthorisingUser
+				strReason = objOverrideScreen.Reason
 
-					'Override all identified loads.
-					For Each objPallet As Pallet In DepotDateFailedPallets
-						Dim objQALog As New QA_Log
+				'Override all identified loads.
+				For Each objPallet As Pallet In DepotDateFailedPallets
+					Dim objQALog As New QA_Log
 
-						'Add an entry onto Pallet History showing the current user has authorised the override along with additional information.
-						objPallet.Log(CurrentUser, String.Format(My.Resources.Strings.Depot_Date_Override_PalletHistoryNotes, CurrentUser.Name, objauthUser.Name, strReason), My.Resources.Strings.Depot_Date_Override_Pallet_History_Task, "")
+					'Add an entry onto Pallet History showing the current user has authorised the override along with additional information.
+					objPallet.Log(CurrentUser, String.Format(My.Resources.Strings.Depot_Date_Override_PalletHistoryNotes, CurrentUser.Name, objauthUser.Name, strReason), My.Resources.Strings.Depot_Date_Override_Pallet_History_Task, "")
 
-						objQALog.EnteredBy = objauthUser.ID
-						objQALog.Notes = String.Format(My.Resources.Strings.Depot_Date_Override_PalletHistoryNotes, CurrentUser.Name, objauthUser.Name, strReason)
-						objQALog.Task = My.Resources.Strings.Depot_Date_Override_Pallet_History_Task
-						objQALog.Save()
+					objQALog.EnteredBy = objauthUser.ID
+					objQALog.Notes = String.Format(My.Resources.Strings.Depot_Date_Override_PalletHistoryNotes, CurrentUser.Name, objauthUser.Name, strReason)
+					objQALog.Task = My.Resources.Strings.Depot_Date_Override_Pallet_History_Task
+					objQALog.Save()
 
-						objPallet.Save(CurrentUser, False)
-					Next
-					Return True
-				End If
+					objPallet.Save(CurrentUser, False)
+				Next
+				Return True
+			End If
 			End Using
 		End If
 

@@ -222,20 +222,7 @@ Public Class frmQA_Check_Type_Details
                         ' Turning the map check off deletes every system-entry item for this type.
                         ' Each item's details are deleted before the item itself.
                         If QA_Check_Type.MapCheck And Not chkFacilityMapCheck.Checked Then
-                            '* Delete the image check item details
-                            Dim QaCheckItems As DataTable = DalviTra.QA_Check_Item.List(True, QA_Check_Type.ID)
-                            If QaCheckItems.Rows IsNot Nothing Then
-                                For Each Dr As DataRow In QaCheckItems.Rows
-                                    Dim qaCheckItem = New DalviTra.QA_Check_Item(New Guid(Dr("ID").ToString))
-                                    If qaCheckItem.SystemEntry Then
-                                        For Each QaDetailDr As DataRow In DalviTra.QA_Check_Item_Detail.List(True, qaCheckItem.ID).Rows
-                                            Dim qaDetail = New DalviTra.QA_Check_Item_Detail(New Guid(QaDetailDr("ID").ToString))
-                                            qaDetail.Delete()
-                                        Next
-                                        qaCheckItem.Delete()
-                                    End If
-                                Next
-                            End If
+                            DeleteImageCheckItems()
                         End If
 
                         ' This runs after both transition tests because they compare the type's
@@ -264,20 +251,7 @@ Public Class frmQA_Check_Type_Details
                         QA_Check_Type.Footer = String.Empty
                         QA_Check_Type.Header = String.Empty
                         If QA_Check_Type.MapCheck Then
-                            '* Delete the image check item details
-                            Dim QaCheckItems As DataTable = DalviTra.QA_Check_Item.List(True, QA_Check_Type.ID)
-                            If QaCheckItems.Rows IsNot Nothing Then
-                                For Each Dr As DataRow In QaCheckItems.Rows
-                                    Dim qaCheckItem = New DalviTra.QA_Check_Item(New Guid(Dr("ID").ToString))
-                                    If qaCheckItem.SystemEntry Then
-                                        For Each QaDetailDr As DataRow In DalviTra.QA_Check_Item_Detail.List(True, qaCheckItem.ID).Rows
-                                            Dim qaDetail = New DalviTra.QA_Check_Item_Detail(New Guid(QaDetailDr("ID").ToString))
-                                            qaDetail.Delete()
-                                        Next
-                                        qaCheckItem.Delete()
-                                    End If
-                                Next
-                            End If
+                            DeleteImageCheckItems()
                         End If
                         QA_Check_Type.MapCheck = False
                         QA_Check_Type.MapCheckFile = Nothing
@@ -335,6 +309,26 @@ Public Class frmQA_Check_Type_Details
 
         End Try
 
+    End Sub
+
+    ''' <summary>
+    ''' Deletes the type's system-entry (image check) items, each item's details before the item.
+    ''' </summary>
+    Private Sub DeleteImageCheckItems()
+        '* Delete the image check item details
+        Dim QaCheckItems As DataTable = DalviTra.QA_Check_Item.List(True, QA_Check_Type.ID)
+        If QaCheckItems.Rows IsNot Nothing Then
+            For Each Dr As DataRow In QaCheckItems.Rows
+                Dim qaCheckItem = New DalviTra.QA_Check_Item(New Guid(Dr("ID").ToString))
+                If qaCheckItem.SystemEntry Then
+                    For Each QaDetailDr As DataRow In DalviTra.QA_Check_Item_Detail.List(True, qaCheckItem.ID).Rows
+                        Dim qaDetail = New DalviTra.QA_Check_Item_Detail(New Guid(QaDetailDr("ID").ToString))
+                        qaDetail.Delete()
+                    Next
+                    qaCheckItem.Delete()
+                End If
+            Next
+        End If
     End Sub
 
     Private Sub optFacilityCheck_CheckedChanged(sender As Object, e As EventArgs) Handles optFacilityCheck.CheckedChanged, optLineCheck.CheckedChanged
