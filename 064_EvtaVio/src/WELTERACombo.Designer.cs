@@ -125,9 +125,8 @@ namespace EvtaVio
                     }
                     this.OnDropDown(e);
                 }
-                catch (Exception exception1)
+                catch (Exception exception)
                 {
-                    Exception exception = exception1;
                     throw new Exception("WELTERA Combo Error: " + exception.Message);
                 }
             }
@@ -209,7 +208,6 @@ namespace EvtaVio
         {
             get
             {
-                bool flag = false;
                 if (base.SelectedIndex == -1)
                 {
                     if (CheckValueOnly)
@@ -220,7 +218,7 @@ namespace EvtaVio
                             {
                                 if (Operators.CompareString(this.Text, "System.Data.DataRowView", false) == 0)
                                 {
-                                    return flag;
+                                    return false;
                                 }
                                 if (!this._ExactMatch)
                                 {
@@ -228,13 +226,11 @@ namespace EvtaVio
                                     {
                                         continue;
                                     }
-                                    flag = true;
-                                    return flag;
+                                    return true;
                                 }
                                 if (Operators.CompareString(objRow[this.ValueMember].ToString().ToUpper().Trim(), this.Text.ToUpper().Trim(), false) == 0)
                                 {
-                                    flag = true;
-                                    return flag;
+                                    return true;
                                 }
                             }
                         }
@@ -249,7 +245,7 @@ namespace EvtaVio
                                 {
                                     if (Operators.CompareString(this.Text, "System.Data.DataRowView", false) == 0)
                                     {
-                                        return flag;
+                                        return false;
                                     }
                                     if (!this._ExactMatch)
                                     {
@@ -257,13 +253,11 @@ namespace EvtaVio
                                         {
                                             continue;
                                         }
-                                        flag = true;
-                                        return flag;
+                                        return true;
                                     }
                                     if (Operators.CompareString(objRow[objColumn].ToString().ToUpper().Trim(), this.Text.ToUpper().Trim(), false) == 0)
                                     {
-                                        flag = true;
-                                        return flag;
+                                        return true;
                                     }
                                 }
                             }
@@ -274,7 +268,7 @@ namespace EvtaVio
                 {
                     return true;
                 }
-                return flag;
+                return false;
             }
         }
 
@@ -341,9 +335,8 @@ namespace EvtaVio
                     }
                 }
             }
-            catch (Exception exception1)
+            catch (Exception exception)
             {
-                Exception exception = exception1;
                 throw new Exception("WELTERA Combo Error: " + exception.Message);
             }
         }
