@@ -172,8 +172,8 @@ namespace DalviTra
                     {   this.ID= new System.Guid(SQLReader["ID"].ToString());
                         // ToString turns a DBNull into an empty string, so a null code or
                         // description loads as empty rather than failing.
-                        this.RejectionCode= Convert.ToString(SQLReader["RejectionCode"].ToString());
-                        this.Description=Convert.ToString(SQLReader["Description"].ToString());
+                        this.RejectionCode= SQLReader["RejectionCode"].ToString();
+                        this.Description=SQLReader["Description"].ToString();
                         // The direct cast throws if LastModified is null. That failure is rethrown
                         // without the inner exception.
                         this.LastModified = (DateTime)SQLReader["LastModified"];

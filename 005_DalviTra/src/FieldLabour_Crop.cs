@@ -45,7 +45,7 @@ namespace DalviTra
                         // ID is reset from the row, so after a load it holds the stored value
                         // rather than the one passed in.
                         this.ID = new Guid(objReader["ID"].ToString());
-                        Name = Convert.ToString(objReader["Name"].ToString());
+                        Name = objReader["Name"].ToString();
                         LastModified = (DateTime)objReader["LastModified"];
                         LastModifiedBy = new Guid(objReader["LastModifiedBy"].ToString());
                         Enabled = System.Convert.ToBoolean(objReader["Enabled"]);

@@ -40,8 +40,8 @@ namespace DalviTra
                     {
                         // The last row read wins if the procedure returns more than one.
                         this.ID = new Guid(objReader["ID"].ToString());
-                        Name = Convert.ToString(objReader["Name"].ToString());
-                        RigNumber = Convert.ToString(objReader["RigNumber"].ToString());
+                        Name = objReader["Name"].ToString();
+                        RigNumber = objReader["RigNumber"].ToString();
                         LastModified = (DateTime)objReader["LastModified"];
                         LastModifiedBy = new Guid(objReader["LastModifiedBy"].ToString());
                         Enabled = System.Convert.ToBoolean(objReader["Enabled"]);

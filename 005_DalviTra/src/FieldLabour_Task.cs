@@ -40,7 +40,7 @@ namespace DalviTra
                     while (objReader.Read() == true)
                     {
                         this.ID = new Guid(objReader["ID"].ToString());
-                        Name = Convert.ToString(objReader["Name"].ToString());
+                        Name = objReader["Name"].ToString();
                         LastModified = (DateTime)objReader["LastModified"];
                         LastModifiedBy = new Guid(objReader["LastModifiedBy"].ToString());
                         Enabled = System.Convert.ToBoolean(objReader["Enabled"]);

@@ -42,7 +42,7 @@ namespace DalviTra
                         this.ID = new Guid(objReader["ID"].ToString());
                         // Column names with spaces, such as "Full Name" and "Time On", must match
                         // the procedure's result exactly.
-                        FullName = Convert.ToString(objReader["Full Name"].ToString());
+                        FullName = objReader["Full Name"].ToString();
                         TimeOn = Convert.ToDateTime(objReader["Time On"]);
                         TimeOff = Convert.ToDateTime(objReader["Time Off"]);
                         Job = (Guid)objReader["Job"];

@@ -47,7 +47,7 @@ namespace DalviTra
                     if (Line.Length > 0)
                     {
                         string l = Line;
-                        if (Convert.ToChar(Line[0]) == '\n') { l = Line.Remove(0, 1); }
+                        if (Line[0] == '\n') { l = Line.Remove(0, 1); }
 
                         // Lines that begin with '^' are treated as printer commands and passed
                         // through unchanged. Any other non-empty line is printed as text in its

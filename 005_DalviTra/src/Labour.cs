@@ -455,7 +455,7 @@ namespace DalviTra
                                 decimal IndirectCostToInvoice = (IndirectNormalTimeHourlyRate * IndirectNormalTimeMinutes);
 
                                 itP.NormalMinutes = IndirectNormalTimeMinutes;
-                                itP.OvertimeMinutes = (int)IndirectOvertimeMinutes;
+                                itP.OvertimeMinutes = IndirectOvertimeMinutes;
                                 itP.TotalPay = IndirectCostToInvoice;
                                 itP.TotalOvertimePay = IndirectCostToInvoiceOvertime;
                                 itP.Save(CurrentUser);

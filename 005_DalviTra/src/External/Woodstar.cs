@@ -28,7 +28,7 @@ namespace DalviTra.External
             {
                 // Any failure is rethrown with the method name appended, and the original
                 // exception is kept as the inner exception.
-                SqlDataAdapter da = new SqlDataAdapter("SELECT TOP (1000) CONVERT(Varchar(50), [TaskID]) AS [ID], [Description] AS [Name] FROM [dbo].[Tasks] WHERE [Active] = 1 ORDER BY [Description] ASC".ToString(), Settings.Setting("WoodStarConnection"));
+                SqlDataAdapter da = new SqlDataAdapter("SELECT TOP (1000) CONVERT(Varchar(50), [TaskID]) AS [ID], [Description] AS [Name] FROM [dbo].[Tasks] WHERE [Active] = 1 ORDER BY [Description] ASC", Settings.Setting("WoodStarConnection"));
 
                 da.Fill(dt);
 
