@@ -193,7 +193,7 @@ namespace DalviTra
                     Status SalesOrderProgress = new Status("PROGRESS", "SalesOrder");
                     DataTable DespDetails = Despatch_Detail.List(ID, Guid.Empty);
                     Sales_Order SalesOrderObj = new Sales_Order(SalesOrder, false);
-                    bool AllowCompleteNonDespatched = Convert.ToBoolean(((Settings.Setting("CompleteNonDespatchedSalesOrders", false).ToString().ToUpper() == "TRUE") ? 1 : 0) != 0);
+                    bool AllowCompleteNonDespatched = Settings.Setting("CompleteNonDespatchedSalesOrders", false).ToUpper() == "TRUE";
                     Status DespatchStatusComplete = new Status("COMPLETE", "Despatch");
                     foreach (DataRow SORow in Sales_Order_Detail.List(SalesOrder).Rows)
                     {

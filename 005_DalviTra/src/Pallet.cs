@@ -385,8 +385,8 @@ namespace DalviTra
                     if (productionLine != null && productionLine.ID != Guid.Empty)
                     {
                         // Validate the setting for the Pallets do not have QA on send to production
-                        bool numberOfChecksSetting = Convert.ToBoolean(Settings.Setting("Production_PreventNoQAPalletAllocation", false).ToUpper() == (Boolean.TrueString.ToUpper()) ? 1 : 0);
-                        bool inspectPalletSetting = Convert.ToBoolean(Settings.Setting("Production_PreventFailedQAPalletAllocation", false).ToUpper() == (Boolean.TrueString.ToUpper()) ? 1 : 0);
+                        bool numberOfChecksSetting = Settings.Setting("Production_PreventNoQAPalletAllocation", false).ToUpper() == (Boolean.TrueString.ToUpper());
+                        bool inspectPalletSetting = Settings.Setting("Production_PreventFailedQAPalletAllocation", false).ToUpper() == (Boolean.TrueString.ToUpper());
                         Status QAStatus_RED = new Status("RED", "QA_RAG");
 
                         // The no-QA rule applies only to pallets that have no QA check and are
@@ -1168,8 +1168,8 @@ namespace DalviTra
                 }
 
 
-                Boolean TrayStock = Convert.ToBoolean(Settings.Setting("EnableTrayPalletStock").ToUpper() == "TRUE" ? 1 : 0);
-                Boolean TrayDeduction_Enabled = Convert.ToBoolean(Settings.Setting("DeductTrayPalletDuringProduction").ToUpper() == "TRUE" ? 1 : 0);
+                Boolean TrayStock = Settings.Setting("EnableTrayPalletStock").ToUpper() == "TRUE";
+                Boolean TrayDeduction_Enabled = Settings.Setting("DeductTrayPalletDuringProduction").ToUpper() == "TRUE";
                 PalletType trayPallet = new PalletType();
                 // One tray pallet is taken from stock only when both settings are on. Settings are
                 // compared as "TRUE" case-insensitively; any other value, including empty, counts
@@ -1218,7 +1218,7 @@ namespace DalviTra
                     }
                 }
 
-                Boolean CopyPRFromParent = Convert.ToBoolean(Settings.Setting("QA_CopyPositiveReleaseFromParent").ToUpper() == "TRUE" ? 1 : 0);
+                Boolean CopyPRFromParent = Settings.Setting("QA_CopyPositiveReleaseFromParent").ToUpper() == "TRUE";
                 if (CopyPRFromParent)
                 {
                     QA_Positive_Release_Header original_pos_release = new QA_Positive_Release_Header(this);

@@ -890,7 +890,7 @@ namespace DalviTra {
                     decimal Diff = AllocationTotal - e_RoundedTotal;
                     // The allowed divergence comes from settings. If the setting cannot be read as
                     // a number, Convert throws and the exception is wrapped below.
-                    decimal Divergance = Convert.ToDecimal(Settings.Setting("Production_RoudingAllowedDivergance", false).ToString());
+                    decimal Divergance = Convert.ToDecimal(Settings.Setting("Production_RoudingAllowedDivergance", false));
 
                     if (e_RoundedTotal != AllocationTotal) {
                         if (Diff >= -Divergance && Diff <= Divergance) {

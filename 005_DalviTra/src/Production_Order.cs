@@ -236,7 +236,7 @@ namespace DalviTra
 
                     // The setting is read as text and treated as true only when it equals "TRUE",
                     // ignoring case. A missing setting defaults to false.
-                    bool Prevent = Convert.ToBoolean(Settings.Setting("PreventProductionAllocationIfBatchIncomplete", false).ToString().ToUpper() == "TRUE" ? 1 : 0);
+                    bool Prevent = Settings.Setting("PreventProductionAllocationIfBatchIncomplete", false).ToUpper() == "TRUE";
 
                     // A new order cannot be placed on a non-grading line that still has pallets
                     // produced since its last batch. The check is skipped when no line is set or
@@ -259,7 +259,7 @@ namespace DalviTra
                 else
                 {
                     
-                    bool Prevent = Convert.ToBoolean(Settings.Setting("PreventProductionAllocationIfBatchIncomplete", false).ToString().ToUpper() == "TRUE" ? 1 : 0);
+                    bool Prevent = Settings.Setting("PreventProductionAllocationIfBatchIncomplete", false).ToUpper() == "TRUE";
 
                     if (Prevent && this.ProductionLine != Guid.Empty)
                     {
