@@ -109,7 +109,7 @@ namespace DalviTra {
                         // to an integer.
                         if (Convert.ToDecimal(drBill["Produce %"]) > 0) {
                             if (dtRawMats.Select(SearchExpression).Count() == 0) {
-                                decimal Required = Math.Round(Convert.ToDecimal(Convert.ToDecimal(dr["OriginalQuanity"]) * Convert.ToInt32(drBill["Produce %"]) / 100 * Convert.ToDecimal(dr["Units"])), 2);
+                                decimal Required = Math.Round(Convert.ToDecimal(dr["OriginalQuanity"]) * Convert.ToInt32(drBill["Produce %"]) / 100 * Convert.ToDecimal(dr["Units"]), 2);
 
                                 DataRow drMaterial = dtRawMats.NewRow();
                                 drMaterial["Product"] = Material;
@@ -124,7 +124,7 @@ namespace DalviTra {
                             }
                             else {
                                 foreach (DataRow drMaterial in dtRawMats.Select(SearchExpression)) {
-                                    decimal Required = Convert.ToDecimal(Convert.ToDecimal(dr["OriginalQuanity"]) * Convert.ToInt32(drBill["Produce %"]) / 100 * Convert.ToDecimal(dr["Units"]));
+                                    decimal Required = Convert.ToDecimal(dr["OriginalQuanity"]) * Convert.ToInt32(drBill["Produce %"]) / 100 * Convert.ToDecimal(dr["Units"]);
 
                                     drMaterial["Required"] = Math.Round(Convert.ToDecimal(drMaterial["Required"]) + Required, 2);
                                     
@@ -140,7 +140,7 @@ namespace DalviTra {
                                 DataRow drMaterial = dtRawMats.NewRow();
                                 drMaterial["Product"] = Material;
                                 drMaterial["Group"] = Group;
-                                drMaterial["Required"] = Math.Round(Convert.ToDecimal(Convert.ToDecimal(dr["OriginalQuanity"]) * Convert.ToDecimal(drBill["Units"])), 2);
+                                drMaterial["Required"] = Math.Round(Convert.ToDecimal(dr["OriginalQuanity"]) * Convert.ToDecimal(drBill["Units"]), 2);
                                 drMaterial["Available"] = 0;
                                 drMaterial["FinishedPalletCount"] = 1;
                                 drMaterial["RAWUnitCount"] = 0;
@@ -150,7 +150,7 @@ namespace DalviTra {
                             }
                             else {
                                 foreach (DataRow drMaterial in dtRawMats.Select(SearchExpression)) {
-                                    drMaterial["Required"] = Math.Round(Convert.ToDecimal(drMaterial["Required"]) + Convert.ToDecimal(Convert.ToDecimal(dr["OriginalQuanity"]) * Convert.ToDecimal(drBill["Units"])), 2);
+                                    drMaterial["Required"] = Math.Round(Convert.ToDecimal(drMaterial["Required"]) + Convert.ToDecimal(dr["OriginalQuanity"]) * Convert.ToDecimal(drBill["Units"]), 2);
                                     if (drMaterial["FinishedPalletCount"] == DBNull.Value)
                                         drMaterial["FinishedPalletCount"] = 1;
                                     else
@@ -362,7 +362,7 @@ namespace DalviTra {
                                 decimal GrandWastage = Convert.ToDecimal(dr["Wastage"]);
 
                                 if (PackedProduct.BOMPercentage) {
-                                    Required = Math.Round(Convert.ToDecimal(Convert.ToDecimal(drFinished["OriginalQuanity"]) * Convert.ToInt32(drBOM["Produce %"]) / 100 * Convert.ToDecimal(drFinished["Units"])), 2);
+                                    Required = Math.Round(Convert.ToDecimal(drFinished["OriginalQuanity"]) * Convert.ToInt32(drBOM["Produce %"]) / 100 * Convert.ToDecimal(drFinished["Units"]), 2);
                                     // The share is capped at the need grossed up for yield. For
                                     // example, 80 kg required at 80 % yield allows 100 kg. A Yield
                                     // of 0 here causes a division by zero.
@@ -489,10 +489,10 @@ namespace DalviTra {
                     // numbers.
                     if (Settings.Setting("RoundRawMaterialAllocatedQuantites", false).ToUpper() == "TRUE") {
                         if (PackedProduct.BOMPercentage) {
-                            Quanity = Convert.ToDecimal(Math.Round(Convert.ToDecimal(dr["AllocatedQty_Corrected"]) / BOMUnits, 2));
+                            Quanity = Math.Round(Convert.ToDecimal(dr["AllocatedQty_Corrected"]) / BOMUnits, 2);
                         }
                         else {
-                            Quanity = Convert.ToDecimal(Math.Round(Convert.ToDecimal(dr["AllocatedQty_Corrected"]), 2));
+                            Quanity = Math.Round(Convert.ToDecimal(dr["AllocatedQty_Corrected"]), 2);
                         }
                     }
                     else {

@@ -176,7 +176,7 @@ namespace External_Plugins
                         //This should do som traceability work for us as its also a Quick count method
                         if (dtRequiredRawMaterial.Select(filter).Count() == 0)
                         {
-                            decimal decTotal = Math.Round(Convert.ToDecimal(Convert.ToDecimal(fpRow["OriginalQuanity"]) * Convert.ToInt32(rowBOM["Produce %"]) / 100 * Convert.ToDecimal(fpRow["Units"])), 2);
+                            decimal decTotal = Math.Round(Convert.ToDecimal(fpRow["OriginalQuanity"]) * Convert.ToInt32(rowBOM["Produce %"]) / 100 * Convert.ToDecimal(fpRow["Units"]), 2);
                             DataRow row = dtRequiredRawMaterial.NewRow();
                             row["Product"] = rpmID;
                             row["Group"] = groupID;
@@ -193,7 +193,7 @@ namespace External_Plugins
                         {
                             foreach (DataRow rowCheck in dtRequiredRawMaterial.Select(filter))
                             {
-                                decimal decTotalRaw = Convert.ToDecimal(Convert.ToDecimal(fpRow["OriginalQuanity"]) * Convert.ToInt32(rowBOM["Produce %"]) / 100 * Convert.ToDecimal(fpRow["Units"]));
+                                decimal decTotalRaw = Convert.ToDecimal(fpRow["OriginalQuanity"]) * Convert.ToInt32(rowBOM["Produce %"]) / 100 * Convert.ToDecimal(fpRow["Units"]);
                                 rowCheck["Required"] = Math.Round(Convert.ToDecimal(rowCheck["Required"]) + decTotalRaw, 2);
                                 if (rowCheck["FinishedPalletCount"] == DBNull.Value)
                                 {
@@ -213,7 +213,7 @@ namespace External_Plugins
                             DataRow row = dtRequiredRawMaterial.NewRow();
                             row["Product"] = rpmID;
                             row["Group"] = groupID;
-                            row["Required"] = Math.Round(Convert.ToDecimal(Convert.ToDecimal(fpRow["OriginalQuanity"]) * Convert.ToDecimal(rowBOM["Units"])), 2);
+                            row["Required"] = Math.Round(Convert.ToDecimal(fpRow["OriginalQuanity"]) * Convert.ToDecimal(rowBOM["Units"]), 2);
                             row["Available"] = 0;
                             row["FinishedPalletCount"] = 1;
                             row["RAWUnitCount"] = 0;
@@ -226,7 +226,7 @@ namespace External_Plugins
                         {
                             foreach (DataRow rowCheck in dtRequiredRawMaterial.Select(filter))
                             {
-                                rowCheck["Required"] = Math.Round(Convert.ToDecimal(rowCheck["Required"]) + Convert.ToDecimal(Convert.ToDecimal(fpRow["OriginalQuanity"]) * Convert.ToDecimal(rowBOM["Units"])), 2);
+                                rowCheck["Required"] = Math.Round(Convert.ToDecimal(rowCheck["Required"]) + Convert.ToDecimal(fpRow["OriginalQuanity"]) * Convert.ToDecimal(rowBOM["Units"]), 2);
                                 if (rowCheck["FinishedPalletCount"] == DBNull.Value)
                                 {
                                     rowCheck["FinishedPalletCount"] = 1;
