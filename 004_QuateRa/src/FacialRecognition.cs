@@ -306,8 +306,7 @@ namespace QuateRa
                 JArray jArray = JArray.Parse(Response["persistedFaceIds"].ToString());
                 foreach (var x in jArray)
                 {
-                    string x2 = (string)x;
-                    person.persistedFaceIds.Add(x2);
+                    person.persistedFaceIds.Add((string)x);
                 }
             }
             catch (Exception ex)

@@ -393,8 +393,7 @@ namespace DalviTra
 
                 foreach (JToken prffID in JArray.Parse(jo["persistedFaceIds"].ToString()))
                 {
-                    string aux = (string)(prffID);
-                    ReturnValue.persistedFaceIds.Add(aux);
+                    ReturnValue.persistedFaceIds.Add((string)prffID);
                 }
             }
             catch (Exception ex)
