@@ -98,7 +98,7 @@ namespace Overlay_Screens.Windows
             System.Data.SqlClient.SqlConnectionStringBuilder stringBuilder = new System.Data.SqlClient.SqlConnectionStringBuilder();
             stringBuilder.DataSource = Properties.Settings.Default.SQLServer;
             stringBuilder.InitialCatalog = Properties.Settings.Default.SQLDatabase;
-            stringBuilder.IntegratedSecurity = bool.Parse(Properties.Settings.Default.SQLWindowsAuth.ToString().ToUpper());
+            stringBuilder.IntegratedSecurity = bool.Parse(Properties.Settings.Default.SQLWindowsAuth.ToUpper());
             if (!stringBuilder.IntegratedSecurity)
             {
                 stringBuilder.UserID = Properties.Settings.Default.SQLUsername;
