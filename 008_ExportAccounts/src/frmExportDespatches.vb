@@ -164,7 +164,7 @@ Partial Public Class frmExportDespatches
                         ' ExportXML logs and rethrows, and its message is stored under the
                         ' despatch number. If that number is already a key, Add throws out of this
                         ' Catch to the outer handler. That ends the loop and skips the summary.
-                        dicFailExports.Add(CType(despatch, PritaRia.Despatch).Number, ex.Message)
+                        dicFailExports.Add(despatch.Number, ex.Message)
                     End Try
                 Next
 

@@ -70,10 +70,10 @@ Public Class frmAccreditations
         Try
             ' After the first call the placeholder is gone, so later reloads leave the title as it
             ' is.
-            lblTitle.Text = lblTitle.Text.Replace("{Supplier}", CType(Supplier, PritaRia.Supplier).Name)
+            lblTitle.Text = lblTitle.Text.Replace("{Supplier}", Supplier.Name)
             ' Each reload builds a new view with no RowFilter, so an active search is dropped
             ' after any add, edit or delete.
-            Me.dvAccreditations = New DataView(Accreditation.List(New Nullable(Of Guid)(CType(Supplier, PritaRia.Supplier).ID), Nothing))
+            Me.dvAccreditations = New DataView(Accreditation.List(New Nullable(Of Guid)(Supplier.ID), Nothing))
             ' AddFormatColumns looks up this column by name to make it the Fill column, so it must
             ' be added before that call.
             dvAccreditations.Table.Columns.Add("Spacer")

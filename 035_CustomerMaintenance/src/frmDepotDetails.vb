@@ -62,7 +62,7 @@ Public Class frmDepotDetails
                         Me.Depot.Enabled = Me.chkEnabled.Checked
                         ' The current user must be a PritaRia.User, otherwise the
                         ' cast throws and the save is abandoned.
-                        Me.Depot.LastModifiedBy = CType(frmCustomers.CurrentUser, PritaRia.User).ID
+                        Me.Depot.LastModifiedBy = frmCustomers.CurrentUser.ID
                         Me.Depot.CustomerID = Me.CustomerID
                         Me.Depot.Email = Me.txtEmail.Text
                         If Me.txtEDILocationCode.Text.Length = 0 Then

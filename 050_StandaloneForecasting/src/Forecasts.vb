@@ -258,7 +258,7 @@ Public Class Forecasts
             Command.Parameters.AddWithValue("@ProductStock", ProductStock)
             Command.Parameters.AddWithValue("@ProductStockRollover", ProductStockRollover)
             Command.Parameters.AddWithValue("@PromotionalOverride", PromotionalOverride)
-            Command.Parameters.AddWithValue("@LastModifiedBy", CType(CurrentUser, PritaRia.User).ID)
+            Command.Parameters.AddWithValue("@LastModifiedBy", CurrentUser.ID)
             Command.Parameters.AddWithValue("@OrderQuantity", OrderQuantity)
             Command.Parameters.AddWithValue("@ManualEntry", ManualEntry)
 
@@ -850,7 +850,7 @@ CalcQuantity:
                     'HarvestCount (in Database)
 
                     EditDailyOrder.HarvestCount = CDec(row(String.Format("{0}|Harvest Count", curDate.ToShortDateString)).ToString)
-                    EditDailyOrder.LastModifiedBy = CType(CurrentUser, PritaRia.User).ID
+                    EditDailyOrder.LastModifiedBy = CurrentUser.ID
                     ' ManualEntry stores the |Forecast flag, so a carried-forward day is saved
                     ' with ManualEntry set, and the carry-forward code skips stored records with
                     ' ManualEntry set.
