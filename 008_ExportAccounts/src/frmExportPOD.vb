@@ -557,7 +557,7 @@ Public Class frmExportPOD
 
             line.Qty_Order = 0
             line.Unit_Price = 0
-            line.Item_Number = CInt(LineNo)
+            line.Item_Number = LineNo
             line.Account_Ref = CStr(row.Item("External Account Code"))
             line.Invoice_Type = My.Resources.Strings.CSV_Invoice_Type
             line.Invoice_Ref = SageInvoiceRef.ToString

@@ -103,7 +103,7 @@ Public Class frmPlots
     Protected Sub LoadData()
         Try
             If CurrentUser IsNot Nothing AndAlso Supplier IsNot Nothing AndAlso cboField.SelectedValue IsNot Nothing Then
-                Dim SelectedField As New Guid(CStr(cboField.SelectedValue.ToString))
+                Dim SelectedField As New Guid(cboField.SelectedValue.ToString)
 
                 ' The view is replaced on every reload, so any search filter set by cmdSearch is
                 ' dropped.

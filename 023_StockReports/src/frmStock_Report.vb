@@ -1749,7 +1749,7 @@ Public Class frmStock_Report
                     If String.IsNullOrWhiteSpace(dvStock.RowFilter) Then
                         dvStock.RowFilter = "ExportStock = 1"
                     Else
-                        dvStock.RowFilter = "(" & DirectCast(dvStock, DataView).RowFilter & " AND ExportStock = 1)"
+                        dvStock.RowFilter = "(" & dvStock.RowFilter & " AND ExportStock = 1)"
                     End If
                     ' The view is narrowed to ExportStock = 1 on top of the current search and
                     ' filters, then copied out.

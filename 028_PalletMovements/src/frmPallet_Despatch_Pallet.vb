@@ -92,7 +92,7 @@ Public Class frmPallet_Despatch_Pallet
     ''' </summary>
     Private Sub cmdCancel_Click(sender As System.Object, e As System.EventArgs) Handles cmdCancel.Click
         Try
-            If txtPallet.Text.ToString.Length > 0 Then
+            If txtPallet.Text.Length > 0 Then
                 Reset()
                 txtPallet.Focus()
             Else

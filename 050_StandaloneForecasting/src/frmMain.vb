@@ -965,7 +965,7 @@ Public Class frmMain
                 Dim dtLastCompleted As Date = Nothing
                 Date.TryParse(drSite("Mass Stock Last Complete").ToString, dtLastCompleted)
 
-                If CType(dtLastCompleted, Date).Date <> Date.Today.Date Then
+                If dtLastCompleted.Date <> Date.Today.Date Then
                     If strSiteNames = String.Empty Then
                         strSiteNames = $"    - {drSite("Name").ToString}"
                     Else
