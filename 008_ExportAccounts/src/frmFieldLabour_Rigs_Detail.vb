@@ -6,6 +6,8 @@ Public Class frmFieldLabour_Rigs_Detail
     Public Property CurrentUser As User
     Protected Property FieldLabour_Rig As FieldLabour_Rig
     Private isSaving As Boolean
+    ' Taken when the dialog loaded, so it tells whether the dialog opened on a new rig, even on a
+    ' retry after the local save gave it an ID.
     Private Opened_As_New As Boolean
 
     '------------------------------------------------------------------------------------------------------
@@ -113,10 +115,6 @@ Public Class frmFieldLabour_Rigs_Detail
             If txtRigNumber.Text.Length = 0 Then Exit Sub
             If txtRigName.Text.Length = 0 Then Exit Sub
 
-            ' Taken when the dialog loaded, so the flag reflects whether it opened on a new rig,
-            ' even on a retry after the local save gave it an ID.
-            Dim isNewRig As Boolean = Opened_As_New
-
             FieldLabour_Rig.RigNumber = txtRigNumber.Text
             FieldLabour_Rig.Name = txtRigName.Text
             FieldLabour_Rig.ExternalCode = txtExternalCode.Text
@@ -140,7 +138,7 @@ Public Class frmFieldLabour_Rigs_Detail
                     .RigNumber = FieldLabour_Rig.RigNumber,
                     .ExternalCode = FieldLabour_Rig.ExternalCode,
                     .Partner = New Guid(ExternalPartner),
-                    .NewRecordFromExternal = isNewRig,
+                    .NewRecordFromExternal = Opened_As_New,
                     .Enabled = FieldLabour_Rig.Enabled
                     }
 

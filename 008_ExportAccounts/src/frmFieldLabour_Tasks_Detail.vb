@@ -5,6 +5,8 @@ Public Class frmFieldLabour_Tasks_Detail
 
     Protected Property FieldLabour_Task As FieldLabour_Task
 
+    ' Taken when the dialog loaded, so the service is told whether the task had no ID when the
+    ' dialog opened.
     Private Opened_As_New As Boolean
     Private isSaving As Boolean
 
@@ -74,10 +76,6 @@ Public Class frmFieldLabour_Tasks_Detail
             ' accepted.
             If Me.txtTaskName.Text.Length = 0 Then Exit Sub
 
-            ' Taken when the dialog loaded so the service is told whether the task had no ID when
-            ' the dialog opened.
-            Dim New_Record As Boolean = Opened_As_New
-
             Me.FieldLabour_Task.Name = Me.txtTaskName.Text
             Me.FieldLabour_Task.ExternalCode = Me.txtExternalCode.Text
             Me.FieldLabour_Task.LastModifiedBy = Me.CurrentUser.ID
@@ -94,7 +92,7 @@ Public Class frmFieldLabour_Tasks_Detail
                 ' A partner setting that is not a valid GUID throws here, after the local save has
                 ' already happened; the catch reports it and the dialog stays open.
                 Field_Task.Partner = New Guid(Partner_)
-                Field_Task.NewRecordFromExternal = New_Record
+                Field_Task.NewRecordFromExternal = Opened_As_New
                 Field_Task.Enabled = Me.FieldLabour_Task.Enabled
                 Field_Task.UsesRig = Me.FieldLabour_Task.UsesRig
                 Await Field_Task.Save

@@ -20,9 +20,7 @@ Friend Module TraceabilityReports
 
         Dim Report As New CrystalDecisions.CrystalReports.Engine.ReportDocument
         Report.Load(ReportPath)
-        ' The connection helper returns the document, so its result is assigned back.
-        Report = Reports.Connections.CrystalConnectionString(Report)
-        Return Report
+        Return Reports.Connections.CrystalConnectionString(Report)
     End Function
 
     ''' <summary>

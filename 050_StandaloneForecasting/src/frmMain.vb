@@ -334,8 +334,6 @@ Public Class frmMain
                     Dim curDate As Date = Date.Today.AddDays(intDay - 1)
                     Dim strDate As String = curDate.ToShortDateString
 
-                    Dim normFont As Font = BoldCellFont
-
                     Dim strIDName As String = $"{strDate}|ID"
                     If dgvForecasting.Columns(strIDName) IsNot Nothing Then
                         dgvForecasting.Columns(strIDName).Visible = False
@@ -362,7 +360,7 @@ Public Class frmMain
                         dgvForecasting.Columns(strProductStockName).SortMode = DataGridViewColumnSortMode.NotSortable
                         dgvForecasting.Columns(strProductStockName).DefaultCellStyle.Format = "N0"
                         dgvForecasting.Columns(strProductStockName).DefaultCellStyle.ForeColor = Color.DimGray
-                        dgvForecasting.Columns(strProductStockName).DefaultCellStyle.Font = normFont
+                        dgvForecasting.Columns(strProductStockName).DefaultCellStyle.Font = BoldCellFont
                     End If
 
                     Dim strHarvestCountName As String = $"{strDate}|Harvest Count"
@@ -375,7 +373,7 @@ Public Class frmMain
                     If dgvForecasting.Columns(strBagLabelName) IsNot Nothing Then
                         dgvForecasting.Columns(strBagLabelName).ReadOnly = True
                         dgvForecasting.Columns(strBagLabelName).DefaultCellStyle.ForeColor = Color.Red
-                        dgvForecasting.Columns(strBagLabelName).DefaultCellStyle.Font = normFont
+                        dgvForecasting.Columns(strBagLabelName).DefaultCellStyle.Font = BoldCellFont
                         dgvForecasting.Columns(strBagLabelName).DefaultCellStyle.Format = "N0"
                         dgvForecasting.Columns(strBagLabelName).SortMode = DataGridViewColumnSortMode.NotSortable
                     End If
