@@ -328,7 +328,7 @@ Public Class frmMain
 
                 Dim intDay As Short = 1
 
-                While intDay <= 14
+                While intDay <= Forecasts.intForecastDays
 
                     ' intDay 1 is today and 14 is today plus 13 days.
                     Dim curDate As Date = Date.Today.AddDays(intDay - 1)
@@ -429,7 +429,7 @@ Public Class frmMain
                 ' Add background colouring and flags for fulfilment - easier done after all columns are created.
                 For Each dgvRow As DataGridViewRow In dgvForecasting.Rows
                     intDay = 1
-                    While intDay <= 14
+                    While intDay <= Forecasts.intForecastDays
                         Dim curDate As Date = Date.Today.AddDays(intDay - 1)
                         Dim dcValue As Decimal = 0
                         ' A DBNull cell gives an empty string, so TryParse fails and the value
