@@ -143,7 +143,7 @@ Public Class frmSalesOrders
                 dvSalesOrders = New DataView(Sales_Order.List(Me.dtpFromRequiredDate.Value, _
                  Me.dtpToRequiredDate.Value, _
                                                sb.ToString, _
-                                                New Guid(CType(Me.cboCustomer.SelectedValue.ToString, String)), _
+                                                New Guid(Me.cboCustomer.SelectedValue.ToString), _
                                                 Nothing, Nothing, Nothing, Nothing, Nothing, Nothing))
 
                 ' The Spacer column is added before binding so the grid creates a column for it.

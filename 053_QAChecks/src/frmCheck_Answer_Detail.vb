@@ -642,7 +642,7 @@ Public Class frmCheck_Answer_Detail
             DynamicControls_Tamplate.Top += cntPosition
 
             Dim NewSignatureControl As New PictureBox
-            NewSignatureControl.Tag = CStr("Signature")
+            NewSignatureControl.Tag = "Signature"
             NewSignatureControl.Name = "imgSignatureBox"
             NewSignatureControl.Size = New Size(200, 100)
             NewSignatureControl.SizeMode = PictureBoxSizeMode.Zoom
@@ -658,7 +658,7 @@ Public Class frmCheck_Answer_Detail
 
             Dim NewClearSigControl As New Button
             NewClearSigControl.Tag = NewSignatureControl.Name
-            NewClearSigControl.Name = CStr("cmdClearSignatureBox")
+            NewClearSigControl.Name = "cmdClearSignatureBox"
             NewClearSigControl.FlatStyle = FlatStyle.Flat
             NewClearSigControl.Image = My.Resources.delete_cross
             NewClearSigControl.Location = DynamicControls_Tamplate.Location
@@ -702,7 +702,7 @@ Public Class frmCheck_Answer_Detail
             Me.pnlDynamicControls.Controls.Add(NewSignatureLabel2)
             DynamicControls_Tamplate.Top += cntPosition
             Dim NewSignatureControl2 As New PictureBox
-            NewSignatureControl2.Tag = CStr("Signature")
+            NewSignatureControl2.Tag = "Signature"
             NewSignatureControl2.Name = "imgSignatureBox2"
             NewSignatureControl2.Size = New Size(200, 100)
             NewSignatureControl2.SizeMode = PictureBoxSizeMode.Zoom
@@ -734,7 +734,7 @@ Public Class frmCheck_Answer_Detail
 
             Dim NewClearSigControl2 As New Button
             NewClearSigControl2.Tag = NewSignatureControl2.Name
-            NewClearSigControl2.Name = CStr("cmdClearSignatureBox2")
+            NewClearSigControl2.Name = "cmdClearSignatureBox2"
             NewClearSigControl2.FlatStyle = FlatStyle.Flat
             NewClearSigControl2.Image = My.Resources.delete_cross
             NewClearSigControl2.Visible = False
@@ -949,7 +949,7 @@ Public Class frmCheck_Answer_Detail
             Throw New Exception($"{ex.Message} | {"SaveQACheckHeader"}")
         End Try
 
-        Return CType(Me.QACheck_Packaging, QA_Checks_Packaging).ID
+        Return Me.QACheck_Packaging.ID
     End Function
 
     Private Sub cmdSave_Click(sender As Object, e As EventArgs) Handles cmdSave.Click
@@ -987,7 +987,7 @@ Public Class frmCheck_Answer_Detail
                 DetailItem.Attribute = New Guid(kvPair.Value.Tag.ToString)
                 DetailItem.PassedRAG = CType(CommentsControls, TextBox).Tag.ToString
                 ' Saved as "True" or "False", which LoadData reads back with CBool.
-                DetailItem.Value = CStr(CType(kvPair.Value, CheckBox).Checked)
+                DetailItem.Value = CStr(kvPair.Value.Checked)
                 DetailItem.Comments = CType(CommentsControls, TextBox).Text.Trim
                 DetailItem.DataType = "BOOLEAN"
 
@@ -1007,7 +1007,7 @@ Public Class frmCheck_Answer_Detail
                 DetailItem.PassedRAG = CType(CommentsControls, TextBox).Tag.ToString
                 ' CStr here and IsNumeric/CDec on reload both use the current culture, so a value
                 ' saved under one decimal separator may not read back under another.
-                DetailItem.Value = CStr(CType(kvPair.Value, NumericUpDown).Value)
+                DetailItem.Value = CStr(kvPair.Value.Value)
                 DetailItem.Comments = CType(CommentsControls, TextBox).Text.Trim
                 DetailItem.DataType = "NUMERIC"
 
@@ -1030,7 +1030,7 @@ Public Class frmCheck_Answer_Detail
                 ' With no picture the item is still saved, with BinaryData left Nothing and an
                 ' empty Value.
                 If Not kvPair.Value.Image Is Nothing Then
-                    kvPair.Value.Image.Save(CType(ImageStream, IO.Stream), System.Drawing.Imaging.ImageFormat.Jpeg)
+                    kvPair.Value.Image.Save(ImageStream, System.Drawing.Imaging.ImageFormat.Jpeg)
                     ImageStream.Position = 0
                     Dim img As Image = Image.FromStream(ImageStream)
 
@@ -1052,7 +1052,7 @@ Public Class frmCheck_Answer_Detail
                     graphicsHandler.Clear(System.Drawing.Color.White)
                     graphicsHandler.DrawImage(img, 0, 0, NewSize.Width, NewSize.Height)
                     ImageStream = New System.IO.MemoryStream
-                    newImage.Save(CType(ImageStream, IO.Stream), System.Drawing.Imaging.ImageFormat.Jpeg)
+                    newImage.Save(ImageStream, System.Drawing.Imaging.ImageFormat.Jpeg)
                     DetailItem.BinaryData = ImageStream.ToArray()
                 End If
 
@@ -1075,13 +1075,13 @@ Public Class frmCheck_Answer_Detail
                 Dim CommentsControls As Control = Me.DynamicControls_Comments(kvPair.Key)
 
                 DetailItem.Header = HeaderID
-                DetailItem.Attribute = New Guid(CType(kvPair.Value, TextBox).Tag.ToString)
+                DetailItem.Attribute = New Guid(kvPair.Value.Tag.ToString)
                 DetailItem.PassedRAG = CType(CommentsControls, TextBox).Tag.ToString
-                DetailItem.Value = CType(kvPair.Value, TextBox).Text.ToString.Trim
+                DetailItem.Value = kvPair.Value.Text.Trim
                 DetailItem.Comments = CType(CommentsControls, TextBox).Text.Trim
                 ' The text type is told apart by Multiline, matching the two text branches in
                 ' LoadData.
-                If CType(kvPair.Value, TextBox).Multiline = True Then
+                If kvPair.Value.Multiline = True Then
                     DetailItem.DataType = "STRING (MULTI LINE)"
                 Else
                     DetailItem.DataType = "STRING (SINGLE LINE)"
@@ -1104,10 +1104,10 @@ Public Class frmCheck_Answer_Detail
                 DetailItem.PassedRAG = CType(CommentsControls, TextBox).Tag.ToString
                 ' The percentage is saved as the Result label's text, % sign included. Fails and
                 ' Count are saved separately, and LoadData puts them back into the inputs.
-                DetailItem.Value = CStr(CType(kvPair.Value.Result, Label).Text.ToString)
+                DetailItem.Value = kvPair.Value.Result.Text
                 DetailItem.ComponentValue1 = CStr(kvPair.Value.Value1.Value)
                 DetailItem.ComponentValue2 = CStr(kvPair.Value.Value2.Value)
-                DetailItem.Value = CType(kvPair.Value.Result, Label).Text.ToString
+                DetailItem.Value = kvPair.Value.Result.Text
                 DetailItem.Comments = CType(CommentsControls, TextBox).Text.Trim
                 DetailItem.DataType = "CALCULATED PERCENTAGE"
 

@@ -485,7 +485,7 @@ Public Class frmProductDetails
             ' The tag was set in Load to "Active" or "Inactive" and picks which control holds the
             ' code. The "None" row has an empty ID, so choosing it saves an empty string.
             If cboExternalProductcode.Tag.ToString = "Active" Then
-                Product.ExternalCode = CStr(cboExternalProductcode.SelectedValue.ToString)
+                Product.ExternalCode = cboExternalProductcode.SelectedValue.ToString
             Else
                 Product.ExternalCode = txtExternalProductCode.Text
             End If

@@ -130,7 +130,7 @@ Public Class frmSalesOrders
             Next
 
             ' Default to the next 7 days
-            dtpToRequiredDate.Value = CDate(dtpToRequiredDate.Value).AddDays(7)
+            dtpToRequiredDate.Value = dtpToRequiredDate.Value.AddDays(7)
 
             ' Set before the direct handler call below so that call performs the first load.
             booIsFormLoaded = True
