@@ -254,12 +254,6 @@ Public Class frmHaulier_Manifests
     End Sub
 
     ''' <summary>
-    ''' Searches the manifest grid
-    ''' </summary>
-    ''' <param name="sender"></param>
-    ''' <param name="e"></param>
-    ''' <remarks></remarks>
-    ''' <summary>
     ''' The manifest of the current row, else of the first row; Nothing when the grid is empty.
     ''' </summary>
     Private Function SelectedManifest() As Haulier_Manifest
@@ -388,6 +382,12 @@ Public Class frmHaulier_Manifests
 
     End Sub
 
+    ''' <summary>
+    ''' Searches the manifest grid
+    ''' </summary>
+    ''' <param name="sender"></param>
+    ''' <param name="e"></param>
+    ''' <remarks></remarks>
     Private Sub cmdSearch_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdSearch.Click
 
         Dim sb As New System.Text.StringBuilder
