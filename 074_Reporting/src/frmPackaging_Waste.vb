@@ -143,43 +143,43 @@ Public Class frmPackaging_Waste
         End Try
     End Sub
     Private Sub cmdPrint_Click(sender As Object, e As EventArgs) Handles cmdPrint.Click
-        Dim obj_ReportDocument_ExcludeSickLeave As ReportDocument = Nothing
+        Dim obj_ReportDocument As ReportDocument = Nothing
         Try
-            Dim str_ReportPath_ExcludeSickLeave As String
+            Dim str_ReportPath As String
 
             If optProduct.Checked Then
                 If cboProduct.SelectedValue Is Nothing Then
                     Exit Sub
                 End If
-                str_ReportPath_ExcludeSickLeave = String.Format("{0}\Reports\Packaging_Waste_Packaging_Product.rpt", My.Application.Info.DirectoryPath)
-                If Not File.Exists(str_ReportPath_ExcludeSickLeave) Then
-                    MessageBox.Show(String.Format("The report template cannot be found: {0}{1}", Environment.NewLine, str_ReportPath_ExcludeSickLeave), "404 File not found", MessageBoxButtons.OK, MessageBoxIcon.Error)
+                str_ReportPath = String.Format("{0}\Reports\Packaging_Waste_Packaging_Product.rpt", My.Application.Info.DirectoryPath)
+                If Not File.Exists(str_ReportPath) Then
+                    MessageBox.Show(String.Format("The report template cannot be found: {0}{1}", Environment.NewLine, str_ReportPath), "404 File not found", MessageBoxButtons.OK, MessageBoxIcon.Error)
                     Exit Sub
                 End If
-                obj_ReportDocument_ExcludeSickLeave = New ReportDocument
-                obj_ReportDocument_ExcludeSickLeave.Load(str_ReportPath_ExcludeSickLeave)
+                obj_ReportDocument = New ReportDocument
+                obj_ReportDocument.Load(str_ReportPath)
                 ' Carry on with the document returned by CrystalConnectionString, not the one
                 ' loaded above.
-                obj_ReportDocument_ExcludeSickLeave = Reports.Connections.CrystalConnectionString(obj_ReportDocument_ExcludeSickLeave)
+                obj_ReportDocument = Reports.Connections.CrystalConnectionString(obj_ReportDocument)
 
                 ' Only the product template is given this parameter.
-                obj_ReportDocument_ExcludeSickLeave.SetParameterValue("@EncryptionKey", DalviTra.Encryption.Key_Users)
+                obj_ReportDocument.SetParameterValue("@EncryptionKey", DalviTra.Encryption.Key_Users)
                 ' The doubled braces escape to literal braces, so the GUID is passed as a string
                 ' wrapped in braces. Parameter names must match those defined in the template.
-                obj_ReportDocument_ExcludeSickLeave.SetParameterValue("@Product", String.Format("{{{0}}}", New Guid(cboProduct.SelectedValue.ToString)))
-                obj_ReportDocument_ExcludeSickLeave.SetParameterValue("@DateFrom", dtpDateFrom.Value.Date)
+                obj_ReportDocument.SetParameterValue("@Product", String.Format("{{{0}}}", New Guid(cboProduct.SelectedValue.ToString)))
+                obj_ReportDocument.SetParameterValue("@DateFrom", dtpDateFrom.Value.Date)
                 ' Extends the To date to the last second of that day so the whole day is included:
                 ' a To date of day D, at any time of day, becomes D 00:00:00 plus one day minus
                 ' one second, D 23:59:59.
-                obj_ReportDocument_ExcludeSickLeave.SetParameterValue("@DateTo", dtpDateTo.Value.Date.AddDays(1).AddSeconds(-1))
-                obj_ReportDocument_ExcludeSickLeave.SetParameterValue("CurrentDate", Now())
+                obj_ReportDocument.SetParameterValue("@DateTo", dtpDateTo.Value.Date.AddDays(1).AddSeconds(-1))
+                obj_ReportDocument.SetParameterValue("CurrentDate", Now())
 
-                DalviTra.Settings_Reports.AddToReport(obj_ReportDocument_ExcludeSickLeave, "ALL", "Footer Information", "FooterInformation")
-                DalviTra.Settings_Reports.AddToReport(obj_ReportDocument_ExcludeSickLeave, "ALL", "Company Logo", "imgLogo")
+                DalviTra.Settings_Reports.AddToReport(obj_ReportDocument, "ALL", "Footer Information", "FooterInformation")
+                DalviTra.Settings_Reports.AddToReport(obj_ReportDocument, "ALL", "Company Logo", "imgLogo")
 
                 If chkAutoPrint.Checked Then
                     ' One copy, collated; a start and end page of 0 prints every page.
-                    obj_ReportDocument_ExcludeSickLeave.PrintToPrinter(1, True, 0, 0)
+                    obj_ReportDocument.PrintToPrinter(1, True, 0, 0)
                 Else
 
                     Using obj_SaveFileDialog As New SaveFileDialog
@@ -190,7 +190,7 @@ Public Class frmPackaging_Waste
 
                     ' Only OK exports; cancelling the dialog produces no file and no printout.
                     If obj_SaveFileDialog.ShowDialog() = DialogResult.OK Then
-                        obj_ReportDocument_ExcludeSickLeave.ExportToDisk(ExportFormatType.PortableDocFormat, obj_SaveFileDialog.FileName)
+                        obj_ReportDocument.ExportToDisk(ExportFormatType.PortableDocFormat, obj_SaveFileDialog.FileName)
                     End If
                     End Using
 
@@ -200,25 +200,25 @@ Public Class frmPackaging_Waste
                 If rppcboProductionLine.SelectedValue Is Nothing Then
                     Exit Sub
                 End If
-                str_ReportPath_ExcludeSickLeave = String.Format("{0}\Reports\Packaging_Waste_Production_Line.rpt", My.Application.Info.DirectoryPath)
-                If Not File.Exists(str_ReportPath_ExcludeSickLeave) Then
-                    MessageBox.Show(String.Format("The report template cannot be found: {0}{1}", Environment.NewLine, str_ReportPath_ExcludeSickLeave), "404 File not found", MessageBoxButtons.OK, MessageBoxIcon.Error)
+                str_ReportPath = String.Format("{0}\Reports\Packaging_Waste_Production_Line.rpt", My.Application.Info.DirectoryPath)
+                If Not File.Exists(str_ReportPath) Then
+                    MessageBox.Show(String.Format("The report template cannot be found: {0}{1}", Environment.NewLine, str_ReportPath), "404 File not found", MessageBoxButtons.OK, MessageBoxIcon.Error)
                     Exit Sub
                 End If
-                obj_ReportDocument_ExcludeSickLeave = New ReportDocument
-                obj_ReportDocument_ExcludeSickLeave.Load(str_ReportPath_ExcludeSickLeave)
-                obj_ReportDocument_ExcludeSickLeave = Reports.Connections.CrystalConnectionString(obj_ReportDocument_ExcludeSickLeave)
+                obj_ReportDocument = New ReportDocument
+                obj_ReportDocument.Load(str_ReportPath)
+                obj_ReportDocument = Reports.Connections.CrystalConnectionString(obj_ReportDocument)
 
-                obj_ReportDocument_ExcludeSickLeave.SetParameterValue("@ProductionLine", String.Format("{{{0}}}", New Guid(rppcboProductionLine.SelectedValue.ToString)))
-                obj_ReportDocument_ExcludeSickLeave.SetParameterValue("@DateFrom", dtpDateFrom.Value.Date)
-                obj_ReportDocument_ExcludeSickLeave.SetParameterValue("@DateTo", dtpDateTo.Value.Date.AddDays(1).AddSeconds(-1))
-                obj_ReportDocument_ExcludeSickLeave.SetParameterValue("CurrentDate", Now())
+                obj_ReportDocument.SetParameterValue("@ProductionLine", String.Format("{{{0}}}", New Guid(rppcboProductionLine.SelectedValue.ToString)))
+                obj_ReportDocument.SetParameterValue("@DateFrom", dtpDateFrom.Value.Date)
+                obj_ReportDocument.SetParameterValue("@DateTo", dtpDateTo.Value.Date.AddDays(1).AddSeconds(-1))
+                obj_ReportDocument.SetParameterValue("CurrentDate", Now())
 
-                DalviTra.Settings_Reports.AddToReport(obj_ReportDocument_ExcludeSickLeave, "ALL", "Footer Information", "FooterInformation")
-                DalviTra.Settings_Reports.AddToReport(obj_ReportDocument_ExcludeSickLeave, "ALL", "Company Logo", "imgLogo")
+                DalviTra.Settings_Reports.AddToReport(obj_ReportDocument, "ALL", "Footer Information", "FooterInformation")
+                DalviTra.Settings_Reports.AddToReport(obj_ReportDocument, "ALL", "Company Logo", "imgLogo")
 
                 If chkAutoPrint.Checked Then
-                    obj_ReportDocument_ExcludeSickLeave.PrintToPrinter(1, True, 0, 0)
+                    obj_ReportDocument.PrintToPrinter(1, True, 0, 0)
                 Else
 
                     Using obj_SaveFileDialog As New SaveFileDialog
@@ -226,7 +226,7 @@ Public Class frmPackaging_Waste
                     obj_SaveFileDialog.Filter = "*.pdf|*.pdf"
 
                     If obj_SaveFileDialog.ShowDialog() = DialogResult.OK Then
-                        obj_ReportDocument_ExcludeSickLeave.ExportToDisk(ExportFormatType.PortableDocFormat, obj_SaveFileDialog.FileName)
+                        obj_ReportDocument.ExportToDisk(ExportFormatType.PortableDocFormat, obj_SaveFileDialog.FileName)
                     End If
                     End Using
 
@@ -237,23 +237,23 @@ Public Class frmPackaging_Waste
                 If rppcboProductionOrder.SelectedValue Is Nothing Then
                     Exit Sub
                 End If
-                str_ReportPath_ExcludeSickLeave = String.Format("{0}\Reports\Packaging_Waste_Production_Order.rpt", My.Application.Info.DirectoryPath)
-                If Not File.Exists(str_ReportPath_ExcludeSickLeave) Then
-                    MessageBox.Show(String.Format("The report template cannot be found: {0}{1}", Environment.NewLine, str_ReportPath_ExcludeSickLeave), "404 File not found", MessageBoxButtons.OK, MessageBoxIcon.Error)
+                str_ReportPath = String.Format("{0}\Reports\Packaging_Waste_Production_Order.rpt", My.Application.Info.DirectoryPath)
+                If Not File.Exists(str_ReportPath) Then
+                    MessageBox.Show(String.Format("The report template cannot be found: {0}{1}", Environment.NewLine, str_ReportPath), "404 File not found", MessageBoxButtons.OK, MessageBoxIcon.Error)
                     Exit Sub
                 End If
-                obj_ReportDocument_ExcludeSickLeave = New ReportDocument
-                obj_ReportDocument_ExcludeSickLeave.Load(str_ReportPath_ExcludeSickLeave)
-                obj_ReportDocument_ExcludeSickLeave = Reports.Connections.CrystalConnectionString(obj_ReportDocument_ExcludeSickLeave)
+                obj_ReportDocument = New ReportDocument
+                obj_ReportDocument.Load(str_ReportPath)
+                obj_ReportDocument = Reports.Connections.CrystalConnectionString(obj_ReportDocument)
 
-                obj_ReportDocument_ExcludeSickLeave.SetParameterValue("@ProductionOrder", String.Format("{{{0}}}", New Guid(rppcboProductionOrder.SelectedValue.ToString)))
-                obj_ReportDocument_ExcludeSickLeave.SetParameterValue("CurrentDate", Now())
+                obj_ReportDocument.SetParameterValue("@ProductionOrder", String.Format("{{{0}}}", New Guid(rppcboProductionOrder.SelectedValue.ToString)))
+                obj_ReportDocument.SetParameterValue("CurrentDate", Now())
 
-                DalviTra.Settings_Reports.AddToReport(obj_ReportDocument_ExcludeSickLeave, "ALL", "Footer Information", "FooterInformation")
-                DalviTra.Settings_Reports.AddToReport(obj_ReportDocument_ExcludeSickLeave, "ALL", "Company Logo", "imgLogo")
+                DalviTra.Settings_Reports.AddToReport(obj_ReportDocument, "ALL", "Footer Information", "FooterInformation")
+                DalviTra.Settings_Reports.AddToReport(obj_ReportDocument, "ALL", "Company Logo", "imgLogo")
 
                 If chkAutoPrint.Checked Then
-                    obj_ReportDocument_ExcludeSickLeave.PrintToPrinter(1, True, 0, 0)
+                    obj_ReportDocument.PrintToPrinter(1, True, 0, 0)
                 Else
 
                     Using obj_SaveFileDialog As New SaveFileDialog
@@ -261,7 +261,7 @@ Public Class frmPackaging_Waste
                     obj_SaveFileDialog.Filter = "*.pdf|*.pdf"
 
                     If obj_SaveFileDialog.ShowDialog() = DialogResult.OK Then
-                        obj_ReportDocument_ExcludeSickLeave.ExportToDisk(ExportFormatType.PortableDocFormat, obj_SaveFileDialog.FileName)
+                        obj_ReportDocument.ExportToDisk(ExportFormatType.PortableDocFormat, obj_SaveFileDialog.FileName)
                     End If
                     End Using
 
@@ -273,9 +273,9 @@ Public Class frmPackaging_Waste
             MessageBox.Show(ex.Message, "cmdPrint_Click", MessageBoxButtons.OK, MessageBoxIcon.Error)
             DalviTra.Log.Exception(CurrentUser, ex)
         Finally
-            If obj_ReportDocument_ExcludeSickLeave IsNot Nothing Then
-                obj_ReportDocument_ExcludeSickLeave.Close()
-                obj_ReportDocument_ExcludeSickLeave.Dispose()
+            If obj_ReportDocument IsNot Nothing Then
+                obj_ReportDocument.Close()
+                obj_ReportDocument.Dispose()
             End If
         End Try
     End Sub
