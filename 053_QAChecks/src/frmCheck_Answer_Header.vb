@@ -248,7 +248,7 @@ Public Class frmCheck_Answer_Header
             End If
 
         Catch ex As CrystalDecisions.CrystalReports.Engine.DataSourceException
-            MessageBox.Show(String.Concat(ex.Message, vbCr.ToString & vbLf, "(", "QA_Checks.frmCheck_Answer_Header.cmdPrint_Click", ")"))
+            MessageBox.Show(String.Concat(ex.Message, vbCr & vbLf, "(", "QA_Checks.frmCheck_Answer_Header.cmdPrint_Click", ")"))
             DalviTra.Log.Exception(Me.CurrentUser, ex)
 
         Catch ex As Exception

@@ -314,7 +314,7 @@ Public Class frmPurchases
                     End Using
                 End If
             Else
-                MessageBox.Show(String.Format("The report template cannot be found: {0}{1}", vbCr.ToString, strReportLocation), "404 File not found", MessageBoxButtons.OK, MessageBoxIcon.Error)
+                MessageBox.Show(String.Format("The report template cannot be found: {0}{1}", vbCr, strReportLocation), "404 File not found", MessageBoxButtons.OK, MessageBoxIcon.Error)
             End If
 
         Catch ex As CrystalDecisions.CrystalReports.Engine.DataSourceException
