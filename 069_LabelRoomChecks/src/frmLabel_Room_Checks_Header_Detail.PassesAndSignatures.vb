@@ -576,7 +576,6 @@ Partial Public Class frmLabel_Room_Checks_Header_Detail
         Try
             If e.Button = MouseButtons.Left Then
                 booSignatureCompleteSection3Chk2 = True
-                Dim PB As PictureBox = imgSection3Chk2Sig
                 Dim BR As Brush = Brushes.Black
                 Using g As Graphics = Graphics.FromImage(imgSection3Chk2Sig.Image)
                     If imgSection3Chk2Sig.Enabled Then g.FillEllipse(BR, e.X, e.Y, 5, 5)
@@ -608,7 +607,6 @@ Partial Public Class frmLabel_Room_Checks_Header_Detail
         Try
             If e.Button = MouseButtons.Left Then
                 booSignatureCompleteSection3Chk3 = True
-                Dim PB As PictureBox = imgSection3Chk3Sig
                 Dim BR As Brush = Brushes.Black
                 Using g As Graphics = Graphics.FromImage(imgSection3Chk3Sig.Image)
                     If imgSection3Chk3Sig.Enabled Then g.FillEllipse(BR, e.X, e.Y, 5, 5)
