@@ -34,8 +34,8 @@ Namespace Global.Eldadex_Import_Export_Service
                 End If
 
                 If MarketingOrg.DespatchXML AndAlso MarketingOrg.FTPDirectoryUploadDespatchOutbound <> String.Empty Then
-                    For Each Sent As DataRow In DalviTra.Despatch.UnExported(MarketingOrg.ID).Rows
-                        Dim Load As New DalviTra.Despatch(CType(Sent("ID"), Guid))
+                    For Each Unsent As DataRow In DalviTra.Despatch.UnExported(MarketingOrg.ID).Rows
+                        Dim Load As New DalviTra.Despatch(CType(Unsent("ID"), Guid))
                         Transfer.GenerateXML(Load, MarketingOrg.FTPDirectoryUploadDespatchOutbound)
                         Load.ExportToMarketingOrg()
                         ExportedDespatches += 1
