@@ -219,7 +219,7 @@ Public Class ConsignmentReceiptsTests
     Private Shared Sub OpenLines(Dialogs As ScreenDialogs, Header As DalviTra.Consignment, Drive As Action(Of Form))
         Dialogs.Run(Function() New frmConsignment_Lines(),
                     Sub(Lines) Safely(Dialogs, Drive, Lines),
-                    Sub(Lines) DirectCast(Lines, frmConsignment_Lines).ShowDialog(Admin(), Header))
+                    Sub(Lines) Lines.ShowDialog(Admin(), Header))
     End Sub
 
     ''' <summary>Makes a line of the grid current, as a click on it does.</summary>
@@ -320,9 +320,9 @@ Public Class ConsignmentReceiptsTests
                     Sub(Creation) Safely(Dialogs, Drive, Creation),
                     Sub(Creation)
                         If Barcode Is Nothing Then
-                            DirectCast(Creation, frmPallet_Creation).ShowDialog(Admin(), Line)
+                            Creation.ShowDialog(Admin(), Line)
                         Else
-                            DirectCast(Creation, frmPallet_Creation).ShowDialog(Admin(), Line, Barcode)
+                            Creation.ShowDialog(Admin(), Line, Barcode)
                         End If
                     End Sub)
     End Sub
@@ -466,7 +466,7 @@ Public Class ConsignmentReceiptsTests
     Private Shared Sub OpenDetailsChange(Dialogs As ScreenDialogs, User As DalviTra.User, Drive As Action(Of Form))
         Dialogs.Run(Function() New frmPallet_Details_Change(),
                     Sub(Window) Safely(Dialogs, Drive, Window),
-                    Sub(Window) DirectCast(Window, frmPallet_Details_Change).ShowDialog(User))
+                    Sub(Window) Window.ShowDialog(User))
     End Sub
 
     ''' <summary>A pallet of the setup's product and variety received on a line, in a status.</summary>
@@ -547,7 +547,7 @@ Public Class ConsignmentReceiptsTests
         OpenDetailsChange(NoPallets, Admin(), Sub(Window) ModalDialogs.Press(Window, "cmdSave"))
         Refused.Run(Function() New frmPallet_Details_Change(), Sub(Window) If Window.Visible Then Window.Close(),
                     Sub(Window)
-                        DirectCast(Window, frmPallet_Details_Change).Show(Sales)
+                        Window.Show(Sales)
                         If Not Window.IsDisposed AndAlso Window.Visible Then Window.Close()
                     End Sub)
 

@@ -528,7 +528,7 @@ Public Class ConsignmentsTests
                         Pick(Window, "cboGang", Gang)
                         ModalDialogs.Press(Window, "cmdSave")
                     End Sub,
-                    Sub(Window) Result = DirectCast(Window, frmConsignment_Gang).ShowDialog(Admin(), Header))
+                    Sub(Window) Result = Window.ShowDialog(Admin(), Header))
 
         Assert.Empty(Dialogs.Dialogs)
         Assert.Equal(DialogResult.OK, Result)
@@ -615,7 +615,7 @@ Public Class ConsignmentsTests
                         ModalDialogs.Press(Window, "btnTrayBarcode")
                         Window.Close()
                     End Sub,
-                    Sub(Window) DirectCast(Window, frmConsignment_TrayScan).ShowDialog(Admin()))
+                    Sub(Window) Window.ShowDialog(Admin()))
 
         Assert.Equal({" | " & New Resources.ResourceManager("DalviTra.Localistaion.Strings", GetType(DalviTra.Consignment).Assembly).GetString("IncorrectBarcodeWoodstar")}, Dialogs.Dialogs)
     End Sub
@@ -644,7 +644,7 @@ Public Class ConsignmentsTests
                         ModalDialogs.Press(Window, "btnCreatePallets")
                         Window.Close()
                     End Sub,
-                    Sub(Window) DirectCast(Window, frmConsignment_TrayScan).ShowDialog(Admin()))
+                    Sub(Window) Window.ShowDialog(Admin()))
 
         Assert.Equal({Text("NotFound") & " | " & Text("TrayNotInHarvestManager")}, Dialogs.Dialogs)
         Assert.Equal({"40", "20"}, Opened)
@@ -685,7 +685,7 @@ Public Class ConsignmentsTests
                                         Find(Of Label)(Window, "lblVariety").Text, Find(Of Label)(Window, "lblBarcode").Text})
                         Window.Close()
                     End Sub,
-                    Sub(Window) DirectCast(Window, frmConsignment_TrayScan).ShowDialog(Admin()))
+                    Sub(Window) Window.ShowDialog(Admin()))
 
         Assert.Empty(Dialogs.Dialogs)
         Assert.Equal({CObj(S.Field), S.Product, "Variety " & S.Code, Barcode}, Shown)
@@ -788,7 +788,7 @@ Public Class ConsignmentsTests
                         Pick(Window, "cboPlot", Other)
                         ModalDialogs.Press(Window, "cmdSave")
                     End Sub,
-                    Sub(Window) Result = DirectCast(Window, frmConsignment_Field_Plot).ShowDialog(Admin(), Line))
+                    Sub(Window) Result = Window.ShowDialog(Admin(), Line))
 
         Assert.Empty(Dialogs.Dialogs)
         Assert.Equal(DialogResult.OK, Result)
@@ -816,7 +816,7 @@ Public Class ConsignmentsTests
                         ModalDialogs.Press(Window, "cmdSave")
                         Window.Close()
                     End Sub,
-                    Sub(Window) DirectCast(Window, frmConsignment_Field_Plot).ShowDialog(Admin(), Line))
+                    Sub(Window) Window.ShowDialog(Admin(), Line))
 
         Assert.Equal({Text("Product_Groups_No_Match_Title") & " | " & Text("Product_Groups_No_Match"),
                       Text("Pallet_Has_Been_Used_Title") & " | " & Text("Pallet_Has_Been_Used"),
@@ -839,7 +839,7 @@ Public Class ConsignmentsTests
                         Find(Of NumericUpDown)(Window, "numPricePerTray").Value = 3D
                         ModalDialogs.Press(Window, "cmdSave")
                     End Sub,
-                    Sub(Window) Result = DirectCast(Window, frmConsignment_Prefered_Customer).ShowDialog(Admin(), Line))
+                    Sub(Window) Result = Window.ShowDialog(Admin(), Line))
 
         Assert.Empty(Dialogs.Dialogs)
         Assert.Equal(DialogResult.OK, Result)
@@ -862,7 +862,7 @@ Public Class ConsignmentsTests
                         Find(Of NumericUpDown)(Window, "numPricePerTray").Value = 3D
                         ModalDialogs.Press(Window, "cmdSave")
                     End Sub,
-                    Sub(Window) DirectCast(Window, frmConsignment_Prefered_Customer).ShowDialog(Admin(), New DalviTra.Consignment_Detail(Line.ID)))
+                    Sub(Window) Window.ShowDialog(Admin(), New DalviTra.Consignment_Detail(Line.ID)))
 
         Assert.Equal(Line.PreferredCustomer, New DalviTra.Consignment_Detail(Line.ID).PreferredCustomer)
     End Sub
@@ -886,7 +886,7 @@ Public Class ConsignmentsTests
                         Tickable = Not Grid.Columns("Available").ReadOnly AndAlso Grid.Columns("Units").ReadOnly
                         ModalDialogs.Press(Window, "cmdAccept")
                     End Sub,
-                    Sub(Window) Result = DirectCast(Window, frmQA_Packaging_Check).ShowDialog(Admin(), S.Product))
+                    Sub(Window) Result = Window.ShowDialog(Admin(), S.Product))
 
         Assert.Empty(Dialogs.Dialogs)
         Assert.Equal({"Apples " & S.Code, "Punnet " & S.Code}, Listed)
