@@ -31,8 +31,8 @@ Friend Class ActionDialogs
                             End If
                             If (DateTime.Now - Started).TotalSeconds > 60 Then
                                 Dialogs.Add("time limit")
-                                For Each Open_ As Form In Application.OpenForms.Cast(Of Form).Reverse().ToList()
-                                    Open_.Close()
+                                For Each StillOpen As Form In Application.OpenForms.Cast(Of Form).Reverse().ToList()
+                                    StillOpen.Close()
                                 Next
                             End If
                             For Each OpenForm As Form In Application.OpenForms.Cast(Of Form).ToList()

@@ -521,9 +521,9 @@ Public Class ExportAccountsFieldLabourTests
                                   End If
                                   Dim Controls As New List(Of Control), Pending As New Stack(Of Control)(Dialog.Controls.Cast(Of Control))
                                   While Pending.Count > 0
-                                      Dim Each1 As Control = Pending.Pop()
-                                      Controls.Add(Each1)
-                                      For Each Child As Control In Each1.Controls
+                                      Dim Current As Control = Pending.Pop()
+                                      Controls.Add(Current)
+                                      For Each Child As Control In Current.Controls
                                           Pending.Push(Child)
                                       Next
                                   End While

@@ -176,8 +176,8 @@ Public Class MarketingOrganisationTests
                                  "txtFTPUserNameInbound", "txtFTPPasswordInbound", "txtFTPDirectoryDownloadSalesOrdersInbound",
                                  "txtFTPServerAddressOutbound", "txtFTPUserNameOutbound", "txtFTPPasswordOutbound",
                                  "txtFTPDirectoryUploadDespatchOutbound"}
-                    Dim Shown_ As Control = Details.Controls.Find(Box, True).Single()
-                    Shown.Add(If(TypeOf Shown_ Is CheckBox, CStr(DirectCast(Shown_, CheckBox).Checked), Shown_.Text))
+                    Dim Found As Control = Details.Controls.Find(Box, True).Single()
+                    Shown.Add(If(TypeOf Found Is CheckBox, CStr(DirectCast(Found, CheckBox).Checked), Found.Text))
                 Next
                 ModalDialogs.Type(Details, "txtName", Renamed)
                 ModalDialogs.Type(Details, "txtXMLRoot", "")

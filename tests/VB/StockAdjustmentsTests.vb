@@ -355,10 +355,10 @@ Public Class StockAdjustmentsTests
         Dim ToPallet As Pallet = AddPallet(Product, 10D, Line)
         Dim Enabled As Boolean
         Dim TooMany As StockDialogs = Transfer(From, ToPallet, 9D, Enabled)
-        Dim Nothing0 As StockDialogs = Transfer(From, ToPallet, 0D, Enabled)
+        Dim Zero As StockDialogs = Transfer(From, ToPallet, 0D, Enabled)
 
         Assert.Equal({Text("CannotTransferQuantityTooHighCaption") & " | " & String.Format(Text("CannotTransferQuantityTooHigh"), "8", From.Number)}, TooMany.Dialogs)
-        Assert.Equal({Text("CannotTransferQuantiyOfZeroCaption") & " | " & Text("CannotTransferQuantityOfZero")}, Nothing0.Dialogs)
+        Assert.Equal({Text("CannotTransferQuantiyOfZeroCaption") & " | " & Text("CannotTransferQuantityOfZero")}, Zero.Dialogs)
         Assert.Equal(8D, New Pallet(From.ID).CurrentQuantity)
         Assert.Empty(History(From))
     End Sub

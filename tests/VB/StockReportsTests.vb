@@ -465,7 +465,7 @@ Public Class StockReportsTests
         Dim By As Guid = Admin().ID
         Dim Packer As Guid = NewID("INSERT INTO tblUSERS (Username, Name) VALUES (@p0, @p0)", "Packer." & P.Code)
         Dim Used As Integer = P.Pallet(P.Leeks, 40, BookedIn:=Today)
-        Dim Shared0 As Integer = P.Pallet(P.Onions, 20, BookedIn:=Today)
+        Dim PackersPallet As Integer = P.Pallet(P.Onions, 20, BookedIn:=Today)
         Dim Old As Integer = P.Pallet(P.Onions, 20, BookedIn:=Today.AddDays(-30))
         Dim Order As Guid = NewID("INSERT INTO tblPRODUCTION_ORDER (Product, Status, RequiredDate, CreatedBy, ModifiedBy) VALUES (@p0, @p1, now(), @p2, @p2)",
                                   P.Leeks, New Status("PROGRESS", "ProductionOrder").ID, By)
@@ -474,7 +474,7 @@ Public Class StockReportsTests
             Order, Amount, Who, Number)
         Allocate(Used, 15, By)
         Allocate(Used, 5, By)
-        Allocate(Shared0, 8, Packer)
+        Allocate(PackersPallet, 8, Packer)
         Allocate(Old, 3, Packer)
         Dim Pallets, ByPacker, Summary As List(Of String)
         Dim Dialogs As New ScreenDialogs()
@@ -491,8 +491,8 @@ Public Class StockReportsTests
 
         Assert.Equal("", String.Join(" || ", Dialogs.Dialogs))
         Assert.Equal({$"Pallet={Used}; Used Quantity=20.0000; Allocated By={TestDatabase.AdminUsername}",
-                      $"Pallet={Shared0}; Used Quantity=8.0000; Allocated By=Packer.{P.Code}"}, Pallets)
-        Assert.Equal({$"Pallet={Shared0}"}, ByPacker)
+                      $"Pallet={PackersPallet}; Used Quantity=8.0000; Allocated By=Packer.{P.Code}"}, Pallets)
+        Assert.Equal({$"Pallet={PackersPallet}"}, ByPacker)
         Assert.Equal({$"Product=Onions {P.Code}; Pallets=1; Used Quantity=8.0000"}, Summary)
     End Sub
 

@@ -691,13 +691,13 @@ Public Class TraceabilityTests
     Public Sub FooterIsSavedOnlyForDatesThatRunForwardsAndOverlapNoOtherFooter()
         Dim User As DalviTra.User = Admin()
         Dim From As Date = New Date(2300 + New Random().Next(0, 5000), 1, 1)
-        Dim Text1 As String = "Footer " & Unique()
+        Dim FooterText As String = "Footer " & Unique()
         Dim Headers As New List(Of String)
         Dim Screens As New TraceScreens()
         Screens.Run(Function() New Traceability.frmTraceability_Footer_Details(),
                     Sub(Details)
                         Headers.Add(Shown(Details, "lblFooter"))
-                        ModalDialogs.Type(Details, "txtFooter", Text1)
+                        ModalDialogs.Type(Details, "txtFooter", FooterText)
                         Find(Of DateTimePicker)(Details, "dtpDateFrom").Value = From
                         Find(Of DateTimePicker)(Details, "dtpDateTo").Value = From.AddDays(-1)
                         ModalDialogs.Press(Details, "cmdSave")
@@ -708,7 +708,7 @@ Public Class TraceabilityTests
         Dim Overlapping As New TraceScreens()
         Overlapping.Run(Function() New Traceability.frmTraceability_Footer_Details(),
                         Sub(Details)
-                            ModalDialogs.Type(Details, "txtFooter", "Another " & Text1)
+                            ModalDialogs.Type(Details, "txtFooter", "Another " & FooterText)
                             Find(Of DateTimePicker)(Details, "dtpDateFrom").Value = From.AddDays(10)
                             Find(Of DateTimePicker)(Details, "dtpDateTo").Value = From.AddDays(40)
                             ModalDialogs.Press(Details, "cmdSave")
@@ -722,7 +722,7 @@ Public Class TraceabilityTests
         Dim Saved As DataTable = DalviTra.Traceability_Footer.List(From, From.AddDays(40))
         Assert.Equal(1, Saved.Rows.Count)
         Dim Footer As New DalviTra.Traceability_Footer(CType(Saved.Rows(0)("ID"), Guid))
-        Assert.Equal(Text1, Footer.Footer_Text)
+        Assert.Equal(FooterText, Footer.Footer_Text)
         Assert.Equal(From, Footer.DateFrom)
         Assert.Equal(From.AddDays(30), Footer.DateTo)
         Assert.Equal(User.ID, Footer.LastModifiedBy)
