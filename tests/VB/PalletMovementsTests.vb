@@ -99,7 +99,7 @@ Public Class PalletMovementsTests
         Return Dialogs.Dialogs
     End Function
 
-    ' ---- 1. Pallet list and move ----
+    ' ---- Pallet list and move ----
 
     ''' <summary>Moves a pallet from the list through the move dialog, which the given driver fills in before its SAVE.</summary>
     Private Shared Function Move(Pallet As DalviTra.Pallet, Fill As Action(Of Form), Optional Nested As Dictionary(Of String, Action(Of Form)) = Nothing,
@@ -187,7 +187,7 @@ Public Class PalletMovementsTests
         Assert.Contains(String.Format("Pallet moved to {0} cold store", New DalviTra.Coldstore(Store).Name), History(Pallet))
     End Sub
 
-    ' ---- 2. Book in ----
+    ' ---- Book in ----
 
     Private Shared Function Received(Expected As Decimal, Supplier As Guid) As DalviTra.Pallet
         Dim Consignment As Guid = CType(Sql("INSERT INTO tblCONSIGNMENT_HEADER (Supplier, ExpectedDeliveryDate, Vehicle, Status, CreatedBy, ModifiedBy) " &
@@ -260,7 +260,7 @@ Public Class PalletMovementsTests
         Assert.Equal("NEW", New DalviTra.Status(New DalviTra.Pallet(Pallet.ID).Status).Code)
     End Sub
 
-    ' ---- 3. Class change ----
+    ' ---- Class change ----
 
     <Fact>
     Public Sub ChangingAPalletsClassSavesAndLogsIt()
@@ -295,7 +295,7 @@ Public Class PalletMovementsTests
         Assert.Equal({"Pallet Error | This pallet does not exist.", "Off Stock | This pallet has been marked as off stock."}, Dialogs)
     End Sub
 
-    ' ---- 4. Split ----
+    ' ---- Split ----
 
     ''' <summary>
     ''' The label printer stand-in on port 9100, where the split's label goes (started when none is
@@ -369,7 +369,7 @@ Public Class PalletMovementsTests
         Assert.Empty(New DalviTra.Pallet(Pallet.ID).Children().Rows)
     End Sub
 
-    ' ---- 5. Loading pallets onto a despatch ----
+    ' ---- Loading pallets onto a despatch ----
 
     ''' <summary>A customer's sales order of one product and its despatch on the default manifest.</summary>
     Private Class Order
@@ -476,7 +476,7 @@ Public Class PalletMovementsTests
         Assert.Equal(6D, S.Line().DespatchedQuantity)
     End Sub
 
-    ' ---- 6. Remove from despatch ----
+    ' ---- Remove from despatch ----
 
     Private Shared Function Remove(Pallet As DalviTra.Pallet) As List(Of String)
         Return Run(Function() New Pallet_Movements.frmPallet_Remove_From_Despatch(), Admin(),
@@ -526,7 +526,7 @@ Public Class PalletMovementsTests
         Assert.Equal({"Invalid | This pallet is not on a despatch"}, Dialogs)
     End Sub
 
-    ' ---- 7. Supervisor override ----
+    ' ---- Supervisor override ----
 
     Private Shared Function Override(Username As String, Password As String, Reason As String, ByRef Result As DialogResult) As List(Of String)
         Dim Dialogs As New ModalDialogs()

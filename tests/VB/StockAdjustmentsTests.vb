@@ -91,7 +91,7 @@ Public Class StockAdjustmentsTests
         Return New Resources.ResourceManager("Stock_Adjustments.Strings", GetType(frmStock_Write_Off).Assembly).GetString(Name)
     End Function
 
-    ' ---- 1. Stock write-off and reversal ----
+    ' ---- Stock write-off and reversal ----
 
     <Fact>
     Public Sub WriteOffTakesTheTickedPalletOffStock()
@@ -171,7 +171,7 @@ Public Class StockAdjustmentsTests
         Next
     End Sub
 
-    ' ---- 2. Customer returns ----
+    ' ---- Customer returns ----
 
     ''' <summary>A customer with one depot, a delivery note for today and one despatched pallet on it.</summary>
     Private Class Despatched
@@ -296,7 +296,7 @@ Public Class StockAdjustmentsTests
         Assert.Empty(History(Sent.Pallet))
     End Sub
 
-    ' ---- 3. Pallet quantity transfer ----
+    ' ---- Pallet quantity transfer ----
 
     ''' <summary>Looks up both pallets by number, as the user does, then types the quantity and presses SAVE.</summary>
     Private Shared Function Transfer(From As Pallet, ToPallet As Pallet, Quantity As Decimal, ByRef SaveEnabled As Boolean) As StockDialogs
@@ -363,7 +363,7 @@ Public Class StockAdjustmentsTests
         Assert.Empty(History(From))
     End Sub
 
-    ' ---- 4. Booked in date adjustment ----
+    ' ---- Booked in date adjustment ----
 
     ''' <summary>Finds the pallet by number, sets the date and time as the user does and presses SAVE.</summary>
     Private Shared Function Adjust(Number As String, NewDate As Date) As StockDialogs

@@ -144,7 +144,7 @@ Public Class StockReportsTests
     End Class
 #End Region
 
-#Region "1. Produce stock report"
+#Region "Produce stock report"
     <Fact>
     Public Sub SummaryAddsUpThePalletsOnStockOfTheChosenGroupWithTheirTotals()
         Dim P As New Produce()
@@ -238,7 +238,7 @@ Public Class StockReportsTests
     End Sub
 #End Region
 
-#Region "2. Packaging stock report"
+#Region "Packaging stock report"
     <Fact>
     Public Sub PackagingSummaryAddsUpValidBatchesAndTheBatchViewListsThem()
         Dim Code As String = Unique()
@@ -279,7 +279,7 @@ Public Class StockReportsTests
     End Sub
 #End Region
 
-#Region "3. Print the stock report"
+#Region "Print the stock report"
     <Fact>
     Public Sub ReportIsSavedAsPdfWithTheTemplateAndFiltersOfTheView()
         Dim P As New Produce()
@@ -326,7 +326,7 @@ Public Class StockReportsTests
     End Sub
 #End Region
 
-#Region "4. Export to Excel"
+#Region "Export to Excel"
     <Fact>
     Public Sub ExportWritesTheExportStockRowsOfTheViewToAWorkbook()
         Dim P As New Produce()
@@ -370,7 +370,7 @@ Public Class StockReportsTests
     End Sub
 #End Region
 
-#Region "5. Reprint a pallet label"
+#Region "Reprint a pallet label"
     ''' <summary>
     ''' The label printer stand-in on the port the reprint prints to (started when none is there),
     ''' and the folder it writes the labels to.
@@ -434,7 +434,7 @@ Public Class StockReportsTests
     End Sub
 #End Region
 
-#Region "6. Pallet comment"
+#Region "Pallet comment"
     <Fact>
     Public Sub CommentDialogSavesThePalletsComment()
         Dim P As New Produce()
@@ -458,7 +458,7 @@ Public Class StockReportsTests
     End Sub
 #End Region
 
-#Region "7. Stock usage and allocation report"
+#Region "Stock usage and allocation report"
     <Fact>
     Public Sub UsageReportListsRawMaterialUsedFromStoreAndFiltersByWhoAllocatedIt()
         Dim P As New Produce(Raw:=True)
