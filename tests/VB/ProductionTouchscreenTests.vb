@@ -99,10 +99,6 @@ Public Class ProductionTouchscreenTests
         End Function
     End Class
 
-    Private Shared Function StatusCode(Order As Guid) As String
-        Return CStr(Sql("SELECT s.Code FROM tblPRODUCTION_ORDER o JOIN tblSTATUS s ON s.ID = o.Status WHERE o.ID = @p0", Order))
-    End Function
-
     ''' <summary>Runs an action with a setting so (a mode the user chooses), and puts the setting back (or away) afterwards.</summary>
     Private Shared Sub WithSetting(Name As String, Value As String, Action As Action)
         Dim Before As Object = Sql("SELECT Value FROM tblSETTINGS WHERE Setting = @p0", Name)
@@ -588,23 +584,6 @@ Public Class ProductionTouchscreenTests
 #End Region
 
 #Region "Check-weigher"
-
-    ''' <summary>The check-weigher stand-in on the port the plug-in sends to (started when none is there), and the file it writes its messages to.</summary>
-    Private Shared Function CheckweigherMessages() As String
-        Dim Open As Boolean
-        Try
-            Using Client As New Net.Sockets.TcpClient("127.0.0.1", External_Plugins.Belbevik.Port)
-                Open = True
-            End Using
-        Catch ex As Net.Sockets.SocketException
-            Open = False
-        End Try
-        If Not Open Then
-            Process.Start(New ProcessStartInfo("bash", $"{IO.Path.Combine(Root(), "stubs/Checkweigher/start")} {External_Plugins.Belbevik.Port} /tmp/checkweigher") With {.UseShellExecute = False}).WaitForExit()
-        End If
-        Dim Line As String = IO.File.ReadLines($"/tmp/checkweigher.{External_Plugins.Belbevik.Port}.log").First()
-        Return Line.Substring(Line.IndexOf(" to ") + 4).Split(","c)(0).Trim()
-    End Function
 
     <Fact>
     Public Sub TheCheckweighersAnswerForAPalletSetAsideIsLoggedAndSavedOnThePallet()
