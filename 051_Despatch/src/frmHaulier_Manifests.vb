@@ -400,8 +400,8 @@ Public Class frmHaulier_Manifests
 
                 ' This cast holds because LoadData always binds a DataView. The filter stays until
                 ' the next LoadData replaces the view.
-                Dim dvPallett As DataView = dgManifests.DataSource
-                dvPallett.RowFilter = WELTERA_Functions.Search(dvPallett, txtSearch.Text)
+                Dim dvManifests As DataView = dgManifests.DataSource
+                dvManifests.RowFilter = WELTERA_Functions.Search(dvManifests, txtSearch.Text)
 
             End If
 
