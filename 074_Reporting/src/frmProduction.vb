@@ -420,17 +420,17 @@ Public Class frmProduction : Inherits System.Windows.Forms.Form
                     ' Prints one collated copy; a start and end page of 0 prints every page.
                     RPTDoc.PrintToPrinter(1, True, 0, 0)
                 Else
-                    Using dlgOpenType As New SaveFileDialog
+                    Using dlgSave As New SaveFileDialog
                     If optPallet.Checked Then
                         ' The timestamp uses hyphens because colons are not allowed in Windows
                         ' file names.
-                        dlgOpenType.FileName = String.Format("Production Report {0} {1}.pdf", "Pallet", Microsoft.VisualBasic.Format(Now(), "yyyy-MM-dd HH-mm-ss"))
+                        dlgSave.FileName = String.Format("Production Report {0} {1}.pdf", "Pallet", Microsoft.VisualBasic.Format(Now(), "yyyy-MM-dd HH-mm-ss"))
                     Else
-                        dlgOpenType.FileName = String.Format("Production Report {0} {1}.pdf", "Summary", Microsoft.VisualBasic.Format(Now(), "yyyy-MM-dd HH-mm-ss"))
+                        dlgSave.FileName = String.Format("Production Report {0} {1}.pdf", "Summary", Microsoft.VisualBasic.Format(Now(), "yyyy-MM-dd HH-mm-ss"))
                     End If
-                    dlgOpenType.Filter = "*.pdf|*.pdf"
-                    If dlgOpenType.ShowDialog = Windows.Forms.DialogResult.OK Then
-                        RPTDoc.ExportToDisk(CrystalDecisions.Shared.ExportFormatType.PortableDocFormat, dlgOpenType.FileName)
+                    dlgSave.Filter = "*.pdf|*.pdf"
+                    If dlgSave.ShowDialog = Windows.Forms.DialogResult.OK Then
+                        RPTDoc.ExportToDisk(CrystalDecisions.Shared.ExportFormatType.PortableDocFormat, dlgSave.FileName)
                     End If
                     End Using
                 End If
