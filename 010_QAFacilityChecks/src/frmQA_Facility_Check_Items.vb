@@ -580,7 +580,7 @@ Public Class frmQA_Facility_Check_Items
                 Email.HTML = True
 
                 'Assign Recipients
-                Dim Recipients() As String = DalviTra.Settings.Setting("QA_Email_Faility_Check_Recipients", True).ToString.Split(";"c)
+                Dim Recipients() As String = DalviTra.Settings.Setting("QA_Email_Faility_Check_Recipients", True).Split(";"c)
                 For Each Recipient As String In Recipients
                     If Recipient.Contains("@") Then
                         Email.Recipients.Add(Recipient)

@@ -1115,13 +1115,13 @@ Public Class frmStock_Report
                 If optPallet.Checked Then
                     ' Any Stock_Report_Type other than "Type1" selects the second pallet template.
                     ' The same applies to the summary setting below.
-                    If Settings.Setting("Stock_Report_Type", False).ToString() = "Type1" Then
+                    If Settings.Setting("Stock_Report_Type", False) = "Type1" Then
                         strReportFileName = "Stock_Pallet1.rpt"
                     Else
                         strReportFileName = "Stock_Pallet2.rpt"
                     End If
                 ElseIf optSummary.Checked Then
-                    If Settings.Setting("Summary_Stock_Report_Type", False).ToString() = "Type1" Then
+                    If Settings.Setting("Summary_Stock_Report_Type", False) = "Type1" Then
                         strReportFileName = "Summary_Stock.rpt"
                     Else
                         strReportFileName = "Summary_Stock2.rpt"
@@ -1295,7 +1295,7 @@ Public Class frmStock_Report
                                 _Report.SetParameterValue("@Tag", DBNull.Value)
                             End If
 
-                            If Settings.Setting("Stock_Report_Type", False).ToString() = "Type2" Then
+                            If Settings.Setting("Stock_Report_Type", False) = "Type2" Then
                                 If Not cboField.SelectedValue.ToString = Guid.Empty.ToString Then
                                     _Report.SetParameterValue("@Field", String.Format("{0}{1}{2}", "{", cboField.SelectedValue.ToString, "}"))
                                 Else

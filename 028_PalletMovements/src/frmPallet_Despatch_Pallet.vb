@@ -208,7 +208,7 @@ Public Class frmPallet_Despatch_Pallet
                     PalletsAsText += Pallet.Number.ToString + Environment.NewLine
                 Next
                 ' The setting is upper-cased before comparing, so "true" also matches.
-                If DalviTra.Settings.Setting("AutoDespatchOnLastPalletLoaded", False).ToString.ToUpper = "TRUE" Then
+                If DalviTra.Settings.Setting("AutoDespatchOnLastPalletLoaded", False).ToUpper = "TRUE" Then
                     If MessageBox.Show(String.Format(My.Resources.Strings.PalletsMissingValidPositiveRelease, PalletsAsText, Environment.NewLine), My.Resources.Strings.PalletsMissingValidPositiveReleaseCaption, MessageBoxButtons.YesNo, MessageBoxIcon.Error) = DialogResult.Yes Then
                         If New Despatch.frmDespatch_Supervisor_Override().ShowDialog(String.Format(My.Resources.Strings.DespatchNo, objDespatch.Number), My.Resources.Strings.DespatchPositiveReleaseOverride) = Windows.Forms.DialogResult.Yes Then
                             'Make sure that the override is logged for QA

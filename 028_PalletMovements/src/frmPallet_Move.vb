@@ -158,11 +158,11 @@ Public Class frmPallet_Move
 
                         ' An empty or blank recipient setting sends no email. Entries without "@"
                         ' are skipped.
-                        If DalviTra.Settings.Setting("TempreatureAlertOverrideRecipient", True).ToString.Trim <> String.Empty Then
+                        If DalviTra.Settings.Setting("TempreatureAlertOverrideRecipient", True).Trim <> String.Empty Then
                             Dim Email As New DalviTra.Email
                             Email.ConnectionString = DalviTra.Database_Connection.ConnectionString
                             Email.HTML = True
-                            For Each address In DalviTra.Settings.Setting("TempreatureAlertOverrideRecipient", True).ToString.Split(";"c)
+                            For Each address In DalviTra.Settings.Setting("TempreatureAlertOverrideRecipient", True).Split(";"c)
                                 If address.Contains("@") = True Then
                                     Email.Recipients.Add(address)
                                 End If

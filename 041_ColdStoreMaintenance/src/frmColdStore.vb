@@ -92,7 +92,7 @@ Public Class frmColdStore
 
             ' The setting is compared with "True" ignoring case. Any other value, including the
             ' False default, hides the Site column.
-            If DalviTra.Settings.Setting("EnableStaplesBespoke", False).ToString.ToUpper <> Boolean.TrueString.ToUpper Then
+            If DalviTra.Settings.Setting("EnableStaplesBespoke", False).ToUpper <> Boolean.TrueString.ToUpper Then
                 If dgColdStore.Columns.Contains("Site") Then dgColdStore.Columns("Site").Visible = False
             End If
 

@@ -29,7 +29,7 @@ Public Class frmColdStore_Header_Detail
 
             ' The setting is compared case-insensitively with "True". When it is missing it
             ' defaults to False, which hides the site picker and the racks button.
-            If DalviTra.Settings.Setting("EnableStaplesBespoke", False).ToString.ToUpper <> Boolean.TrueString.ToUpper Then
+            If DalviTra.Settings.Setting("EnableStaplesBespoke", False).ToUpper <> Boolean.TrueString.ToUpper Then
 
                 cboSite.Visible = False
                 lblSiteLabel.Visible = False

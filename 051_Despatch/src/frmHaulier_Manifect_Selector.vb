@@ -45,7 +45,7 @@ Public Class frmHaulier_Manifect_Selector
         Try
             ' Picking the configured placeholder manifest, compared case-insensitively, returns No
             ' and saves nothing.
-            If Me.cboHaulierManifest.SelectedValue.ToString.ToUpper = DalviTra.Settings.Setting("Haulier_Manifest_Default", False).ToString.ToUpper Then
+            If Me.cboHaulierManifest.SelectedValue.ToString.ToUpper = DalviTra.Settings.Setting("Haulier_Manifest_Default", False).ToUpper Then
                 DialogResult = Windows.Forms.DialogResult.No
                 Exit Sub
             End If

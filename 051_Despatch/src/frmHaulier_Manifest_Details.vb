@@ -96,7 +96,7 @@ Public Class frmHaulier_Manifest_Details
             ' Split the rate across each despatch on the manifest if the rate of a despatched
             ' manifest has changed and the AutoCalculateDespatchCostByManifest setting is enabled
             ' ======================================================================================
-            If callCreateDespatchCostSplit AndAlso IIf(DalviTra.Settings.Setting("AutoCalculateDespatchCostByManifest", False).ToString().ToUpper().Trim() = "TRUE", True, False) Then
+            If callCreateDespatchCostSplit AndAlso IIf(DalviTra.Settings.Setting("AutoCalculateDespatchCostByManifest", False).ToUpper().Trim() = "TRUE", True, False) Then
                 Haulier_Manifest.SplitRateBetweenDespatches(CurrentUser)
             End If
 
@@ -105,7 +105,7 @@ Public Class frmHaulier_Manifest_Details
             ' held in the SelectedVehicleInspectionCheck setting and display the check items
             ' to the user allowing them to record the results of the check. 
             ' ======================================================================================
-            If newRecord AndAlso IIf(DalviTra.Settings.Setting("EnableVehicleInspectionCheck", False).ToString().ToUpper() = "TRUE", True, False) Then
+            If newRecord AndAlso IIf(DalviTra.Settings.Setting("EnableVehicleInspectionCheck", False).ToUpper() = "TRUE", True, False) Then
                 Dim checkId As Guid = Guid.Empty
                 ' If the setting is missing or unparsable, checkId stays empty and the inspection
                 ' is skipped.
@@ -162,7 +162,7 @@ Public Class frmHaulier_Manifest_Details
             ' New records may need to have some audit questions recorded against them at this point
             ' suppress the display of the manifest from this form
             ' ======================================================================================
-            If newRecord AndAlso IIf(DalviTra.Settings.Setting("AskManifestQuestionsOnCreation", False).ToString.ToUpper().Trim() = "TRUE", True, False) Then
+            If newRecord AndAlso IIf(DalviTra.Settings.Setting("AskManifestQuestionsOnCreation", False).ToUpper().Trim() = "TRUE", True, False) Then
                 Dim DespatchAuditCustom As New frmDespatch_Audit_Custom
                 Dim auditResult As DialogResult = DespatchAuditCustom.ShowDialog(CurrentUser, Haulier_Manifest, False, False)
                 DespatchAuditCustom.Dispose()

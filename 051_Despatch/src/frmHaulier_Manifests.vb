@@ -67,7 +67,7 @@ Public Class frmHaulier_Manifests
             End If
 
             'Show or hide vehicle check button
-            Dim bEnableVehicleInspectionCheck As Boolean = IIf(DalviTra.Settings.Setting("EnableVehicleInspectionCheck", False).ToString.ToUpper = "TRUE", True, False)
+            Dim bEnableVehicleInspectionCheck As Boolean = IIf(DalviTra.Settings.Setting("EnableVehicleInspectionCheck", False).ToUpper = "TRUE", True, False)
             ' The setting is compared as upper-case text, so only "TRUE" in any case shows the
             ' button. Any other value, or no value, hides it.
             cmdViewInspectionCheck.Visible = bEnableVehicleInspectionCheck

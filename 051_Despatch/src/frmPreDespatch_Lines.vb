@@ -318,7 +318,7 @@ Partial Public Class frmPreDespatch_Lines
             ' on. If that setting does not parse as a Guid, the Catch shows the error and the
             ' function returns False.
             If CBool(Settings.Setting("AskManifestQuestionsBeforeLoading", False)) AndAlso
-            Despatch.Manifest = New Guid(Settings.Setting("Haulier_Manifest_Default", False).ToString) Then
+            Despatch.Manifest = New Guid(Settings.Setting("Haulier_Manifest_Default", False)) Then
                 MessageBox.Show(My.Resources.Strings.Default_Manifest_Not_Allowed, My.Resources.Strings.Default_Manifest_Not_Allowed_Caption, MessageBoxButtons.OK, MessageBoxIcon.Error)
                 Dim ManifestSelector As New frmHaulier_Manifect_Selector()
                 ' After a new manifest is chosen, ReturnResult stays False, so the caller should

@@ -114,11 +114,11 @@ Public Class frmCheck_Answer_Detail
 
             ' Only the text TRUE, in any case, turns the setting on; any other value leaves it
             ' off.
-            If DalviTra.Settings.Setting("SelectiveQAResponses", False).ToString.ToUpper = "TRUE" Then
+            If DalviTra.Settings.Setting("SelectiveQAResponses", False).ToUpper = "TRUE" Then
                 SelectiveQAChecks = True
             End If
 
-            If DalviTra.Settings.Setting("DisplaySpecificationWithQAChecks", False).ToString.ToUpper = "TRUE" Then
+            If DalviTra.Settings.Setting("DisplaySpecificationWithQAChecks", False).ToUpper = "TRUE" Then
                 DisplayCheatSheat = True
             End If
 
@@ -149,11 +149,11 @@ Public Class frmCheck_Answer_Detail
             ' later to lock inputs and load stored signatures.
             cmdSave.Enabled = False
             lblTitle.Text = String.Format(lblTitle.Text, PackagingCheck.Number, HeaderProduct)
-            If DalviTra.Settings.Setting("SelectiveQAResponses", False).ToString.ToUpper = "TRUE" Then
+            If DalviTra.Settings.Setting("SelectiveQAResponses", False).ToUpper = "TRUE" Then
                 SelectiveQAChecks = True
             End If
 
-            If DalviTra.Settings.Setting("DisplaySpecificationWithQAChecks", False).ToString.ToUpper = "TRUE" Then
+            If DalviTra.Settings.Setting("DisplaySpecificationWithQAChecks", False).ToUpper = "TRUE" Then
                 DisplayCheatSheat = True
             End If
 

@@ -234,7 +234,7 @@ Public Class frmQA_Amber_Status_Override
             body.AppendLine($"<strong>Reason:</strong> {txtReason.Text}<br/>")
             email.Body = body.ToString
             'Add in the standing recipient and send the email
-            For Each email_address As String In DalviTra.Settings.Setting("QA_Bulk_Amber_Override_Email", True).ToString.Split(";"c)
+            For Each email_address As String In DalviTra.Settings.Setting("QA_Bulk_Amber_Override_Email", True).Split(";"c)
                 If email_address.Contains("@") AndAlso Not email.Recipients.Contains(email_address) Then email.Recipients.Add(email_address)
             Next
             'If we have a recipient then send the email

@@ -88,8 +88,8 @@ Partial Public Class frmQACheckDetail
 
         ' Settings only switch these flags on, and only when the value reads "TRUE" in any case.
         ' Anything else leaves them False.
-        If Settings.Setting("DisplaySpecificationWithQAChecks", False).ToString.ToUpper = "TRUE" Then DisplayCheatSheat = True
-        If Settings.Setting("SelectiveQAResponses", False).ToString.ToUpper = "TRUE" Then SelectiveQAChecks = True
+        If Settings.Setting("DisplaySpecificationWithQAChecks", False).ToUpper = "TRUE" Then DisplayCheatSheat = True
+        If Settings.Setting("SelectiveQAResponses", False).ToUpper = "TRUE" Then SelectiveQAChecks = True
 
         Me.Owner = Owner
         MyFormBorderStyle = Owner.FormBorderStyle
@@ -114,8 +114,8 @@ Partial Public Class frmQACheckDetail
         End If
         lblTitle.Text = String.Format(lblTitle.Text, "New")
 
-        If Settings.Setting("DisplaySpecificationWithQAChecks", False).ToString.ToUpper = "TRUE" Then DisplayCheatSheat = True
-        If Settings.Setting("SelectiveQAResponses", False).ToString.ToUpper = "TRUE" Then SelectiveQAChecks = True
+        If Settings.Setting("DisplaySpecificationWithQAChecks", False).ToUpper = "TRUE" Then DisplayCheatSheat = True
+        If Settings.Setting("SelectiveQAResponses", False).ToUpper = "TRUE" Then SelectiveQAChecks = True
 
         MyFormBorderStyle = _FormBorderStyle
         MyFormWindowState = _WindowState
@@ -145,8 +145,8 @@ Partial Public Class frmQACheckDetail
             cmdSave.Visible = False
         End If
 
-        If Settings.Setting("DisplaySpecificationWithQAChecks", False).ToString.ToUpper = "TRUE" Then DisplayCheatSheat = True
-        If Settings.Setting("SelectiveQAResponses", False).ToString.ToUpper = "TRUE" Then SelectiveQAChecks = True
+        If Settings.Setting("DisplaySpecificationWithQAChecks", False).ToUpper = "TRUE" Then DisplayCheatSheat = True
+        If Settings.Setting("SelectiveQAResponses", False).ToUpper = "TRUE" Then SelectiveQAChecks = True
 
         Me.Owner = Owner
         MyFormBorderStyle = Owner.FormBorderStyle

@@ -355,7 +355,7 @@ Public Class frmQAChecks
 
 					' Wraps the setting in braces and upper-cases it. For example, "abc" becomes
 					' "{ABC}".
-					Dim ownSupplier As String = String.Format("{0}{2}{1}", "{", "}", DalviTra.Settings.Setting("OwnSupplier", False).ToString)
+					Dim ownSupplier As String = String.Format("{0}{2}{1}", "{", "}", DalviTra.Settings.Setting("OwnSupplier", False))
 					oReport.SetParameterValue("OwnSupplierGuid", ownSupplier.ToUpper)
 
 					Settings_Reports.AddToReport(oReport, "QA Checks", "QA Checks Main Footer - Finished", "QAChecksMainFooterFinished")

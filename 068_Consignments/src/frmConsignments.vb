@@ -396,7 +396,7 @@ Public Class frmConsignments
                 ' are lines. Of these three columns, only Order Line Value ends up depending on
                 ' the supplier. The OwnSupplier setting must parse as a Guid, otherwise this
                 ' throws into the catch below.
-                If gidSupplier = New Guid(DalviTra.Settings.Setting("OwnSupplier", False).ToString) Then
+                If gidSupplier = New Guid(DalviTra.Settings.Setting("OwnSupplier", False)) Then
                     dgConsignmentLines.Columns("Order Line Value").Visible = False
                     dgConsignmentLines.Columns("Vat").Visible = False
                     dgConsignmentLines.Columns("Total Value").Visible = False

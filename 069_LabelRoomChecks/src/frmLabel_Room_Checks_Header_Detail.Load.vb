@@ -16,8 +16,8 @@ Partial Public Class frmLabel_Room_Checks_Header_Detail
 
             ' Both settings count as true only when their text reads TRUE in any letter case.
             ' Anything else, including the False default, counts as false.
-            Dim SkipSection2TimesEdit As Boolean = Settings.Setting("QALabelRoomSection2TimesAllowEditing", False).ToString.ToUpper = "TRUE"
-            Dim UnrestrictedSection2LastImageEdit As Boolean = Settings.Setting("QA_UnrestrictedSection2LastImageEdit", False).ToString.ToUpper = "TRUE"
+            Dim SkipSection2TimesEdit As Boolean = Settings.Setting("QALabelRoomSection2TimesAllowEditing", False).ToUpper = "TRUE"
+            Dim UnrestrictedSection2LastImageEdit As Boolean = Settings.Setting("QA_UnrestrictedSection2LastImageEdit", False).ToUpper = "TRUE"
 
             '----------------------------------------
             'Section 3
@@ -753,7 +753,7 @@ Partial Public Class frmLabel_Room_Checks_Header_Detail
             If Label_Room_Check_Header IsNot Nothing AndAlso Label_Room_Check_Header.ID <> Guid.Empty AndAlso Label_Room_Check_Header.Status = (New Status("COMPLETE", "QA_LABELROOM")).ID Then
 
                 Dim EditingEnabled As Boolean = False
-                Boolean.TryParse(Settings.Setting("QA_LabelRoomCheckAllowCompleteEditing", False).ToString, EditingEnabled)
+                Boolean.TryParse(Settings.Setting("QA_LabelRoomCheckAllowCompleteEditing", False), EditingEnabled)
 
                 If EditingEnabled Then UnlockAllControls()
 

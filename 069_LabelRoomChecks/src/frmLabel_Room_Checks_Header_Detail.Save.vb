@@ -420,7 +420,7 @@ Partial Public Class frmLabel_Room_Checks_Header_Detail
                             ' "TRUE", defaulting to False. When it is on, the signature rule
                             ' applies only if a last photo exists or the status is INPROG4. When
                             ' it is off, the rule always applies.
-                            If DalviTra.Settings.Setting("QA_UnrestrictedSection2LastImageEdit", False).ToString().ToUpper = "TRUE" Then
+                            If DalviTra.Settings.Setting("QA_UnrestrictedSection2LastImageEdit", False).ToUpper = "TRUE" Then
 
 
                                 If (imgSection2Last.Image IsNot Nothing) OrElse Label_Room_Check_Header.Status = (New DalviTra.Status("INPROG4", "QA_LABELROOM")).ID Then

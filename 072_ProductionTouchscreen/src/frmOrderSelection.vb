@@ -305,12 +305,12 @@ Public Class frmOrderSelection
                     Pallet.Log(AuthorisingUser, String.Format(My.Resources.Strings.TempOverrideMessage, NewLine.Name, TemperatureReason), My.Resources.Strings.TempOverrideTopic, "")
 
                     'Temprature Alert record
-                    If Settings.Setting("TempreatureAlertOverrideRecipient", True).ToString.Trim <> String.Empty Then
+                    If Settings.Setting("TempreatureAlertOverrideRecipient", True).Trim <> String.Empty Then
                         Dim _Email As New DalviTra.Email()
 
                         _Email.ConnectionString = DalviTra.Database_Connection.ConnectionString
                         _Email.HTML = True
-                        Dim _ToEmailList() As String = Settings.Setting("TempreatureAlertOverrideRecipient", True).ToString.Split(";"c)
+                        Dim _ToEmailList() As String = Settings.Setting("TempreatureAlertOverrideRecipient", True).Split(";"c)
                         For Each _Mail As String In _ToEmailList
                             ' Entries split on ";" without an "@" are skipped.
                             If _Mail.Contains("@") Then

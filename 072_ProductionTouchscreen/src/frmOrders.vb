@@ -708,8 +708,8 @@ Public Class frmOrders
 
             ' The mode picker appears only when packaging or people allocation is enabled.
             ' Otherwise the process goes straight to PRODUCE.
-            If IIf(Settings.Setting("ProductionAllowPackagingAllocation").ToString.ToUpper = "TRUE", True, False) OrElse _
-               IIf(Settings.Setting("ProductionAllocationShowPeople").ToString.ToUpper = "TRUE", True, False) Then
+            If IIf(Settings.Setting("ProductionAllowPackagingAllocation").ToUpper = "TRUE", True, False) OrElse _
+               IIf(Settings.Setting("ProductionAllocationShowPeople").ToUpper = "TRUE", True, False) Then
                 If frmSel.ShowDialog(CurrentUser) <> Windows.Forms.DialogResult.Cancel Then
                     Process = frmSel.Mode
                 Else
@@ -1515,7 +1515,7 @@ Public Class frmOrders
     Public Function FactoryStartCheckRequired() As Boolean
         Dim ret As Boolean = False
         Try
-            If IIf(Settings.Setting("QA_UseFactoryStartCheck").ToString.ToUpper = "TRUE", True, False) Then
+            If IIf(Settings.Setting("QA_UseFactoryStartCheck").ToUpper = "TRUE", True, False) Then
                 'Valid QA Check Guid setting
                 Dim GuidCheck As Guid
                 ' A missing, unparseable or empty check ID turns the factory start check off.
@@ -1523,7 +1523,7 @@ Public Class frmOrders
                 Dim FactoryStartCheckTime As DateTime = Now.Date
                 ' Only the hour, minute and second of this setting are used. A value that cannot
                 ' convert to a date throws to the caller.
-                Dim FactoryStartSetting As DateTime = Settings.Setting("QA_FactoryStartCheckTime").ToString
+                Dim FactoryStartSetting As DateTime = Settings.Setting("QA_FactoryStartCheckTime")
                 FactoryStartCheckTime = FactoryStartCheckTime.AddHours(FactoryStartSetting.Hour)
                 FactoryStartCheckTime = FactoryStartCheckTime.AddMinutes(FactoryStartSetting.Minute)
                 FactoryStartCheckTime = FactoryStartCheckTime.AddSeconds(FactoryStartSetting.Second)

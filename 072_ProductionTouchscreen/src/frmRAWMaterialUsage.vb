@@ -303,7 +303,7 @@ Public Class frmRAWMaterialUsage
 
             Dim qasave As Boolean = False
             Dim useDefault As Boolean = False
-            useDefault = Settings.Setting("QA_Check_On_Production", False).ToString.ToUpper = "TRUE"
+            useDefault = Settings.Setting("QA_Check_On_Production", False).ToUpper = "TRUE"
             'Default Consus Functionality
             If useDefault Then
                 qasave = True
@@ -312,7 +312,7 @@ Public Class frmRAWMaterialUsage
             End If
 
             'New functionality in R1.9
-            If Settings.Setting("UseProductionLinePercentQAChecks", False).ToString.ToUpper = "TRUE" Then
+            If Settings.Setting("UseProductionLinePercentQAChecks", False).ToUpper = "TRUE" Then
                 qasave = True
                 'If setting = TRUE, Then do percentage of pallets based on record in Product_Information
                 'find out what percentage of QA checks need to be completed,

@@ -324,7 +324,7 @@ Public Class frmRawMaterialPreallocation
 
                 Dim coldStore As Guid = Guid.Empty
                 ' coldStore stays Guid.Empty when the setting is not a Guid.
-                Guid.TryParse(Settings.Setting("SplitPalletDefaultLocation", False).ToString, coldStore)
+                Guid.TryParse(Settings.Setting("SplitPalletDefaultLocation", False), coldStore)
 
                 If SplitPallet.ShowDialog(originalPalletMessage, 0) = DialogResult.OK Then
                     SplitQty = SplitPallet.Value
@@ -444,7 +444,7 @@ Public Class frmRawMaterialPreallocation
                             Try
                                 ' A label prints only when the setting reads True in any letter
                                 ' case. A print error is shown but does not undo the saves above.
-                                Dim returnPalletLabel As String = Settings.Setting("Production_PrintPalletLabelOnReturnOfOriginal", False).ToString
+                                Dim returnPalletLabel As String = Settings.Setting("Production_PrintPalletLabelOnReturnOfOriginal", False)
                                 If returnPalletLabel.ToUpper = Boolean.TrueString.ToUpper Then
                                     Dim LabelPrinter As Label_Printer
                                     LabelPrinter = New Label_Printer(UsedpalletLine.LabelPrinterAddress, 9100)
@@ -646,7 +646,7 @@ Public Class frmRawMaterialPreallocation
                         ' operator.
                         Usedpallet.Log(AuthorisingUser, String.Format(My.Resources.Strings.TempOverrideMessage_Order, CType(Order, Production_Order).Number, SupervisorReason), My.Resources.Strings.TempOverrideTopic, "")
 
-                        Dim recipientForTempAlertOverride As String = Settings.Setting("TempreatureAlertOverrideRecipient", True).ToString.Trim
+                        Dim recipientForTempAlertOverride As String = Settings.Setting("TempreatureAlertOverrideRecipient", True).Trim
 
                         ' No email is sent when the recipient setting is blank. The setting is
                         ' split on ";", and only entries containing "@" are added.
@@ -656,7 +656,7 @@ Public Class frmRawMaterialPreallocation
                             overrideEmail.ConnectionString = Eldadex.Database_Connection.ConnectionString
                             overrideEmail.HTML = True
 
-                            Dim multiRecipient As String() = Settings.Setting("TempreatureAlertOverrideRecipient", True).ToString.Split(CChar(";"))
+                            Dim multiRecipient As String() = Settings.Setting("TempreatureAlertOverrideRecipient", True).Split(CChar(";"))
                             For Each recipient As String In multiRecipient
                                 If recipient.Contains("@") Then
                                     overrideEmail.Recipients.Add(recipient)
@@ -933,7 +933,7 @@ Public Class frmRawMaterialPreallocation
 
                     PalletToAdd.Log(AuthorisingUser, String.Format(My.Resources.Strings.TempOverrideMessage, CurrentLine.Name, SupervisorReason), My.Resources.Strings.TempOverrideTopic, "")
 
-                    Dim recipientForTempAlertOverride As String = Settings.Setting("TempreatureAlertOverrideRecipient", True).ToString.Trim
+                    Dim recipientForTempAlertOverride As String = Settings.Setting("TempreatureAlertOverrideRecipient", True).Trim
 
                     If recipientForTempAlertOverride <> String.Empty Then
 
@@ -941,7 +941,7 @@ Public Class frmRawMaterialPreallocation
                         overrideEmail.ConnectionString = Eldadex.Database_Connection.ConnectionString
                         overrideEmail.HTML = True
 
-                        Dim multiRecipient As String() = Settings.Setting("TempreatureAlertOverrideRecipient", True).ToString.Split(CChar(";"))
+                        Dim multiRecipient As String() = Settings.Setting("TempreatureAlertOverrideRecipient", True).Split(CChar(";"))
                         For Each recipient As String In multiRecipient
                             If recipient.Contains("@") Then
                                 overrideEmail.Recipients.Add(recipient)

@@ -108,14 +108,14 @@ Public Class frmPurchases
 
             chkOwnSupplier_CheckedChanged(Me, e)
 
-            HideUtitilisationReport = Settings.Setting("HideUtilisationReport", False).ToString.Trim.ToUpper = "TRUE"
+            HideUtitilisationReport = Settings.Setting("HideUtilisationReport", False).Trim.ToUpper = "TRUE"
             If HideUtitilisationReport Then
                 Me.optPurchaseReport.Visible = False
                 Me.optUtilisationReport.Visible = False
             End If
 
             booIsFormLoad = True
-            If IIf(Settings.Setting("DisplayUtilisationReport", False).ToString.ToUpper.Trim = "TRUE", True, False) Then
+            If IIf(Settings.Setting("DisplayUtilisationReport", False).ToUpper.Trim = "TRUE", True, False) Then
                 Me.optUtilisationReport.Visible = True
             End If
 
