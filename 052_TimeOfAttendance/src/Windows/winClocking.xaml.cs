@@ -30,6 +30,12 @@ namespace TimeOfAttendance.Windows
         public bool? ShowDialog(User User)
         {
             this.CurrentUser = User;
+            if (!User.IsInRole("Admin") && !User.IsInRole("Labour") && !User.IsInRole("HR"))
+            {
+                MessageBox.Show(DalviTra.Template.TemplateValue("Application_Access_Denied"), PritaRia.Licensed_Modules.Access_Denied_Title, System.Windows.MessageBoxButton.OK, System.Windows.MessageBoxImage.Information);
+                this.Close();
+                return false;
+            }
             this.WindowStyle = WindowStyle.SingleBorderWindow;
             return this.ShowDialog();
         }
@@ -37,6 +43,12 @@ namespace TimeOfAttendance.Windows
         public void Show(User User)
         {
             this.CurrentUser = User;
+            if (!User.IsInRole("Admin") && !User.IsInRole("Labour") && !User.IsInRole("HR"))
+            {
+                MessageBox.Show(DalviTra.Template.TemplateValue("Application_Access_Denied"), PritaRia.Licensed_Modules.Access_Denied_Title, System.Windows.MessageBoxButton.OK, System.Windows.MessageBoxImage.Information);
+                this.Close();
+                return;
+            }
             this.WindowStyle = WindowStyle.SingleBorderWindow;
             this.Show();
         }
