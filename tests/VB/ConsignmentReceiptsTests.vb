@@ -435,6 +435,60 @@ Public Class ConsignmentReceiptsTests
     End Sub
 
     <Fact>
+    Public Sub WeighbridgeOffersNoMoreBinsThanOnePrintTakes()
+        Dim S As New Setup()
+        Dim Header As DalviTra.Consignment = S.Consignment()
+        Dim Line As DalviTra.Consignment_Detail = S.Line(Header, 30000, 500, Bins:=True)
+        Dim Offered As Decimal
+        Dim Dialogs As New ScreenDialogs()
+        Dialogs.Drivers("frmDynamicWeighbridge") =
+            Sub(Weighbridge)
+                Offered = Find(Of NumericUpDown)(Weighbridge, "numInitialLabelQty").Value
+                Weighbridge.Close()
+            End Sub
+
+        OpenLines(Dialogs, Header, Sub(Lines)
+                                       Choose(Lines, Line)
+                                       ModalDialogs.Press(Lines, "cmdDynamicWeighbridge")
+                                   End Sub)
+
+        Assert.Empty(Dialogs.Dialogs)
+        Assert.Equal(50D, Offered)
+    End Sub
+
+    ''' <summary>The line is deleted on the consignments screen (068) while its bins are weighed, so their lot can't be saved.</summary>
+    <Fact>
+    Public Sub BinsAreNotBookedInWhenTheirLotIsNotSaved()
+        LabelFolder()
+        Dim S As New Setup()
+        Dim Header As DalviTra.Consignment = S.Consignment()
+        Dim Line As DalviTra.Consignment_Detail = S.Line(Header, 1000, 500, Bins:=True)
+        Dim Dialogs As New ScreenDialogs()
+        Dialogs.Answers.Enqueue("Yes")
+        Dialogs.Drivers("frmDynamicWeighbridge") =
+            Sub(Weighbridge)
+                ModalDialogs.Press(Weighbridge, "cmdPrintPalletLabel")
+                Find(Of NumericUpDown)(Weighbridge, "numFirstWeight").Value = 1500
+                Find(Of NumericUpDown)(Weighbridge, "numSecondWeight").Value = 500
+                Line.Delete()
+                ModalDialogs.Press(Weighbridge, "cmdCreate")
+                If Not Weighbridge.IsDisposed Then Weighbridge.Close()
+            End Sub
+
+        OpenLines(Dialogs, Header, Sub(Lines)
+                                       Choose(Lines, Line)
+                                       ModalDialogs.Press(Lines, "cmdDynamicWeighbridge")
+                                   End Sub)
+
+        Assert.Equal(2, Dialogs.Dialogs.Count)
+        Assert.Contains("frmDynamicWeighbridge.SaveConsignmentLot", Dialogs.Dialogs(1))
+        Dim Bins As List(Of DalviTra.Pallet) = Pallets(Line)
+        Assert.Equal(2, Bins.Count)
+        Assert.All(Bins, Sub(Bin) Assert.Equal(0D, Bin.CurrentNetWeight))
+        Assert.NotEqual(New DalviTra.Status("PROGRESS", "Consignment").ID, New DalviTra.Consignment(Header.ID).Status)
+    End Sub
+
+    <Fact>
     Public Sub WeighbridgeTakesASecondWeightOnlyBelowTheFirst()
         Dim S As New Setup()
         Dim Header As DalviTra.Consignment = S.Consignment()

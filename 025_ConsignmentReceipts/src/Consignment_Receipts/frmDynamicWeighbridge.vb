@@ -56,9 +56,8 @@ Public Class frmDynamicWeighbridge
             lblOrderQuantity.Text = ConsignmentDetails.Quantity
 
             ' This proposes enough bins to hold the order quantity, for example 105 over 50 per
-            ' bin gives 3. Setting a value above the control's maximum of 50 throws, and the catch
-            ' below then ends the load before the grid is set up.
-            numInitialLabelQty.Value = Math.Ceiling(ConsignmentDetails.Quantity / ConsignmentDetails.TraysPerPallet)
+            ' bin gives 3, but no more than the control's maximum of 50 that one print takes.
+            numInitialLabelQty.Value = Math.Min(numInitialLabelQty.Maximum, Math.Ceiling(ConsignmentDetails.Quantity / ConsignmentDetails.TraysPerPallet))
 
             Dim deleteColumn As New DataGridViewButtonColumn
             With deleteColumn
@@ -295,6 +294,8 @@ Public Class frmDynamicWeighbridge
 
             ' One lot is created before the loop, and every bin on this line is booked into it.
             Dim idFromLot As Guid = SaveConsignmentLot()
+            ' A lot that failed to save has been reported and has no ID, so no bin is booked.
+            If idFromLot = Guid.Empty Then Exit Sub
             QuantityAccumulator = NumberofPallets
 
             NetWeightAccumulator = NetWeightDifference
