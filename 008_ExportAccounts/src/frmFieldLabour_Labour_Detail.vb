@@ -39,8 +39,9 @@ Public Class frmFieldLabour_Labour_Detail
             ' later comparisons include the date part.
             dtpTimeOn.Value = FieldLabour_Labour_Detail.TimeOn
             dtpTimeOff.Value = FieldLabour_Labour_Detail.TimeOff
-            ' The break picker allows 0 to 60. A stored value above 60 throws here, so the
-            ' employee list below is never filled.
+            ' The break picker allows 0 to 60, raised to a longer stored break so that it loads
+            ' and is saved as it was.
+            numBreakTime.Maximum = Math.Max(numBreakTime.Maximum, FieldLabour_Labour_Detail.Break_Time_Minutes)
             numBreakTime.Value = FieldLabour_Labour_Detail.Break_Time_Minutes
 
 

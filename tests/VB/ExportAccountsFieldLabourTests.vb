@@ -237,6 +237,27 @@ Public Class ExportAccountsFieldLabourTests
     End Sub
 
     <Fact>
+    Public Sub AnEntryWithABreakOverAnHourKeepsItsWorkerBreakAndCostWhenSaved()
+        Dim J As New Job(Me, Monday.AddDays(2))
+        Dim Ann As Guid = NewPerson("Ann", "A1")
+        Dim E As Guid = J.Entry(Ann)
+        Labour("UPDATE Job_Details SET BreakTime_Minutes = 90 WHERE ID = @p0", E)
+        J.Cost(Ann, "Ann Field")
+        Dim Dialogs As New ScreenDialogs()
+        OnDetails(Dialogs, Sub(Details) ModalDialogs.Press(Details, "cmdSave"))
+
+        OpenReview(Dialogs, Sub(Window)
+                                SelectEntry(Window, E, "Full Name")
+                                ModalDialogs.Press(Window, "cmdEdit")
+                            End Sub)
+
+        Assert.Empty(Dialogs.Dialogs)
+        Assert.Equal(Ann, CType(Entry(E, "Person"), Guid))
+        Assert.Equal(90, CInt(Entry(E, "BreakTime_Minutes")))
+        Assert.Equal(1, J.Costs)
+    End Sub
+
+    <Fact>
     Public Sub ChangingTheWorkerMovesTheEntryAndDropsTheFormerWorkersCost()
         Dim J As New Job(Me, Monday.AddDays(2))
         Dim Ann As Guid = NewPerson("Ann", "A1"), Bob As Guid = NewPerson("Bob", "B1")
