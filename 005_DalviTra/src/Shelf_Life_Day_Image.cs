@@ -89,9 +89,6 @@ namespace DalviTra
                 if (conTemp.State == ConnectionState.Closed)
                 {
                     conTemp.Open();
-                }
-                else
-                {
                     blClosedConnection = true;
                 }
 

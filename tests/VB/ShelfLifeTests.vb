@@ -301,6 +301,21 @@ Public Class ShelfLifeTests
     End Sub
 
     <Fact>
+    Public Sub DayPhotoIsReadWithoutLeavingOpenOrClosingTheSharedConnection()
+        Dim Connection As New SqlConnection(Database_Connection.ConnectionString)
+        Database_Connection.SQLConnection = Connection
+        Dim NoPhoto As New Shelf_Life_Day_Image(Guid.NewGuid(), 1)
+        Dim AfterClosed As ConnectionState = Connection.State
+        Connection.Open()
+        NoPhoto = New Shelf_Life_Day_Image(Guid.NewGuid(), 1)
+        Dim AfterOpen As ConnectionState = Connection.State
+        Connection.Close()
+
+        Assert.Equal(ConnectionState.Closed, AfterClosed)
+        Assert.Equal(ConnectionState.Open, AfterOpen)
+    End Sub
+
+    <Fact>
     Public Sub DayZeroSettingNumbersTheDaysFromZero()
         Dim Stock As New Stock()
         Dim Shown As New List(Of String)
