@@ -20,17 +20,20 @@ LANGUAGE sql AS $$
 $$;
 
 CREATE FUNCTION rppsp_TRAY_TYPE_Detail_Insert(Code text, AccountingCode text, LastModifiedBy uuid,
-                                              TrayHireRate numeric, Weight numeric, Active boolean)
+                                              TrayHireRate numeric, Weight numeric, Active boolean,
+                                              ProductGroup uuid DEFAULT NULL)
 RETURNS uuid LANGUAGE sql AS $$
-    INSERT INTO tblTRAY_TYPE (Code, AccountingCode, LastModifiedBy, TrayHireRate, Weight, Active)
-    VALUES ($1, $2, $3, $4, $5, $6) RETURNING ID
+    INSERT INTO tblTRAY_TYPE (Code, AccountingCode, LastModifiedBy, TrayHireRate, Weight, Active, ProductGroup)
+    VALUES ($1, $2, $3, $4, $5, $6, nullif($7, '00000000-0000-0000-0000-000000000000')) RETURNING ID
 $$;
 
 CREATE FUNCTION rppsp_TRAY_TYPE_Detail_Update(ID uuid, Quantity integer, Code text, AccountingCode text,
-                                              LastModifiedBy uuid, TrayHireRate numeric, Weight numeric, Active boolean)
+                                              LastModifiedBy uuid, TrayHireRate numeric, Weight numeric, Active boolean,
+                                              ProductGroup uuid DEFAULT NULL)
 RETURNS uuid LANGUAGE sql AS $$
     UPDATE tblTRAY_TYPE SET Quantity = $2, Code = $3, AccountingCode = $4, LastModifiedBy = $5,
-        TrayHireRate = $6, Weight = $7, Active = $8, LastModified = now()
+        TrayHireRate = $6, Weight = $7, Active = $8, ProductGroup = nullif($9, '00000000-0000-0000-0000-000000000000'),
+        LastModified = now()
     WHERE tblTRAY_TYPE.ID = $1 RETURNING ID
 $$;
 
