@@ -149,6 +149,7 @@ namespace DalviTra
                 dcmd.Parameters.AddWithValue("@TrayHireRate", this.TrayHireRate);
                 dcmd.Parameters.AddWithValue("@Weight", this.Weight);
                 dcmd.Parameters.AddWithValue("@Active", this.Active);
+                dcmd.Parameters.AddWithValue("@ProductGroup", this.ProductGroup);
                 dcon.Open();
                 dcmd.CommandTimeout = Database_Connection.GlobalTimeout;
                 dcmd.CommandType = CommandType.StoredProcedure;

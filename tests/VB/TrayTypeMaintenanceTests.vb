@@ -154,6 +154,19 @@ Public Class TrayTypeMaintenanceTests
     End Sub
 
     <Fact>
+    Public Sub TrayTypesProductGroupIsSavedOnInsertAndUpdate()
+        Dim Mixed As New Guid("00000000-0000-0000-0000-0000000000e1")
+        Dim Added As New DalviTra.TrayType With {.Name = NewCode(), .AccountingCode = "4010", .ProductGroup = Mixed, .Active = True, .LastModifiedBy = Admin().ID}
+        Added.Save()
+        Dim Edited As New DalviTra.TrayType(AddTrayType(NewCode(), True))
+        Edited.ProductGroup = Mixed
+        Edited.Save()
+
+        Assert.Equal(Mixed, New DalviTra.TrayType(Added.ID).ProductGroup)
+        Assert.Equal(Mixed, New DalviTra.TrayType(Edited.ID).ProductGroup)
+    End Sub
+
+    <Fact>
     Public Sub DeleteRemovesTheTrayTypeOnlyWhenConfirmed()
         Dim Code As String = NewCode()
         AddTrayType(Code, True)
