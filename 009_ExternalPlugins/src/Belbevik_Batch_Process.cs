@@ -49,6 +49,10 @@ namespace External_Plugins
             {
                 ProductionLine = new Production_Line(_ProductionLine);
             }
+            else if (mode == Mode.Order)
+            {
+                ProductionLine = new Production_Line(Order.ProductionLine);
+            }
             #endregion
 
             DataTable dtFinishedPallets = new DataTable();

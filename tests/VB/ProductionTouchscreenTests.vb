@@ -581,6 +581,17 @@ Public Class ProductionTouchscreenTests
         End Try
     End Sub
 
+    <Fact>
+    Public Sub TheCheckweigherBatchRunForAnOrderGivenWithoutALineRunsOnTheOrdersLine()
+        Dim S As New Setup()
+        Dim Order As DalviTra.Production_Order = S.Order(20)
+        Call New DalviTra.Pallet With {.Product = S.Product, .CurrentQuantity = 20, .OriginalQuanity = 20, .Production = Order.ID,
+                                       .ProductionLine = S.Line, .Status = New DalviTra.Status("ONSTOCK", "PALLET").ID}.Save(Admin().ID, False, False)
+
+        Assert.Null(New External_Plugins.Belbevik_Batch_Process().ProcessAutoAllocations(Admin(), Order.ID))
+        Assert.Equal(1L, CLng(Sql("SELECT count(*) FROM tblPRODUCTION_BATCH WHERE ProductionLine = @p0", S.Line)))
+    End Sub
+
 #End Region
 
 #Region "Check-weigher"
