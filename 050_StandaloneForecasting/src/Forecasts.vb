@@ -553,11 +553,11 @@ Public Class Forecasts
             dtHarvests = Harvests.List(Guid.Empty, Guid.Empty, Today.Date.AddDays(-10), Today.Date.AddDays(1), Nothing, False)
             dtHarvestUseLogs = Harvests_Use_Log.List(Guid.Empty, Guid.Empty, Today.Date.AddDays(-10), Today.AddDays(1), Nothing, Nothing, True, Date.MinValue)
             dtMassStockCounts = DalviTra.Mass_Stock_Count.List(New Guid, New Guid, New Guid, Today.Date.AddDays(-14), Today.Date, Nothing, True)
-            ' MostRecentMassStockDate is the date part of the first previous-forecast row's Last
-            ' Modified, and is set only when both that table and the mass stock table have rows.
-            ' Every mass stock filter below compares DateEntered with this date at midnight.
-            If dtMassStockCounts IsNot Nothing AndAlso dtMassStockCounts.Rows.Count > 0 AndAlso dtPreviousValues.Rows.Count > 0 Then
-                MostRecentMassStockDate = CDate(dtPreviousValues.Rows(0).Item("Last Modified")).Date
+            ' MostRecentMassStockDate is the day of the latest count entered, and is set only when
+            ' the mass stock table has rows. Every mass stock filter below compares DateEntered
+            ' with this date at midnight.
+            If dtMassStockCounts IsNot Nothing AndAlso dtMassStockCounts.Rows.Count > 0 Then
+                MostRecentMassStockDate = CDate(dtMassStockCounts.Compute("MAX(DateEntered)", Nothing)).Date
             Else
                 MostRecentMassStockDate = Date.MinValue
             End If
