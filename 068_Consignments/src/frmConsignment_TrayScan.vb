@@ -143,8 +143,8 @@ Public Class frmConsignment_TrayScan
     Private Sub btnTrayBarcode_Click(sender As Object, e As EventArgs) Handles btnTrayBarcode.Click
         Cursor = Cursors.WaitCursor                'Change the Cursor
         Try
-            ' Each lookup starts by re-enabling the combos and clearing the labels from the
-            ' previous tray.
+            ' Each lookup starts by re-enabling the combos and clearing the labels and the scan
+            ' results from the previous tray.
             ResetForm()
 
             If txtTrayBarcode.Text.Length = 0 Then Exit Sub
@@ -179,8 +179,10 @@ Public Class frmConsignment_TrayScan
                     errorMessage.AppendLine(String.Format("{0} ({1})", My.Resources.Strings.Variety, CType(ScanResults, ScannedInfo).Variety.ExternalCode))
                 End If
                 MessageBox.Show(errorMessage.ToString, My.Resources.Strings.NotFound, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
+                ScanResults = Nothing
             ElseIf CType(ScanResults, ScannedInfo).Product.BulkProduct = True Then
                 MessageBox.Show(My.Resources.Strings.BulkProductsNotSupported, My.Resources.Strings.NotSupported, MessageBoxButtons.OK, MessageBoxIcon.Information)
+                ScanResults = Nothing
             Else
                 Call loadScanDetails(CType(ScanResults, ScannedInfo))
                 ' Selecting the text lets the next scan replace the old barcode.
@@ -203,6 +205,7 @@ Public Class frmConsignment_TrayScan
             cboProduct.Enabled = True
             lblTrayDate.Text = String.Empty
             lblBarcode.Text = String.Empty
+            ScanResults = Nothing
         Catch ex As Exception
             Throw New Exception($"{ex.Message} | {"[ResetForm]"}", ex)
         End Try

@@ -658,10 +658,11 @@ Public Class ConsignmentsTests
         Assert.All(Picked, Sub(Line) Assert.Equal({S.Field, S.Plot, S.PlotReference, S.Variety}, {Line.FieldID, Line.PlotID, Line.PlotRefID, Line.Variety}))
     End Sub
 
-    ''' <summary>A tray picked half an hour ago, as the harvest data (Woodstar) holds it, is found with its field, product and variety.</summary>
-    <Fact>
-    Public Sub ScannedTrayIsFoundInTheHarvestData()
-        Dim S As New Setup()
+    ''' <summary>
+    ''' The barcode of a tray of the setup's field and variety picked half an hour ago, as the harvest
+    ''' data (Woodstar) holds it; its picking task is the setup's product only when Known.
+    ''' </summary>
+    Private Shared Function PickedTray(S As Setup, Optional Known As Boolean = True) As String
         Dim Woodstar As String = DalviTra.Settings.Setting("WoodStarConnection")
         Dim Variety = SqlOn(Woodstar, "INSERT INTO Varieties (Name) VALUES (@p0) RETURNING VarietyID", "Variety " & S.Code)
         Dim Location = SqlOn(Woodstar, "INSERT INTO Locations (Name, VarietyID) VALUES (@p0, @p1) RETURNING LocationID", "Field " & S.Code, Variety)
@@ -672,9 +673,16 @@ Public Class ConsignmentsTests
         Dim BookedTask = SqlOn(Woodstar, "INSERT INTO BookingSessionLocationTasks (BookingSessionLocationID, TaskID) VALUES (@p0, @p1) RETURNING BookingSessionLocationTaskID", Booked, Task)
         SqlOn(Woodstar, "INSERT INTO RawScanData (EmployeeID, BookingSessionLocationTaskID, UnitScanned, ScanDT) VALUES (@p0, @p1, 42, @p2)", Employee, BookedTask, Now.AddMinutes(-30))
         Sql("UPDATE tblFIELD SET ExternalCode = @p0 WHERE ID = @p1", Location.ToString, S.Field)
-        Sql("UPDATE tblPRODUCT SET ExternalCode = @p0 WHERE ID = @p1", Task.ToString, S.Product)
+        If Known Then Sql("UPDATE tblPRODUCT SET ExternalCode = @p0 WHERE ID = @p1", Task.ToString, S.Product)
         Sql("UPDATE tblVARIETY SET ExternalCode = @p0 WHERE ID = @p1", Variety.ToString, S.Variety)
-        Dim Barcode As String = "X" & Payroll & "00042"
+        Return "X" & Payroll & "00042"
+    End Function
+
+    ''' <summary>A tray picked half an hour ago, as the harvest data (Woodstar) holds it, is found with its field, product and variety.</summary>
+    <Fact>
+    Public Sub ScannedTrayIsFoundInTheHarvestData()
+        Dim S As New Setup()
+        Dim Barcode As String = PickedTray(S)
         Dim Shown As New List(Of Object)
         Dim Dialogs As New ConsignmentDialogs()
         Dialogs.Run(Function() New frmConsignment_TrayScan(),
@@ -689,6 +697,43 @@ Public Class ConsignmentsTests
 
         Assert.Empty(Dialogs.Dialogs)
         Assert.Equal({CObj(S.Field), S.Product, "Variety " & S.Code, Barcode}, Shown)
+    End Sub
+
+    ''' <summary>
+    ''' After a tray is scanned and the scan let go (a lookup of no barcode), and after a tray whose
+    ''' product is not known, a field and product picked by hand show the field's variety and the
+    ''' product's trays a pallet.
+    ''' </summary>
+    <Fact>
+    Public Sub FieldAndProductPickedByHandAfterAScanShowTheirVarietyAndTrays()
+        Dim S As New Setup()
+        Dim Other As New Setup()
+        Sql("UPDATE tblPRODUCT SET DefaultTraysPerPallet = 30 WHERE ID = @p0", Other.Product)
+        Dim Scanned As String = PickedTray(S), Unknown As String = PickedTray(Other, Known:=False)
+        Dim Shown As New List(Of String)
+        Dim Dialogs As New ConsignmentDialogs()
+        Dialogs.Run(Function() New frmConsignment_TrayScan(),
+                    Sub(Window)
+                        Dim Scan = Sub(Barcode As String)
+                                       ModalDialogs.Type(Window, "txtTrayBarcode", Barcode)
+                                       ModalDialogs.Press(Window, "btnTrayBarcode")
+                                   End Sub
+                        Dim PickAndRead = Sub(Chosen As Setup)
+                                              Pick(Window, "cboField", Chosen.Field)
+                                              Pick(Window, "cboProduct", Chosen.Product)
+                                              Shown.Add($"{Find(Of Label)(Window, "lblVariety").Text} {Find(Of NumericUpDown)(Window, "numNumberOfTrays").Value}")
+                                          End Sub
+                        Scan(Scanned) : Scan("")
+                        PickAndRead(Other)
+                        Scan(Unknown)
+                        PickAndRead(S)
+                        Window.Close()
+                    End Sub,
+                    Sub(Window) Window.ShowDialog(Admin()))
+
+        Assert.Equal(1, Dialogs.Dialogs.Count)
+        Assert.StartsWith(Text("NotFound") & " | ", Dialogs.Dialogs(0))
+        Assert.Equal({$"Variety {Other.Code} 30", $"Variety {S.Code} 20"}, Shown)
     End Sub
 
 #End Region
