@@ -206,10 +206,11 @@ Public Class Orders
                     Else
                         Dim ptDateRequiredColumn As Point = XLSFindDateRequiredColumn(dtWorkbook, 1, 28)
                         ' A Point compared with Nothing is compared with Point.Empty. The search
-                        ' starts at column 1, so a real match cannot be (0,0).
+                        ' starts at column 1, so a real match cannot be (0,0). The first line is
+                        ' two rows below the header, as it is below the usual cell.
                         If ptDateRequiredColumn <> Nothing Then
                             iDateRequiredCol = ptDateRequiredColumn.X
-                            iDataStartRow = ptDateRequiredColumn.Y
+                            iDataStartRow = ptDateRequiredColumn.Y + 2
                         Else
                             Throw New Exception(My.Resources.Strings.ExcelDocumentUnexpectedFormat)
                         End If
@@ -342,7 +343,7 @@ Public Class Orders
         Try
             ' Scans 11 rows and 11 columns from the given start. Indexes past the table throw.
             For i As Integer = InitialRow To InitialRow + 10
-                If ptDateRequired <> Nothing Then
+                If ptDateRequired = Nothing Then
                     For r As Integer = InitialColumn To InitialColumn + 10
                         If dtWorkbook.Rows(i)(r).ToString().ToUpper().Equals("Date Required".ToUpper()) Then
                             iDateRequiredCol = r
@@ -387,6 +388,7 @@ Public Class Orders
                 'Need to find it first
                 'Cycle through the first rows & columns for the first instance of '1'. Find the column & the row
                 For c As Integer = 1 To 10
+                    If ProductCol <> 0 Then Exit For
                     For r As Integer = 2 To 10
                         If CheckItemColumnStartPosition(Workbook, c, r) Then
                             ProductCol = r
@@ -503,13 +505,14 @@ Public Class Orders
     End Function
 
     ''' <summary>
-    ''' Row comes before Column, and both are 1-based as ClosedXML expects.
+    ''' Row comes before Column, and both are 1-based as ClosedXML expects. True for a product code
+    ''' (a number over 1) with the first line number, 1, in the cell to its left.
     ''' </summary>
     Public Shared Function CheckItemColumnStartPosition(Workbook As ClosedXML.Excel.IXLWorksheet, Row As Integer, Column As Integer) As Boolean
         Try
             Dim decTemp As Decimal
             If Decimal.TryParse(Workbook.Cell(Row, Column).Value.ToString(), decTemp) AndAlso decTemp > 1 Then
-                If Decimal.TryParse(Workbook.Cell(Row, Column).Value.ToString(), decTemp) AndAlso decTemp = 1 Then Return True
+                If Decimal.TryParse(Workbook.Cell(Row, Column - 1).Value.ToString(), decTemp) AndAlso decTemp = 1 Then Return True
             End If
         Catch ex As Exception
             Throw ex

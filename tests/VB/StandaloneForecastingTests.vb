@@ -369,6 +369,63 @@ Public Class StandaloneForecastingTests
     End Sub
 
     <Fact>
+    Public Sub XlsxOrdersStartingBelowTheUsualRowAreFoundByTheirFirstLineNumber()
+        Dim Data As New Setup()
+        Dim Code As Integer = New Random().Next(100000, 999999)
+        OrdersFor("StaplesForecasting_XLSXCustomer", Data, Code.ToString())
+        Dim Errors As DataTable
+        Using Book As New ClosedXML.Excel.XLWorkbook()
+            Dim Sheet = Book.AddWorksheet("Orders")
+            ' As the sheet above, a row lower; the second line orders 1 and then 4.
+            Sheet.Cell(5, 2).Value = 1 : Sheet.Cell(5, 3).Value = Code : Sheet.Cell(5, 6).Value = 5 : Sheet.Cell(5, 7).Value = 3 : Sheet.Cell(5, 8).Value = 8
+            Sheet.Cell(6, 2).Value = 2 : Sheet.Cell(6, 3).Value = Code + 1 : Sheet.Cell(6, 6).Value = 1 : Sheet.Cell(6, 7).Value = 4 : Sheet.Cell(6, 8).Value = 5
+            Errors = Orders.ImportXLSXOrders(Sheet, Admin())
+        End Using
+
+        Assert.Equal(8D, Data.Stored(Date.Today).OrderQuantity)
+        Assert.Equal(2, Errors.Rows(0)("Row Number"))
+    End Sub
+
+    ''' <summary>
+    ''' A one-sheet .xls as Excel 2.x saves it (BIFF2 records: BOF, the cells, EOF), of text and
+    ''' number cells keyed by their zero-based (column, row).
+    ''' </summary>
+    Private Shared Function Xls(Cells As Dictionary(Of Drawing.Point, Object)) As IO.MemoryStream
+        Dim Book As New IO.MemoryStream()
+        Dim Out As New IO.BinaryWriter(Book)
+        Out.Write(New Byte() {9, 0, 4, 0, 2, 0, &H10, 0})
+        For Each Cell In Cells
+            Dim Label As Byte() = If(TypeOf Cell.Value Is String, Text.Encoding.ASCII.GetBytes(CStr(Cell.Value)), Nothing)
+            Out.Write(CUShort(If(Label Is Nothing, 3, 4)))
+            Out.Write(CUShort(If(Label Is Nothing, 15, 8 + Label.Length)))
+            Out.Write(CUShort(Cell.Key.Y)) : Out.Write(CUShort(Cell.Key.X)) : Out.Write(New Byte(2) {})
+            If Label Is Nothing Then
+                Out.Write(CDbl(Cell.Value))
+            Else
+                Out.Write(CByte(Label.Length)) : Out.Write(Label)
+            End If
+        Next
+        Out.Write(New Byte() {&HA, 0, 0, 0})
+        Book.Position = 0
+        Return Book
+    End Function
+
+    <Fact>
+    Public Sub XlsOrdersWhoseHeaderIsBelowItsUsualCellAreImported()
+        Dim Data As New Setup()
+        Dim Code As Integer = New Random().Next(100000, 999999)
+        OrdersFor("StaplesForecasting_XLSCustomer", Data, Code.ToString())
+        ' The headers are on sheet row 31 from column C (not row 28 from B), the first line two rows
+        ' below them, as on the usual sheet; the sheet runs to column L.
+        Dim Errors = Orders.ImportXLSOrders(Xls(New Dictionary(Of Drawing.Point, Object) From {
+            {New Drawing.Point(2, 30), "Date Required"}, {New Drawing.Point(6, 30), "Item"}, {New Drawing.Point(7, 30), "Quantity"}, {New Drawing.Point(11, 30), "Comments"},
+            {New Drawing.Point(2, 32), Date.Today.ToShortDateString()}, {New Drawing.Point(6, 32), CDbl(Code)}, {New Drawing.Point(7, 32), 9.0}}), Admin())
+
+        Assert.Null(Errors)
+        Assert.Equal(9D, Data.Stored(Date.Today).OrderQuantity)
+    End Sub
+
+    <Fact>
     Public Sub ExportWritesTheVisibleGridToAWorkbook()
         Dim Data As New Setup()
         Store(Data, 0, 7)
