@@ -30,12 +30,7 @@ namespace TimeOfAttendance.Windows
         public bool? ShowDialog(User User)
         {
             this.CurrentUser = User;
-            if (!User.IsInRole("Admin") && !User.IsInRole("Labour") && !User.IsInRole("HR"))
-            {
-                MessageBox.Show(DalviTra.Template.TemplateValue("Application_Access_Denied"), PritaRia.Licensed_Modules.Access_Denied_Title, System.Windows.MessageBoxButton.OK, System.Windows.MessageBoxImage.Information);
-                this.Close();
-                return false;
-            }
+            if (AccessDenied(User)) return false;
             this.WindowStyle = WindowStyle.SingleBorderWindow;
             return this.ShowDialog();
         }
@@ -43,14 +38,18 @@ namespace TimeOfAttendance.Windows
         public void Show(User User)
         {
             this.CurrentUser = User;
-            if (!User.IsInRole("Admin") && !User.IsInRole("Labour") && !User.IsInRole("HR"))
-            {
-                MessageBox.Show(DalviTra.Template.TemplateValue("Application_Access_Denied"), PritaRia.Licensed_Modules.Access_Denied_Title, System.Windows.MessageBoxButton.OK, System.Windows.MessageBoxImage.Information);
-                this.Close();
-                return;
-            }
+            if (AccessDenied(User)) return;
             this.WindowStyle = WindowStyle.SingleBorderWindow;
             this.Show();
+        }
+
+        // A user given to Show or ShowDialog is checked for the roles the constructor checks.
+        private bool AccessDenied(User User)
+        {
+            if (User.IsInRole("Admin") || User.IsInRole("Labour") || User.IsInRole("HR")) return false;
+            MessageBox.Show(DalviTra.Template.TemplateValue("Application_Access_Denied"), PritaRia.Licensed_Modules.Access_Denied_Title, System.Windows.MessageBoxButton.OK, System.Windows.MessageBoxImage.Information);
+            this.Close();
+            return true;
         }
 
         private int timer_Success_Message_Delay = 2000;
