@@ -276,14 +276,16 @@ Public Class StandaloneForecastingTests
     End Sub
 
     <Fact>
-    Public Sub MassStockCountedBeforeTheLastSaveIsUsedAsTheForecastIsBuilt()
-        ' Yesterday's count of 4 trays for the customer's product, due on a depot day ten days ahead,
-        ' is left over on that day as waste; the forecasts were last saved today.
+    Public Sub MassStockCountedAfterTheLastSaveIsUsedAsTheForecastIsBuilt()
+        ' Today's count of 4 trays for the customer's product, due on a depot day ten days ahead,
+        ' is left over on that day as waste; the forecasts were last saved yesterday.
         Dim Data As New Setup()
         Dim ColdStore As Guid = NewID("INSERT INTO tblCOLDSTORE_HEADER (Code, Name) VALUES (@p0, @p1)", "CS" & Data.Code, "Chamber " & Data.Code)
         Sql("INSERT INTO tblMASS_STOCK_COUNT (ColdStore, Product, Customer, Quantity, DateEntered, EnteredBy, Commited, DepotDay, DepotDayDate) VALUES (@p0, @p1, @p2, 4, @p3, @p4, true, 'Depot', @p5)",
-            ColdStore, Data.Product, Data.Customer, Date.Today.AddDays(-1), Admin().ID, Date.Today.AddDays(10))
-        Store(New Setup(), 0, 1)
+            ColdStore, Data.Product, Data.Customer, Date.Today, Admin().ID, Date.Today.AddDays(10))
+        Dim Saved As New Setup()
+        Store(Saved, 0, 1)
+        Sql("UPDATE tblEXTERNAL_FORECASTS SET LastModified = @p0 WHERE Product = @p1", Date.Today.AddDays(-1), Saved.Product)
         Dim Waste As Object
         Dim Dialogs = RunMain(Sub(Window) Waste = Forecasts.dtValue.Select($"Product = '{Data.Product}' AND Customer = '{Data.Customer}'").Single()(Day(10, "Waste")))
 
