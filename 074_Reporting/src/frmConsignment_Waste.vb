@@ -93,7 +93,8 @@ Public Class frmConsignment_Waste
             ' trigger a reload each time. LoadData then runs once explicitly.
             AddHandler dtpConsignmentDateFrom.ValueChanged, AddressOf dtpConsignmentDateFrom_ValueChanged
             AddHandler dtpConsignmentDateTo.ValueChanged, AddressOf dtpConsignmentDateTo_ValueChanged
-            AddHandler chkStatus.SelectedIndexChanged, AddressOf chkStatus_SelectedIndexChanged
+            ' ItemCheck is raised before the check state changes, so the reload is posted to run after it.
+            AddHandler chkStatus.ItemCheck, Sub() BeginInvoke(New EventHandler(AddressOf chkStatus_SelectedIndexChanged), chkStatus, EventArgs.Empty)
             ' Load
             LoadData()
 
