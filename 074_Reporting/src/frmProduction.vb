@@ -277,7 +277,7 @@ Public Class frmProduction : Inherits System.Windows.Forms.Form
     Private Sub dtpDateFrom_ValueChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles dtpDateFrom.ValueChanged, dtpDateTo.ValueChanged, optSummary.CheckedChanged, optPallet.CheckedChanged
         Try
             Me.Cursor = Cursors.WaitCursor
-            LoadData(False)
+            LoadData(Not (sender Is dtpDateFrom Or sender Is dtpDateTo))
             chkMassBalance.Visible = optSummary.Checked
             cboVariety.Visible = optPallet.Checked
             lblVariety.Visible = optPallet.Checked
