@@ -212,7 +212,7 @@ Public Class frmVehicles
         End Try
     End Sub
 
-    Private Sub dgVehicles_CellContentClick(sender As Object, e As DataGridViewCellEventArgs) Handles dgVehicles.CellContentClick
+    Private Sub dgVehicles_CellContentClick(sender As Object, e As DataGridViewCellEventArgs)
         Try
             cmdEdit_Click(Me, e)
         Catch ex As Exception
