@@ -208,6 +208,28 @@ Public Class ReportingTests
         Assert.Equal("20", Total)
     End Sub
 
+    <Fact>
+    Public Sub ProductionKeepsTheChosenBatchWhenTheGroupChanges()
+        Dim P As New Plant(New Date(2024, 2, 20))
+        Dim Batch As Guid = NewID("INSERT INTO tblPRODUCTION_BATCH (AddedBy, AddedDate) VALUES (@p0, @p1)", Admin().ID, P.Day.AddHours(6))
+        Dim Raw As String() = Nothing, Chosen As Object = Nothing
+        Dim Dialogs As New ScreenDialogs()
+        Dialogs.Run(Function() New frmProduction(),
+                    Sub(Window)
+                        Dates(Window, P.Day)
+                        Find(Of ComboBox)(Window, "cboProductionBatch").SelectedValue = Batch
+                        Find(Of ComboBox)(Window, "cboProductGroup").SelectedValue = P.Group
+                        Raw = Rows(Window, "dgRawMaterial", "Product")
+                        Chosen = Find(Of ComboBox)(Window, "cboProductionBatch").SelectedValue
+                        Window.Close()
+                    End Sub,
+                    Sub(Window) Window.ShowDialog(Admin()))
+
+        Assert.Empty(Dialogs.Dialogs)
+        Assert.Equal(Batch, Chosen)
+        Assert.Empty(Raw)
+    End Sub
+
     Private Shared Function OpenFromMenu(Dialogs As ScreenDialogs, User As User) As Boolean
         Dim Opened As Boolean
         Dialogs.Run(Function() New frmProduction(),
@@ -456,6 +478,26 @@ Public Class ReportingTests
         Assert.Contains($"(@ConsignmentHeader = {P.Consignment}) Tj", One)
         Assert.Contains($"(@ConsignmentHeader = {P.Consignment},{Other.Consignment},) Tj", Both)
         Assert.Equal(2, Consignment.Consignment_Waste_Report($"{P.Consignment},{Other.Consignment},").Rows.Count)
+    End Sub
+
+    <Fact>
+    Public Sub ConsignmentWasteDropsTheConsignmentsOfAStatusUnticked()
+        Dim P As New Plant(Date.Today)
+        Dim Ticked As String() = Nothing, Unticked As String() = Nothing
+        Dim Dialogs As New ScreenDialogs()
+        OpenWaste(Dialogs,
+                  Sub(Window)
+                      Find(Of ComboBox)(Window, "cboSupplier").SelectedValue = P.Supplier
+                      Ticked = Rows(Window, "dgvConsignmentHeader", "Cons No")
+                      Dim List = Find(Of CheckedListBox)(Window, "chkStatus")
+                      List.SetItemChecked(List.Items.Cast(Of DataRowView).ToList().FindIndex(Function(R) CStr(R("Code")) = "PROGRESS"), False)
+                      Application.DoEvents()
+                      Unticked = Rows(Window, "dgvConsignmentHeader", "Cons No")
+                  End Sub)
+
+        Assert.Empty(Dialogs.Dialogs)
+        Assert.Equal({$"Cons No={P.ConsNo}"}, Ticked)
+        Assert.Empty(Unticked)
     End Sub
 #End Region
 
