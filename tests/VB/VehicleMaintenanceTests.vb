@@ -210,6 +210,23 @@ Public Class VehicleMaintenanceTests
         Assert.Single(Registered(Registration))
     End Sub
 
+    <Fact>
+    Public Sub ASingleClickOnAVehicleOpensNoEdit()
+        Dim Registration As String = NewRegistration()
+        AddVehicle(Registration, True)
+        Dim Dialogs As New ScreenDialogs()
+        Dialogs.Run(Function() New frmVehicles(),
+                    Sub(Window)
+                        SelectRow(Window, Registration)
+                        Dim Cell As DataGridViewCell = Grid(Window).CurrentCell
+                        GetType(DataGridView).GetMethod("OnCellContentClick", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(Grid(Window), {New DataGridViewCellEventArgs(Cell.ColumnIndex, Cell.RowIndex)})
+                        Window.Close()
+                    End Sub,
+                    Sub(Window) Window.ShowDialog(Admin()))
+
+        Assert.Empty(Dialogs.Dialogs)
+    End Sub
+
     ''' <summary>Opens the list as the start's menu does (Show) and tells whether it stayed open.</summary>
     Private Shared Function OpenFromMenu(Dialogs As ScreenDialogs, User As DalviTra.User) As Boolean
         Dim Opened As Boolean
