@@ -221,6 +221,7 @@ Public Class frmConsignment_TrayScan
             cboField.SelectedValue = results.Field.ID
             cboProduct.SelectedValue = results.Product.ID
             lblVariety.Text = results.Variety.Name
+            lblVariety.Tag = results.Variety.ID
             ' Both parts follow the current culture's long date and short time formats.
             lblTrayDate.Text = String.Format("{0} {1}", results.TrayDate.ToLongDateString, results.TrayDate.ToShortTimeString)
             cboProduct.Enabled = False
@@ -236,8 +237,8 @@ Public Class frmConsignment_TrayScan
 #Region "Pallet Creation"
     Private Sub btnCreatePallets_Click(sender As Object, e As EventArgs) Handles btnCreatePallets.Click
         Try
-            ' lblVariety.Tag is set only in cboField_SelectedValueChanged, so creation needs a
-            ' field whose first plot gave a variety.
+            ' lblVariety.Tag is set by cboField_SelectedValueChanged or by a scan, so creation
+            ' needs a scanned tray or a field whose first plot gave a variety.
             If cboProduct.SelectedValue Is Nothing Or _
                 cboField.SelectedValue Is Nothing Or _
                 lblVariety.Tag Is Nothing Then Exit Sub
