@@ -736,6 +736,31 @@ Public Class ConsignmentsTests
         Assert.Equal({$"Variety {Other.Code} 30", $"Variety {S.Code} 20"}, Shown)
     End Sub
 
+    ''' <summary>A tray scanned after a field with no plots was chosen opens the pallet creation.</summary>
+    <Fact>
+    Public Sub ScannedTrayAfterAFieldWithoutPlotsOpensThePalletCreation()
+        Dim S As New Setup()
+        Dim Bare As Guid = NewID("INSERT INTO tblFIELD (Field, Name, Supplier, LastModifiedBy) VALUES (@p0, @p1, @p2, @p3)", "FB" & S.Code, "Bare " & S.Code, S.OwnSupplier, Admin().ID)
+        Dim Barcode As String = PickedTray(S)
+        Dim Opened As Boolean
+        Dim Dialogs As New ConsignmentDialogs()
+        Dialogs.Drivers("frmPallet_Creation") = Sub(Creation)
+                                                    Opened = True
+                                                    Creation.Close()
+                                                End Sub
+        Dialogs.Run(Function() New frmConsignment_TrayScan(),
+                    Sub(Window)
+                        Pick(Window, "cboField", Bare)
+                        ModalDialogs.Type(Window, "txtTrayBarcode", Barcode)
+                        ModalDialogs.Press(Window, "btnTrayBarcode")
+                        ModalDialogs.Press(Window, "btnCreatePallets")
+                        Window.Close()
+                    End Sub,
+                    Sub(Window) Window.ShowDialog(Admin()))
+
+        Assert.True(Opened)
+    End Sub
+
 #End Region
 
 #Region "Price schedules"
