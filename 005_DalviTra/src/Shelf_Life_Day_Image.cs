@@ -101,9 +101,8 @@ namespace DalviTra
                     this.ID = new Guid(drData["ID"].ToString());
                     this.Header = new Guid(drData["Header"].ToString());
                     this.Day = Convert.ToInt32(drData["Day"]);
-                    // A NULL BinaryData column cannot be cast to byte[], so it surfaces as a
-                    // LoadData error.
-                    this.BinaryData = (byte[])drData["BinaryData"];
+                    // A NULL BinaryData column, as Save writes for no image, loads as null.
+                    this.BinaryData = drData["BinaryData"] as byte[];
                 }
 
                 drData.Close();
@@ -114,6 +113,10 @@ namespace DalviTra
             }
             finally
             {
+                if (drData != null)
+                {
+                    drData.Close();
+                }
                 if (blClosedConnection)
                 {
                     if (conTemp.State == ConnectionState.Open)
