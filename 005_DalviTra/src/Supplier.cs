@@ -281,8 +281,9 @@ namespace DalviTra
         }
 
         /// <summary>
-        /// Starts at "WARNING" and can only change to "FAIL"; it never returns a pass value. With
-        /// no active accreditations the result stays "WARNING".
+        /// Starts at "WARNING"; an active accreditation in date makes it "PASS" and any that fails
+        /// makes it "FAIL". With no active accreditations, or only ones within their grace days,
+        /// the result stays "WARNING".
         /// </summary>
         public String EvaluateAccreditations()
         {
@@ -290,7 +291,7 @@ namespace DalviTra
             {
                 String retval = string.Empty;
                 // Grace widens each date by that many days; with Grace = 7, an End Date of 1 March
-                // still passes until 8 March.
+                // does not fail until 8 March.
                 int Grace = Convert.ToInt32(Settings.Setting("SupplierGracePeriod", false));
                 DateTime now = DateTime.Now;
                 DataTable ds = Accreditation.List(this.ID, Grace);
@@ -315,6 +316,10 @@ namespace DalviTra
                                 {
                                     retval = "FAIL";
                                 }
+                            }
+                            else if (retval == "WARNING" && Convert.ToDateTime(d["Start Date"]) <= now && Convert.ToDateTime(d["End Date"]) >= now)
+                            {
+                                retval = "PASS";
                             }
                         }
                     }
