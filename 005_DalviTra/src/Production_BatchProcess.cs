@@ -532,7 +532,8 @@ namespace DalviTra {
                             // [0] throws if the BOM has no line for this group and material.
                             decimal BOMLineUnits = (decimal)dtBom.Select(string.Format("[GroupID] = '{0}' AND ([Material] IS NULL OR [Material] = '{1}')", dr["RawProductGroup"], dr["RawProduct"]))[0]["Units"];
                             if (OriginalQuanity * BOMLineUnits != TotalAllocatedQty_Corrected) {
-                                decimal Diff = PackedPallet.OriginalQuanity - TotalAllocatedQty_Corrected;
+                                // A percentage BOM line has no units, so its pack-out is the pallet's quantity.
+                                decimal Diff = (PackedProduct.BOMPercentage ? PackedPallet.OriginalQuanity : OriginalQuanity * BOMLineUnits) - TotalAllocatedQty_Corrected;
                                 Produced += Diff;
 
                                 FullPackOutCovered = true;
