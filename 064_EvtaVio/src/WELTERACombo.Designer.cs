@@ -54,7 +54,7 @@ namespace EvtaVio
                 {
                     if (base.DataSource != null)
                     {
-                        if (base.DataSource.GetType() != typeof(DataTable))
+                        if (!(base.DataSource is DataTable))
                         {
                             throw new Exception("The WELTERA Combo will only support multi-columns comming from a DataTable!");
                         }
@@ -210,6 +210,10 @@ namespace EvtaVio
             {
                 if (base.SelectedIndex == -1)
                 {
+                    if (base.DataSource == null)
+                    {
+                        return false;
+                    }
                     if (CheckValueOnly)
                     {
                         foreach (DataRow objRow in (IEnumerable) NewLateBinding.LateGet(base.DataSource, null, "rows", new object[0], null, null, null))
