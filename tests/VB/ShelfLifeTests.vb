@@ -316,6 +316,17 @@ Public Class ShelfLifeTests
     End Sub
 
     <Fact>
+    Public Sub DayImageSavedWithoutAPhotoIsLoadedWithNone()
+        Dim Header As Guid = NewID("INSERT INTO tblSHELF_LIFE_HEADER (LoggedBy, DisplayUntilDate, PerformChecksUntil) VALUES (@p0, now(), now())", Admin().ID)
+        Call New Shelf_Life_Day_Image With {.Header = Header, .Day = 3}.Save()
+
+        Dim Loaded As New Shelf_Life_Day_Image(Header, 3)
+
+        Assert.NotEqual(Guid.Empty, Loaded.ID)
+        Assert.Null(Loaded.BinaryData)
+    End Sub
+
+    <Fact>
     Public Sub DayZeroSettingNumbersTheDaysFromZero()
         Dim Stock As New Stock()
         Dim Shown As New List(Of String)
