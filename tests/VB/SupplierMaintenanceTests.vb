@@ -509,6 +509,15 @@ Public Class SupplierMaintenanceTests
     End Sub
 
     <Fact>
+    Public Sub ASupplierWhoseAccreditationIsInDatePasses()
+        Dim Supplier As DalviTra.Supplier = NewSupplier(Unique("Accredited Grower"))
+        Call New DalviTra.Accreditation With {.Supplier = Supplier.ID, .Name = "GlobalG.A.P.", .Active = True, .StartDate = Today.AddYears(-1),
+            .EndDate = Today.AddYears(1), .LastModifiedBy = Admin().ID}.Save()
+
+        Assert.Equal("PASS", New DalviTra.Supplier(Supplier.ID).EvaluateAccreditations())
+    End Sub
+
+    <Fact>
     Public Sub AccreditationIsDeletedFromTheList()
         Dim User As DalviTra.User = Admin()
         Dim Name As String = Unique("Lapsed Grower")
