@@ -530,6 +530,28 @@ Public Class ProductionTouchscreenTests
     End Sub
 
     <Fact>
+    Public Sub TheBatchRunMakesUpARoundedShortfallInTheBillOfMaterialsUnits()
+        Dim G As New RawOnLine()
+        Try
+            ' Trays of 2 units with 1 unit of the raw product each: 42 made from two pallets of 21,
+            ' each share making 10.5, rounded to 10, so the batch run adds the 1 short to one share.
+            Sql("UPDATE tblPRODUCT SET BOMPercentage = false, Units = 2 WHERE ID = @p0", G.Graded)
+            Sql("INSERT INTO tblBOM (Product, Material, ProductGroup, Units, LastModifiedBy) VALUES (@p0, @p1, @p2, 1, @p3)", G.Graded, G.S.Product, G.S.Group, Admin().ID)
+            Sql("UPDATE tblPALLET SET CurrentQuantity = 21 WHERE ID = @p0", G.RawPallet.ID)
+            Call New DalviTra.Production_Raw_Material_Preallocation With {.Pallet = G.RawPallet.ID, .ProductionLine = G.S.Line}.Save(Admin())
+            Dim Second As Guid = SetAside(G, G.S.Product, 21)
+            Call New DalviTra.Pallet With {.Product = G.Graded, .CurrentQuantity = 42, .OriginalQuanity = 42, .Production = G.S.Order(42, G.Graded).ID,
+                                           .ProductionLine = G.S.Line, .Status = New DalviTra.Status("ONSTOCK", "PALLET").ID}.Save(Admin().ID, False, False)
+
+            Assert.Null(New DalviTra.Production_Line(G.S.Line).ProcessAutoAllocations(Admin()))
+
+            Assert.Equal({"21 11", "21 10"}, UsedFrom(G.RawPallet.ID).Concat(UsedFrom(Second)).OrderByDescending(Function(Used) Used))
+        Finally
+            G.Restore()
+        End Try
+    End Sub
+
+    <Fact>
     Public Sub TheBatchRunSharesOutToPalletsOfProductsMadeFromDifferentRawMaterials()
         Dim G As New RawOnLine()
         Try
