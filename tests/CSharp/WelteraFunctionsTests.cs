@@ -57,5 +57,27 @@ namespace Tests.CSharp
 
             Assert.Equal(string.Empty, WELTERA_Functions.Search(View, "x"));
         }
+
+        private class PalletTable : DataTable { }
+
+        [Fact]
+        public void Combo_ListsAStronglyTypedTable()
+        {
+            var Table = new PalletTable();
+            Table.Columns.Add("Product", typeof(string));
+            Table.Rows.Add("Strawberries");
+            var Combo = new EvtaVio.WELTERACombo();
+
+            Combo.DataSource = Table;
+            Combo.DisplayColumns = "Product";
+
+            Assert.Equal("WELTERAJoin", Combo.DisplayMember);
+        }
+
+        [Fact]
+        public void Combo_WithNothingBoundOrChosen_IsNoValidSelection()
+        {
+            Assert.False(new EvtaVio.WELTERACombo()[true]);
+        }
     }
 }
