@@ -1928,16 +1928,16 @@ NextProdStockDate:
                                             'Deduct the available mass stock from the order
                                             NewOrderQuantity -= AvailableQuantity
                                             If NewOrderQuantity < 0 Then NewOrderQuantity = 0
-                                            UsedFromMassStock += (QuantityBefore - NewOrderQuantity)
+                                            UsedFromMassStock = (QuantityBefore - NewOrderQuantity)
 
                                             If UsedFromMassStock > 0 Then
                                                 Dim UseLog As New MassStock_Use_Log
                                                 Dim MassStockID As New Guid(MassStockRow("ID").ToString)
                                                 For Each ExistingLog In lstMassStockUseLog.ToList
                                                     ' An existing entry is matched on count ID and
-                                                    ' harvested-for date, while a new entry below is
-                                                    ' stamped with CurDate.
-                                                    If ExistingLog.MassStock = MassStockID AndAlso ExistingLog.DateUsed = HarvestedFor.Value Then
+                                                    ' the day used, CurDate, as a new entry below is
+                                                    ' stamped.
+                                                    If ExistingLog.MassStock = MassStockID AndAlso ExistingLog.DateUsed = CurDate Then
                                                         UseLog = ExistingLog
                                                         Try
                                                             Mutex_lstMassStockuseLog.WaitOne()
@@ -2025,9 +2025,9 @@ NextProdStockDate:
 
                                             Dim UsedLogRows() As DataRow
                                             If HarvestedFor.HasValue Then
-                                                UsedLogRows = dtHarvestUseLogs.Select(String.Format("HarvestDate = '{0}' AND HarvestedFor = '{1}'", HarvestDate.ToString("dd/MM/yyyy HH:mm:ss"), HarvestedFor.Value.ToString("dd/MM/yyyy HH:mm:ss")))
+                                                UsedLogRows = dtHarvestUseLogs.Select(String.Format("HarvestDate = '{0}' AND HarvestedFor = '{1}' AND HarvestProduct = '{2}' AND HarvestCustomer = '{3}'", HarvestDate.ToString("dd/MM/yyyy HH:mm:ss"), HarvestedFor.Value.ToString("dd/MM/yyyy HH:mm:ss"), ProductGuid, CustomerGuid))
                                             Else
-                                                UsedLogRows = dtHarvestUseLogs.Select(String.Format("HarvestDate = '{0}' AND HarvestedFor IS NULL", HarvestDate.ToString("dd/MM/yyyy HH:mm:ss")))
+                                                UsedLogRows = dtHarvestUseLogs.Select(String.Format("HarvestDate = '{0}' AND HarvestedFor IS NULL AND HarvestProduct = '{1}' AND HarvestCustomer = '{2}'", HarvestDate.ToString("dd/MM/yyyy HH:mm:ss"), ProductGuid, CustomerGuid))
                                             End If
 
                                             Dim QuantityUsed As Decimal = 0
