@@ -102,9 +102,9 @@ Public Class Harvests
         Try
             If ID = Guid.Empty Then
                 ' Before inserting, looks for an existing harvest with the same product, customer,
-                ' harvest date (as the start of the range, with no end) and harvested-for date.
+                ' harvest date (as both ends of the range) and harvested-for date.
                 ' The first match's ID turns the save into an update.
-                Dim dtFetch As DataTable = Harvests.List(Product, Customer, Harvested, Nothing, HarvestedFor)
+                Dim dtFetch As DataTable = Harvests.List(Product, Customer, Harvested, Harvested, HarvestedFor)
 
                 If dtFetch.Rows IsNot Nothing AndAlso dtFetch.Rows.Count > 0 Then
                     For Each dr As DataRow In dtFetch.Rows
