@@ -156,15 +156,19 @@ Public Class Harvests_Use_Log
                 If OrderDateUsedOn IsNot Nothing Then
                     ' The order date is passed only when set; otherwise List's default sends
                     ' DBNull for it.
-                    dtFetch = Harvests_Use_Log.List(HarvestProduct, HarvestCustomer, HarvestDate, Nothing, HarvestedFor, Nothing, True, OrderDateUsedOn.Value)
+                    dtFetch = Harvests_Use_Log.List(HarvestProduct, HarvestCustomer, HarvestDate, HarvestDate, HarvestedFor, HarvestedFor, HarvestedFor Is Nothing, OrderDateUsedOn.Value)
                 Else
-                    dtFetch = Harvests_Use_Log.List(HarvestProduct, HarvestCustomer, HarvestDate, Nothing, HarvestedFor, Nothing)
+                    dtFetch = Harvests_Use_Log.List(HarvestProduct, HarvestCustomer, HarvestDate, HarvestDate, HarvestedFor, HarvestedFor, HarvestedFor Is Nothing)
                 End If
 
                 If dtFetch.Rows IsNot Nothing AndAlso dtFetch.Rows.Count > 0 Then
                     For Each dr As DataRow In dtFetch.Rows
-                        ID = New Guid(dr("ID").ToString)
-                        Exit For
+                        ' With no harvested-for date the list holds every harvested-for date, so
+                        ' only a record without one is taken.
+                        If HarvestedFor IsNot Nothing OrElse dr("HarvestedFor") Is DBNull.Value Then
+                            ID = New Guid(dr("ID").ToString)
+                            Exit For
+                        End If
                     Next
                 End If
             End If
