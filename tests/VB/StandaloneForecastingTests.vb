@@ -141,6 +141,13 @@ Public Class StandaloneForecastingTests
         Line.Save(Admin())
     End Sub
 
+    ''' <summary>A count of the customer's product with no depot day, entered today in a cold store of its own.</summary>
+    Private Shared Sub Count(Data As Setup, Quantity As Integer)
+        Dim ColdStore As Guid = NewID("INSERT INTO tblCOLDSTORE_HEADER (Code, Name) VALUES (@p0, @p1)", "CS" & Unique(), "Chamber " & Data.Code)
+        Sql("INSERT INTO tblMASS_STOCK_COUNT (ColdStore, Product, Customer, Quantity, DateEntered, EnteredBy, Commited) VALUES (@p0, @p1, @p2, @p3, @p4, @p5, true)",
+            ColdStore, Data.Product, Data.Customer, Quantity, Date.Today, Admin().ID)
+    End Sub
+
     <Fact>
     Public Sub ForecastShowsEachCustomerProductForFourteenDaysWithStoredOrdersAndFilters()
         Dim Data As New Setup()
@@ -329,6 +336,89 @@ Public Class StandaloneForecastingTests
         Dim Saved = Harvests.List(Data.Product, Data.Customer, Today, Nothing, Today)
         Assert.Equal(1, Saved.Rows.Count)
         Assert.Equal(25D, CDec(Saved.Rows(0)("Quantity")))
+    End Sub
+
+    <Fact>
+    Public Sub AnUndatedCountMeetsOrdersOnTwoDays()
+        ' 10 trays counted for no depot day meet the order of 3 today and that of 3 tomorrow.
+        Dim Data As New Setup()
+        Count(Data, 10)
+        Dim Used As Object
+        Dim Dialogs = RunMain(
+            Sub(Window)
+                SetCell(Window, Data, Day(0), 3)
+                SetCell(Window, Data, Day(1), 3)
+                Used = Row(Window, Data).Cells(Day(1, "Rollover Stock Used")).Value
+            End Sub)
+
+        NoDialogs(Dialogs)
+        Assert.Equal(3D, CDec(Used))
+    End Sub
+
+    <Fact>
+    Public Sub TwoCountsOfAProductAreEachUsedForWhatTheyGive()
+        ' Counts of 5 and 5 trays meet today's order of 8: 5 from the one, 3 from the other.
+        Dim Data As New Setup()
+        Count(Data, 5)
+        Count(Data, 5)
+        Dim Used As Object
+        Dim Dialogs = RunMain(
+            Sub(Window)
+                SetCell(Window, Data, Day(0), 8)
+                Used = Row(Window, Data).Cells(Day(0, "Rollover Stock Used")).Value
+                ModalDialogs.Press(Window, "cmdSave")
+            End Sub)
+
+        NoDialogs(Dialogs)
+        Assert.Equal(8D, CDec(Used))
+        Assert.Equal(8D, CDec(Sql("SELECT sum(QuantityUsed) FROM tblEXTERNAL_MASSSTOCK_USE_LOG WHERE Product = @p0 AND DateUsed = @p1", Data.Product, Date.Today)))
+    End Sub
+
+    <Fact>
+    Public Sub AnotherCustomersUseOfItsHarvestLeavesThisHarvestWhole()
+        ' Both customers harvested 10 today for no set day; the other's order of 4 takes from its own.
+        Dim Data As New Setup()
+        Dim Other As New Setup()
+        For Each Grower In {Data, Other}
+            Sql("INSERT INTO tblEXTERNAL_HARVESTS (Customer, Product, Harvested, Quantity) VALUES (@p0, @p1, @p2, 10)", Grower.Customer, Grower.Product, Date.Today)
+        Next
+        Store(Other, 0, 4)
+        Dim Used As Object
+        Dim Dialogs = RunMain(
+            Sub(Window)
+                SetCell(Window, Data, Day(0), 10)
+                Used = Row(Window, Data).Cells(Day(0, "Rollover Stock Used")).Value
+            End Sub)
+
+        NoDialogs(Dialogs)
+        Assert.Equal(10D, CDec(Used))
+    End Sub
+
+    <Fact>
+    Public Sub AHarvestSavedForTodayKeepsTomorrowsHarvest()
+        Dim Data As New Setup()
+        Sql("INSERT INTO tblEXTERNAL_HARVESTS (Customer, Product, Harvested, Quantity) VALUES (@p0, @p1, @p2, 7)", Data.Customer, Data.Product, Date.Today.AddDays(1))
+        Dim Harvest As New Harvests With {.Customer = Data.Customer, .Product = Data.Product, .Harvested = Date.Today, .Quantity = 5}
+        Harvest.Save()
+
+        Dim Saved = Harvests.List(Data.Product, Data.Customer, Date.Today, Date.Today.AddDays(1), Nothing)
+        Assert.Equal({5D, 7D}, Saved.Rows.Cast(Of DataRow).Select(Function(r) CDec(r("Quantity"))))
+    End Sub
+
+    <Fact>
+    Public Sub HarvestUsesSavedKeepTheUsesOfOtherHarvestDays()
+        ' Today's orders used tomorrow's harvest for two days ahead and today's harvest for three days ahead.
+        Dim Data As New Setup()
+        Dim Log As String = "INSERT INTO tblEXTERNAL_HARVESTS_USE_LOG (HarvestCustomer, HarvestProduct, HarvestDate, HarvestedFor, QuantityUsed, OrderDateUsedOn) VALUES (@p0, @p1, @p2, @p3, 7, @p4)"
+        Sql(Log, Data.Customer, Data.Product, Date.Today.AddDays(1), Date.Today.AddDays(2), Date.Today)
+        Sql(Log, Data.Customer, Data.Product, Date.Today, Date.Today.AddDays(3), Date.Today)
+        For Each HarvestedFor In New Date?() {Nothing, Date.Today.AddDays(2)}
+            Dim Use As New Harvests_Use_Log With {.HarvestCustomer = Data.Customer, .HarvestProduct = Data.Product, .HarvestDate = Date.Today,
+                                                  .HarvestedFor = HarvestedFor, .QuantityUsed = 5, .OrderDateUsedOn = Date.Today}
+            Use.Save()
+        Next
+
+        Assert.Equal(4L, CLng(Sql("SELECT count(*) FROM tblEXTERNAL_HARVESTS_USE_LOG WHERE HarvestProduct = @p0", Data.Product)))
     End Sub
 
     ''' <summary>The customer the order files are for (the setting names it).</summary>
