@@ -264,7 +264,7 @@ Public Class frmStock_Report
             AddHandler cboPalletClass.SelectedValueChanged, AddressOf LoadData
 
             AddHandler cboSupplier.SelectedValueChanged, AddressOf cmdSearch_Click
-            AddHandler cboNextQACheckDays.SelectedValueChanged, AddressOf cmdSearch_Click
+            AddHandler cboNextQACheckDays.SelectedValueChanged, AddressOf LoadData
             AddHandler cboProduct.SelectedValueChanged, AddressOf cmdSearch_Click
             AddHandler cboTag.SelectedValueChanged, AddressOf cmdSearch_Click
             AddHandler cboField.SelectedValueChanged, AddressOf cmdSearch_Click
@@ -624,8 +624,9 @@ Public Class frmStock_Report
 
                         End If
 
+                        ' With no next-check list there is no period to pick, so no cut-off is sent.
                         dvStock = New DataView(DalviTra.Stock.List(booIsFinished, booIsRaw,
-                                                                        ReportType, Nothing, Nothing, Nothing, Nothing, False, Nothing, bit_FirstClassOnly, dt_stock_from, dt_stock_to))
+                                                                        ReportType, If(cboNextQACheckDays.SelectedValue Is Nothing, DateTime.MinValue, NextQACheck_Days_Hours), Nothing, Nothing, Nothing, False, Nothing, bit_FirstClassOnly, dt_stock_from, dt_stock_to))
 
                     ElseIf ReportType = "SUMMARY" Then
 
