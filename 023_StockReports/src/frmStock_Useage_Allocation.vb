@@ -263,12 +263,15 @@ Public Class frmStock_Useage_Allocation
 
         Try
 
-            ' Each load builds a new view with no RowFilter, so combo and search filters apply
-            ' again only on the next search.
-            dvStock = New DataView(Stock.List(Me.dtpRawMaterialDateFrom.Value.Date, Me.dtpRawMaterialDateTo.Value, Me.optPallets.Checked))
+            ' Each load builds a new view, and the combo and search filters are applied to it again.
+            ' The To date runs to 23:59:59 of its day, as in cmdPrint_Click.
+            dvStock = New DataView(Stock.List(Me.dtpRawMaterialDateFrom.Value.Date, Me.dtpRawMaterialDateTo.Value.Date.AddDays(1).AddSeconds(-1), Me.optPallets.Checked))
             ' Spacer is added before binding (Mono's grid ignores a column added after) and becomes
             ' the fill column in AddFormatColumns, keeping the data columns at their own width.
             dvStock.Table.Columns.Add("Spacer")
+            ' As in cmdSearch_Click, nothing is filtered before the grid is first bound (from
+            ' InitializeComponent, before the lists are).
+            If Not dgStock.DataSource Is Nothing Then dvStock.RowFilter = FilterForGrid(DalviTra.WELTERA_Functions.Search(dvStock, txtSearch.Text))
             dgStock.DataSource = dvStock
             AddFormatColumns()
 
