@@ -340,6 +340,11 @@ Public Class frmDynamicWeighbridge
                 objPallet.Status = StockGuid
                 objPallet.Lot = idFromLot
                 objSaveReturnStruct = objPallet.Save(CurrentUser.ID, False, False)
+                ' A bin that failed to save is reported, and the line and consignment are not checked in.
+                If objSaveReturnStruct.Status = Save_Return_Status.Failed Then
+                    MessageBox.Show(objSaveReturnStruct.Message, My.Resources.Strings.Save_Failed, MessageBoxButtons.OK, MessageBoxIcon.Information)
+                    Exit Sub
+                End If
                 ' NetWeightAccumulator drops by one share per row, so on the last row it still
                 ' holds the share plus the remainder left by the floor.
                 NetWeightAccumulator = NetWeightAccumulator - WeightPerPallet
