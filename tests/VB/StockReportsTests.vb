@@ -203,6 +203,35 @@ Public Class StockReportsTests
     End Sub
 
     <Fact>
+    Public Sub DetailListsOnlyThePalletsDueForQAWithinTheNextCheckChosen()
+        Dim P As New Produce()
+        Dim Due As Integer = P.Pallet(P.Leeks, 30)
+        Dim Later As Integer = P.Pallet(P.Leeks, 20)
+        Query("UPDATE tblPALLET SET NextQACheck = @p0 WHERE Number = @p1 RETURNING ID", Today.AddDays(1).AddHours(9), Due)
+        Query("UPDATE tblPALLET SET NextQACheck = @p0 WHERE Number = @p1 RETURNING ID", Today.AddDays(5), Later)
+        ' The next-check list: all (the first, as -1 day puts the cut-off in the past) and within a day.
+        Dim Choices As DataTable = Query("INSERT INTO tblCONTROL_DATA (Application, Value, Display, Numeric) VALUES " &
+                                         "('STOCK_REPORT_QA_CHECK_NEXT_DAYS', @p0, @p0, -1), ('STOCK_REPORT_QA_CHECK_NEXT_DAYS', @p1, @p1, 1) RETURNING ID", "All " & P.Code, "Tomorrow " & P.Code)
+        Dim All, Tomorrow As List(Of String)
+        Dim Dialogs As New ScreenDialogs()
+        Try
+            Report(Dialogs, Sub(Window)
+                                Check(Window, "optPallet")
+                                Choose(Window, "cboProductGroup", P.Group)
+                                All = Rows(Window, "Pallet")
+                                Choose(Window, "cboNextQACheckDays", 1D)
+                                Tomorrow = Rows(Window, "Pallet")
+                            End Sub)
+        Finally
+            Query("DELETE FROM tblCONTROL_DATA WHERE ID IN (@p0, @p1) RETURNING ID", Choices.Rows(0)(0), Choices.Rows(1)(0))
+        End Try
+
+        Assert.Equal("", String.Join(" || ", Dialogs.Dialogs))
+        Assert.Equal({$"Pallet={Due}", $"Pallet={Later}"}, All)
+        Assert.Equal({$"Pallet={Due}"}, Tomorrow)
+    End Sub
+
+    <Fact>
     Public Sub ConsignmentHistoryListsThePalletsReceivedInTheRangeWithOrWithoutTheirSplits()
         Dim P As New Produce()
         Dim By As Guid = Admin().ID
@@ -494,6 +523,52 @@ Public Class StockReportsTests
                       $"Pallet={PackersPallet}; Used Quantity=8.0000; Allocated By=Packer.{P.Code}"}, Pallets)
         Assert.Equal({$"Pallet={PackersPallet}"}, ByPacker)
         Assert.Equal({$"Product=Onions {P.Code}; Pallets=1; Used Quantity=8.0000"}, Summary)
+    End Sub
+
+    <Fact>
+    Public Sub UsageReportKeepsTheChosenProductWhenTheViewChanges()
+        Dim P As New Produce(Raw:=True)
+        Dim Leeks As Integer = P.Pallet(P.Leeks, 40, BookedIn:=Today)
+        Dim Onions As Integer = P.Pallet(P.Onions, 20, BookedIn:=Today)
+        Dim Order As Guid = NewID("INSERT INTO tblPRODUCTION_ORDER (Product, Status, RequiredDate, CreatedBy, ModifiedBy) VALUES (@p0, @p1, now(), @p2, @p2)",
+                                  P.Leeks, New Status("PROGRESS", "ProductionOrder").ID, Admin().ID)
+        Query("INSERT INTO tblPRODUCTION_RAW_MATERIAL_USAGE (""Order"", RawPallet, Amount, AddedBy) SELECT @p0, ID, 15, @p1 FROM tblPALLET WHERE Number IN (@p2, @p3)",
+              Order, Admin().ID, Leeks, Onions)
+        Dim Summary As List(Of String) = Nothing
+        Dim Dialogs As New ScreenDialogs()
+        Open(Dialogs, Function() New frmStock_Useage_Allocation(), Sub(Window) Window.Show(Admin()),
+             Sub(Window)
+                 Choose(Window, "cboProductGroup", P.Group)
+                 Choose(Window, "cboProduct", P.Leeks)
+                 Check(Window, "optSummary")
+                 Summary = Rows(Window, "Product", "Used Quantity")
+             End Sub)
+
+        Assert.Equal("", String.Join(" || ", Dialogs.Dialogs))
+        Assert.Equal({$"Product=Leeks {P.Code}; Used Quantity=15.0000"}, Summary)
+    End Sub
+
+    <Fact>
+    Public Sub UsageReportListsTheWholeOfTheLastDayChosen()
+        Dim P As New Produce(Raw:=True)
+        Dim Late As Integer = P.Pallet(P.Leeks, 40, BookedIn:=Today.AddSeconds(-1))
+        Dim Order As Guid = NewID("INSERT INTO tblPRODUCTION_ORDER (Product, Status, RequiredDate, CreatedBy, ModifiedBy) VALUES (@p0, @p1, now(), @p2, @p2)",
+                                  P.Leeks, New Status("PROGRESS", "ProductionOrder").ID, Admin().ID)
+        Query("INSERT INTO tblPRODUCTION_RAW_MATERIAL_USAGE (""Order"", RawPallet, Amount, AddedBy) SELECT @p0, ID, 15, @p1 FROM tblPALLET WHERE Number = @p2",
+              Order, Admin().ID, Late)
+        Dim Pallets As List(Of String) = Nothing
+        Dim Dialogs As New ScreenDialogs()
+        Open(Dialogs, Function() New frmStock_Useage_Allocation(), Sub(Window) Window.Show(Admin()),
+             Sub(Window)
+                 ' Yesterday picked on the calendars, which keep the time of day they opened at.
+                 Find(Of DateTimePicker)(Window, "dtpRawMaterialDateTo").Value = Now.AddDays(-1)
+                 Find(Of DateTimePicker)(Window, "dtpRawMaterialDateFrom").Value = Now.AddDays(-1)
+                 Choose(Window, "cboProductGroup", P.Group)
+                 Pallets = Rows(Window, "Pallet")
+             End Sub)
+
+        Assert.Equal("", String.Join(" || ", Dialogs.Dialogs))
+        Assert.Equal({$"Pallet={Late}"}, Pallets)
     End Sub
 
     <Fact>
