@@ -488,6 +488,41 @@ Public Class ConsignmentReceiptsTests
         Assert.NotEqual(New DalviTra.Status("PROGRESS", "Consignment").ID, New DalviTra.Consignment(Header.ID).Status)
     End Sub
 
+    ''' <summary>A bin still QA red is put on a production line while weighed, where the site lets no red pallet be.</summary>
+    <Fact>
+    Public Sub BinsAreNotBookedInWhenABinIsNotSaved()
+        LabelFolder()
+        Dim S As New Setup()
+        Dim Header As DalviTra.Consignment = S.Consignment()
+        Dim Line As DalviTra.Consignment_Detail = S.Line(Header, 1000, 500, Bins:=True)
+        Dim ProductionLine As Guid = NewID("INSERT INTO tblPRODUCTION_LINE (Number, Name) SELECT coalesce(max(Number), 0) + 1, @p0 FROM tblPRODUCTION_LINE", "Line " & S.Code)
+        Dim Dialogs As New ScreenDialogs()
+        Dialogs.Answers.Enqueue("Yes")
+        Dialogs.Drivers("frmDynamicWeighbridge") =
+            Sub(Weighbridge)
+                ModalDialogs.Press(Weighbridge, "cmdPrintPalletLabel")
+                Find(Of NumericUpDown)(Weighbridge, "numFirstWeight").Value = 1500
+                Find(Of NumericUpDown)(Weighbridge, "numSecondWeight").Value = 500
+                Sql("UPDATE tblPALLET SET ProductionLine = @p0 WHERE ConsignmentLine = @p1", ProductionLine, Line.ID)
+                ModalDialogs.Press(Weighbridge, "cmdCreate")
+                If Not Weighbridge.IsDisposed Then Weighbridge.Close()
+            End Sub
+
+        Setting("Production_PreventFailedQAPalletAllocation", "True")
+        Try
+            OpenLines(Dialogs, Header, Sub(Lines)
+                                           Choose(Lines, Line)
+                                           ModalDialogs.Press(Lines, "cmdDynamicWeighbridge")
+                                       End Sub)
+        Finally
+            Sql("DELETE FROM tblSETTINGS WHERE Setting = 'Production_PreventFailedQAPalletAllocation'")
+        End Try
+
+        Assert.Equal(2, Dialogs.Dialogs.Count)
+        Assert.StartsWith(Text("Save_Failed"), Dialogs.Dialogs(1))
+        Assert.NotEqual(New DalviTra.Status("PROGRESS", "Consignment").ID, New DalviTra.Consignment(Header.ID).Status)
+    End Sub
+
     <Fact>
     Public Sub WeighbridgeTakesASecondWeightOnlyBelowTheFirst()
         Dim S As New Setup()
