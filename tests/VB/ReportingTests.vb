@@ -817,7 +817,7 @@ Public Class ReportingTests
     <Fact>
     Public Sub CostingsPrintTheTemplateOfTheModeAndConsignmentChosen()
         Dim P As New Plant(New Date(2024, 2, 19))
-        Dim Plot As Guid = NewID("INSERT INTO tblPLOT (Code, Name, FieldID, ProductGroup) VALUES (@p0, @p1, @p2, @p3)", Code(), "Plot " & Code(), NewID("INSERT INTO tblFIELD (Field, Name) VALUES (@p0, @p1)", Code(), "Field " & Code()), P.Group)
+        Dim Plot As Guid = NewID("INSERT INTO tblPLOT (Code, Name, FieldID, ProductGroup, StartDate, EndDate) VALUES (@p0, @p1, @p2, @p3, @p4, @p4)", Code(), "Plot " & Code(), NewID("INSERT INTO tblFIELD (Field, Name) VALUES (@p0, @p1)", Code(), "Field " & Code()), P.Group, P.Day)
         Dim Texts As New List(Of String)
         Dim Dialogs As New ScreenDialogs()
         Dialogs.Run(Function() ScreenDialogs.WithoutLoad(New frmCostings(), "frmCostings_Load", Sub(Window) PastTheLicence(Window, "LoadCombos")),
