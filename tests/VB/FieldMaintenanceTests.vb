@@ -126,7 +126,8 @@ Public Class FieldMaintenanceTests
     End Function
 
     Private Shared Sub NewPlot(Field As DalviTra.Field, Enabled As Boolean)
-        Sql("INSERT INTO tblPLOT (Code, Name, Enabled, FieldID) VALUES (@p0, @p0, @p1, @p2)", Unique("P"), Enabled, Field.ID)
+        Sql("INSERT INTO tblPLOT (Code, Name, Enabled, FieldID, ProductGroup, StartDate, EndDate) VALUES (@p0, @p0, @p1, @p2, @p3, @p4, @p4)", Unique("P"), Enabled, Field.ID,
+            Sql("INSERT INTO tblPRODUCT_GROUP (GroupCode, Name) VALUES (@p0, @p0) RETURNING ID", Unique("G")), Today)
     End Sub
 
     Private Shared Function Box(Of T As Control)(Window As Form, Name As String) As T
