@@ -105,7 +105,9 @@ Public Class frmDespatch_Depot
             AddAllHandlers()
 
         Catch ex As Exception
-            Throw New Exception(String.Format("{0} | {1}", ex.Message, "LoadData(sender As Object, e As EventArgs)"), ex)
+            ErrorMessageBox.Show(ex, "Reporting.frmDespatch_Depot.LoadData_Control_Trigger", My.Resources.Strings.ErrorTitle)
+            Log.Exception(CurrentUser, ex)
+            AddAllHandlers()
         End Try
 
     End Sub
