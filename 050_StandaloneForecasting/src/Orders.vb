@@ -22,10 +22,12 @@ Public Class Orders
         For Each EDIOrder As DalviTra.EDI.Core.EDI In EDIOrders
             For Each EDILine As DalviTra.EDI.Core.EDI_Line In EDIOrder.Lines
                 Dim ProductGroup As Guid
-                ' If no product row matches the line's product, Select returns an empty array and
-                ' (0) throws. That ends the whole import, and the lines before it stay saved. A
-                ' ProductGroup that is not a Guid leaves ProductGroup as Guid.Empty.
-                Guid.TryParse(dtProducts.Select(String.Format("[ID] = '{0}'", EDILine.Product))(0)("ProductGroup").ToString(), ProductGroup)
+                ' A line whose product is not in the product list is left out, and the import goes
+                ' on with the next line. A ProductGroup that is not a Guid leaves ProductGroup as
+                ' Guid.Empty.
+                Dim drProduct() As DataRow = dtProducts.Select(String.Format("[ID] = '{0}'", EDILine.Product))
+                If drProduct.Count = 0 Then Continue For
+                Guid.TryParse(drProduct(0)("ProductGroup").ToString(), ProductGroup)
 
                 Forecast = New Forecasts()
                 Dim strFilter As String = String.Format("[Product] = '{0}' AND [Customer] = '{1}'", EDILine.Product, EDIOrder.Customer)
@@ -301,13 +303,19 @@ Public Class Orders
                         Forecast.ProductStock = 0
                         Forecast.PromotionalOverride = False
 
+                        ' A blank or non-numeric quantity rejects the row, as a past date does.
+                        If Not Decimal.TryParse(dtWorkbook.Rows(r)(iQuantityCol).ToString(), decTemp) Then
+                            Dim drError As DataRow = dtErrors.NewRow
+                            drError("Row Number") = r
+                            drError("Reason") = String.Format(My.Resources.Strings.LineParseError, My.Resources.Strings.DataErrorDecimal)
+                            dtErrors.Rows.Add(drError)
+                            Continue For
+                        End If
+
                         ' This must run before ManualEntry is reset below. A stored, non-manual
                         ' forecast is added to: 10 plus 4 gives 14. A new or manual forecast is
                         ' replaced with the row's quantity.
                         If Forecast.ID <> Guid.Empty AndAlso Not Forecast.ManualEntry Then
-                            ' A blank or non-numeric quantity makes CDec throw. That is not
-                            ' handled per row, so the rest of the sheet is abandoned after earlier
-                            ' rows were saved.
                             Forecast.OrderQuantity += CDec(dtWorkbook.Rows(r)(iQuantityCol))
                         Else
                             Forecast.OrderQuantity = CDec(dtWorkbook.Rows(r)(iQuantityCol))
