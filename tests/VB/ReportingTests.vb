@@ -660,6 +660,32 @@ Public Class ReportingTests
         Assert.StartsWith("Save As", Dialogs.Dialogs(0))
     End Sub
     <Fact>
+    Public Sub DespatchByDepotShowsACustomerListThatFailsToLoadAndLoadsItOnTheNextDateChange()
+        Dim P As New Plant(New Date(2024, 2, 15))
+        Dim D As New Despatched(P)
+        Dim Connection As String = Database_Connection.ConnectionString
+        Dim Customers As String() = Nothing
+        Dim Dialogs As New ScreenDialogs()
+        Dialogs.Run(Function() New frmDespatch_Depot(),
+                    Sub(Window)
+                        Try
+                            ' The database cannot be reached while the From date is changed.
+                            Database_Connection.ConnectionString = New SqlConnectionStringBuilder(Connection) With {.DataSource = "127.0.0.1,1"}.ConnectionString
+                            Find(Of DateTimePicker)(Window, "dtpDateFrom").Value = P.Day
+                        Finally
+                            Database_Connection.ConnectionString = Connection
+                        End Try
+                        Find(Of DateTimePicker)(Window, "dtpDateTo").Value = P.Day
+                        Customers = Find(Of ComboBox)(Window, "cboCustomer").Items.Cast(Of DataRowView).Select(Function(R) R("Name").ToString()).ToArray()
+                        Window.Close()
+                    End Sub,
+                    Sub(Window) Window.ShowDialog(Admin()))
+
+        ' One error box, captioned with the error title.
+        Assert.Equal({"Error"}, Dialogs.Dialogs)
+        Assert.Contains(D.CustomerName, Customers)
+    End Sub
+    <Fact>
     Public Sub DespatchSourceListsThePalletsBySourceAndPrintsTheProductionAndDirectsReports()
         Dim P As New Plant(New Date(2024, 2, 16))
         Dim D As New Despatched(P)
