@@ -518,6 +518,37 @@ Public Class StandaloneForecastingTests
     End Sub
 
     <Fact>
+    Public Sub XlsOrdersReportALineWithoutANumberAsItsQuantityAndImportTheLinesAfterIt()
+        Dim Data As New Setup()
+        Dim Code As Integer = New Random().Next(100000, 999999)
+        OrdersFor("StaplesForecasting_XLSCustomer", Data, Code.ToString())
+        ' The usual sheet: headers on sheet row 28 from column B, lines from row 30; the second
+        ' line's quantity is not a number.
+        Dim Errors = Orders.ImportXLSOrders(Xls(New Dictionary(Of Drawing.Point, Object) From {
+            {New Drawing.Point(1, 27), "Date Required"}, {New Drawing.Point(5, 27), "Item"}, {New Drawing.Point(6, 27), "Quantity"},
+            {New Drawing.Point(1, 29), Date.Today.ToShortDateString()}, {New Drawing.Point(5, 29), CDbl(Code)}, {New Drawing.Point(6, 29), 9.0},
+            {New Drawing.Point(1, 30), Date.Today.ToShortDateString()}, {New Drawing.Point(5, 30), CDbl(Code)}, {New Drawing.Point(6, 30), "TBC"},
+            {New Drawing.Point(1, 31), Date.Today.AddDays(1).ToShortDateString()}, {New Drawing.Point(5, 31), CDbl(Code)}, {New Drawing.Point(6, 31), 4.0}}), Admin())
+
+        Assert.Equal(9D, Data.Stored(Date.Today).OrderQuantity)
+        Assert.Equal(4D, Data.Stored(Date.Today.AddDays(1)).OrderQuantity)
+        Assert.Equal({"30: The line could not be read: Please enter a number."}, Errors.Rows.Cast(Of DataRow).Select(Function(E) $"{E("Row Number")}: {E("Reason")}"))
+    End Sub
+
+    <Fact>
+    Public Sub EdiOrdersLeaveOutALineOfAProductNotInTheListAndImportTheRest()
+        Dim Data As New Setup()
+        Dim Packaging As Guid = NewID("INSERT INTO tblPRODUCT (ProductCode, Name, ProductGroup, Produce, LastModifiedBy) VALUES (@p0, @p1, @p2, false, @p3)",
+                                      "B" & Data.Code, "Bags " & Data.Code, Data.Group, Admin().ID)
+        Dim Order As New DalviTra.EDI.Core.EDI With {.Customer = Data.Customer, .DeliveryDate = Date.Today}
+        Order.Lines.Add(New DalviTra.EDI.Core.EDI_Line With {.Product = Packaging, .Quantity = 3})
+        Order.Lines.Add(New DalviTra.EDI.Core.EDI_Line With {.Product = Data.Product, .Quantity = 7})
+        Orders.ImportEDIOrders(Admin(), New List(Of DalviTra.EDI.Core.EDI) From {Order})
+
+        Assert.Equal(7D, Data.Stored(Date.Today).OrderQuantity)
+    End Sub
+
+    <Fact>
     Public Sub ExportWritesTheVisibleGridToAWorkbook()
         Dim Data As New Setup()
         Store(Data, 0, 7)
