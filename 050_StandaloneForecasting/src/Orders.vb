@@ -14,8 +14,8 @@ Public Class Orders
         Dim Forecast As Forecasts
         Dim iPackageStock As Integer = 500
 
-        ' Loaded once before the loop. Forecasts saved during this import are not added to it, so
-        ' every lookup sees only forecasts that existed when the import started.
+        ' Today's forecasts, loaded once before the loop. Forecasts saved during this import are
+        ' not added to it. An order for another day looks up that day's forecast instead.
         Dim dtForecast As DataTable = Forecasts.List(New Guid, New Guid, Now.Date, Nothing)
         Dim dtProducts As DataTable = DalviTra.Product.List(Nothing, Nothing, Nothing, Nothing, True, Nothing, True, Nothing)
 
@@ -39,6 +39,7 @@ Public Class Orders
                     ' Forecasts() gave.
                     If Not drForecasts(0)("ID") Is DBNull.Value Then Forecast.ID = New Guid(drForecasts(0)("ID").ToString())
                 End If
+                If EDIOrder.DeliveryDate.Date <> Today Then Forecast.ID = New Forecasts(EDILine.Product, EDIOrder.Customer, EDIOrder.DeliveryDate.Date).ID
 
                 Forecast.Customer = EDIOrder.Customer
                 Forecast.DateOf = EDIOrder.DeliveryDate
@@ -284,6 +285,9 @@ Public Class Orders
                         ' the row, and a date of today passes.
                         If DateTime.TryParse(dtWorkbook.Rows(r).Item(iDateRequiredCol).ToString(), dteTemp) Then
                             If dteTemp >= Today Then
+                                ' The forecast looked up above is today's; a line for another day
+                                ' takes that day's.
+                                If dteTemp.Date <> Today Then Forecast = New Forecasts(Product.ID, Customer.ID, dteTemp.Date)
                                 Forecast.DateOf = dteTemp
                             Else
                                 Dim drError As DataRow = dtErrors.NewRow
