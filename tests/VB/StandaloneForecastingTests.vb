@@ -549,6 +549,22 @@ Public Class StandaloneForecastingTests
     End Sub
 
     <Fact>
+    Public Sub EdiAndXlsOrdersForTomorrowLeaveTodaysForecastAsItIs()
+        Dim Data As New Setup()
+        Store(Data, 0, 10)
+        Dim Order As New DalviTra.EDI.Core.EDI With {.Customer = Data.Customer, .DeliveryDate = Date.Today.AddDays(1)}
+        Order.Lines.Add(New DalviTra.EDI.Core.EDI_Line With {.Product = Data.Product, .Quantity = 7})
+        Orders.ImportEDIOrders(Admin(), New List(Of DalviTra.EDI.Core.EDI) From {Order})
+        Dim Code As Integer = New Random().Next(100000, 999999)
+        OrdersFor("StaplesForecasting_XLSCustomer", Data, Code.ToString())
+        Orders.ImportXLSOrders(Xls(New Dictionary(Of Drawing.Point, Object) From {
+            {New Drawing.Point(1, 27), "Date Required"}, {New Drawing.Point(5, 27), "Item"}, {New Drawing.Point(6, 27), "Quantity"},
+            {New Drawing.Point(1, 29), Date.Today.AddDays(2).ToShortDateString()}, {New Drawing.Point(5, 29), CDbl(Code)}, {New Drawing.Point(6, 29), 4.0}}), Admin())
+
+        Assert.Equal({10D, 7D, 4D}, {0, 1, 2}.Select(Function(Offset) Data.Stored(Date.Today.AddDays(Offset)).OrderQuantity))
+    End Sub
+
+    <Fact>
     Public Sub ExportWritesTheVisibleGridToAWorkbook()
         Dim Data As New Setup()
         Store(Data, 0, 7)
