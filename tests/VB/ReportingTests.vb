@@ -670,7 +670,7 @@ Public Class ReportingTests
                     Sub(Window)
                         Try
                             ' The database cannot be reached while the From date is changed.
-                            Database_Connection.ConnectionString = New SqlConnectionStringBuilder(Connection) With {.DataSource = "127.0.0.1,1"}.ConnectionString
+                            Database_Connection.ConnectionString = New SqlConnectionStringBuilder(Connection) With {.DataSource = "127.0.0.1,1", .ConnectTimeout = 1}.ConnectionString
                             Find(Of DateTimePicker)(Window, "dtpDateFrom").Value = P.Day
                         Finally
                             Database_Connection.ConnectionString = Connection
